@@ -1,0 +1,3 @@
+Partial Class DsTraceFix
+
+End Class

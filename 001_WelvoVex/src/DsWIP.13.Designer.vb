@@ -1,0 +1,473 @@
+Option Strict Off
+Option Explicit On
+
+Partial Public Class DsWIP
+    Inherits Global.System.Data.DataSet
+    
+    Partial Public Class WIP_BALANCE_BY_GLDataTable
+        Inherits Global.System.Data.TypedTableBase(Of WIP_BALANCE_BY_GLRow)
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanged(e)
+            If (Not (Me.WIP_BALANCE_BY_GLRowChangedEvent) Is Nothing) Then
+                RaiseEvent WIP_BALANCE_BY_GLRowChanged(Me, New WIP_BALANCE_BY_GLRowChangeEvent(CType(e.Row,WIP_BALANCE_BY_GLRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowChanging(e)
+            If (Not (Me.WIP_BALANCE_BY_GLRowChangingEvent) Is Nothing) Then
+                RaiseEvent WIP_BALANCE_BY_GLRowChanging(Me, New WIP_BALANCE_BY_GLRowChangeEvent(CType(e.Row,WIP_BALANCE_BY_GLRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleted(e)
+            If (Not (Me.WIP_BALANCE_BY_GLRowDeletedEvent) Is Nothing) Then
+                RaiseEvent WIP_BALANCE_BY_GLRowDeleted(Me, New WIP_BALANCE_BY_GLRowChangeEvent(CType(e.Row,WIP_BALANCE_BY_GLRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
+            MyBase.OnRowDeleting(e)
+            If (Not (Me.WIP_BALANCE_BY_GLRowDeletingEvent) Is Nothing) Then
+                RaiseEvent WIP_BALANCE_BY_GLRowDeleting(Me, New WIP_BALANCE_BY_GLRowChangeEvent(CType(e.Row,WIP_BALANCE_BY_GLRow), e.Action))
+            End If
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Sub RemoveWIP_BALANCE_BY_GLRow(ByVal row As WIP_BALANCE_BY_GLRow)
+            Me.Rows.Remove(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Shared Function GetTypedTableSchema(ByVal xs As Global.System.Xml.Schema.XmlSchemaSet) As Global.System.Xml.Schema.XmlSchemaComplexType
+            Dim type As Global.System.Xml.Schema.XmlSchemaComplexType = New Global.System.Xml.Schema.XmlSchemaComplexType()
+            Dim sequence As Global.System.Xml.Schema.XmlSchemaSequence = New Global.System.Xml.Schema.XmlSchemaSequence()
+            Dim ds As DsWIP = New DsWIP()
+            Dim any1 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any1.Namespace = "http://www.w3.org/2001/XMLSchema"
+            any1.MinOccurs = New Decimal(0)
+            any1.MaxOccurs = Decimal.MaxValue
+            any1.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any1)
+            Dim any2 As Global.System.Xml.Schema.XmlSchemaAny = New Global.System.Xml.Schema.XmlSchemaAny()
+            any2.Namespace = "urn:schemas-microsoft-com:xml-diffgram-v1"
+            any2.MinOccurs = New Decimal(1)
+            any2.ProcessContents = Global.System.Xml.Schema.XmlSchemaContentProcessing.Lax
+            sequence.Items.Add(any2)
+            Dim attribute1 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute1.Name = "namespace"
+            attribute1.FixedValue = ds.Namespace
+            type.Attributes.Add(attribute1)
+            Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
+            attribute2.Name = "tableTypeName"
+            attribute2.FixedValue = "WIP_BALANCE_BY_GLDataTable"
+            type.Attributes.Add(attribute2)
+            type.Particle = sequence
+            Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
+            If xs.Contains(dsSchema.TargetNamespace) Then
+                Dim s1 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Dim s2 As Global.System.IO.MemoryStream = New Global.System.IO.MemoryStream()
+                Try 
+                    Dim schema As Global.System.Xml.Schema.XmlSchema = Nothing
+                    dsSchema.Write(s1)
+                    Dim schemas As Global.System.Collections.IEnumerator = xs.Schemas(dsSchema.TargetNamespace).GetEnumerator
+                    Do While schemas.MoveNext
+                        schema = CType(schemas.Current,Global.System.Xml.Schema.XmlSchema)
+                        s2.SetLength(0)
+                        schema.Write(s2)
+                        If (s1.Length = s2.Length) Then
+                            s1.Position = 0
+                            s2.Position = 0
+                            
+                            Do While ((s1.Position <> s1.Length)  _
+                                        AndAlso (s1.ReadByte = s2.ReadByte))
+                                
+                                
+                            Loop
+                            If (s1.Position = s1.Length) Then
+                                Return type
+                            End If
+                        End If
+                        
+                    Loop
+                Finally
+                    If (Not (s1) Is Nothing) Then
+                        s1.Close
+                    End If
+                    If (Not (s2) Is Nothing) Then
+                        s2.Close
+                    End If
+                End Try
+            End If
+            xs.Add(dsSchema)
+            Return type
+        End Function
+    End Class
+    
+    '''<summary>
+    '''Represents the strongly named DataTable class.
+    '''</summary>
+    <Global.System.Serializable(),  _
+     Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
+    Partial Public Class GL_TRANS_DETAILSDataTable
+        Inherits Global.System.Data.TypedTableBase(Of GL_TRANS_DETAILSRow)
+        
+        Private columnAccount As Global.System.Data.DataColumn
+        
+        Private columnDESCRIPTION As Global.System.Data.DataColumn
+        
+        Private columnTYPE As Global.System.Data.DataColumn
+        
+        Private columnMaterial As Global.System.Data.DataColumn
+        
+        Private columnLabor As Global.System.Data.DataColumn
+        
+        Private columnBurden As Global.System.Data.DataColumn
+        
+        Private columnService As Global.System.Data.DataColumn
+        
+        Private columnTotal As Global.System.Data.DataColumn
+        
+        Private columnWORKORDER_BASE_ID As Global.System.Data.DataColumn
+        
+        Private columnWORKORDER_LOT_ID As Global.System.Data.DataColumn
+        
+        Private columnWORKORDER_SPLIT_ID As Global.System.Data.DataColumn
+        
+        Private columnWORKORDER_SUB_ID As Global.System.Data.DataColumn
+        
+        Private columnSITE_ID As Global.System.Data.DataColumn
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Sub New()
+            MyBase.New
+            Me.TableName = "GL_TRANS_DETAILS"
+            Me.BeginInit
+            Me.InitClass
+            Me.EndInit
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Sub New(ByVal initExpressions As Boolean)
+            MyBase.New
+            Me.TableName = "GL_TRANS_DETAILS"
+            Me.BeginInit
+            Me.InitClass
+            If (initExpressions = true) Then
+                Me.InitExpressions
+            End If
+            Me.EndInit
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Friend Sub New(ByVal table As Global.System.Data.DataTable)
+            MyBase.New
+            Me.TableName = table.TableName
+            If (table.CaseSensitive <> table.DataSet.CaseSensitive) Then
+                Me.CaseSensitive = table.CaseSensitive
+            End If
+            If (table.Locale.ToString <> table.DataSet.Locale.ToString) Then
+                Me.Locale = table.Locale
+            End If
+            If (table.Namespace <> table.DataSet.Namespace) Then
+                Me.Namespace = table.Namespace
+            End If
+            Me.Prefix = table.Prefix
+            Me.MinimumCapacity = table.MinimumCapacity
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Protected Sub New(ByVal info As Global.System.Runtime.Serialization.SerializationInfo, ByVal context As Global.System.Runtime.Serialization.StreamingContext)
+            MyBase.New(info, context)
+            Me.InitVars
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property AccountColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAccount
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property DESCRIPTIONColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnDESCRIPTION
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property TYPEColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTYPE
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property MaterialColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMaterial
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property LaborColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLabor
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property BurdenColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBurden
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property ServiceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnService
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property TotalColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTotal
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property WORKORDER_BASE_IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnWORKORDER_BASE_ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property WORKORDER_LOT_IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnWORKORDER_LOT_ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property WORKORDER_SPLIT_IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnWORKORDER_SPLIT_ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property WORKORDER_SUB_IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnWORKORDER_SUB_ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public ReadOnly Property SITE_IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSITE_ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0"),  _
+         Global.System.ComponentModel.Browsable(false)>  _
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return Me.Rows.Count
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Default Public ReadOnly Property Item(ByVal index As Integer) As GL_TRANS_DETAILSRow
+            Get
+                Return CType(Me.Rows(index),GL_TRANS_DETAILSRow)
+            End Get
+        End Property
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Event GL_TRANS_DETAILSRowChanging As GL_TRANS_DETAILSRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Event GL_TRANS_DETAILSRowChanged As GL_TRANS_DETAILSRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Event GL_TRANS_DETAILSRowDeleting As GL_TRANS_DETAILSRowChangeEventHandler
+        
+        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Event GL_TRANS_DETAILSRowDeleted As GL_TRANS_DETAILSRowChangeEventHandler
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Overloads Sub AddGL_TRANS_DETAILSRow(ByVal row As GL_TRANS_DETAILSRow)
+            Me.Rows.Add(row)
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Overloads Function AddGL_TRANS_DETAILSRow( _
+                    ByVal Account As String,  _
+                    ByVal DESCRIPTION As String,  _
+                    ByVal TYPE As String,  _
+                    ByVal Material As Decimal,  _
+                    ByVal Labor As Decimal,  _
+                    ByVal Burden As Decimal,  _
+                    ByVal Service As Decimal,  _
+                    ByVal Total As Decimal,  _
+                    ByVal WORKORDER_BASE_ID As String,  _
+                    ByVal WORKORDER_LOT_ID As String,  _
+                    ByVal WORKORDER_SPLIT_ID As String,  _
+                    ByVal WORKORDER_SUB_ID As String,  _
+                    ByVal SITE_ID As String) As GL_TRANS_DETAILSRow
+            Dim rowGL_TRANS_DETAILSRow As GL_TRANS_DETAILSRow = CType(Me.NewRow,GL_TRANS_DETAILSRow)
+            Dim columnValuesArray() As Object = New Object() {Account, DESCRIPTION, TYPE, Material, Labor, Burden, Service, Total, WORKORDER_BASE_ID, WORKORDER_LOT_ID, WORKORDER_SPLIT_ID, WORKORDER_SUB_ID, SITE_ID}
+            rowGL_TRANS_DETAILSRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowGL_TRANS_DETAILSRow)
+            Return rowGL_TRANS_DETAILSRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Overloads Function AddGL_TRANS_DETAILSRow( _
+                    ByVal Account As String,  _
+                    ByVal DESCRIPTION As String,  _
+                    ByVal TYPE As String,  _
+                    ByVal Material As Decimal,  _
+                    ByVal Labor As Decimal,  _
+                    ByVal Burden As Decimal,  _
+                    ByVal Service As Decimal,  _
+                    ByVal WORKORDER_BASE_ID As String,  _
+                    ByVal WORKORDER_LOT_ID As String,  _
+                    ByVal WORKORDER_SPLIT_ID As String,  _
+                    ByVal WORKORDER_SUB_ID As String,  _
+                    ByVal SITE_ID As String) As GL_TRANS_DETAILSRow
+            Dim rowGL_TRANS_DETAILSRow As GL_TRANS_DETAILSRow = CType(Me.NewRow,GL_TRANS_DETAILSRow)
+            Dim columnValuesArray() As Object = New Object() {Account, DESCRIPTION, TYPE, Material, Labor, Burden, Service, Nothing, WORKORDER_BASE_ID, WORKORDER_LOT_ID, WORKORDER_SPLIT_ID, WORKORDER_SUB_ID, SITE_ID}
+            rowGL_TRANS_DETAILSRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowGL_TRANS_DETAILSRow)
+            Return rowGL_TRANS_DETAILSRow
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Public Overrides Function Clone() As Global.System.Data.DataTable
+            Dim cln As GL_TRANS_DETAILSDataTable = CType(MyBase.Clone,GL_TRANS_DETAILSDataTable)
+            cln.InitVars
+            Return cln
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
+            Return New GL_TRANS_DETAILSDataTable()
+        End Function
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Friend Sub InitVars()
+            Me.columnAccount = MyBase.Columns("Account")
+            Me.columnDESCRIPTION = MyBase.Columns("DESCRIPTION")
+            Me.columnTYPE = MyBase.Columns("TYPE")
+            Me.columnMaterial = MyBase.Columns("Material")
+            Me.columnLabor = MyBase.Columns("Labor")
+            Me.columnBurden = MyBase.Columns("Burden")
+            Me.columnService = MyBase.Columns("Service")
+            Me.columnTotal = MyBase.Columns("Total")
+            Me.columnWORKORDER_BASE_ID = MyBase.Columns("WORKORDER_BASE_ID")
+            Me.columnWORKORDER_LOT_ID = MyBase.Columns("WORKORDER_LOT_ID")
+            Me.columnWORKORDER_SPLIT_ID = MyBase.Columns("WORKORDER_SPLIT_ID")
+            Me.columnWORKORDER_SUB_ID = MyBase.Columns("WORKORDER_SUB_ID")
+            Me.columnSITE_ID = MyBase.Columns("SITE_ID")
+        End Sub
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+        Private Sub InitClass()
+            Me.columnAccount = New Global.System.Data.DataColumn("Account", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnAccount)
+            Me.columnDESCRIPTION = New Global.System.Data.DataColumn("DESCRIPTION", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnDESCRIPTION)
+            Me.columnTYPE = New Global.System.Data.DataColumn("TYPE", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTYPE)
+            Me.columnMaterial = New Global.System.Data.DataColumn("Material", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnMaterial)
+            Me.columnLabor = New Global.System.Data.DataColumn("Labor", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnLabor)
+            Me.columnBurden = New Global.System.Data.DataColumn("Burden", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnBurden)
+            Me.columnService = New Global.System.Data.DataColumn("Service", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnService)
+            Me.columnTotal = New Global.System.Data.DataColumn("Total", GetType(Decimal), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnTotal)
+            Me.columnWORKORDER_BASE_ID = New Global.System.Data.DataColumn("WORKORDER_BASE_ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnWORKORDER_BASE_ID)
+            Me.columnWORKORDER_LOT_ID = New Global.System.Data.DataColumn("WORKORDER_LOT_ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnWORKORDER_LOT_ID)
+            Me.columnWORKORDER_SPLIT_ID = New Global.System.Data.DataColumn("WORKORDER_SPLIT_ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnWORKORDER_SPLIT_ID)
+            Me.columnWORKORDER_SUB_ID = New Global.System.Data.DataColumn("WORKORDER_SUB_ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnWORKORDER_SUB_ID)
+            Me.columnSITE_ID = New Global.System.Data.DataColumn("SITE_ID", GetType(String), Nothing, Global.System.Data.MappingType.Element)
+            MyBase.Columns.Add(Me.columnSITE_ID)
+            Me.columnAccount.ReadOnly = true
+            Me.columnAccount.MaxLength = 30
+            Me.columnDESCRIPTION.MaxLength = 120
+            Me.columnTYPE.AllowDBNull = false
+            Me.columnTYPE.MaxLength = 1
+            Me.columnMaterial.ReadOnly = true
+            Me.columnMaterial.DefaultValue = CType(0,Decimal)
+            Me.columnLabor.ReadOnly = true
+            Me.columnLabor.DefaultValue = CType(0,Decimal)
+            Me.columnBurden.ReadOnly = true
+            Me.columnBurden.DefaultValue = CType(0,Decimal)
+            Me.columnService.ReadOnly = true
+            Me.columnService.DefaultValue = CType(0,Decimal)
+            Me.columnTotal.ReadOnly = true
+            Me.columnTotal.DefaultValue = CType(0,Decimal)
+            Me.columnWORKORDER_BASE_ID.ReadOnly = true
+            Me.columnWORKORDER_BASE_ID.MaxLength = 30
+            Me.columnWORKORDER_LOT_ID.ReadOnly = true
+            Me.columnWORKORDER_LOT_ID.MaxLength = 3
+            Me.columnWORKORDER_SPLIT_ID.ReadOnly = true
+            Me.columnWORKORDER_SPLIT_ID.MaxLength = 3
+            Me.columnWORKORDER_SUB_ID.ReadOnly = true
+            Me.columnWORKORDER_SUB_ID.MaxLength = 3
+        End Sub
+        
+    End Class
+    
+End Class

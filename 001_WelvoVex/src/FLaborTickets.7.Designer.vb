@@ -1,0 +1,54 @@
+Partial Class FLaborTickets
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DsLaborTickets As WelvoVex.DsLaborTickets
+    Friend WithEvents TableAdapterManager As WelvoVex.DsLaborTicketsTableAdapters.TableAdapterManager
+    Friend WithEvents DT_START As Infragistics.Win.UltraWinEditors.UltraDateTimeEditor
+    Friend WithEvents DT_END As Infragistics.Win.UltraWinEditors.UltraDateTimeEditor
+    Friend WithEvents Btn_export_to_excel As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents Btn_Refresh As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Lbl_HOURS_WORKED_SUMMARY As System.Windows.Forms.Label
+    Friend WithEvents Lbl_TOT_LABOR_COST As System.Windows.Forms.Label
+    Friend WithEvents TAB_CONTROL As Infragistics.Win.UltraWinTabControl.UltraTabControl
+    Friend WithEvents UltraTabSharedControlsPage1 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Private WithEvents CHART_DIRECT_VS_INDIRECT As Infragistics.Win.UltraWinChart.UltraChart
+    Friend WithEvents UltraTilePanel1 As Infragistics.Win.Misc.UltraTilePanel
+    Friend WithEvents UltraTile1 As Infragistics.Win.Misc.UltraTile
+    Friend WithEvents UltraTile2 As Infragistics.Win.Misc.UltraTile
+    Friend WithEvents UltraTile3 As Infragistics.Win.Misc.UltraTile
+    Friend WithEvents UltraTile4 As Infragistics.Win.Misc.UltraTile
+    Private WithEvents CHART_BY_DEPARTMENT As Infragistics.Win.UltraWinChart.UltraChart
+    Private WithEvents CHART_SETUP_VS_RUN As Infragistics.Win.UltraWinChart.UltraChart
+    Private WithEvents CHART_BY_RESOURCE As Infragistics.Win.UltraWinChart.UltraChart
+    Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents DGV_UTILIZATION_BY_DPT As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents UTILIZATION_BY_DPTBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents UltraCalcManager1 As Infragistics.Win.UltraWinCalcManager.UltraCalcManager
+    Friend WithEvents UltraSplitter1 As Infragistics.Win.Misc.UltraSplitter
+    Private WithEvents CHART_UTIL_BY_CELL As Infragistics.Win.UltraWinChart.UltraChart
+    Friend WithEvents UltraTabPageControl4 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents DGV_LABOR_ANALYSIS As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents LBL_TOT_LT As System.Windows.Forms.Label
+    Friend WithEvents PA_SAVE_LAYOUTS As Infragistics.Win.Misc.UltraPanel
+    Friend WithEvents Btn_Load_Layout As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents Btn_Save_Layout As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents OP_Private_or_Shared As Infragistics.Win.UltraWinEditors.UltraOptionSet
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents LABOR_ANALYSISBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents Lbl_Tot_rows_DGV_LABOR_ANALYSIS As System.Windows.Forms.Label
+    Friend WithEvents BtnQuickPrint As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents UltraTabPageControl1 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents Btn_Refresh_Field_List As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents DGV_LT_FIELDS_DEF As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents DGV_LT_FIELDS_DEFBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents BtnSaveFieldDef As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents UltraTextEditor1 As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents UltraTabPageControl5 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraToolTipManager1 As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents EFF_BY_DPT_BY_EMPL As Infragistics.Win.UltraWinGrid.UltraGrid
+End Class

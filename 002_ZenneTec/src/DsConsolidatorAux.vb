@@ -1,0 +1,2 @@
+Partial Class DsConsolidatorAux
+End Class

@@ -1,0 +1,5 @@
+Partial Class DsSales
+End Class
+
+Namespace DsSalesTableAdapters
+End Namespace

@@ -1,0 +1,1242 @@
+Option Explicit On
+Imports Infragistics.Win.UltraWinGrid
+Imports System.Data.SqlClient
+Imports BMScommon
+Imports TorroRo
+Imports Infragistics.Win
+Imports Infragistics.Win.UltraWinToolTip
+Imports Infragistics.Win.UltraWinEditors
+Imports Infragistics.Win.AppStyling
+
+''' <summary>
+''' Lists the posted detail lines behind one account balance. It loads the JOURNAL batches for the
+''' account, currency and period range, plus sites on 709+ databases, into the hidden BATCHES grid,
+''' then runs one query per source type per batch into DETAILS. The caller sets the o* properties
+''' and SelectedSitesForInClauseSql before showing the form.
+''' </summary>
+Public Class FDrillDownDetails
+    Private oVisualInfoAllApps As VisualInfoAllApps
+    Public Property oCSTRING_DRILL_DOWN_DETAILS As String
+    Public Property oENTITY_ID As String
+    Public Property oCURRENCY_ID As String
+    Public Property oACCT_YEAR As Int16
+    Public Property oACCT_PERIOD As Int16
+    ''' <summary>
+    ''' Upper end of the period range; for a single period it must equal oACCT_PERIOD.
+    ''' </summary>
+    Public Property oCUT_OFF_MONTH As Int16
+    Public Property oRUN_FOR_YTD As Boolean
+    Public Property oACCOUNT_ID As String
+    Public Property oACCT_PERIOD_STRING As String
+    Public Property oCUT_OFF_MONTH_STRING As String = ""
+    Public Property oACCOUNT_ID_STRING As String
+    ''' <summary>
+    ''' A comma list of site ids, each optionally in single quotes with '' for a quote, for example
+    ''' "'S1','S2'". When empty, the Site Id column is hidden, and on 709+ databases no rows load.
+    ''' </summary>
+    Public Property SelectedSitesForInClauseSql As String = ""
+    'QUERY_1_ADJ
+    Private oQUERY_1_ADJ As String = <s><![CDATA[
+
+SELECT     1 AS TypeNo, 'Adjustments' AS BATCH_TYPE, 'Trx: ' + CAST(ADJUSTMENT_DIST.TRANSACTION_ID AS varchar(15)) + CHAR(13) + CHAR(10)
+                      + 'Type: ' + CASE INVENTORY_TRANS.TYPE WHEN 'I' THEN (CASE INVENTORY_TRANS.class WHEN 'R' THEN 'Receipt' WHEN 'A' THEN 'Adjust-in' ELSE (CASE WHEN
+                       inventory_trans.CUST_ORDER_ID IS NULL THEN 'Issue-Return' ELSE 'Shipment-Return' END) END)
+                      ELSE (CASE INVENTORY_TRANS.class WHEN 'R' THEN 'Receipt-Return' WHEN 'A' THEN 'Adjust-out' ELSE (CASE WHEN inventory_trans.CUST_ORDER_ID IS NULL
+                      THEN 'Issue' ELSE 'Shipment' END) END) END + CHAR(13) + CHAR(10) + 'Desc:  ' + ISNULL(INVENTORY_TRANS.DESCRIPTION, '') + CHAR(13) + CHAR(10)
+                      + 'User:  ' + ISNULL(INVENTORY_TRANS.USER_ID, '') + CHAR(13) + CHAR(10) + 'Part Id:  ' + ISNULL(INVENTORY_TRANS.PART_ID, '') + CHAR(13) + CHAR(10)
+                      + 'Qty:  ' + CAST(INVENTORY_TRANS.QTY AS varchar(25)) + CHAR(13) + CHAR(10) + 'Warehouse:  ' + ISNULL(INVENTORY_TRANS.WAREHOUSE_ID, '') + CHAR(13)
+                      + CHAR(10) + 'Location:  ' + ISNULL(INVENTORY_TRANS.LOCATION_ID, '') AS REFERENCE_OR_DOC, ADJUSTMENT_DIST.AMOUNT,
+                      ADJUSTMENT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN
+FROM         ADJUSTMENT_DIST INNER JOIN
+                      ACCOUNT ON ADJUSTMENT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID INNER JOIN
+                      INVENTORY_TRANS ON ADJUSTMENT_DIST.TRANSACTION_ID = INVENTORY_TRANS.TRANSACTION_ID
+WHERE     (ADJUSTMENT_DIST.ENTITY_ID = @oENTITY_ID) AND (ADJUSTMENT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND
+                      (ADJUSTMENT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (ADJUSTMENT_DIST.BATCH_ID = @oBATCH_ID) AND
+                      (ADJUSTMENT_DIST.POSTING_STATUS = 'P')
+
+]]></s>.Value
+    'QUERY_2_APC
+    Private oQUERY_2_APC As String = <s><![CDATA[
+
+SELECT     2 AS TypeNo, 'AP Checks' AS BATCH_TYPE, 'Bank Acc: ' + CAST(CASH_DISBURSE_DIST.BANK_ACCOUNT_ID AS varchar(15)) + CHAR(13) + CHAR(10)
+                      + 'Vendor:  ' + ISNULL(CASH_DISBURSEMENT.VENDOR_ID, '') + ' - ' + ISNULL(CASH_DISBURSEMENT.NAME, '') + ' - ' + ISNULL(CASH_DISBURSEMENT.MEMO, '')
+                      + CHAR(13) + CHAR(10) + 'Cheque No:  ' + CAST(CASH_DISBURSEMENT.CHECK_NO AS varchar(15)) AS REFERENCE_OR_DOC, CASH_DISBURSE_DIST.AMOUNT,
+                      CASH_DISBURSE_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN
+FROM         CASH_DISBURSE_DIST INNER JOIN
+                      ACCOUNT ON CASH_DISBURSE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID INNER JOIN
+                      CASH_DISBURSEMENT ON CASH_DISBURSE_DIST.BANK_ACCOUNT_ID = CASH_DISBURSEMENT.BANK_ACCOUNT_ID AND
+                      CASH_DISBURSE_DIST.CONTROL_NO = CASH_DISBURSEMENT.CONTROL_NO
+WHERE     (CASH_DISBURSE_DIST.ENTITY_ID = @oENTITY_ID) AND (CASH_DISBURSE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND
+                      (CASH_DISBURSE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (CASH_DISBURSE_DIST.BATCH_ID = @oBATCH_ID) AND
+                      (CASH_DISBURSE_DIST.POSTING_STATUS = 'P')
+]]></s>.Value
+    'QUERY_3_API
+    Private oQUERY_3_API As String = <s><![CDATA[
+
+--MODIFIED JAN 28/15
+--MODIFIED JAN 23, 2017 - ADDED INVOICE IN DETAILS  - JANE DOE...
+SELECT
+	3 AS TypeNo
+	,'Payable Invoice' AS BATCH_TYPE
+	,'Voucher: ' + PAYABLE_DIST.VOUCHER_ID + ' Ln: ' + ISNULL(CAST(PAYABLE_LINE.LINE_NO AS VARCHAR(15)), 'N/A') + CHAR(13) + CHAR(10)
+	+ 'Invoice: ' + ISNULL(PAYABLE.INVOICE_ID, 'N/A') + CHAR(13) + CHAR(10)
+	+ 'Vendor:  ' + ISNULL(PAYABLE.VENDOR_ID, '') + ' - ' + ISNULL(VENDOR.NAME, '') + CHAR(13) + CHAR(10)
+	+ 'PO:  ' + ISNULL(PAYABLE_LINE.PURC_ORDER_ID, '') + ISNULL(' Ln:' + CAST(PAYABLE_LINE.PURC_ORDER_LINE_NO AS VARCHAR(15)), ' -') + CHAR(13) + CHAR(10)
+	+ 'Receiver:  ' + ISNULL(PAYABLE_LINE.RECEIVER_ID, ' -') + CHAR(13) + CHAR(10) + 'Reference: ' + ISNULL(PAYABLE_LINE.REFERENCE, ' -') + CHAR(13) + CHAR(10)
+	+ 'Qty:  ' + ISNULL(CAST(PAYABLE_LINE.QTY AS VARCHAR(15)), ' - ') AS REFERENCE_OR_DOC
+	,CASE
+		WHEN PAYB_LINE_CURR.AMOUNT IS NULL THEN PAYABLE_DIST.AMOUNT
+		ELSE PAYB_LINE_CURR.AMOUNT
+	END AS AMOUNT
+	,PAYABLE_DIST.AMOUNT_TYPE
+	,CASE
+		WHEN PAYB_LINE_CURR.AMOUNT IS NOT NULL THEN (CASE
+				WHEN AMOUNT_TYPE = 'CR' AND
+					(ACCOUNT.TYPE = 'A' OR
+					ACCOUNT.TYPE = 'E') AND
+					(PAYB_LINE_CURR.AMOUNT < 0) THEN +1
+				WHEN AMOUNT_TYPE = 'CR' AND
+					(ACCOUNT.TYPE = 'L' OR
+					ACCOUNT.TYPE = 'R' OR
+					ACCOUNT.TYPE = 'Q') AND
+					(PAYB_LINE_CURR.AMOUNT < 0) THEN -1
+				WHEN AMOUNT_TYPE = 'CR' AND
+					(ACCOUNT.TYPE = 'A' OR
+					ACCOUNT.TYPE = 'E') AND
+					(PAYB_LINE_CURR.AMOUNT > 0) THEN -1
+				WHEN AMOUNT_TYPE = 'CR' AND
+					(ACCOUNT.TYPE = 'L' OR
+					ACCOUNT.TYPE = 'R' OR
+					ACCOUNT.TYPE = 'Q') AND
+					(PAYB_LINE_CURR.AMOUNT > 0) THEN +1
+				WHEN AMOUNT_TYPE = 'DR' AND
+					(ACCOUNT.TYPE = 'A' OR
+					ACCOUNT.TYPE = 'E') AND
+					(PAYB_LINE_CURR.AMOUNT < 0) THEN -1
+				WHEN AMOUNT_TYPE = 'DR' AND
+					(ACCOUNT.TYPE = 'L' OR
+					ACCOUNT.TYPE = 'R' OR
+					ACCOUNT.TYPE = 'Q') AND
+					(PAYB_LINE_CURR.AMOUNT < 0) THEN +1
+				WHEN AMOUNT_TYPE = 'DR' AND
+					(ACCOUNT.TYPE = 'A' OR
+					ACCOUNT.TYPE = 'E') AND
+					(PAYB_LINE_CURR.AMOUNT > 0) THEN +1
+				WHEN AMOUNT_TYPE = 'DR' AND
+					(ACCOUNT.TYPE = 'L' OR
+					ACCOUNT.TYPE = 'R' OR
+					ACCOUNT.TYPE = 'Q') AND
+					(PAYB_LINE_CURR.AMOUNT > 0) THEN -1
+				ELSE 1
+			END)
+		ELSE (CASE
+				WHEN AMOUNT_TYPE = 'CR' AND
+					(ACCOUNT.TYPE = 'A' OR
+					ACCOUNT.TYPE = 'E') AND
+					(PAYABLE_DIST.AMOUNT < 0) THEN -1
+				WHEN AMOUNT_TYPE = 'CR' AND
+					(ACCOUNT.TYPE = 'L' OR
+					ACCOUNT.TYPE = 'R' OR
+					ACCOUNT.TYPE = 'Q') AND
+					(PAYABLE_DIST.AMOUNT < 0) THEN +1
+				WHEN AMOUNT_TYPE = 'CR' AND
+					(ACCOUNT.TYPE = 'A' OR
+					ACCOUNT.TYPE = 'E') AND
+					(PAYABLE_DIST.AMOUNT > 0) THEN -1
+				WHEN AMOUNT_TYPE = 'CR' AND
+					(ACCOUNT.TYPE = 'L' OR
+					ACCOUNT.TYPE = 'R' OR
+					ACCOUNT.TYPE = 'Q') AND
+					(PAYABLE_DIST.AMOUNT > 0) THEN +1
+				WHEN AMOUNT_TYPE = 'DR' AND
+					(ACCOUNT.TYPE = 'A' OR
+					ACCOUNT.TYPE = 'E') AND
+					(PAYABLE_DIST.AMOUNT < 0) THEN +1
+				WHEN AMOUNT_TYPE = 'DR' AND
+					(ACCOUNT.TYPE = 'L' OR
+					ACCOUNT.TYPE = 'R' OR
+					ACCOUNT.TYPE = 'Q') AND
+					(PAYABLE_DIST.AMOUNT < 0) THEN -1
+				WHEN AMOUNT_TYPE = 'DR' AND
+					(ACCOUNT.TYPE = 'A' OR
+					ACCOUNT.TYPE = 'E') AND
+					(PAYABLE_DIST.AMOUNT > 0) THEN +1
+				WHEN AMOUNT_TYPE = 'DR' AND
+					(ACCOUNT.TYPE = 'L' OR
+					ACCOUNT.TYPE = 'R' OR
+					ACCOUNT.TYPE = 'Q') AND
+					(PAYABLE_DIST.AMOUNT > 0) THEN -1
+				ELSE 1
+			END)
+	END AS oSIGN
+	,PAYABLE_DIST.VOUCHER_ID AS DOC_ID
+FROM PAYB_LINE_CURR
+INNER JOIN PAYABLE_LINE
+	ON PAYB_LINE_CURR.VOUCHER_ID = PAYABLE_LINE.VOUCHER_ID
+		AND PAYB_LINE_CURR.LINE_NO = PAYABLE_LINE.LINE_NO
+RIGHT OUTER JOIN PAYABLE_DIST
+INNER JOIN PAYABLE
+	ON PAYABLE_DIST.VOUCHER_ID = PAYABLE.VOUCHER_ID
+INNER JOIN ACCOUNT
+	ON PAYABLE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+	ON PAYB_LINE_CURR.CURRENCY_ID = PAYABLE_DIST.CURRENCY_ID
+		AND PAYABLE_LINE.VOUCHER_ID = PAYABLE.VOUCHER_ID
+		AND PAYABLE_LINE.GL_ACCOUNT_ID = PAYABLE_DIST.GL_ACCOUNT_ID
+LEFT OUTER JOIN VENDOR
+	ON PAYABLE.VENDOR_ID = VENDOR.ID
+WHERE (PAYABLE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID)
+AND (PAYABLE_DIST.CURRENCY_ID = @oCURRENCY_ID)
+AND (PAYABLE_DIST.POSTING_STATUS = 'P')
+AND (PAYABLE_DIST.BATCH_ID = @oBATCH_ID)
+ORDER BY PAYABLE_DIST.BATCH_ID
+
+]]></s>.Value
+    'QUERY_4_ARC
+    Private oQUERY_4_ARC As String = <s><![CDATA[
+
+SELECT     4 AS TypeNo, 'AR Checks' AS BATCH_TYPE, 'Bank Acc: ' + CAST(CASH_RECEIPT.BANK_ACCOUNT_ID AS varchar(15)) + CHAR(13) + CHAR(10)
+                      + 'Customer:  ' + ISNULL(CASH_RECEIPT.CUSTOMER_ID, '') + ' - ' + ISNULL(CUSTOMER.NAME, '') + CHAR(13) + CHAR(10)
+                      + 'Cheque No:  ' + CAST(CASH_RECEIPT_DIST.CHECK_ID AS varchar(15)) AS REFERENCE_OR_DOC, CASH_RECEIPT_DIST.AMOUNT,
+                      CASH_RECEIPT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN
+FROM         CASH_RECEIPT_DIST INNER JOIN
+                      ACCOUNT ON CASH_RECEIPT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID INNER JOIN
+                      CASH_RECEIPT ON CASH_RECEIPT_DIST.CHECK_ID = CASH_RECEIPT.CHECK_ID AND
+                      CASH_RECEIPT_DIST.CUSTOMER_ID = CASH_RECEIPT.CUSTOMER_ID INNER JOIN
+                      CUSTOMER ON CASH_RECEIPT.CUSTOMER_ID = CUSTOMER.ID
+WHERE     (CASH_RECEIPT_DIST.ENTITY_ID = @oENTITY_ID) AND (CASH_RECEIPT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND
+                      (CASH_RECEIPT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (CASH_RECEIPT_DIST.BATCH_ID = @oBATCH_ID) AND
+                      (CASH_RECEIPT_DIST.POSTING_STATUS = 'P')
+
+]]></s>.Value
+    'QUERY_5_ARI
+    Private oQUERY_5_ARI As String = <s><![CDATA[
+
+SELECT     5 AS TypeNo, 'Receivables' AS BATCH_TYPE, 'Invoice: ' + RECEIVABLE_DIST.INVOICE_ID + CHAR(13) + CHAR(10)
+                      + 'Inv Date: ' + CONVERT(VARCHAR, RECEIVABLE.INVOICE_DATE, 111) + CHAR(13) + CHAR(10)
+                      + 'Customer:  ' + RECEIVABLE.CUSTOMER_ID + ' - ' + CUSTOMER.NAME AS REFERENCE_OR_DOC, RECEIVABLE_DIST.AMOUNT, RECEIVABLE_DIST.AMOUNT_TYPE,
+                      CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, RECEIVABLE_DIST.INVOICE_ID AS DOC_ID
+FROM         RECEIVABLE_DIST INNER JOIN
+                      RECEIVABLE ON RECEIVABLE_DIST.INVOICE_ID = RECEIVABLE.INVOICE_ID INNER JOIN
+                      ACCOUNT ON RECEIVABLE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID LEFT OUTER JOIN
+                      CUSTOMER ON RECEIVABLE.CUSTOMER_ID = CUSTOMER.ID
+WHERE     (RECEIVABLE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (RECEIVABLE_DIST.ENTITY_ID = @oENTITY_ID) AND (RECEIVABLE_DIST.BATCH_ID = @oBATCH_ID)
+                      AND (RECEIVABLE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (RECEIVABLE_DIST.POSTING_STATUS = 'P')
+
+]]></s>.Value
+    'QUERY_6_BAJ
+    Private oQUERY_6_BAJ As String = <s><![CDATA[
+
+SELECT     6 AS TypeNo, 'BAnk Adjustment' AS BATCH_TYPE, 'Adjustment Id: ' + CAST(BANK_ADJ_DIST.ADJUSTMENT_ID AS varchar(15)) + CHAR(13) + CHAR(10)
+                      + 'Ref:  ' + BANK_ADJUSTMENT.REFERENCE AS REFERENCE_OR_DOC, BANK_ADJ_DIST.AMOUNT, BANK_ADJ_DIST.AMOUNT_TYPE,
+                       CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN
+FROM         BANK_ADJ_DIST INNER JOIN
+                      BANK_ADJUSTMENT ON BANK_ADJ_DIST.ADJUSTMENT_ID = BANK_ADJUSTMENT.ADJUSTMENT_ID AND
+                      BANK_ADJ_DIST.BANK_ACCOUNT_ID = BANK_ADJUSTMENT.BANK_ACCOUNT_ID INNER JOIN
+                      ACCOUNT ON BANK_ADJ_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE     (BANK_ADJ_DIST.POSTING_STATUS = 'P') AND (BANK_ADJ_DIST.CURRENCY_ID = @oCURRENCY_ID) AND
+                      (BANK_ADJ_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (BANK_ADJ_DIST.BATCH_ID = @oBATCH_ID)
+ORDER BY REFERENCE_OR_DOC
+
+]]></s>.Value
+    'QUERY_7_BUR
+    Private oQUERY_7_BUR As String = <s><![CDATA[
+
+]]></s>.Value
+    'QUERY_8_FG
+    Private oQUERY_8_FG As String = <s><![CDATA[
+
+SELECT     8 AS TypeNo, 'Finished Goods (WIP receipts)' AS BATCH_TYPE,
+                      'Work Order: ' + WIP_RECEIPT_DIST.WORKORDER_BASE_ID + '\' + WIP_RECEIPT_DIST.WORKORDER_LOT_ID + '-' + WIP_RECEIPT_DIST.WORKORDER_SPLIT_ID AS
+                       REFERENCE_OR_DOC, WIP_RECEIPT_DIST.AMOUNT, WIP_RECEIPT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN
+FROM         WIP_RECEIPT_DIST INNER JOIN
+                      ACCOUNT ON WIP_RECEIPT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE     (WIP_RECEIPT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (WIP_RECEIPT_DIST.ENTITY_ID = @oENTITY_ID) AND
+                      (WIP_RECEIPT_DIST.BATCH_ID = @oBATCH_ID) AND (WIP_RECEIPT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND
+                      (WIP_RECEIPT_DIST.POSTING_STATUS = 'P')
+
+]]></s>.Value
+    'QUERY_9_GJ
+    Private oQUERY_9_GJ As String = <s><![CDATA[
+
+SELECT     9 AS TypeNo, 'General Journal' AS BATCH_TYPE, 'Trx: ' + CAST(GJ_DIST.GJ_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'Desc:  ' + ISNULL(GJ.DESCRIPTION, '')
+                      AS REFERENCE_OR_DOC, GJ_DIST.AMOUNT, GJ_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, GJ_DIST.GJ_ID AS DOC_ID
+FROM         GJ_DIST INNER JOIN
+                      GJ ON GJ_DIST.GJ_ID = GJ.ID INNER JOIN
+                      ACCOUNT ON GJ_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE     (GJ_DIST.POSTING_STATUS = 'P') AND (GJ_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (GJ_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND
+                      (GJ_DIST.BATCH_ID = @oBATCH_ID)
+ORDER BY 'Trx: ' + CAST(GJ_DIST.GJ_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'Desc:  ' + ISNULL(GJ.DESCRIPTION, '')
+
+]]></s>.Value
+    'QUERY_10_IND
+    Private oQUERY_10_IND As String = <s><![CDATA[
+
+SELECT     10 AS TypeNo, 'Indirect labor' AS BATCH_TYPE, 'Labor Ticket: ' + CAST(INDIRECT_DIST.TRANSACTION_ID AS varchar(15)) + CHAR(13) + CHAR(10)
+                      + 'Employee:  ' + LABOR_TICKET.EMPLOYEE_ID + ' - Dpt: ' + LABOR_TICKET.DEPARTMENT_ID AS REFERENCE_OR_DOC, INDIRECT_DIST.AMOUNT,
+                      INDIRECT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN
+FROM         INDIRECT_DIST INNER JOIN
+                      ACCOUNT ON INDIRECT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID INNER JOIN
+                      LABOR_TICKET ON INDIRECT_DIST.TRANSACTION_ID = LABOR_TICKET.TRANSACTION_ID
+WHERE     (INDIRECT_DIST.ENTITY_ID = @oENTITY_ID) AND (INDIRECT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND
+                      (INDIRECT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (INDIRECT_DIST.BATCH_ID = @oBATCH_ID) AND (INDIRECT_DIST.POSTING_STATUS = 'P')
+
+]]></s>.Value
+    'QUERY_11_PRJ
+    Private oQUERY_11_PRJ As String = <s><![CDATA[
+
+]]></s>.Value
+    'QUERY_12_PUR
+    Private oQUERY_12_PUR As String = <s><![CDATA[
+
+SELECT     12 AS TypeNo, 'Purchasing' AS BATCH_TYPE, 'PO: ' + PURCHASE_DIST.PURC_ORDER_ID + CHAR(13) + CHAR(10)
+                      + 'Vendor:  ' + PURCHASE_ORDER.VENDOR_ID + ' - ' + VENDOR.NAME AS REFERENCE_OR_DOC, PURCHASE_DIST.AMOUNT, PURCHASE_DIST.AMOUNT_TYPE,
+                      CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, PURCHASE_ORDER.ID AS DOC_ID
+FROM         PURCHASE_DIST INNER JOIN
+                      PURCHASE_ORDER ON PURCHASE_DIST.PURC_ORDER_ID = PURCHASE_ORDER.ID INNER JOIN
+                      ACCOUNT ON PURCHASE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID LEFT OUTER JOIN
+                      VENDOR ON PURCHASE_ORDER.VENDOR_ID = VENDOR.ID
+WHERE     (PURCHASE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (PURCHASE_DIST.ENTITY_ID = @oENTITY_ID) AND (PURCHASE_DIST.BATCH_ID = @oBATCH_ID) AND
+                      (PURCHASE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (PURCHASE_DIST.POSTING_STATUS = 'P')
+
+]]></s>.Value
+    'QUERY_13_SLS
+    Private oQUERY_13_SLS As String = <s><![CDATA[
+
+SELECT     13 AS TypeNo, 'Cost of Goods Sold' AS BATCH_TYPE, 'CO: ' + SHIPMENT_DIST.CUST_ORDER_ID + CHAR(13) + CHAR(10)
+                      + 'Customer:  ' + CUSTOMER_ORDER.CUSTOMER_ID + ' - ' + CUSTOMER.NAME AS REFERENCE_OR_DOC, SHIPMENT_DIST.AMOUNT,
+                      SHIPMENT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, SHIPMENT_DIST.CUST_ORDER_ID AS DOC_ID
+FROM         SHIPMENT_DIST INNER JOIN
+                      CUSTOMER_ORDER ON SHIPMENT_DIST.CUST_ORDER_ID = CUSTOMER_ORDER.ID INNER JOIN
+                      CUSTOMER ON CUSTOMER_ORDER.CUSTOMER_ID = CUSTOMER.ID INNER JOIN
+                      ACCOUNT ON SHIPMENT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE     (SHIPMENT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (SHIPMENT_DIST.ENTITY_ID = @oENTITY_ID) AND (SHIPMENT_DIST.BATCH_ID = @oBATCH_ID) AND
+                      (SHIPMENT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (SHIPMENT_DIST.POSTING_STATUS = 'P')
+
+]]></s>.Value
+    'QUERY_14_WIP
+    Private oQUERY_14_WIP As String = <s><![CDATA[
+
+SELECT     14 AS TypeNo, 'WIP (Issue)' AS BATCH_TYPE,
+                      'Work Order: ' + WIP_ISSUE_DIST.WORKORDER_BASE_ID + '\' + WIP_ISSUE_DIST.WORKORDER_LOT_ID + '-' + WIP_ISSUE_DIST.WORKORDER_SPLIT_ID AS REFERENCE_OR_DOC,
+                       WIP_ISSUE_DIST.AMOUNT, WIP_ISSUE_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN
+FROM         WIP_ISSUE_DIST INNER JOIN
+                      ACCOUNT ON WIP_ISSUE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE     (WIP_ISSUE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (WIP_ISSUE_DIST.ENTITY_ID = @oENTITY_ID) AND (WIP_ISSUE_DIST.BATCH_ID = @oBATCH_ID) AND
+                      (WIP_ISSUE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (WIP_ISSUE_DIST.POSTING_STATUS = 'P')
+
+]]></s>.Value
+
+#Region " Version 7.1.2 "
+    Private oQUERY_1_ADJ_712 As String = <s><![CDATA[
+
+SELECT        1 AS TypeNo, 'Adjustments' AS BATCH_TYPE, 'Trx: ' + CAST(ADJUSTMENT_DIST.TRANSACTION_ID AS varchar(15)) + CHAR(13) + CHAR(10)
+                         + 'Type: ' + CASE INVENTORY_TRANS.TYPE WHEN 'I' THEN (CASE INVENTORY_TRANS.class WHEN 'R' THEN 'Receipt' WHEN 'A' THEN 'Adjust-in' ELSE (CASE WHEN inventory_trans.CUST_ORDER_ID IS NULL
+                         THEN 'Issue-Return' ELSE 'Shipment-Return' END) END)
+                         ELSE (CASE INVENTORY_TRANS.class WHEN 'R' THEN 'Receipt-Return' WHEN 'A' THEN 'Adjust-out' ELSE (CASE WHEN inventory_trans.CUST_ORDER_ID IS NULL THEN 'Issue' ELSE 'Shipment' END) END)
+                         END + CHAR(13) + CHAR(10) + 'Desc:  ' + ISNULL(INVENTORY_TRANS.DESCRIPTION, '') + CHAR(13) + CHAR(10) + 'User:  ' + ISNULL(INVENTORY_TRANS.USER_ID, '') + CHAR(13) + CHAR(10)
+                         + 'Part Id:  ' + ISNULL(INVENTORY_TRANS.PART_ID, '') + CHAR(13) + CHAR(10) + 'Qty:  ' + CAST(INVENTORY_TRANS.QTY AS varchar(25)) + CHAR(13) + CHAR(10)
+                         + 'Warehouse:  ' + ISNULL(INVENTORY_TRANS.WAREHOUSE_ID, '') + CHAR(13) + CHAR(10) + 'Location:  ' + ISNULL(INVENTORY_TRANS.LOCATION_ID, '') AS REFERENCE_OR_DOC,
+                         ADJUSTMENT_DIST.AMOUNT, ADJUSTMENT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, ADJUSTMENT_DIST.SITE_ID
+FROM            ADJUSTMENT_DIST INNER JOIN
+                         ACCOUNT ON ADJUSTMENT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID INNER JOIN
+                         INVENTORY_TRANS ON ADJUSTMENT_DIST.TRANSACTION_ID = INVENTORY_TRANS.TRANSACTION_ID
+WHERE        (ADJUSTMENT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (ADJUSTMENT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (ADJUSTMENT_DIST.BATCH_ID = @oBATCH_ID) AND
+                         (ADJUSTMENT_DIST.POSTING_STATUS = 'P') AND (ADJUSTMENT_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+
+    ''' <summary>
+    ''' Site is taken from the CASH_DISBURSEMENT header, not the dist row. The join needs both
+    ''' BANK_ACCOUNT_ID and CONTROL_NO to pair a dist row with its cheque.
+    ''' </summary>
+    Private oQUERY_2_APC_712 As String = <s><![CDATA[
+
+SELECT        2 AS TypeNo, 'AP Checks' AS BATCH_TYPE, 'Bank Acc: ' + CAST(CASH_DISBURSE_DIST.BANK_ACCOUNT_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'Vendor:  ' + ISNULL(CASH_DISBURSEMENT.VENDOR_ID, '')
+                         + ' - ' + ISNULL(CASH_DISBURSEMENT.NAME, '') + ' - ' + ISNULL(CASH_DISBURSEMENT.MEMO, '') + CHAR(13) + CHAR(10) + 'Cheque No:  ' + CAST(CASH_DISBURSEMENT.CHECK_NO AS varchar(15))
+                         AS REFERENCE_OR_DOC, CASH_DISBURSE_DIST.AMOUNT, CASH_DISBURSE_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, CASH_DISBURSEMENT.SITE_ID
+FROM            CASH_DISBURSE_DIST INNER JOIN
+                         ACCOUNT ON CASH_DISBURSE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID INNER JOIN
+                         CASH_DISBURSEMENT ON CASH_DISBURSE_DIST.BANK_ACCOUNT_ID = CASH_DISBURSEMENT.BANK_ACCOUNT_ID AND
+                         CASH_DISBURSE_DIST.CONTROL_NO = CASH_DISBURSEMENT.CONTROL_NO
+WHERE        (CASH_DISBURSE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (CASH_DISBURSE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (CASH_DISBURSE_DIST.BATCH_ID = @oBATCH_ID) AND
+                         (CASH_DISBURSE_DIST.POSTING_STATUS = 'P') AND (CASH_DISBURSEMENT.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+
+    ''' <summary>
+    ''' PAYABLE_DIST is the preserved side of the RIGHT OUTER JOIN. A dist row that matches several
+    ''' PAYABLE_LINE rows with the same voucher, GL account and currency yields one row per line,
+    ''' each carrying PAYB_LINE_CURR.AMOUNT. With no match it yields one row with the dist amount
+    ''' and "Ln: N/A". oSIGN here also depends on the amount's own sign: a CR on type 'A' gives +1
+    ''' for a line amount of -50 and -1 for +50. An amount of exactly 0 falls to ELSE 1. Site comes
+    ''' from the PAYABLE header, and there is no ENTITY_ID filter.
+    ''' </summary>
+    Private oQUERY_3_API_712 As String = <s><![CDATA[
+/*MODIFIED FEB 29/16 for 7.1.2 Multi-site*/
+/*MODIFIED JAN 23, 2017 ADDED INVOICE IN DETAIL FOR JANE DOE -  7.1.2 WAS MODIFIED FOR COMPATIBILTIY*/
+
+SELECT        3 AS TypeNo, 'Payable Invoice' AS BATCH_TYPE, 'Voucher: ' + PAYABLE_DIST.VOUCHER_ID + ' Ln: ' + ISNULL(CAST(PAYABLE_LINE.LINE_NO AS varchar(15)), 'N/A') + CHAR(13) + CHAR(10)
+						 + 'Invoice: ' + ISNULL(PAYABLE.INVOICE_ID, 'N/A') + CHAR(13) + CHAR(10)
+                         + 'Vendor:  ' + ISNULL(PAYABLE.VENDOR_ID, '') + ' - ' + ISNULL(VENDOR.NAME, '') + CHAR(13) + CHAR(10) + 'PO:  ' + ISNULL(PAYABLE_LINE.PURC_ORDER_ID, '')
+                         + ISNULL(' Ln:' + CAST(PAYABLE_LINE.PURC_ORDER_LINE_NO AS varchar(15)), ' -') + CHAR(13) + CHAR(10) + 'Receiver:  ' + ISNULL(PAYABLE_LINE.RECEIVER_ID, ' -') + CHAR(13) + CHAR(10)
+                         + 'Reference: ' + ISNULL(PAYABLE_LINE.REFERENCE, ' -') + CHAR(13) + CHAR(10) + 'Qty:  ' + ISNULL(CAST(PAYABLE_LINE.QTY AS varchar(15)), ' - ') AS REFERENCE_OR_DOC,
+                         CASE WHEN PAYB_LINE_CURR.AMOUNT IS NULL THEN PAYABLE_DIST.AMOUNT ELSE PAYB_LINE_CURR.AMOUNT END AS AMOUNT, PAYABLE_DIST.AMOUNT_TYPE,
+                         CASE WHEN PAYB_LINE_CURR.AMOUNT IS NOT NULL THEN (CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'A' OR
+                         ACCOUNT.TYPE = 'E') AND (PAYB_LINE_CURR.AMOUNT < 0) THEN + 1 WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'L' OR
+                         ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q') AND (PAYB_LINE_CURR.AMOUNT < 0) THEN - 1 WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'A' OR
+                         ACCOUNT.TYPE = 'E') AND (PAYB_LINE_CURR.AMOUNT > 0) THEN - 1 WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'L' OR
+                         ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q') AND (PAYB_LINE_CURR.AMOUNT > 0) THEN + 1 WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'A' OR
+                         ACCOUNT.TYPE = 'E') AND (PAYB_LINE_CURR.AMOUNT < 0) THEN - 1 WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'L' OR
+                         ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q') AND (PAYB_LINE_CURR.AMOUNT < 0) THEN + 1 WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'A' OR
+                         ACCOUNT.TYPE = 'E') AND (PAYB_LINE_CURR.AMOUNT > 0) THEN + 1 WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'L' OR
+                         ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q') AND (PAYB_LINE_CURR.AMOUNT > 0) THEN - 1 ELSE 1 END) ELSE (CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'A' OR
+                         ACCOUNT.TYPE = 'E') AND (PAYABLE_DIST.AMOUNT < 0) THEN - 1 WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'L' OR
+                         ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q') AND (PAYABLE_DIST.AMOUNT < 0) THEN + 1 WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'A' OR
+                         ACCOUNT.TYPE = 'E') AND (PAYABLE_DIST.AMOUNT > 0) THEN - 1 WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'L' OR
+                         ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q') AND (PAYABLE_DIST.AMOUNT > 0) THEN + 1 WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'A' OR
+                         ACCOUNT.TYPE = 'E') AND (PAYABLE_DIST.AMOUNT < 0) THEN + 1 WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'L' OR
+                         ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q') AND (PAYABLE_DIST.AMOUNT < 0) THEN - 1 WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'A' OR
+                         ACCOUNT.TYPE = 'E') AND (PAYABLE_DIST.AMOUNT > 0) THEN + 1 WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'L' OR
+                         ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q') AND (PAYABLE_DIST.AMOUNT > 0) THEN - 1 ELSE 1 END) END AS oSIGN, PAYABLE_DIST.VOUCHER_ID AS DOC_ID, PAYABLE.SITE_ID
+FROM            PAYB_LINE_CURR INNER JOIN
+                         PAYABLE_LINE ON PAYB_LINE_CURR.VOUCHER_ID = PAYABLE_LINE.VOUCHER_ID AND PAYB_LINE_CURR.LINE_NO = PAYABLE_LINE.LINE_NO RIGHT OUTER JOIN
+                         PAYABLE_DIST INNER JOIN
+                         PAYABLE ON PAYABLE_DIST.VOUCHER_ID = PAYABLE.VOUCHER_ID INNER JOIN
+                         ACCOUNT ON PAYABLE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID ON PAYB_LINE_CURR.CURRENCY_ID = PAYABLE_DIST.CURRENCY_ID AND PAYABLE_LINE.VOUCHER_ID = PAYABLE.VOUCHER_ID AND
+                         PAYABLE_LINE.GL_ACCOUNT_ID = PAYABLE_DIST.GL_ACCOUNT_ID LEFT OUTER JOIN
+                         VENDOR ON PAYABLE.VENDOR_ID = VENDOR.ID
+WHERE        (PAYABLE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (PAYABLE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (PAYABLE_DIST.POSTING_STATUS = 'P') AND
+                         (PAYABLE_DIST.BATCH_ID = @oBATCH_ID) AND (PAYABLE.SITE_ID IN (@oSITES))
+ORDER BY PAYABLE_DIST.BATCH_ID
+
+]]></s>.Value
+
+
+    ''' <summary>
+    ''' Receipts are joined on CHECK_ID and CUSTOMER_ID together. CUSTOMER is an inner join, so a
+    ''' receipt without a CUSTOMER row is not listed. Site comes from the dist row.
+    ''' </summary>
+    Private oQUERY_4_ARC_712 As String = <s><![CDATA[
+
+SELECT        4 AS TypeNo, 'AR Checks' AS BATCH_TYPE, 'Bank Acc: ' + CAST(CASH_RECEIPT.BANK_ACCOUNT_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'Customer:  ' + ISNULL(CASH_RECEIPT.CUSTOMER_ID, '')
+                         + ' - ' + ISNULL(CUSTOMER.NAME, '') + CHAR(13) + CHAR(10) + 'Cheque No:  ' + CAST(CASH_RECEIPT_DIST.CHECK_ID AS varchar(15)) AS REFERENCE_OR_DOC, CASH_RECEIPT_DIST.AMOUNT,
+                         CASH_RECEIPT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, CASH_RECEIPT_DIST.SITE_ID
+FROM            CASH_RECEIPT_DIST INNER JOIN
+                         ACCOUNT ON CASH_RECEIPT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID INNER JOIN
+                         CASH_RECEIPT ON CASH_RECEIPT_DIST.CHECK_ID = CASH_RECEIPT.CHECK_ID AND CASH_RECEIPT_DIST.CUSTOMER_ID = CASH_RECEIPT.CUSTOMER_ID INNER JOIN
+                         CUSTOMER ON CASH_RECEIPT.CUSTOMER_ID = CUSTOMER.ID
+WHERE        (CASH_RECEIPT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (CASH_RECEIPT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (CASH_RECEIPT_DIST.BATCH_ID = @oBATCH_ID) AND
+                         (CASH_RECEIPT_DIST.POSTING_STATUS = 'P') AND (CASH_RECEIPT_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+    ''' <summary>
+    ''' CONVERT style 111 prints INVOICE_DATE as yyyy/mm/dd.
+    ''' </summary>
+    Private oQUERY_5_ARI_712 As String = <s><![CDATA[
+
+SELECT
+	5 AS TypeNo
+   ,'Receivables' AS BATCH_TYPE
+   ,'Invoice: ' + RECEIVABLE_DIST.INVOICE_ID + CHAR(13) + CHAR(10)
+    + 'Inv Date: ' + CONVERT(VARCHAR, RECEIVABLE.INVOICE_DATE, 111) + CHAR(13) + CHAR(10)
+	+ 'Customer:  ' + RECEIVABLE.CUSTOMER_ID + ' - ' + CUSTOMER.NAME AS REFERENCE_OR_DOC
+   ,RECEIVABLE_DIST.AMOUNT
+   ,RECEIVABLE_DIST.AMOUNT_TYPE
+   ,CASE
+		WHEN AMOUNT_TYPE = 'CR' AND
+			(ACCOUNT.type = 'E' OR
+			ACCOUNT.type = 'A') THEN -1
+		ELSE (CASE
+				WHEN AMOUNT_TYPE = 'DR' AND
+					(ACCOUNT.type = 'R' OR
+					ACCOUNT.type = 'Q' OR
+					ACCOUNT.type = 'L') THEN -1
+				ELSE 1
+			END)
+	END AS oSIGN
+   ,RECEIVABLE_DIST.INVOICE_ID AS DOC_ID
+   ,RECEIVABLE_DIST.SITE_ID
+FROM RECEIVABLE_DIST
+INNER JOIN RECEIVABLE
+	ON RECEIVABLE_DIST.INVOICE_ID = RECEIVABLE.INVOICE_ID
+INNER JOIN ACCOUNT
+	ON RECEIVABLE_DIST.GL_ACCOUNT_ID = ACCOUNT.id
+LEFT OUTER JOIN CUSTOMER
+	ON RECEIVABLE.CUSTOMER_ID = CUSTOMER.id
+WHERE (RECEIVABLE_DIST.CURRENCY_ID = @oCURRENCY_ID)
+AND (RECEIVABLE_DIST.BATCH_ID = @oBATCH_ID)
+AND (RECEIVABLE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID)
+AND (RECEIVABLE_DIST.POSTING_STATUS = 'P')
+AND (RECEIVABLE_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+    Private oQUERY_6_BAJ_712 As String = oQUERY_6_BAJ
+    Private oQUERY_7_BUR_712 As String = <s><![CDATA[
+
+                                             SELECT        7 AS TypeNo, 'BUR (Project Burden)' AS BATCH_TYPE,
+                         'Burden Id: ' + BURDEN_DIST.BURDEN_ID + ' - Category Id: ' + BURDEN_DIST.BURDEN_CATEGORY_ID AS REFERENCE_OR_DOC,
+                         BURDEN_DIST.AMOUNT, BURDEN_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, BURDEN_DIST.SITE_ID
+FROM            BURDEN_DIST INNER JOIN
+                         ACCOUNT ON BURDEN_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE        (BURDEN_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (BURDEN_DIST.BATCH_ID = @oBATCH_ID) AND (BURDEN_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND
+                         (BURDEN_DIST.POSTING_STATUS = 'P') AND (BURDEN_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+    ''' <summary>
+    ''' Base W1, lot 2 and split 0 give "Work Order: W1\2-0". Any NULL part makes the whole
+    ''' reference NULL.
+    ''' </summary>
+    Private oQUERY_8_FG_712 As String = <s><![CDATA[
+
+SELECT        8 AS TypeNo, 'Finished Goods (WIP receipts)' AS BATCH_TYPE,
+                         'Work Order: ' + WIP_RECEIPT_DIST.WORKORDER_BASE_ID + '\' + WIP_RECEIPT_DIST.WORKORDER_LOT_ID + '-' + WIP_RECEIPT_DIST.WORKORDER_SPLIT_ID AS REFERENCE_OR_DOC,
+                         WIP_RECEIPT_DIST.AMOUNT, WIP_RECEIPT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, WIP_RECEIPT_DIST.SITE_ID
+FROM            WIP_RECEIPT_DIST INNER JOIN
+                         ACCOUNT ON WIP_RECEIPT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE        (WIP_RECEIPT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (WIP_RECEIPT_DIST.BATCH_ID = @oBATCH_ID) AND (WIP_RECEIPT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND
+                         (WIP_RECEIPT_DIST.POSTING_STATUS = 'P') AND (WIP_RECEIPT_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+    ''' <summary>
+    ''' ORDER BY sorts the reference as text, so "Trx: 10" comes before "Trx: 9". Site comes from
+    ''' the GJ header.
+    ''' </summary>
+    Private oQUERY_9_GJ_712 As String = <s><![CDATA[
+
+SELECT        9 AS TypeNo, 'General Journal' AS BATCH_TYPE, 'Trx: ' + CAST(GJ_DIST.GJ_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'Desc:  ' + ISNULL(GJ.DESCRIPTION, '') AS REFERENCE_OR_DOC, GJ_DIST.AMOUNT,
+                         GJ_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, GJ_DIST.GJ_ID AS DOC_ID, GJ.SITE_ID
+FROM            GJ_DIST INNER JOIN
+                         GJ ON GJ_DIST.GJ_ID = GJ.ID INNER JOIN
+                         ACCOUNT ON GJ_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE        (GJ_DIST.POSTING_STATUS = 'P') AND (GJ_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (GJ_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (GJ_DIST.BATCH_ID = @oBATCH_ID) AND
+                         (GJ.SITE_ID IN (@oSITES))
+ORDER BY REFERENCE_OR_DOC
+
+]]></s>.Value
+    Private oQUERY_10_IND_712 As String = <s><![CDATA[
+
+SELECT        10 AS TypeNo, 'Indirect labor' AS BATCH_TYPE, 'Labor Ticket: ' + CAST(INDIRECT_DIST.TRANSACTION_ID AS varchar(15)) + CHAR(13) + CHAR(10)
+                         + 'Employee:  ' + LABOR_TICKET.EMPLOYEE_ID + ' - Dpt: ' + LABOR_TICKET.DEPARTMENT_ID AS REFERENCE_OR_DOC, INDIRECT_DIST.AMOUNT, INDIRECT_DIST.AMOUNT_TYPE,
+                         CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, INDIRECT_DIST.SITE_ID
+FROM            INDIRECT_DIST INNER JOIN
+                         ACCOUNT ON INDIRECT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID INNER JOIN
+                         LABOR_TICKET ON INDIRECT_DIST.TRANSACTION_ID = LABOR_TICKET.TRANSACTION_ID
+WHERE        (INDIRECT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (INDIRECT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (INDIRECT_DIST.BATCH_ID = @oBATCH_ID) AND
+                         (INDIRECT_DIST.POSTING_STATUS = 'P') AND (INDIRECT_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+    Private oQUERY_11_PRJ_712 As String = <s><![CDATA[
+
+SELECT        11 AS TypeNo, 'PRJ (Project)' AS BATCH_TYPE,
+                         'Project Id: ' + PROJECT_DIST.PROJECT_ID + ' - Source Type: ' + PROJECT_DIST.SOURCE_TYPE  + ' - Source Id: ' + PROJECT_DIST.SOURCE_ID AS REFERENCE_OR_DOC,
+                         PROJECT_DIST.AMOUNT, PROJECT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, PROJECT_DIST.SITE_ID
+FROM            PROJECT_DIST INNER JOIN
+                         ACCOUNT ON PROJECT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE        (PROJECT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (PROJECT_DIST.BATCH_ID = @oBATCH_ID) AND (PROJECT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND
+                         (PROJECT_DIST.POSTING_STATUS = 'P') AND (PROJECT_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+
+    ''' <summary>
+    ''' DOC_ID is PURCHASE_ORDER.ID, which the Purchasing report receives as its first argument.
+    ''' </summary>
+    Private oQUERY_12_PUR_712 As String = <s><![CDATA[
+
+SELECT        12 AS TypeNo, 'Purchasing' AS BATCH_TYPE, 'PO: ' + PURCHASE_DIST.PURC_ORDER_ID + CHAR(13) + CHAR(10)
+                         + 'Vendor:  ' + PURCHASE_ORDER.VENDOR_ID + ' - ' + VENDOR.NAME AS REFERENCE_OR_DOC, PURCHASE_DIST.AMOUNT, PURCHASE_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND
+                         (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, PURCHASE_ORDER.ID AS DOC_ID, PURCHASE_DIST.SITE_ID
+FROM            PURCHASE_DIST INNER JOIN
+                         PURCHASE_ORDER ON PURCHASE_DIST.PURC_ORDER_ID = PURCHASE_ORDER.ID INNER JOIN
+                         ACCOUNT ON PURCHASE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID LEFT OUTER JOIN
+                         VENDOR ON PURCHASE_ORDER.VENDOR_ID = VENDOR.ID
+WHERE        (PURCHASE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (PURCHASE_DIST.BATCH_ID = @oBATCH_ID) AND (PURCHASE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND
+                         (PURCHASE_DIST.POSTING_STATUS = 'P') AND (PURCHASE_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+
+    Private oQUERY_13_SLS_712 As String = <s><![CDATA[
+
+SELECT        13 AS TypeNo, 'Cost of Goods Sold' AS BATCH_TYPE, 'CO: ' + SHIPMENT_DIST.CUST_ORDER_ID + CHAR(13) + CHAR(10)
+                         + 'Customer:  ' + CUSTOMER_ORDER.CUSTOMER_ID + ' - ' + CUSTOMER.NAME AS REFERENCE_OR_DOC, SHIPMENT_DIST.AMOUNT, SHIPMENT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND
+                         (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, SHIPMENT_DIST.CUST_ORDER_ID AS DOC_ID, SHIPMENT_DIST.SITE_ID
+FROM            SHIPMENT_DIST INNER JOIN
+                         CUSTOMER_ORDER ON SHIPMENT_DIST.CUST_ORDER_ID = CUSTOMER_ORDER.ID INNER JOIN
+                         CUSTOMER ON CUSTOMER_ORDER.CUSTOMER_ID = CUSTOMER.ID INNER JOIN
+                         ACCOUNT ON SHIPMENT_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE        (SHIPMENT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (SHIPMENT_DIST.BATCH_ID = @oBATCH_ID) AND (SHIPMENT_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND
+                         (SHIPMENT_DIST.POSTING_STATUS = 'P') AND (SHIPMENT_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+
+    Private oQUERY_14_WIP_712 As String = <s><![CDATA[
+
+SELECT        14 AS TypeNo, 'WIP (Issue)' AS BATCH_TYPE,
+                         'Work Order: ' + WIP_ISSUE_DIST.WORKORDER_BASE_ID + '\' + WIP_ISSUE_DIST.WORKORDER_LOT_ID + '-' + WIP_ISSUE_DIST.WORKORDER_SPLIT_ID AS REFERENCE_OR_DOC,
+                         WIP_ISSUE_DIST.AMOUNT, WIP_ISSUE_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, WIP_ISSUE_DIST.SITE_ID
+FROM            WIP_ISSUE_DIST INNER JOIN
+                         ACCOUNT ON WIP_ISSUE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE        (WIP_ISSUE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (WIP_ISSUE_DIST.BATCH_ID = @oBATCH_ID) AND (WIP_ISSUE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND
+                         (WIP_ISSUE_DIST.POSTING_STATUS = 'P') AND (WIP_ISSUE_DIST.SITE_ID IN (@oSITES))
+
+]]></s>.Value
+
+    Private oQUERY_15_PROJ_REV As String = <s><![CDATA[
+
+SELECT        15 AS TypeNo, 'Project Revenue' AS BATCH_TYPE, 'Project: ' + PROJECT_INFO.ID + CHAR(13) + CHAR(10) + 'Description:  ' + PROJECT_INFO.DESCRIPTION + 'TYPE ' + PROJECT_INFO.PROJECT_TYPE AS REFERENCE_OR_DOC,
+                          REVENUE_DIST.AMOUNT, REVENUE_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                         ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                         ACCOUNT.TYPE = 'Q' OR
+                         ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, REVENUE_DIST.SITE_ID
+FROM            REVENUE_DIST INNER JOIN
+                         ACCOUNT ON REVENUE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID LEFT OUTER JOIN
+                         PROJECT_INFO ON REVENUE_DIST.PROJECT_ID = PROJECT_INFO.ID
+WHERE        (REVENUE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (REVENUE_DIST.BATCH_ID = @oBATCH_ID) AND (REVENUE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) AND (REVENUE_DIST.POSTING_STATUS = 'P') AND
+                         (REVENUE_DIST.SITE_ID IN (@oSITES))
+]]></s>.Value
+
+
+    ''' <summary>
+    ''' Type 16 exists only in the site branch, and its site comes from the REVALUE header. The
+    ''' DECLARE and SET lines above are SQL comments and do not run.
+    ''' </summary>
+    Private oQUERY_16_RVJ_712 As String = <s><![CDATA[
+--declare @oBATCH_ID as varchar (40)
+--declare @oCURRENCY_ID as varchar (40)
+--declare @oGL_ACCOUNT_ID as varchar (40)
+--declare @oSITES as varchar (40)
+
+
+--Set @oBATCH_ID  = '04693'
+--Set @oCURRENCY_ID = 'CAD'
+--Set @oGL_ACCOUNT_ID = '1011'
+--Set @oSITES = 'TELREBEX'
+
+
+SELECT     16 AS TypeNo, 'Reval Journal' AS BATCH_TYPE, 'Trx: ' + CAST(REVALUE_DIST.REVALUE_ID AS varchar(15)) + CHAR(13) + CHAR(10) 
+                      + 'Desc: Revaluation Entry ' AS REFERENCE_OR_DOC, REVALUE_DIST.AMOUNT, REVALUE_DIST.AMOUNT_TYPE, 
+                      CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
+                      ACCOUNT.TYPE = 'A') THEN - 1 ELSE (CASE WHEN AMOUNT_TYPE = 'DR' AND (ACCOUNT.TYPE = 'R' OR
+                      ACCOUNT.TYPE = 'Q' OR
+                      ACCOUNT.TYPE = 'L') THEN - 1 ELSE 1 END) END AS oSIGN, REVALUE_DIST.REVALUE_ID AS DOC_ID, REVALUE.SITE_ID
+FROM         REVALUE_DIST INNER JOIN
+                      REVALUE ON REVALUE_DIST.REVALUE_ID = REVALUE.ID INNER JOIN
+                      ACCOUNT ON REVALUE_DIST.GL_ACCOUNT_ID = ACCOUNT.ID
+WHERE     (REVALUE_DIST.POSTING_STATUS = 'P') AND (REVALUE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (REVALUE_DIST.GL_ACCOUNT_ID = @oGL_ACCOUNT_ID) 
+                      AND (REVALUE_DIST.BATCH_ID = @oBATCH_ID) AND (REVALUE.SITE_ID IN (@oSITES))
+ORDER BY REFERENCE_OR_DOC
+
+]]></s>.Value
+#End Region
+
+    Private Sub FDrillDownDetails_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Try
+            ' RefreshVisualInfo has to run before REFRESH_DATA, which branches on DbVersion.
+            oVisualInfoAllApps = New VisualInfoAllApps
+            With oVisualInfoAllApps
+                ' Every query and report uses oCSTRING_DRILL_DOWN_DETAILS, so the caller must set
+                ' it before the form loads.
+                .ConnectionStringSysadmSql = oCSTRING_DRILL_DOWN_DETAILS
+                .RefreshVisualInfo()
+            End With
+            Dim oPeriodString As String = ""
+            ' oRUN_FOR_YTD only picks the label wording; the rows come from the oACCT_PERIOD to
+            ' oCUT_OFF_MONTH range in REFRESH_DATA.
+            If oRUN_FOR_YTD = False Then
+                oPeriodString = "Period: " & oACCT_PERIOD_STRING
+            Else
+                oPeriodString = "Period from " & oACCT_PERIOD_STRING & " to " & oCUT_OFF_MONTH_STRING
+            End If
+            If SelectedSitesForInClauseSql = "" Then
+                Me.DGV_DETAILS_DRILL_DOWN.DisplayLayout.Bands(0).Columns("SITE_ID").Hidden = True
+                ' Without a site list, the Site Id column is hidden and the entity is shown
+                ' instead. On a 709+ database, REFRESH_DATA then loads nothing.
+                Me.LBL_REF.Text _
+                = "Details for:" & vbCr & vbLf _
+                & "Account: " & oACCOUNT_ID_STRING & vbCr & vbLf & _
+                  oPeriodString & vbCr & vbLf _
+                & "Entity: " & oENTITY_ID & vbCr & vbLf _
+                & "Currency: " & oCURRENCY_ID
+            Else
+                ' Quotes are stripped for display only: "'S1','S2'" shows as S1,S2, and an escaped
+                ' '' disappears as well.
+                Me.LBL_REF.Text _
+                = "Details for:" & vbCr & vbLf _
+                & "Account: " & oACCOUNT_ID_STRING & vbCr & vbLf & _
+                  oPeriodString & vbCr & vbLf _
+                & "Sites: " & Me.SelectedSitesForInClauseSql.Replace("'", "") & vbCr & vbLf _
+                & "Currency: " & oCURRENCY_ID
+            End If
+            ' The layout set here can be replaced by SplitColumns at the end of REFRESH_DATA.
+            ShowMultiLineRef()
+            InfraWinHelper.Format_DGV_and_Summaries_Common(DGV_DETAILS_DRILL_DOWN, True)
+            REFRESH_DATA()
+            ' Size is restored after the data load. The 750 x 300 MinimumSize keeps a smaller
+            ' saved size from shrinking the form below that.
+            If Not IsNothing(My.Settings.FDrillDownDetailsSize) Then
+                Me.Size = My.Settings.FDrillDownDetailsSize
+            End If
+            If Not IsNothing(My.Settings.FDrillDownLocation) Then
+                Me.Location = My.Settings.FDrillDownLocation
+            End If
+        Catch ex As Exception
+            MsgBox("Error while opening drill-down form." & vbCr & vbLf & ex.Message)
+        End Try
+    End Sub
+
+    Private Sub FDrillDownDetails_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+        ' Saved on every close and read back in Load.
+        My.Settings.FDrillDownDetailsSize = Me.Size
+        My.Settings.FDrillDownLocation = Me.Location
+        My.Settings.Save()
+    End Sub
+
+    Private Sub DGV_DETAILS_DoubleClickCell(sender As Object, e As DoubleClickCellEventArgs) Handles DGV_DETAILS_DRILL_DOWN.DoubleClickCell
+        Try
+            ' Only the reference cell opens a report. It does so only for types in
+            ' oDOCS_WITH_DRILLDOWN, the same list REFRESH_DATA uses for the link styling, so what
+            ' looks clickable is what opens.
+            If e.Cell.Column.Key = "REFERENCE_OR_DOC" Then
+                If oDOCS_WITH_DRILLDOWN.Contains(CStr(e.Cell.Row.Cells("BATCH_TYPE").Value)) Then
+                    Dim oFileName As String = ""
+                    ' This is read before the Select, so a DBNull DOC_ID throws in CStr and ends
+                    ' in the Catch message. Only the API, ARI, GJ, PUR, SLS and RVJ queries select
+                    ' DOC_ID; every other type leaves it empty.
+                    Dim oBatchId As String = CStr(e.Cell.Row.Cells("DOC_ID").Value)
+                    Dim FReportViewer As New FReportViewer
+
+                    'proper linking of account to glDrilldown
+                    Dim oAccountId As String
+                    ' With the restriction off, "%" is passed for the account. It stands for every
+                    ' account only where the report compares the account with LIKE.
+                    If AppSettings.FinBoardSettings.FinBoardDrillDownRestrictedByAccount Then
+                        oAccountId = oACCOUNT_ID
+                    Else
+                        oAccountId = "%"
+                    End If
+
+                    ' The Case labels must match the BATCH_TYPE literals in the queries exactly. A
+                    ' type listed in oDOCS_WITH_DRILLDOWN with no Case here still opens the viewer
+                    ' below, but RUN_REPORT is never called for it.
+                    Select Case e.Cell.Row.Cells("BATCH_TYPE").Value
+
+                        Case "Payable Invoice"
+                            oFileName = TorsatraSharedData.RdlFilesFolder & "\API Details.rdl"
+                            FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oAccountId, "")
+                        Case "Purchasing"
+                            oFileName = TorsatraSharedData.RdlFilesFolder & "\PO Details.rdl"
+                            ' PO Details takes its arguments in a different order from the other
+                            ' reports. It gets the period string second and the account third,
+                            ' while the others get the account second and an empty string third.
+                            FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oACCT_PERIOD_STRING, oAccountId)
+                        Case "General Journal"
+
+                            oFileName = TorsatraSharedData.RdlFilesFolder & "\GJ Details.rdl"
+                            FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oAccountId, "")
+                        Case "Receivables"
+                            oFileName = TorsatraSharedData.RdlFilesFolder & "\ARI Details.rdl"
+                            FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oAccountId, "")
+                    End Select
+                    FReportViewer.ShowDialog()
+
+                End If
+
+            End If
+        Catch ex As Exception
+            MsgBox("Error while opening details form" & vbCr & vbLf & ex.Message & vbCr & vbLf & If(ex.InnerException IsNot Nothing, ex.InnerException.ToString, ""))
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The checkbox is bound to its setting in the designer. This call writes the settings store on
+    ''' each toggle, not only at FormClosing.
+    ''' </summary>
+    Private Sub CHK_MULTI_LINE_REF_CheckedChanged(sender As Object, e As EventArgs) Handles CHK_MULTI_LINE_REF.CheckedChanged
+        ShowMultiLineRef()
+
+        My.Settings.Save()
+    End Sub
+    ''' <summary>
+    ''' Re-running SplitColumns rewrites the REF values and widths for the current rows.
+    ''' </summary>
+    Private Sub CHK_SPLIT_REF_INTO_COLUMNS_CheckedChanged(sender As Object, e As EventArgs) Handles CHK_SPLIT_REF_INTO_COLUMNS.CheckedChanged
+        SplitColumns()
+
+        My.Settings.Save()
+    End Sub
+    Private Sub REFRESH_DATA()
+        Try
+            DsDrillDown.BATCHES.Clear()
+#Region " FROM 7.1.2 Multisite "
+            Dim oSqlString As String
+
+            ' Below 709 the single-site layout is used, and JOURNAL is filtered by its own
+            ' ENTITY_ID. From 709 on, the entity comes from SITE through JOURNAL.SITE_ID and rows
+            ' are limited to the selected sites. DbVersion must already be set by
+            ' RefreshVisualInfo in Load.
+            If oVisualInfoAllApps.DbVersion < 709 Then
+                Dim oQuery As XElement = <s><![CDATA[
+
+                 SELECT        ENTITY_ID, CURRENCY_ID, ACCT_YEAR, ACCT_PERIOD, ACCOUNT_ID, BATCH_ID
+FROM            JOURNAL
+GROUP BY ENTITY_ID, CURRENCY_ID, ACCT_YEAR, ACCT_PERIOD, ACCOUNT_ID, BATCH_ID
+HAVING        (ENTITY_ID = @oENTITY_ID) AND (CURRENCY_ID = @oCURRENCY_ID) AND (ACCT_YEAR = @oACCT_YEAR) AND (ACCT_PERIOD BETWEEN @oACCT_PERIOD and @oCUT_OFF_MONTH ) AND
+                         (ACCOUNT_ID = @oACCOUNT_ID)
+ORDER BY BATCH_ID
+
+ ]]></s>
+                oSqlString = oQuery.Value
+
+
+            Else
+                Dim oQuery As XElement = <s><![CDATA[
+
+SELECT        SITE.ENTITY_ID, JOURNAL.CURRENCY_ID, JOURNAL.ACCT_YEAR, JOURNAL.ACCT_PERIOD, JOURNAL.ACCOUNT_ID, JOURNAL.BATCH_ID, JOURNAL.SITE_ID
+FROM            JOURNAL INNER JOIN
+                         SITE ON JOURNAL.SITE_ID = SITE.ID
+GROUP BY JOURNAL.CURRENCY_ID, JOURNAL.ACCT_YEAR, JOURNAL.ACCT_PERIOD, JOURNAL.ACCOUNT_ID, JOURNAL.BATCH_ID, SITE.ENTITY_ID, JOURNAL.SITE_ID
+HAVING        (JOURNAL.CURRENCY_ID = @oCURRENCY_ID) AND (JOURNAL.ACCT_YEAR = @oACCT_YEAR) AND (JOURNAL.ACCT_PERIOD BETWEEN @oACCT_PERIOD AND @oCUT_OFF_MONTH) AND
+                         (JOURNAL.ACCOUNT_ID = @oACCOUNT_ID) AND (JOURNAL.SITE_ID IN (@oSITES))
+ORDER BY JOURNAL.BATCH_ID
+
+ ]]></s>
+                oSqlString = oQuery.Value
+                ' Stops when no sites are selected. BATCHES is already cleared, so the grid stays
+                ' empty and nothing below runs, including SplitColumns and the formatting calls.
+                If Me.SelectedSitesForInClauseSql = "" Then
+                    Exit Sub
+                End If
+            End If
+            Dim BATCHESSqlCommand As New SqlCommand
+            With BATCHESSqlCommand
+                ' The batch query's @oSITES is rewritten to the per-site parameter names before it
+                ' runs. The pre-709 text has no @oSITES, so there the Replace changes nothing and
+                ' the site parameters go unused.
+                .CommandText = oSqlString.Replace("@oSITES", AddSiteParameters(BATCHESSqlCommand))
+                .Parameters.Add("@oENTITY_ID", SqlDbType.VarChar)
+                .Parameters.Add("@oCURRENCY_ID", SqlDbType.VarChar)
+                .Parameters.Add("@oACCT_YEAR", SqlDbType.Int)
+                .Parameters.Add("@oACCT_PERIOD", SqlDbType.Int)
+                .Parameters.Add("@oCUT_OFF_MONTH", SqlDbType.Int)
+                .Parameters.Add("@oACCOUNT_ID", SqlDbType.VarChar)
+
+
+                .Parameters("@oENTITY_ID").Value = oENTITY_ID
+                .Parameters("@oCURRENCY_ID").Value = oCURRENCY_ID
+                .Parameters("@oACCT_YEAR").Value = oACCT_YEAR
+                .Parameters("@oACCT_PERIOD").Value = oACCT_PERIOD
+                ' Both batch queries use ACCT_PERIOD BETWEEN oACCT_PERIOD AND oCUT_OFF_MONTH
+                ' whatever oRUN_FOR_YTD says. A single-period caller must therefore set
+                ' oCUT_OFF_MONTH equal to oACCT_PERIOD; left at 0 it matches no period above 0.
+                ' Periods 3 and 3 give period 3 only, while 1 and 6 give periods 1 to 6.
+                .Parameters("@oCUT_OFF_MONTH").Value = oCUT_OFF_MONTH
+                .Parameters("@oACCOUNT_ID").Value = oACCOUNT_ID
+            End With
+            SqlScriptsExecutor.GenericTableFillerSql(DsDrillDown.BATCHES, BATCHESSqlCommand, oCSTRING_DRILL_DOWN_DETAILS, True)
+            BATCHESSqlCommand = Nothing
+#End Region
+
+            ' With no batches there are no details to fetch. The grid stays empty, and
+            ' SplitColumns and the formatting below do not run.
+            If Me.DsDrillDown.BATCHES.Count = 0 Then
+                Exit Sub
+            End If
+
+            Dim SqlConnection As New SqlConnection()
+            SqlConnection.ConnectionString = oCSTRING_DRILL_DOWN_DETAILS
+
+            Dim SqlCommand As New SqlCommand("", SqlConnection)
+            ' CommandTimeout is in seconds: 3,000,000 s is about 34.7 days, so in practice a slow
+            ' detail query is not timed out.
+            SqlCommand.CommandTimeout = 3000000
+            Dim SqlDataAdapter As New SqlDataAdapter()
+
+            ' Fill opens the closed connection and closes it again on each call, so the loops
+            ' below need no explicit Open or Close.
+            SqlDataAdapter.SelectCommand = SqlCommand
+
+            ' @oENTITY_ID is referenced only by some pre-709 queries. The site-based ones filter
+            ' on SITE_ID and leave it unused.
+            SqlCommand.Parameters.Add("@oENTITY_ID", SqlDbType.VarChar)
+            SqlCommand.Parameters.Add("@oCURRENCY_ID", SqlDbType.VarChar)
+            SqlCommand.Parameters.Add("@oBATCH_ID", SqlDbType.VarChar)
+            SqlCommand.Parameters.Add("@oGL_ACCOUNT_ID", SqlDbType.VarChar)
+
+            SqlCommand.Parameters("@oENTITY_ID").Value = oENTITY_ID
+            SqlCommand.Parameters("@oCURRENCY_ID").Value = oCURRENCY_ID
+            SqlCommand.Parameters("@oGL_ACCOUNT_ID").Value = oACCOUNT_ID
+            ' The site parameters are added once and shared by every site query below, since each
+            ' query text gets the same name list substituted.
+            Dim oSitesInList As String = AddSiteParameters(SqlCommand)
+
+            ' Each BATCHES row runs 14 queries here, or 16 in the site branch, with one round trip
+            ' each: 20 batches in the site branch make 320 Fill calls. Every Fill appends to
+            ' DETAILS, and only BATCHES is cleared at the top of this method.
+            If oVisualInfoAllApps.DbVersion < 709 Then
+                For t As Integer = 0 To Me.DsDrillDown.BATCHES.Count - 1
+                    SqlCommand.Parameters("@oBATCH_ID").Value = Me.DsDrillDown.BATCHES(t).BATCH_ID
+
+                    SqlCommand.CommandText = oQUERY_1_ADJ
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_2_APC
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_3_API
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_4_ARC
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_5_ARI
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_6_BAJ
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_7_BUR
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_8_FG
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_9_GJ
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_10_IND
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_11_PRJ
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_12_PUR
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_13_SLS
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_14_WIP
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                Next
+            Else
+                For t As Integer = 0 To Me.DsDrillDown.BATCHES.Count - 1
+                    ' Rows are appended batch by batch in query order (ADJ, APC, API and so on),
+                    ' so each query's ORDER BY only sorts within its own block until the user
+                    ' sorts the grid.
+                    SqlCommand.Parameters("@oBATCH_ID").Value = Me.DsDrillDown.BATCHES(t).BATCH_ID
+
+                    SqlCommand.CommandText = oQUERY_1_ADJ_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_2_APC_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_3_API_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_4_ARC_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_5_ARI_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_6_BAJ_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_7_BUR_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_8_FG_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_9_GJ_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_10_IND_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_11_PRJ_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_12_PUR_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_13_SLS_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_14_WIP_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_15_PROJ_REV.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+                    SqlCommand.CommandText = oQUERY_16_RVJ_712.Replace("@oSITES", oSitesInList)
+                    SqlDataAdapter.Fill(Me.DsDrillDown.DETAILS)
+
+
+                Next
+            End If
+
+            ' CaptionVisible is False in the designer, so this text does not appear on the grid.
+            Me.DGV_DETAILS_DRILL_DOWN.Text = "Details " & oACCOUNT_ID_STRING & " - " & oACCT_PERIOD_STRING
+
+            If Me.DGV_DETAILS_DRILL_DOWN.Rows.Count > 0 Then
+                ' One Appearance object is shared by every link cell, so changing it later
+                ' restyles them all. Only rows present now get it.
+                Dim oASHyperLink As New Appearance
+                oASHyperLink.ForeColor = Color.Blue
+                oASHyperLink.FontData.Underline = DefaultableBoolean.True
+
+                oASHyperLink.Cursor = Cursors.Hand
+                For Each oUltraGridRow As UltraGridRow In Me.DGV_DETAILS_DRILL_DOWN.Rows
+                    ' This must use the same list as the double-click handler, or link-styled
+                    ' cells would not open anything.
+                    If oDOCS_WITH_DRILLDOWN.Contains(CStr(oUltraGridRow.Cells("BATCH_TYPE").Value)) Then
+                        oUltraGridRow.Cells("REFERENCE_OR_DOC").Appearance = oASHyperLink
+                    End If
+
+                Next
+            End If
+
+
+            ' SplitColumns runs after ShowMultiLineRef from Load and sets TbDetails visibility and
+            ' the grid width again, so after a load the split checkbox decides the layout. With
+            ' multi-line on and split off, the form ends with TbDetails visible. When REFRESH_DATA
+            ' exits early, the layout from ShowMultiLineRef stays.
+            SplitColumns()
+
+            InfraWinHelper.Format_DGV_and_Summaries_Common(DGV_DETAILS_DRILL_DOWN, False)
+
+            InfraWinHelper.AutoSize_DGV_Common(DGV_DETAILS_DRILL_DOWN, False)
+
+        Catch ex As Exception
+            MsgBox("Error while refreshing drill-down details." & vbCr & vbLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Multi-line mode lets the reference cell wrap its CR LF lines and rows grow to fit, so
+    ''' TbDetails is hidden and the grid takes the width. Any exception is discarded, leaving the
+    ''' layout as it was.
+    ''' </summary>
+    Private Sub ShowMultiLineRef()
+        Try
+            If Me.CHK_MULTI_LINE_REF.Checked Then
+                DGV_DETAILS_DRILL_DOWN.DisplayLayout.Bands(0).Columns("REFERENCE_OR_DOC").CellMultiLine = DefaultableBoolean.True
+                DGV_DETAILS_DRILL_DOWN.DisplayLayout.Bands(0).Override.RowSizing = RowSizing.AutoFree
+                Me.TbDetails.Visible = False
+                Me.LblDetails.Visible = False
+                ' At an outer width of 866 the grid becomes 826 wide and, starting at x 12, ends
+                ' 12 px inside the 850-px client area.
+                Me.DGV_DETAILS_DRILL_DOWN.Width = Me.Width - 40
+            Else
+                DGV_DETAILS_DRILL_DOWN.DisplayLayout.Bands(0).Columns("REFERENCE_OR_DOC").CellMultiLine = DefaultableBoolean.False
+                DGV_DETAILS_DRILL_DOWN.DisplayLayout.Bands(0).Override.RowSizing = RowSizing.Default
+                Me.TbDetails.Visible = True
+                Me.LblDetails.Visible = True
+                ' 322 keeps room for TbDetails, which is 276 wide at x 562. At the designer size
+                ' with 8-px borders, the outer width of 866 minus 322 gives 544, the grid's
+                ' designer width, ending 6 px before TbDetails.
+                Me.DGV_DETAILS_DRILL_DOWN.Width = Me.Width - 322
+            End If
+            Me.Refresh()
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Copies each reference's lines into REF_1, REF_2 and so on in DETAILS and shows or hides them
+    ''' with the checkbox. REF columns are added to the bound DataTable once and kept; unchecking
+    ''' only hides them.
+    ''' </summary>
+    Private Sub SplitColumns()
+        Try
+            ' Only REF_1 to REF_10 are toggled here. The queries build at most 8 lines, so 10
+            ' covers them unless a text field itself holds line feeds. On the first split the
+            ' columns do not exist yet; they are created below and show by default.
+            For t As Integer = 1 To 10
+                Dim oColumnName = "REF_" & t
+                If Me.DGV_DETAILS_DRILL_DOWN.DisplayLayout.Bands(0).Columns.Exists(oColumnName) Then
+                    Me.DGV_DETAILS_DRILL_DOWN.DisplayLayout.Bands(0).Columns(oColumnName).Hidden = Not CHK_SPLIT_REF_INTO_COLUMNS.Checked
+                End If
+            Next
+
+            If Me.CHK_SPLIT_REF_INTO_COLUMNS.Checked Then
+                Me.TbDetails.Visible = False
+                Me.LblDetails.Visible = False
+                Me.DGV_DETAILS_DRILL_DOWN.Width = Me.Width - 40
+
+                ''**Adding item to datatable.... 
+                ''--Splitting and creating additional datacolumns
+                For t As Integer = 0 To Me.DsDrillDown.DETAILS.Rows.Count - 1
+                    ' Splitting on LF alone leaves the CR of each CHAR(13)+CHAR(10) at the end of
+                    ' every piece but the last: "Trx: 5\r\nDesc: X" gives "Trx: 5\r" and "Desc:
+                    ' X". The typed REFERENCE_OR_DOC accessor throws on a null value, and the
+                    ' Catch then ends the split for the remaining rows.
+                    Dim oRefLines() As String = Me.DsDrillDown.DETAILS(t).REFERENCE_OR_DOC.Split(CChar(vbLf))
+                    For t2 As Integer = 0 To oRefLines.Length - 1
+                        ' Columns are created on demand, so their count equals the most lines in
+                        ' any row. A row with fewer lines leaves its higher REF columns null.
+                        If Not Me.DsDrillDown.DETAILS.Columns.Contains("REF_" & (t2 + 1)) Then
+                            Me.DsDrillDown.DETAILS.Columns.Add("REF_" & (t2 + 1), GetType(System.String))
+                            Me.DsDrillDown.DETAILS.Columns("REF_" & (t2 + 1)).Caption = "Ref " & (t2 + 1)
+                        End If
+                        Me.DsDrillDown.DETAILS.Item(t).Item("REF_" & (t2 + 1)) = oRefLines(t2)
+                    Next
+                Next
+            Else
+                Me.TbDetails.Visible = True
+                Me.LblDetails.Visible = True
+
+
+                ' Uses the same 322 as ShowMultiLineRef; the two must agree or the grid width
+                ' changes with whichever ran last.
+                Me.DGV_DETAILS_DRILL_DOWN.Width = Me.Width - 322
+            End If
+            With DGV_DETAILS_DRILL_DOWN
+                For Each oGridCol As UltraGridColumn In .DisplayLayout.Bands(0).Columns
+                    oGridCol.AutoSizeMode = ColumnAutoSizeMode.AllRowsInBand
+                Next
+            End With
+            If Me.CHK_SPLIT_REF_INTO_COLUMNS.Checked Then
+                ' With split on, columns keep their content widths and the grid scrolls sideways
+                ' instead of squeezing into the visible width. The resize measures only the
+                ' visible rows.
+                Me.DGV_DETAILS_DRILL_DOWN.DisplayLayout.AutoFitStyle = AutoFitStyle.None
+                Me.DGV_DETAILS_DRILL_DOWN.DisplayLayout.PerformAutoResizeColumns(False, PerformAutoSizeType.VisibleRows, AutoResizeColumnWidthOptions.All)
+            Else
+                Me.DGV_DETAILS_DRILL_DOWN.DisplayLayout.AutoFitStyle = AutoFitStyle.ResizeAllColumns
+            End If
+        Catch ex As Exception
+            MsgBox("Error while splitting columns " & vbCr & vbLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Parses SelectedSitesForInClauseSql as a comma list whose items may be in single quotes.
+    ''' Inside quotes, '' stands for one quote. Outside quotes, whitespace is dropped. "'S1', 'S2'"
+    ''' gives S1 and S2, and "'O''B'" gives O'B. An item is always added after the loop, so empty or
+    ''' Nothing input yields one empty string and a trailing comma yields a trailing empty item.
+    ''' </summary>
+    Private Function SiteIdsFromInClause() As List(Of String)
+        Dim oSites As New List(Of String)
+        Dim oText As String = If(Me.SelectedSitesForInClauseSql, "")
+        Dim oCurrent As New System.Text.StringBuilder
+        Dim oInQuotes As Boolean = False
+        Dim t As Integer = 0
+        While t < oText.Length
+            Dim c As Char = oText(t)
+            If oInQuotes Then
+                If c = "'"c Then
+                    ' A doubled quote inside a quoted item keeps one quote and skips the second,
+                    ' so the item does not end there.
+                    If t + 1 < oText.Length AndAlso oText(t + 1) = "'"c Then
+                        oCurrent.Append(c)
+                        t += 1
+                    Else
+                        oInQuotes = False
+                    End If
+                Else
+                    oCurrent.Append(c)
+                End If
+            ElseIf c = "'"c Then
+                oInQuotes = True
+            ElseIf c = ","c Then
+                ' Commas split items only outside quotes; a comma inside quotes was appended above
+                ' as part of the site id.
+                oSites.Add(oCurrent.ToString())
+                oCurrent.Clear()
+            ElseIf Not Char.IsWhiteSpace(c) Then
+                oCurrent.Append(c)
+            End If
+            t += 1
+        End While
+        oSites.Add(oCurrent.ToString())
+        Return oSites
+    End Function
+    Private Function AddSiteParameters(oCommand As SqlCommand) As String
+        Dim oNames As New List(Of String)
+        Dim oSites As List(Of String) = SiteIdsFromInClause()
+        For t As Integer = 0 To oSites.Count - 1
+            Dim oName As String = "@oSITES" & t
+            oCommand.Parameters.Add(oName, SqlDbType.VarChar).Value = oSites(t)
+            oNames.Add(oName)
+        Next
+        Return String.Join(", ", oNames)
+    End Function
+    Private Sub btn_Excel_Click(sender As Object, e As EventArgs) Handles btn_Excel.Click
+        Call InfraWinHelper.ExcelExporterCommon(Me.DGV_DETAILS_DRILL_DOWN, "", False)
+    End Sub
+End Class

@@ -1,0 +1,51 @@
+Partial Class FGeneralLedger
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DGV_DETAILS_GL As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents Label4 As Label
+    Friend WithEvents BtnResetGridLayout As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents UltraToolTipManager1 As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents InboxControlStyler1 As Infragistics.Win.AppStyling.Runtime.InboxControlStyler
+    Friend WithEvents UltraPanel1 As Infragistics.Win.Misc.UltraPanel
+    Friend WithEvents UltraGridFilterUIProvider1 As Infragistics.Win.SupportDialogs.FilterUIProvider.UltraGridFilterUIProvider
+    Friend WithEvents CMBO_DATABASES As Infragistics.Win.UltraWinEditors.UltraComboEditor
+    Private WithEvents _frmOutlookCRM1_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Private WithEvents ultraToolbarsManager1 As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Private WithEvents _frmOutlookCRM1_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Private WithEvents _frmOutlookCRM1_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Private WithEvents _frmOutlookCRM1_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents PanelDatabase As Infragistics.Win.Misc.UltraPanel
+    Friend WithEvents UltraTabControl1 As Infragistics.Win.UltraWinTabControl.UltraTabControl
+    Friend WithEvents UltraTabSharedControlsPage1 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
+    Friend WithEvents UltraTabPageControl1 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl4 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents DETAILSBindingSource As BindingSource
+    Friend WithEvents DsGL As DsGL
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents DGV_BATCHES As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents BATCHESBindingSource As BindingSource
+    Friend WithEvents TreeEntitySites As Infragistics.Win.UltraWinTree.UltraTree
+    Friend WithEvents PanelYearCurrEnity As Infragistics.Win.Misc.UltraPanel
+    Friend WithEvents LblEntityOrSites As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents UltraLabel3 As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents DropDownEntitiesSites As Infragistics.Win.Misc.UltraDropDownButton
+    Friend WithEvents CMBO_CURRENCY As Infragistics.Win.UltraWinEditors.UltraComboEditor
+    Friend WithEvents CMBO_ENTITY As Infragistics.Win.UltraWinEditors.UltraComboEditor
+    Friend WithEvents DsCombos As DsCombos
+    Friend WithEvents T_COMBO_YEARBindingSource As BindingSource
+    Friend WithEvents T_COMBO_CURRENCYBindingSource As BindingSource
+    Friend WithEvents T_COMBO_ENTITYBindingSource As BindingSource
+    Friend WithEvents ControlContainerTreeEntitySites As Infragistics.Win.Misc.UltraPopupControlContainer
+    Friend WithEvents PanelDates As Infragistics.Win.Misc.UltraPanel
+    Friend WithEvents LBL_END_DATE As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents UltraLabel1 As Infragistics.Win.Misc.UltraLabel
+    Friend WithEvents CMBO_START_DATE As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents CMBO_END_DATE As Infragistics.Win.UltraWinGrid.UltraCombo
+    Friend WithEvents ACCOUNT_PERIODBindingSource As BindingSource
+    Friend WithEvents CHK_MULTI_LINE_REF As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+    Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents DGV_ACCOUNT_SUMMARY As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents ACCOUNT_SUMMARYBindingSource As BindingSource
+    Friend WithEvents Worker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents CHK_MATCH_BATCH_WITH_DET_TOT As Infragistics.Win.UltraWinEditors.UltraCheckEditor
+End Class

@@ -1,0 +1,49 @@
+Partial Class FReportBuilder
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DGV_T_ACCOUNT As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents FAccountMap_Fill_Panel1 As Infragistics.Win.Misc.UltraPanel
+    Friend WithEvents UltraPanel3 As Infragistics.Win.Misc.UltraPanel
+    Friend WithEvents CMBO_DATABASES As Infragistics.Win.UltraWinEditors.UltraComboEditor
+    Friend WithEvents DsAccounts As DsAccounts
+    Friend WithEvents ACCOUNTBindingSource1 As BindingSource
+    Friend WithEvents SaveTree_As_XML As SaveFileDialog
+    Friend WithEvents UltraGridExcelExporter1 As Infragistics.Win.UltraWinGrid.ExcelExport.UltraGridExcelExporter
+    Friend WithEvents UltraToolTipManager1 As Infragistics.Win.UltraWinToolTip.UltraToolTipManager
+    Friend WithEvents DGV_TREE_EXPORT_TO_EXCEL As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents UltraTabControl1 As Infragistics.Win.UltraWinTabControl.UltraTabControl
+    Friend WithEvents UltraTabSharedControlsPage1 As Infragistics.Win.UltraWinTabControl.UltraTabSharedControlsPage
+    Friend WithEvents UltraTabPageControl1 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl2 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents UltraTabPageControl3 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents ADD_GROUP As ToolStripMenuItem
+    Friend WithEvents REMOVE_NODE As ToolStripMenuItem
+    Friend WithEvents RENAME_NODE As ToolStripMenuItem
+    Friend WithEvents UltraCalcManager1 As Infragistics.Win.UltraWinCalcManager.UltraCalcManager
+    Friend WithEvents Btn_FindTextTREE_COA As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents TB_TREE_COA As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Btn_FindTextTREE_CUSTOM As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents TB_TREE_CUSTOM As Infragistics.Win.UltraWinEditors.UltraTextEditor
+    Friend WithEvents Btn_UnHighlight_TREE_COA As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents Btn_UnHighlight_TREE_CUSTOM As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents FLAG_NODE_AS_ADD As ToolStripMenuItem
+    Friend WithEvents FLAG_NODE_AS_SUBTRACT As ToolStripMenuItem
+    Friend WithEvents Btn_New_Acc_Group As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents DGV_ACC_GROUPS As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents ACC_GROUPBindingSource As BindingSource
+    Friend WithEvents Btn_Add_Acc_Group As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents Btn_Edit_Acc_Group As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents Btn_Copy_Selected_Acc_To_CustomTree As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents Btn_ClearCustomTree As Infragistics.Win.Misc.UltraButton
+    Friend WithEvents UltraTabPageControl4 As Infragistics.Win.UltraWinTabControl.UltraTabPageControl
+    Friend WithEvents DGV_REPORTS_HIDDEN As Infragistics.Win.UltraWinGrid.UltraGrid
+    Friend WithEvents REPORT_LINEBindingSource As BindingSource
+    Friend WithEvents DsReports As DsReports
+    Friend WithEvents REPORTBindingSource As BindingSource
+    Friend WithEvents LBL_ACC_GROUPS As Label
+    Friend WithEvents Btn_Delete_Acc_Group As Infragistics.Win.Misc.UltraButton
+End Class

@@ -1,0 +1,11 @@
+namespace JallaTro
+{
+    public class MainAppInfo
+    {
+        public string AppName { get; set; }
+
+        public string AppVersion { get; set; }
+
+        public VisualInfoAllApps VisualInfoAllApps { get; set; }
+    }
+}

@@ -1,0 +1,50 @@
+using System;
+using System.Net;
+using System.Net.Mail;
+using System.Windows.Forms;
+
+namespace BrariTra.Services
+{
+    public static class EmailUtilityService
+    {
+        /// <summary>
+        /// Every failure from building addresses to sending is caught and shown in a message box,
+        /// so callers never see an exception and get no result to check.
+        /// </summary>
+        public static void SendEmail()
+        {
+            try
+            {
+                MailAddress fromAddress = new MailAddress("yourEmail@example.com", "Your Name");
+                MailAddress toAddress = new MailAddress("recipient@example.com", "Recipient Name");
+
+                SmtpClient smtp = new SmtpClient
+                {
+                    Host = "smtp.example.com",
+                    Port = 587,
+                    EnableSsl = true,
+                    DeliveryMethod = SmtpDeliveryMethod.Network,
+                    UseDefaultCredentials = false,
+                    Credentials = new NetworkCredential(fromAddress.Address, "yourEmailPassword")
+                };
+
+                // Disposing the message releases its resources after sending; the SmtpClient
+                // itself is not disposed here.
+                using (var message = new MailMessage(fromAddress, toAddress)
+                {
+                    Subject = "Subject",
+                    Body = "Email body"
+                })
+                {
+                    smtp.Send(message);
+                }
+
+                MessageBox.Show("Email sent successfully.");
+            }
+            catch (Exception ex)
+            {
+                MessageBox.Show("An error occurred: " + ex.Message);
+            }
+        }
+    }
+}

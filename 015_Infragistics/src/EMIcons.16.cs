@@ -1,0 +1,253 @@
+using Infragistics.Themes.WPF;
+using System.Windows;
+using Infragistics;
+
+namespace Infragistics
+{
+	/// <summary>
+	/// List icons
+	/// </summary>
+	public class  EMIcons:PathIconsBase
+	{
+
+	
+/// <summary>
+/// Gets the DiscussionsActive icon
+/// </summary>
+		public PathIcon GetDiscussionsActiveIcon()
+		{
+			var icon = CheckForIcon("DiscussionsActive");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, false,				"M16.0637478,4.17368467 C17.3642332,3.75113136 19.0143216,6.24205786 20.1336068,9.68686325 C21.2528919,13.1316687 21.3820721,16.1167682 20.0815868,16.5393215 C19.9230373,16.5908373 19.7592749,16.5989944 19.5918991,16.5673521 L14.9882077,16.5829452 L15.3072594,17.5646531 C15.3831107,17.7980993 15.2779778,18.0469135 15.0692271,18.1592553 L14.9862397,18.1946898 L9.72023975,19.9057169 C9.48679352,19.9815682 9.23797935,19.8764353 9.12563749,19.6676846 L9.09020299,19.5846972 L8.12320773,16.6089452 L3.54331336,16.6262986 C3.3570488,16.627 3.18867451,16.5245108 3.1020804,16.3650633 L3.06589415,16.2808071 L2.44971426,14.3844004 C2.39215494,14.207251 2.43832203,14.01562 2.56370341,13.8844654 L2.63288181,13.8242748 L15.6507523,4.4392144 C15.7676399,4.31503959 15.9050382,4.22525254 16.0637478,4.17368467 Z M13.9372077,16.5869452 L9.17220773,16.6049452 L9.886,18.8 L14.201,17.398 L13.9372077,16.5869452 Z M16.4178757,5.11769742 L16.3772077,5.12294522 L16.3179241,5.20516033 C16.1295201,5.50503839 16.0811057,6.20765136 16.1743165,7.14015685 C16.2493092,7.84845879 16.4008075,8.69519115 16.637691,9.60277794 L16.7814267,10.1250906 L16.7814267,10.1250906 L16.8198494,10.2554366 C16.8655712,10.4081339 16.9134571,10.5620762 16.9637354,10.7168169 C17.3841984,12.010869 17.9072064,13.1614097 18.3955492,14.0197014 C18.877563,14.855474 19.3408708,15.4158206 19.6766422,15.5536974 L19.7767594,15.5868277 C20.2229552,15.4256198 20.1088598,12.8467679 19.1825502,9.99588025 C18.2823902,7.2254724 16.9127089,5.11372958 16.4178757,5.11769742 L16.4178757,5.11769742 Z"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["DiscussionsActive"] = icon;
+			return icon;  
+		}
+
+
+/// <summary>
+/// Gets the OverviewActive icon
+/// </summary>
+		public PathIcon GetOverviewActiveIcon()
+		{
+			var icon = CheckForIcon("OverviewActive");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, false,				"M8.44099331,4.17073886 C8.74020232,3.31268197 9.91410539,3.27930291 10.285241,4.06247169 L10.3326183,4.17990682 L14.477,16.447 L16.1788897,11.6648661 C16.3064999,11.3061123 16.6248735,11.0545738 16.9956989,11.0078536 L17.1210603,10.9999995 L20.4363515,10.9999995 C20.9886362,10.9999995 21.4363515,11.4477153 21.4363515,11.9999995 C21.4363515,12.5128358 21.0503113,12.9355072 20.5529726,12.9932723 L20.4363515,12.9999995 L17.826,12.9999995 L15.3954504,19.8351339 C15.091906,20.6884962 13.9229159,20.7180902 13.5531073,19.9371661 L13.5058938,19.8200932 L9.37,7.58 L7.72060598,12.3108362 C7.59455468,12.6723199 7.2751099,12.9264314 6.90238854,12.9736389 L6.77636708,12.981575 L3.56364851,12.981575 C3.01136376,12.981575 2.56364851,12.5338598 2.56364851,11.981575 C2.56364851,11.4687392 2.9496887,11.0460679 3.44702739,10.9883028 L3.56364851,10.981575 L6.066,10.981 L8.44099331,4.17073886 Z"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["OverviewActive"] = icon;
+			return icon;  
+		}
+
+
+		///<summary>
+		/// Gets an icon for a Quickbook entity
+		/// </summary>
+		public PathIcon GetQuickBookEntityIcon(string entityName)
+		{
+			if (entityName == "Account") return GetCrmAccountsIcon();
+			if (entityName == "Bill") return GetBillIcon();
+			if (entityName == "CompanyInfo") return GetCompanyInfoIcon();
+			if (entityName == "Customer") return GetCrmPeopleIcon();
+			if (entityName == "Employee") return GetEmployeeIcon();
+			if (entityName == "Estimate") return GetAccountingEstimateIcon();
+			if (entityName == "Invoice") return GetInvoiceIcon();
+			if (entityName == "Item") return GetAccountingItemIcon();
+			if (entityName == "Payment") return GetPaymentIcon();
+			if (entityName == "Preferences") return GetPreferencesIcon();
+			if (entityName == "ProfitAndLoss") return GetProfitAndLossIcon();
+			if (entityName == "TaxAgency") return GetTaxAgencyIcon();
+			if (entityName == "Vendor") return GetVendorIcon();
+			return EMContentIcons.Icons().GetDataTableIcon();
+		}
+
+
+		///<summary>
+		/// Gets a cloud icon
+		/// </summary>
+		public PathIcon GetCloudIcon()
+		{
+			var icon = CheckForIcon("Cloud");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M14.4504299,17.9561865 L15.4477964,17.9561865 L16.3748967,17.9561865 C18.7920534,17.9561865 20.75,16.2537533 20.75,14.0243664 C20.75,12.512975 19.8386062,11.2620954 18.5052021,10.5707863 C18.5291752,10.3949939 18.5622417,10.2475824 18.5622417,10.0662832 C18.5622417,7.8377435 16.6047084,6.0438135 14.1875517,6.0438135 C12.7582548,6.0438135 11.5009034,6.69191572 10.7035889,7.6699994 C10.4159109,7.60603637 10.1199662,7.56706552 9.81244833,7.56706552 C7.6978495,7.56706552 5.98459458,9.14877382 5.98459458,11.0994344 C5.98459458,11.1545019 5.99947448,11.2049099 6.00154113,11.2599774 C4.41559201,11.6903512 3.25,12.9255577 3.25,14.5284459 C3.25,16.4791065 4.96366825,17.9561865 7.07826708,17.9561865 L7.90699473,17.9561865 L9.49046387,17.9561865 L14.4504299,17.9561865 Z"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["Cloud"] = icon;
+			return icon;  
+		}
+
+
+		///<summary>
+		/// Gets a task list icon
+		/// </summary>
+		public PathIcon GetTaskListIcon()
+		{
+			var icon = CheckForIcon("TaskList");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, true,				"M17.4861534,4.15614545 C17.9916534,4.15614545 18.4014422,4.59295651 18.4014422,5.13941459 L18.4014422,18.8914813 C18.4014422,19.4345259 17.994831,19.8747505 17.4861534,19.8747505 L6.51384664,19.8747505 C6.00834656,19.8747505 5.59855777,19.4379394 5.59855777,18.8914813 L5.59855777,5.13941459 C5.59855777,4.59637004 6.00516903,4.15614545 6.51384664,4.15614545 L17.4861534,4.15614545 Z"));
+			list.Add(new PathIconPart(0, true,				"M8.125917, 7.951383L8.973948, 8.799413L10.513597, 7.259762"));
+			list.Add(new PathIconPart(0, true,				"M8.125917, 11.921795L8.973948, 12.769825L10.513597, 11.230175"));
+			list.Add(new PathIconPart(0, true,				"M8.125917, 15.892207L8.973948, 16.740238L10.513597, 15.200587"));
+			list.Add(new PathIconPart(0, true,				"M12.141943, 8.029588L15.771792, 8.029588"));
+			list.Add(new PathIconPart(0, true,				"M12.141943, 12L15.771792, 12"));
+			list.Add(new PathIconPart(0, true,				"M12.141943, 15.970412L15.771792, 15.970412"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["TaskList"] = icon;
+			return icon;  
+		}
+
+
+		///<summary>
+		/// Gets a data source list icon (stylized database icon)
+		/// </summary>
+		public PathIcon GetDataSourceListIcon()
+		{
+			var icon = CheckForIcon("DataSourceList");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M9.43927551,10.1528706 C9.43927551,9.16760137 11.6756875,8.36888282 14.4344414,8.36888282 C17.1931954,8.36888282 19.4296073,9.16760137 19.4296073,10.1528706 L19.4296073,18.7160122 C19.4296073,19.7012814 17.1931954,20.5 14.4344414,20.5 C11.6756875,20.5 9.43927551,19.7012814 9.43927551,18.7160122 L9.43927551,10.1528706 Z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M19.4296073,10.2546137 C19.4296073,11.239883 17.1931954,12.0386015 14.4344414,12.0386015 C11.6756875,12.0386015 9.43927551,11.239883 9.43927551,10.2546137 L9.43927551,10.2546137"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M19.4296073,14.4344414 C19.4296073,15.4197107 17.1931954,16.2184292 14.4344414,16.2184292 C11.6756875,16.2184292 9.43927551,15.4197107 9.43927551,14.4344414 L9.43927551,14.4344414"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M7.47856212,15.4684242 C5.76200075,15.1861181 4.57039269,14.5663229 4.57039269,13.8471294 L4.57039269,5.28398782 C4.57039269,4.29871855 6.80680464,3.5 9.56555859,3.5 C12.3243125,3.5 14.5607245,4.29871855 14.5607245,5.28398782"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M14.5607245,5.38573088 C14.5607245,6.37100014 12.3243125,7.1697187 9.56555859,7.1697187 C6.80680464,7.1697187 4.57039269,6.37100014 4.57039269,5.38573088 L4.57039269,5.38573088"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M8.13418542,11.2752239 C6.07298273,11.0554308 4.57039269,10.3731641 4.57039269,9.56555859"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["DataSourceList"] = icon;
+			return icon;  
+		}
+
+
+		///<summary>
+		/// Gets a dashboard list icon
+		/// </summary>
+		public PathIcon GetDashboardListIcon()
+		{
+			var icon = CheckForIcon("DashboardList");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M18.9048061,14.4440607 C18.9048061,15.9205757 17.7079675,17.1174142 16.2314525,17.1174142 C14.7549376,17.1174142 13.558099,15.9205757 13.558099,14.4440607 C13.558099,12.9675457 14.7549376,11.7707072 16.2314525,11.7707072 C17.7079675,11.7707072 18.9048061,12.9675457 18.9048061,14.4440607 Z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M11.3394673,10.3621064 L11.3394673,17.236444 L11.3394673,10.3621064 Z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M16.1684444,11.889737 L16.1684444,14.5630905 L16.1684444,11.889737 Z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M18.8417979,14.5630905 L16.1684444,14.5630905 L18.8417979,14.5630905 Z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M9.07565203,14.1811829 L9.07565203,17.236444 L9.07565203,14.1811829 Z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M6.54302997, 7.30684526L21.0555205, 7.30684526L21.0555205, 20.2917052L6.54302997, 20.2917052Z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M4.74375475, 18.49243L4.74375475, 5.50757004L19.2562453, 5.50757004"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M2.94447953, 16.6931547L2.94447953, 3.70829482L17.45697, 3.70829482"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["DashboardList"] = icon;
+			return icon;  
+		}
+
+
+		///<summary>
+		/// Gets a dashboard list color icon
+		/// </summary>
+		public PathIcon GetDashboardListColorIcon()
+		{
+			var icon = CheckForIcon("DashboardListColor");
+			if (icon != null) return icon;
+			var list = new CPList();
+			list.Add(new PathIconPart(-1183755, false,				"M6 1.97436C6 0.883951 6.88395 0 7.97436 0H26.0256C27.116 0 28 0.883951 28 1.97436V20.0256C28 21.116 27.116 22 26.0256 22H24V7C24 5.34315 22.6569 4 21 4H6V1.97436Z"));
+			list.Add(new PathIconPart(-1183755, false,				"M1.97436 6C0.883951 6 0 6.88395 0 7.97436V26.0256C0 27.116 0.883951 28 1.97436 28H20.0256C21.116 28 22 27.116 22 26.0256V7.97436C22 6.88395 21.116 6 20.0256 6H1.97436Z"));
+			list.Add(new PathIconPart(-9860865, false,				"M20 18V26H12V22.2667L14.2222 20.1333L16.4444 22.2667L20 18Z"));
+			list.Add(new PathIconPart(-6051658, false,				"M14 10.5C14 10.2239 14.2239 10 14.5 10H19.5C19.7761 10 20 10.2239 20 10.5C20 10.7761 19.7761 11 19.5 11H14.5C14.2239 11 14 10.7761 14 10.5Z"));
+			list.Add(new PathIconPart(-6051658, false,				"M14 12.5C14 12.2239 14.2239 12 14.5 12H19.5C19.7761 12 20 12.2239 20 12.5C20 12.7761 19.7761 13 19.5 13H14.5C14.2239 13 14 12.7761 14 12.5Z"));
+			list.Add(new PathIconPart(-6051658, false,				"M14 14.5C14 14.2239 14.2239 14 14.5 14H19.5C19.7761 14 20 14.2239 20 14.5C20 14.7761 19.7761 15 19.5 15H14.5C14.2239 15 14 14.7761 14 14.5Z"));
+			list.Add(new PathIconPart(-6051658, false,				"M12 10.5C12 10.2239 12.2239 10 12.5 10C12.7761 10 13 10.2239 13 10.5C13 10.7761 12.7761 11 12.5 11C12.2239 11 12 10.7761 12 10.5Z"));
+			list.Add(new PathIconPart(-6051658, false,				"M12 12.5C12 12.2239 12.2239 12 12.5 12C12.7761 12 13 12.2239 13 12.5C13 12.7761 12.7761 13 12.5 13C12.2239 13 12 12.7761 12 12.5Z"));
+			list.Add(new PathIconPart(-6051658, false,				"M12 14.5C12 14.2239 12.2239 14 12.5 14C12.7761 14 13 14.2239 13 14.5C13 14.7761 12.7761 15 12.5 15C12.2239 15 12 14.7761 12 14.5Z"));
+			list.Add(new PathIconPart(-11243564, false,				"M10 12C10 14.2091 8.20914 16 6 16C3.79086 16 2 14.2091 2 12C2 9.79086 3.79086 8 6 8C8.20914 8 10 9.79086 10 12Z"));
+			list.Add(new PathIconPart(-6113537, false,				"M9.51048 10.0826C9.08974 9.31228 8.42734 8.70176 7.62537 8.34512C6.82339 7.98847 5.92638 7.9055 5.0726 8.109C4.21882 8.31249 3.45567 8.79115 2.90078 9.4712C2.3459 10.1512 2.0301 10.9949 2.00204 11.8722C1.97399 12.7494 2.23526 13.6115 2.74556 14.3256C3.25586 15.0397 3.98687 15.5662 4.82591 15.8238C5.66495 16.0814 6.56543 16.0559 7.38855 15.7513C8.21167 15.4466 8.91172 14.8796 9.38081 14.1378L6 12L9.51048 10.0826Z"));
+			list.Add(new PathIconPart(-9860865, false,				"M6.00006 12H2C2 11.9574 2.00068 11.9148 2.00204 11.8722C2.0301 10.9949 2.3459 10.1512 2.90078 9.4712C3.45567 8.79115 4.21882 8.31249 5.0726 8.109C5.92638 7.9055 6.82339 7.98847 7.62537 8.34512C8.42734 8.70176 9.08974 9.31228 9.51048 10.0826L6.00006 12Z"));
+			list.Add(new PathIconPart(-215240, false,				"M9.5 24C9.77614 24 10 24.2239 10 24.5V25.5C10 25.7761 9.77614 26 9.5 26L2.5 26C2.22386 26 2 25.7761 2 25.5L2 24.5C2 24.2239 2.22386 24 2.5 24L9.5 24Z"));
+			list.Add(new PathIconPart(-1092527, false,				"M7.5 21C7.77614 21 8 21.2239 8 21.5V22.5C8 22.7761 7.77614 23 7.5 23L2.5 23C2.22386 23 2 22.7761 2 22.5L2 21.5C2 21.2239 2.22386 21 2.5 21L7.5 21Z"));
+			list.Add(new PathIconPart(-10044566, false,				"M5.5 18C5.77614 18 6 18.2239 6 18.5V19.5C6 19.7761 5.77614 20 5.5 20L2.5 20C2.22386 20 2 19.7761 2 19.5L2 18.5C2 18.2239 2.22386 18 2.5 18L5.5 18Z"));
+			icon = new PathIcon(0, 28, list);
+			_iconsByKey["DashboardListColor"] = icon;
+			return icon;  
+		}
+
+
+		///<summary>
+		/// Gets an SidePanelLeftOff icon
+		/// </summary>
+		public PathIcon GetSidePanelLeftOffIcon()
+		{
+			var icon = CheckForIcon("SidePanelLeftOff");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M7.865428, 4.557770L19.442230, 4.557770L19.442230, 4.557770L19.442230, 19.442230L7.865428, 19.442230"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M10.627769, 4.557770L10.627769, 19.442230L4.557770, 19.442230L4.557770, 4.557770z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M14.975121, 8.960000L17.999474, 12.010452L14.975121, 15.034805"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M17.7521682,11.9974024 L12.1980734,11.9974024 L17.7521682,11.9974024 Z"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["SidePanelLeftOff"] = icon;
+			return icon;  
+		}
+
+
+		///<summary>
+		/// Gets an SidePanelLeftOn icon
+		/// </summary>
+		public PathIcon GetSidePanelLeftOnIcon()
+		{
+			var icon = CheckForIcon("SidePanelLeftOn");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M10.627769, 4.557770L19.442230, 4.557770L19.442230, 4.557770L19.442230, 19.442230L10.627769, 19.442230"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Butt, CPStrokeJoin.Round, "M10.627769, 4.557770L10.627769, 19.442230L4.557770, 19.442230L4.557770, 4.557770z"));
+			list.Add(new PathIconPart(0, false, CPStrokeCap.Butt, CPStrokeJoin.Round, "M10.627769, 4.557770L10.627769, 19.442230L4.557770, 19.442230L4.557770, 4.557770z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M15.163234, 15.034805L12.138882, 11.984352L15.163234, 8.960000"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M18,11.9974024 L12.4459052,11.9974024 L18,11.9974024 Z"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["SidePanelLeftOn"] = icon;
+			return icon;  
+		}
+
+
+		///<summary>
+		/// Gets an FitZoom icon
+		/// </summary>
+		public PathIcon GetFitZoomIcon()
+		{
+			var icon = CheckForIcon("FitZoom");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M 15 12 C 15 12.828 14.664 13.578 14.121 14.121 C 13.578 14.664 12.828 15 12 15 C 11.172 15 10.422 14.664 9.879 14.121 C 9.336 13.578 9 12.828 9 12 C 9 11.172 9.336 10.422 9.879 9.879 C 10.422 9.336 11.172 9 12 9 C 12.828 9 13.578 9.336 14.121 9.879 C 14.664 10.422 15 11.172 15 12 Z"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M 8 20.384 L 3 20.384 L 3 15.384"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M 3 8 L 3 3 L 8 3"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M 20.384 15.384 L 20.384 20.384 L 15.384 20.384"));
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M 15.384 3 L 20.384 3 L 20.384 8"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["FitZoom"] = icon;
+			return icon;  
+		}
+
+
+		///<summary>
+		/// Gets an Key icon
+		/// </summary>
+		public PathIcon GetKeyIcon()
+		{
+			var icon = CheckForIcon("Key");
+			if (icon != null) return icon;
+			
+			var list = new CPList();
+			list.Add(new PathIconPart(0, true, CPStrokeCap.Round, CPStrokeJoin.Round, "M12.2213959,5.88804898 C13.9179881,4.19145687 16.6779003,4.19145687 18.3744924,5.88804898 C20.0710845,7.5846411 20.0710845,10.3445533 18.3744924,12.0411454 C17.1466265,13.2690114 15.3412112,13.6439923 13.7304976,13.0205537 L13.7304976,13.0205537 L13.2506269,13.5004244 C13.2099821,13.5410692 13.1575372,13.5659805 13.1011589,13.5725362 L13.1011589,13.5725362 L11.8883709,13.7062706 L11.7559476,14.9177475 C11.7434919,15.0337818 11.6510578,15.1249048 11.535679,15.138016 L11.535679,15.138016 L10.3215799,15.2730616 L10.1878454,16.4858497 C10.1753898,16.601884 10.0836112,16.6936625 9.9675769,16.7061182 L9.9675769,16.7061182 L8.75347775,16.8411638 L8.6177766,18.0559185 C8.60466538,18.1712972 8.51419795,18.2630758 8.39750808,18.276187 L8.39750808,18.276187 L7.18406449,18.410577 L7.04770778,19.6259873 C7.04180773,19.68171 7.01624085,19.7348105 6.97625162,19.7747997 L6.97625162,19.7747997 L6.92905122,19.8220001 C6.87857302,19.8724783 6.80842798,19.8993563 6.73631626,19.8941118 L6.73631626,19.8941118 L4.72767706,19.7682441 C4.60246489,19.7597218 4.5028196,19.6600765 4.49429731,19.5348643 L4.49429731,19.5348643 L4.36842958,17.5262251 C4.36384065,17.454769 4.3900631,17.3839684 4.4405413,17.3334902 L4.4405413,17.3334902 L11.2419877,10.5320438 C10.6185491,8.92133017 10.99353,7.11591492 12.2213959,5.88804898 Z M16.8806653,7.38226939 C16.468973,6.97057702 15.8009562,6.96992146 15.3892638,7.38161383 C14.9769159,7.79396176 14.9775715,8.46197851 15.3892638,8.87367088 C15.8009562,9.28536325 16.4683174,9.28536325 16.8806653,8.87301532 C17.2923577,8.46132295 17.2923577,7.79396176 16.8806653,7.38226939 Z"));
+			icon = new PathIcon(0, 24, list);
+			_iconsByKey["Key"] = icon;
+			return icon;  
+		}
+	}
+}

@@ -1,0 +1,52 @@
+namespace Infragistics.Win.Description
+{
+    using System;
+    using System.Collections.Generic;
+
+    /// <summary>
+    /// Registers the metadata for WebGridStateCollection and the WebGridState type used by its
+    /// State property.
+    /// </summary>
+    public class WebGridStateCollectionDescriptionMetadata
+    {
+        private static Dictionary<string, string> _metadata;
+
+        private static void EnsureMetadata(TypeDescriptionContext context)
+        {
+            if (_metadata == null)
+            {
+                _metadata = new Dictionary<string, string>();
+                FillMetadata(_metadata);
+            }
+            // This check ends the cycle between WebGridStateInfo, WebGridStateCollection and
+            // WebGridState when one context registers all three.
+            if (context.HasMetadata(_metadata)) return;
+            context.MarkSeen(_metadata);
+            //Dependency registrations
+            WebGridStateDescriptionMetadata.Register(context);
+        }
+
+        internal static void FillMetadata(Dictionary<string, string> metadata)
+        {
+            metadata["__qualifiedNameTS"] = "String:GridStateCollection";
+            metadata["__packageNameWC"] = "String:grids";
+            metadata["__skipModuleRegisterWebComponents"] = "Boolean";
+            metadata["__importOverrideWebComponents"] = "String:igniteui-webcomponents-grids/grids/combined";
+            metadata["__importTypesWebComponents"] = "String:igniteui-webcomponents-grids/grids";
+            metadata["__isPlainObject"] = "Boolean";
+            metadata["__marshalByValue"] = "Boolean";
+            metadata["__skipSuffix"] = "Boolean";
+            metadata["Id"] = "String";
+            // "Unknown" lets ParentRowID carry whatever type the grid uses for row ids.
+            metadata["ParentRowID"] = "Unknown";
+            metadata["State"] = "ExportedType:WebGridState";
+        }
+        public static void Register(TypeDescriptionContext context)
+        {
+            EnsureMetadata(context);
+            context.RegisterDescriptionConstructor("WebGridStateCollection", () => new WebGridStateCollectionDescription());
+            context.Register("WebGridStateCollection", _metadata);
+        }
+
+    }
+}

@@ -1,0 +1,40 @@
+using System;
+using Infragistics.Portable;
+using Infragistics.Portable.Runtime;
+using Infragistics.Portable.Presenters;
+using Infragistics.Portable.DataBinding;
+using Infragistics.Portable.ComponentModel;
+using System.ComponentModel;
+using Infragistics.Portable.Collections;
+using Infragistics.Portable.Mathematics;
+using Infragistics.Portable.Component;
+using RuntimeServices = Infragistics.Portable.RuntimeServices;
+
+
+
+
+
+
+using System.Runtime.Versioning;
+namespace Infragistics.Win.Description
+{
+    /// <summary>
+    /// An internal data interchange class that gets populated by the Xam Tree and is serialized to childer sites.
+    /// </summary>
+	[DontHide]
+	[DontObfuscate]
+	public class WebTreeSelectionChangeDescription : Description 
+    {
+		#region Type
+		/// <summary>
+		/// Returns the type name of the DataInterchangeModel so that it can be properly serialized and deserialized on both sides of a WCF service.
+		/// </summary>
+		public virtual string Type
+		{
+			// This string is the key under which the metadata class registers the factory, so the
+			// two must be changed together.
+			get { return "WebTreeSelectionChange"; }
+		}
+		#endregion
+    }
+}

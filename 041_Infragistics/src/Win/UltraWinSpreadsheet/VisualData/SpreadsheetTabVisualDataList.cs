@@ -1,0 +1,10 @@
+using Infragistics.Portable.Runtime;
+using System.Collections.Generic;
+
+namespace Infragistics.Win.UltraWinSpreadsheet.VisualData
+{
+    [DontObfuscate]
+    public class SpreadsheetTabVisualDataList : List<SpreadsheetTabVisualData>
+    {
+    }
+}

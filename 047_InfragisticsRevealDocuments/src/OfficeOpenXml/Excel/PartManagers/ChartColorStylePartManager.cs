@@ -1,0 +1,83 @@
+namespace Infragistics.Reveal.Documents.OfficeOpenXml.Excel.PartManagers
+{
+    using Infragistics.Reveal.Documents.OfficeOpenXml.Core;
+    using Infragistics.Reveal.Documents.OfficeOpenXml.Core.PartManagers;
+
+    /// <summary>
+    /// Part Managers for ChartColorStylePartManager derived classes.
+    /// </summary>
+    abstract class ChartColorStylePartManager : XmlPartManagerBase
+    {
+        #region Constants
+        public const string BasePartName = "/xl/charts/colors.xml";
+        public const string ContentTypeValue = "application/vnd.ms-office.chartcolorstyle+xml";
+        /// <summary>
+        /// Both conformance classes use the same URI for this part, so the strict branch returns
+        /// the same text as the transitional one.
+        /// </summary>
+        public const string RelationshipTypeValueTransitional =
+            "http://schemas.microsoft.com/office/2011/relationships/chartColorStyle";
+        public const string RelationshipTypeValueStrict =
+            "http://schemas.microsoft.com/office/2011/relationships/chartColorStyle";
+        #endregion // Constants
+
+        #region Base class overrides
+
+        #region ContentType
+
+        /// <summary>
+        /// Gets the the content type for this part.
+        /// </summary>
+        public sealed override string ContentType
+        {
+            get { return ContentTypeValue; }
+        }
+        #endregion // ContentType
+
+        #region GetPartName
+
+        public sealed override string GetPartName(OfficeApplication application)
+        {
+            switch (application)
+            {
+                case OfficeApplication.Excel: 
+                    return BasePartName;
+            }
+
+            // Null for any application other than Excel.
+            return null;
+        }
+        #endregion GetPartName
+
+        #region GetRelationshipType
+
+        public sealed override string GetRelationshipType(ST_ConformanceClass conformance)
+        {
+            switch (conformance)
+            {
+                case ST_ConformanceClass.transitional: return RelationshipTypeValueTransitional;
+                case ST_ConformanceClass.strict: return RelationshipTypeValueStrict;
+            }
+
+            return RelationshipTypeValueTransitional;
+        }
+        #endregion // GetRelationshipType
+
+        #region IsNumbered
+
+        /// <summary>
+        /// Gets the a value indicating whether a numeric suffix will be appended to <see cref="BasePartName"/> to create a unique part name.
+        /// </summary>
+        public sealed override bool IsNumbered
+        {
+            get
+            {
+                // True means BasePartName is only a template. A numeric suffix is added for each
+                // instance, so many color-style parts can coexist.
+                return true;
+            }
+        }
+        #endregion // IsNumbered
+        #endregion // Base class overrides
+    }
+}

@@ -1,0 +1,77 @@
+using Infragistics.Reveal.Documents.OfficeOpenXml.Core;
+using Infragistics.Reveal.Documents.OfficeOpenXml.Core.PartManagers;
+
+namespace Infragistics.Reveal.Documents.OfficeOpenXml.Excel.PartManagers
+{
+    /// <summary>
+    /// Common base for the main workbook part. It does not override ContentType. Name, relationship
+    /// and numbering are fixed here, whichever of the four workbook kinds is used.
+    /// </summary>
+    internal abstract class WorkbookPartManagerBase : XmlPartManagerBase
+    {
+		/// <summary>
+		/// These four content types cover a workbook and a template, each with and without macros.
+		/// All four share DefaultPartName and the same relationship type.
+		/// </summary>
+		public const string MacroEnabledTemplateContentTypeValue = @"application/vnd.ms-excel.template.macroEnabled.main+xml";
+		public const string MacroEnabledWorkbookContentTypeValue = @"application/vnd.ms-excel.sheet.macroEnabled.main+xml";
+		public const string TemplateContentTypeValue = @"application/vnd.openxmlformats-officedocument.spreadsheetml.template.main+xml";
+		public const string WorkbookContentTypeValue = @"application/vnd.openxmlformats-officedocument.spreadsheetml.sheet.main+xml";
+
+		public const string DefaultPartName = @"/xl/workbook.xml";
+		/// <summary>
+		/// This relationship type is the generic office-document one, not a spreadsheet-specific
+		/// one.
+		/// </summary>
+		public const string RelationshipTypeValueTransitional = @"http://schemas.openxmlformats.org/officeDocument/2006/relationships/officeDocument";
+		public const string RelationshipTypeValueStrict = @"http://purl.oclc.org/ooxml/officeDocument/relationships/officeDocument";
+
+		#region PartManagerBase Members
+
+		/// <summary>
+		/// Gets the standard (fixed) name for the part given the specified target application.
+		/// </summary>
+		/// <param name="application">The target application</param>
+		/// <returns>The fixed part name for the specified target application or <b>null</b> if
+		/// the part is numbered (<see cref="IsNumbered"/> is <b>true</b>).</returns>
+		/// <remarks>
+		/// Some OOXML parts have the same name in all OOXML based applications (Word, Excel, PowerPoint)
+		/// and for these the IsNumbered property will return <b>false</b> and the targetApplication parameter
+		/// will be ignored. However, there's a set of parts for which the name depends on the file format itself.
+		/// For instance, Docx uses <b>/word/theme/theme.xml</b> and Xlsx uses <b>/xl/theme/theme.xml</b>.
+		/// Note that these are not numbered parts as would be for instance http://xxx/yyy/header1.xml
+		/// for all object-model applications (including the WordProcessingML object-model which means Docx
+		/// may have multiple headers in the package).
+		/// </remarks>
+		public sealed override string GetPartName(OfficeApplication application)
+		{
+			// Any application other than Excel gets null.
+			if (application == OfficeApplication.Excel) return DefaultPartName;
+
+			return null;
+		}
+
+		/// <summary>
+		/// Gets the relationship type value for the specified conformance
+		/// </summary>
+		public sealed override string GetRelationshipType(ST_ConformanceClass conformance)
+		{
+			switch (conformance)
+			{
+				// Any value other than strict, including one outside the enum's defined members,
+				// falls through to the transitional type.
+				default:
+				case ST_ConformanceClass.transitional:
+					return RelationshipTypeValueTransitional;
+				case ST_ConformanceClass.strict:
+					return RelationshipTypeValueStrict;
+			}
+		}
+
+        public sealed override bool IsNumbered
+        {
+            get { return false; }
+        } 
+        #endregion //PartManagerBase Members
+    }
+}

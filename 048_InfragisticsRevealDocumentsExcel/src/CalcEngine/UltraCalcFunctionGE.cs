@@ -1,0 +1,89 @@
+using Infragistics.Reveal.Documents.Excel.FormulaUtilities.Tokens;
+
+namespace Infragistics.Reveal.Documents.Excel.CalcEngine
+{
+    internal class UltraCalcFunctionGE : BuiltInFunctionBase
+    {
+        #region Protected Methods
+
+        /// <summary>
+        /// Operands come off the stack right-hand first, so val1 is the right side and val2 the
+        /// left.
+        /// </summary>
+        protected override ExcelCalcValue Evaluate(ExcelCalcNumberStack numberStack, int argumentCount)
+        {
+            ExcelCalcValue val1 = numberStack.Pop();
+            ExcelCalcValue val2 = numberStack.Pop();
+
+            // The left operand's error wins when both sides are errors.
+            if (val2.IsError)
+                return new ExcelCalcValue(val2.ToErrorValue());
+
+            if (val1.IsError)
+                return new ExcelCalcValue(val1.ToErrorValue());
+
+            // Using >= 0 also makes operands that CompareTo reports as equal give true, which is
+            // the only difference from the greater-than operator.
+            return new ExcelCalcValue(ExcelCalcValue.CompareTo(val2, val1) >= 0);
+        }
+
+        protected internal override bool DoesParameterAllowIntermediateResultArray(int parameterIndex, bool isCreatedFromRegionReference)
+        {
+            // Since this is an operator, it returns an array, so allow this.
+            return true;
+        }
+
+        #endregion // Protected Methods
+
+        #region Internal Methods
+
+        internal override TokenClass GetExpectedParameterClass(int index)
+        {
+            if (index == 0 || index == 1)
+                return TokenClass.Value;
+
+            return base.GetExpectedParameterClass(index);
+        }
+
+        #endregion // Internal Methods
+
+        #region Public Properties
+
+        public override string Name
+        {
+            get { return ">="; }
+        }
+
+        public override int MinArgs
+        {
+            get { return 2; }
+        }
+
+        public override int MaxArgs
+        {
+            get { return 2; }
+        }
+
+        #endregion // Public Properties
+
+        #region Internal Properties
+
+        internal override bool IsOperator
+        {
+            get
+            {
+                return true;
+            }
+        }
+
+        internal override TokenClass ReturnTokenClass
+        {
+            get
+            {
+                return TokenClass.Value;
+            }
+        }
+
+        #endregion
+    }
+}

@@ -1,0 +1,79 @@
+namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities.Tokens
+{
+    using System;
+    using System.Windows;
+    using Infragistics.Reveal.Documents.Excel.FormulaUtilities;
+    using Infragistics.Reveal.Documents.Excel.Serialization;
+
+    /// <summary>
+    /// Represents the less then or equal to value operator.
+    /// </summary>
+    /// <remarks>
+    /// <para class="body">For additional information please refer to the section 'Comparison Operators' in the Microsoft document "Excel Formulas, Operators & Functions" which can be found here http://specs.openxmlformats.org/ecma-376/3rd/assets/xls/ecma_supplementary_materials/ECMA-376-4th_edition/ECMAExcelFormulaandFunctionDefinitions/index.xml  </para>
+    /// </remarks>
+    internal class LEOperator : BinaryOperatorToken
+    {
+        /// <summary>
+        /// The singleton instance for the token.
+        /// </summary>
+        public static readonly LEOperator Instance = new LEOperator( TokenClass.Value );
+
+        /// <summary>
+        /// The instance for this token if we are in the 'array' context. We are in the array context for instance when we are serializing the rows of an array constant.
+        /// </summary>
+        public static readonly LEOperator InstanceArrayClass = new LEOperator( TokenClass.Array );
+
+        /// <summary>
+        /// Constructor.
+        /// </summary>
+        LEOperator(TokenClass tokenClass)
+            : base( tokenClass )
+        {
+        }
+
+        /// <summary>
+        /// Gets the precedence of token.
+        /// </summary>
+        /// <remarks>
+        /// <para class="body">For additional information please refer to the section 'Comparison Operators' in the Microsoft document "Excel Formulas, Operators & Functions" which can be found here http://specs.openxmlformats.org/ecma-376/3rd/assets/xls/ecma_supplementary_materials/ECMA-376-4th_edition/ECMAExcelFormulaandFunctionDefinitions/index.xml  </para>
+        /// </remarks>
+        public override int Precedence
+        {
+            // This shares precedence 8 with the other comparison operators, so a chain such as
+            // A<=B<C is resolved by associativity alone.
+            get { return Precendence8/*[MS12]*/; }
+        }
+
+        /// <summary>
+        /// Gets the token type.
+        /// </summary>
+        public override Token Token
+        {
+            // The same token type is used whether this is the value instance or the array
+            // instance.
+            get { return Token.LE; }
+        }
+
+        /// <summary>
+        /// Sets the token class.
+        /// </summary>
+        public override TokenClass TokenClass
+        {
+            // The setter is ignored so that the shared singletons keep the class they were
+            // constructed with.
+            set { /*Ignore this since LEOperator is stateless.*/ }
+        }
+
+        /// <summary>
+        /// Gets a string representation of the token.
+        /// </summary>
+        /// <param name="context">The context associated with the formula.</param>
+        /// <param name="getFormulaStringInfo"></param>
+        public override string ToString(FormulaContext context, GetFormulaStringInfo getFormulaStringInfo)
+        {
+            // The two characters are returned as one token. Splitting them would produce two
+            // separate comparison operators.
+            return "<=";
+        }
+    }
+}

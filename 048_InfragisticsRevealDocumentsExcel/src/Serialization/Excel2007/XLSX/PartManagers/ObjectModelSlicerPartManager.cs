@@ -1,0 +1,77 @@
+using Infragistics.Reveal.Documents.Core;
+using Infragistics.Reveal.Documents.OfficeOpenXml.Core.PartManagers;
+using Infragistics.Reveal.Documents.OfficeOpenXml.Excel.PartManagers;
+
+namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartManagers
+{
+    /// <summary>
+    /// Class ObjectModelSlicerPartManager.
+    /// Implements the <see cref="Infragistics.Reveal.Documents.OfficeOpenXml.Excel.PartManagers.SlicerPartManager" />
+    /// </summary>
+    /// <seealso cref="Infragistics.Reveal.Documents.OfficeOpenXml.Excel.PartManagers.SlicerPartManager" />
+    internal sealed class ObjectModelSlicerPartManager : SlicerPartManager
+    {
+        /// <summary>
+        /// The instance of <see cref="ObjectModelSlicerPartManager"/>.
+        /// </summary>
+        public static readonly ObjectModelSlicerPartManager Instance = new ObjectModelSlicerPartManager();
+
+        /// <summary>
+        /// Initializes a new instance of the <see cref="ObjectModelSlicerPartManager"/> class from being created.
+        /// </summary>
+        private ObjectModelSlicerPartManager()
+        {
+        }
+
+        /// <summary>
+        /// Gets the <see cref="ObjectModelExcelDocumentManager"/> of the document being saved/loaded.
+        /// </summary>
+        /// <value>The document manager.</value>
+        public ObjectModelExcelDocumentManager ExcelDocumentManager
+        {
+            get { return GetExcelDocumentManager( this ); }
+        }
+
+        /// <summary>
+        /// Loads the part and returns the object data associated with the part. Returning an exception indicates the part could not be loaded and causes the attempt to cease.
+        /// </summary>
+        /// <returns>A <see cref="WorkItem{T}"/> representing the async operation. On completion this contains the content of the part.</returns>
+        public override WorkItem<object> Load()
+        {
+            // The slicer part is kept only as raw bytes. Nothing inside it is read or validated.
+            return WorkItem.FromResult<object>( new BinaryData( Utilities.StreamToArray( this.PartStream ) ) );
+        }
+
+        /// <summary>
+        /// Saves the supplied data.
+        /// </summary>
+        /// <param name="context">The data to be serialized.</param>
+        /// <returns>WorkItem.</returns>
+        public override WorkItem Save( object context )
+        {
+            // Null callers to request part deletion.
+            BinaryData binaryData = context as BinaryData;
+            // When the context is not BinaryData, the part stream is left empty.
+            if ( binaryData == null )
+                return null;
+
+            // Save the binary stream.
+            this.PartStream.Write( binaryData.Buffer, 0, binaryData.Buffer.Length );
+            return null;
+        }
+
+        #region Private Methods
+
+        /// <summary>
+        /// Gets the excel document manager.
+        /// </summary>
+        /// <param name="partManager">The part manager.</param>
+        /// <returns>Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.ObjectModelExcelDocumentManager.</returns>
+        private static ObjectModelExcelDocumentManager GetExcelDocumentManager( PartManagerBase partManager )
+        {
+            return ( ObjectModelExcelDocumentManager )partManager.DocumentManager;
+        }
+
+        #endregion //Private Methods
+    }
+}

@@ -1,0 +1,40 @@
+using System;
+using Infragistics.Reveal.Documents.OfficeOpenXml.Core;
+
+namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart2012
+{
+	/// <summary>
+	/// Holds a full reference read from the element's sqref value.
+	/// </summary>
+	internal class CT_FullRef : ISupportSetProperty
+	{
+		private string sqrefField;
+
+		public string Sqref
+		{
+			get { return this.sqrefField; }
+			set { this.sqrefField = value; }
+		}
+
+		public void SetProperty(ElementPropertyIds propId, object value)
+		{
+			switch (propId)
+			{
+				case ElementPropertyIds.Sqref:
+					// A value that is not a string becomes null rather than throwing; other
+					// property ids are ignored.
+					this.Sqref = value as string;
+					break;
+			}
+		}
+
+		public override string ToString()
+		{
+			Type t = this.GetType();
+			if (t == null)
+				return base.ToString();
+
+			return t.Name;
+		}
+    }
+}

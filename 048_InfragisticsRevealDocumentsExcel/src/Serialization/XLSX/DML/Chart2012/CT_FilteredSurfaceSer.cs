@@ -1,0 +1,43 @@
+using System;
+using Infragistics.Reveal.Documents.OfficeOpenXml.Core;
+
+namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart2012
+{
+	/// <summary>
+	/// Wraps one filtered surface series.
+	/// </summary>
+	internal class CT_FilteredSurfaceSer : ISupportSetProperty
+	{
+        private Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart.CT_SurfaceSer serField;
+
+        public CT_FilteredSurfaceSer()
+        {
+        }
+
+        public Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart.CT_SurfaceSer Ser
+		{
+			get { return this.serField; }
+			set { this.serField = value; }
+		}
+
+        public void SetProperty(ElementPropertyIds propId, object value)
+        {
+            switch (propId)
+            {
+                case ElementPropertyIds.Ser:
+                    // A value that is not a surface series becomes null.
+                    Ser = value as Chart.CT_SurfaceSer;
+                    break;
+            }
+        }
+
+        public override string ToString()
+        {
+            Type t = this.GetType();
+            if (t == null)
+                return base.ToString();
+
+            return t.Name;
+        }
+    }
+}

@@ -1,0 +1,51 @@
+using global::System;
+using global::System.Collections;
+using global::System.Collections.Generic;
+using global::System.Linq;
+using global::System.Collections.ObjectModel;
+using global::System.Windows;
+using global::System.Windows.Media;
+using global::Infragistics.Reveal;
+using global::Infragistics.Reveal.Controls;
+using global::Infragistics.Reveal.Controls.Charts;
+using global::Infragistics.Reveal.Controls.Charts.Util;
+using global::JavaStubImpl;
+
+
+
+
+using global::Infragistics.Collections;
+
+
+using Num = System.Double;   // IGNORE
+
+
+
+
+
+
+
+
+
+
+#pragma warning disable 0169, 0414, 1591
+namespace Infragistics.Reveal.Controls.Charts
+{
+    
+    
+
+    
+
+    /// <summary>
+    /// Implemented by axes whose positions map back to dates.
+    /// </summary>
+    internal interface IOrdinalAxis
+    {
+
+        /// <summary>
+        /// The index is a double, so fractional positions between two items can be asked for as
+        /// well as whole item positions.
+        /// </summary>
+        DateTime GetDateTime(double exactIndex);
+    }
+}

@@ -1,0 +1,57 @@
+using global::System;
+using global::System.Collections;
+using global::System.Collections.Generic;
+using global::System.Linq;
+using global::System.Collections.ObjectModel;
+using global::System.Runtime.CompilerServices;
+using global::System.Windows;
+using global::System.Windows.Media;
+using global::Infragistics.Reveal;
+using global::Infragistics.Reveal.Controls;
+using global::Infragistics.Reveal.Controls.Charts;
+using global::Infragistics.Reveal.Controls.Charts.Util;
+using global::JavaStubImpl;
+
+
+
+
+using global::Infragistics.Collections;
+
+
+using Num = System.Double;   // IGNORE
+
+
+
+
+
+
+
+
+
+
+#pragma warning disable 0169, 0414, 1591
+namespace Infragistics.Reveal.Controls.Charts
+{
+    
+    
+
+    
+
+    /// <summary>
+    /// Specifies the shape of the leader lines.
+    /// </summary>
+    [XamWidgetAttribute]
+    [UwpWidgetAttribute]
+    [SwiftWidgetAttribute]
+    [JAVADontHideAttribute]
+    [WFWidgetAttribute]
+    public enum LeaderLineType
+    {
+        /// <summary>
+        /// Straight, Arc and Spline set the path shape of each leader line.
+        /// </summary>
+        Straight,
+        Arc,
+        Spline
+    }
+}

@@ -1,0 +1,58 @@
+using global::System;
+using global::System.Collections;
+using global::System.Collections.Generic;
+using global::System.Linq;
+using global::System.Collections.ObjectModel;
+using global::System.Runtime.CompilerServices;
+using global::System.Windows;
+using global::System.Windows.Media;
+using global::Infragistics.Reveal;
+using global::Infragistics.Reveal.Controls;
+using global::Infragistics.Reveal.Controls.Charts;
+using global::Infragistics.Reveal.Controls.Charts.Util;
+using global::JavaStubImpl;
+
+
+
+
+using global::Infragistics.Collections;
+
+
+using Num = System.Double;   // IGNORE
+
+
+
+
+
+
+
+
+
+
+#pragma warning disable 0169, 0414, 1591
+namespace Infragistics.Reveal.Controls.Charts
+{
+    
+    
+
+    
+
+    /// <summary>
+    /// Sets which side outer pie labels line up against.
+    /// </summary>
+    [JAVADontHideAttribute]
+    [SwiftWidgetAttribute]
+    [TSWidgetAttribute]
+    [XamWidgetAttribute]
+    [UwpWidgetAttribute]
+    [WFWidgetAttribute]
+    public enum OuterLabelAlignment
+    {
+        /// <summary>
+        /// Left and Right are the only alignments.
+        /// </summary>
+        Left,
+
+        Right
+    }
+}

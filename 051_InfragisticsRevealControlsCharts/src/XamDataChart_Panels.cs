@@ -1,0 +1,8 @@
+using System.Windows;
+
+namespace Infragistics.Reveal.Controls.Charts
+{
+	public partial class XamDataChart
+	{
+	}
+}

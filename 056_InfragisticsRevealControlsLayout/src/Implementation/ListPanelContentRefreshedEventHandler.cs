@@ -1,0 +1,10 @@
+using System.Runtime.CompilerServices;
+
+namespace Infragistics.Reveal.Controls.Layouts.Implementation
+{
+	/// <summary>
+	/// Represents the method that will handle the <see cref="ListPanel.ContentRefreshed">ContentRefreshed</see> event of a <see cref="ListPanel">ListPanel</see>.
+	/// </summary>
+	[Widget]
+	internal delegate void ListPanelContentRefreshedEventHandler(object sender, ListPanelContentRefreshedEventArgs args);
+}

@@ -1,0 +1,9 @@
+using System.Runtime.CompilerServices;
+namespace Infragistics.Reveal.Controls.Layouts.Implementation
+{
+	/// <summary>
+	/// Represents the method that will handle the <see cref="ListPanel.TemplateHeightRequested">TemplateHeightRequested</see> event of a <see cref="ListPanel">ListPanel</see>.
+	/// </summary>
+	[Widget]
+	internal delegate void ListPanelTemplateHeightRequestedEventHandler(object sender, ListPanelTemplateHeightRequestedEventArgs args);
+}

@@ -1,0 +1,10 @@
+namespace Infragistics {
+	
+	/// <summary>
+	/// Whether the map color marks the highest or the lowest values.
+	/// </summary>
+	public enum ChoroplethMapColorType {
+		Highest,
+		Lowest
+	}
+}

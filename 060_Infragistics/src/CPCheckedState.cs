@@ -1,0 +1,12 @@
+namespace Infragistics
+{
+    /// <summary>
+    /// Three states: NotSet differs from NotChecked, meaning no state recorded.
+    /// </summary>
+    public enum CPCheckedState
+    {
+        Checked,
+        NotChecked,
+        NotSet
+    }
+}

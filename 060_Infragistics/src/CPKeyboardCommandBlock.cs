@@ -1,0 +1,12 @@
+#region Usings
+#endregion
+
+
+namespace Infragistics
+{
+	/// <summary>
+	/// Called with the key combination that ran a keyboard command.
+	/// </summary>
+	[DontTranslate]
+	public delegate void CPKeyboardCommandBlock (CPKeyCombo keyCombo);
+}

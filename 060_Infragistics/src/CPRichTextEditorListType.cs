@@ -1,0 +1,16 @@
+#region Usings
+#endregion
+
+
+namespace Infragistics
+{
+	/// <summary>
+	/// Kinds of lists a rich text editor can pop up.
+	/// </summary>
+	public enum CPRichTextEditorListType
+	{
+		Text,
+		Mention
+	}
+
+}

@@ -1,0 +1,17 @@
+#region Usings
+#endregion
+
+
+namespace Infragistics
+{
+	/// <summary>
+	/// Shapes drawn where two stroke segments meet.
+	/// </summary>
+	public enum CPStrokeJoin
+	{
+		Bevel,
+		Round,
+		Miter
+	}
+
+}

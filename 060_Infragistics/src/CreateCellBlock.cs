@@ -1,0 +1,12 @@
+#region Usings
+#endregion
+
+
+namespace Infragistics
+{
+	/// <summary>
+	/// Creates the cell for a path in a grid.
+	/// </summary>
+	[DontTranslate]
+	public delegate CPGridViewCellBase CreateCellBlock (CPGridView gridView, CPCellPath path);
+}

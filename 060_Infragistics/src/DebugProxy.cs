@@ -1,0 +1,20 @@
+namespace Infragistics
+{
+    static class DebugProxy
+    {
+        internal static void WriteLine(string text)
+        {
+
+        }
+
+        internal static void IncreaseIndentLevel()
+        {
+
+        }
+
+        internal static void DecreaseIndentLevel()
+        {
+
+        }
+    }
+}
