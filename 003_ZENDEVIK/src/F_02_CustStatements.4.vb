@@ -91,13 +91,13 @@ Partial Public Class F_02_CustStatements
                 If D_RdlSubfolder <> "" Then
                     ' The subfolder RDL is used only when that file exists. Otherwise the shared
                     ' report in the root folder is used.
-                    If My.Computer.FileSystem.FileExists(BmsSharedData.RdlFilesFolder & "\" & D_RdlSubfolder & "\" & AppSettings.CustomerStatementSettings.ReportName) = True Then
-                        oREPORT_PATH_AND_NAME = BmsSharedData.RdlFilesFolder & "\" & D_RdlSubfolder & "\" & AppSettings.CustomerStatementSettings.ReportName
+                    If My.Computer.FileSystem.FileExists(TorsatraSharedData.RdlFilesFolder & "\" & D_RdlSubfolder & "\" & AppSettings.CustomerStatementSettings.ReportName) = True Then
+                        oREPORT_PATH_AND_NAME = TorsatraSharedData.RdlFilesFolder & "\" & D_RdlSubfolder & "\" & AppSettings.CustomerStatementSettings.ReportName
                     Else
-                        oREPORT_PATH_AND_NAME = BmsSharedData.RdlFilesFolder & "\" & AppSettings.CustomerStatementSettings.ReportName
+                        oREPORT_PATH_AND_NAME = TorsatraSharedData.RdlFilesFolder & "\" & AppSettings.CustomerStatementSettings.ReportName
                     End If
                 Else
-                    oREPORT_PATH_AND_NAME = BmsSharedData.RdlFilesFolder & "\" & AppSettings.CustomerStatementSettings.ReportName
+                    oREPORT_PATH_AND_NAME = TorsatraSharedData.RdlFilesFolder & "\" & AppSettings.CustomerStatementSettings.ReportName
                 End If
 
                 Dim TARGET_PATH_TO_FILE As String = ""

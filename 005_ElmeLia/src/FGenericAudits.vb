@@ -49,19 +49,19 @@ Public Class FGenericAudits
 
             ' When no host has set the server name, the form configures its own test environment
             ' and logs that it is not for production.
-            If IsNothing(BmsSharedData.SqlServerName) Then
-                BMScommon.BmsSharedData.InitializeFoldersAndConfigDb("ElmeLia", "D:\Ficticious V drive\DotNetApps\Z-ElmeLiaTest", Nothing)
-                BmsSharedData.SqlServerName = "devsql.example"
-                BmsSharedData.CurrentUser = "SYSADM"
-                BmsSharedData.SysadmPassword = "YOUR_SYSADM_PASSWORD"
-                BmsSharedData.SqlDatabasesArray = {"DEMO908SP2", "VBX712W7B", "VMFG4"}
-                BmsSharedData.LOG_TO_FILE("Starting in Test Mode. This is not for production")
+            If IsNothing(TorsatraSharedData.SqlServerName) Then
+                BMScommon.TorsatraSharedData.InitializeFoldersAndConfigDb("ElmeLia", "D:\Ficticious V drive\DotNetApps\Z-ElmeLiaTest", Nothing)
+                TorsatraSharedData.SqlServerName = "devsql.example"
+                TorsatraSharedData.CurrentUser = "SYSADM"
+                TorsatraSharedData.SysadmPassword = "YOUR_SYSADM_PASSWORD"
+                TorsatraSharedData.SqlDatabasesArray = {"DEMO908SP2", "VBX712W7B", "VMFG4"}
+                TorsatraSharedData.LOG_TO_FILE("Starting in Test Mode. This is not for production")
             End If
 
-            CMBO_DATABASES.DataSource = BmsSharedData.SqlDatabasesArray
+            CMBO_DATABASES.DataSource = TorsatraSharedData.SqlDatabasesArray
             ' This raises ValueChanged, which Starting ignores until FormLoaded is set. An empty
             ' database array throws here, and Load stops at its catch.
-            CMBO_DATABASES.Text = BmsSharedData.SqlDatabasesArray(0)
+            CMBO_DATABASES.Text = TorsatraSharedData.SqlDatabasesArray(0)
             LblTitle.Text = oTitle
 
             ' The host-supplied title selects the layout. Any unrecognised title gets the
@@ -93,8 +93,8 @@ Public Class FGenericAudits
             oVisualInfoAllApps = New VisualInfoAllApps
             oGenericPackageManager = New GenericPackageManager
             oDetailTables = New List(Of DataTable)   'collection that hold all data tables
-            LocalAuditsPackageFileCompleteFileNameWithPath = BmsSharedData.AuditPackagesFolder & "\AuditsPkg.xml"
-            LocalAuditsPackageFileCompleteFileNameWithPathNotEncrypted = BmsSharedData.AuditPackagesFolder & "\AuditsPkg_NotEncrypted.xml"
+            LocalAuditsPackageFileCompleteFileNameWithPath = TorsatraSharedData.AuditPackagesFolder & "\AuditsPkg.xml"
+            LocalAuditsPackageFileCompleteFileNameWithPathNotEncrypted = TorsatraSharedData.AuditPackagesFolder & "\AuditsPkg_NotEncrypted.xml"
 
             ControlBox = False
             MaximizeBox = False
@@ -307,7 +307,7 @@ Public Class FGenericAudits
 
             ' The connection string is rebuilt whenever the database changes. Connect Timeout is
             ' in seconds.
-            CstringSysadmAudits = "Data Source=" & BmsSharedData.SqlServerName & ";Initial Catalog=" & CMBO_DATABASES.Text & ";Persist Security Info=True;User ID=SYSADM;Password=" & BmsSharedData.SysadmPassword & ";Connect Timeout=15"
+            CstringSysadmAudits = "Data Source=" & TorsatraSharedData.SqlServerName & ";Initial Catalog=" & CMBO_DATABASES.Text & ";Persist Security Info=True;User ID=SYSADM;Password=" & TorsatraSharedData.SysadmPassword & ";Connect Timeout=15"
             oVisualInfoAllApps.ConnectionStringSysadmSql = CstringSysadmAudits
             oVisualInfoAllApps.RefreshVisualInfo()
 
@@ -503,7 +503,7 @@ WHERE        (PAYABLE.POSTING_DATE BETWEEN @oPOST_DATE_START AND @oPOST_DATE_END
 
                 ' The flag is cleared only when the save succeeds. If the save fails, the next
                 ' worker completion tries the download again.
-                If oGenericPackageManager.GenericSavePackageToFileOk(oAuditPackageDTO, LocalAuditsPackageFileCompleteFileNameWithPath, LocalAuditsPackageFileCompleteFileNameWithPathNotEncrypted, BmsSharedData.AuditPackagesBackupsFolder) Then oNewAuditPkgAvailable = False
+                If oGenericPackageManager.GenericSavePackageToFileOk(oAuditPackageDTO, LocalAuditsPackageFileCompleteFileNameWithPath, LocalAuditsPackageFileCompleteFileNameWithPathNotEncrypted, TorsatraSharedData.AuditPackagesBackupsFolder) Then oNewAuditPkgAvailable = False
 
                 ' Custom audits are appended after the save, so they are never written into
                 ' AuditsPkg.xml.
@@ -733,8 +733,8 @@ WHERE        (PAYABLE.POSTING_DATE BETWEEN @oPOST_DATE_START AND @oPOST_DATE_END
         Try
 
             Dim oCustomAuditPackage As New Models.Audits.CustomAuditPackage
-            If IO.File.Exists(BmsSharedData.AuditPackagesFolder & "\CustomAuditsPkg.xml") Then
-                oCustomAuditPackage = oGenericPackageManager.GenericLoadPackageFromFile(Of Models.Audits.CustomAuditPackage)(BmsSharedData.AuditPackagesFolder & "\CustomAuditsPkg.xml")
+            If IO.File.Exists(TorsatraSharedData.AuditPackagesFolder & "\CustomAuditsPkg.xml") Then
+                oCustomAuditPackage = oGenericPackageManager.GenericLoadPackageFromFile(Of Models.Audits.CustomAuditPackage)(TorsatraSharedData.AuditPackagesFolder & "\CustomAuditsPkg.xml")
                 For Each oCustomAudit In oCustomAuditPackage.Audits
                     ' The IsCustomAudit flag selects the icon in InitializeRow.
                     oCustomAudit.IsCustomAudit = True

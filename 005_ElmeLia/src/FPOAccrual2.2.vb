@@ -29,10 +29,10 @@ Partial Public Class FPOAccrual2
 
     Private Sub FPOAccrual_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            Me.CMBO_DATABASES.DataSource = BmsSharedData.SqlDatabasesArray
+            Me.CMBO_DATABASES.DataSource = TorsatraSharedData.SqlDatabasesArray
             ' Index 0 needs a non-empty database list. An empty list throws and falls to the load
             ' error message.
-            Me.CMBO_DATABASES.Text = BmsSharedData.SqlDatabasesArray(0)
+            Me.CMBO_DATABASES.Text = TorsatraSharedData.SqlDatabasesArray(0)
             oGenericPackageManager = New GenericPackageManager()
             oPoAccrualPackageDTO = New PoAccrualPackageDTO
 
@@ -43,8 +43,8 @@ Partial Public Class FPOAccrual2
             oFinHelperCommon = New FinHelperCommon
 
 
-            LocalPOAccrualPackageFileCompleteFileNameWithPath = BmsSharedData.AuditPackagesFolder + "\" + "POAccrualPkg.xml"
-            LocalPOAccrualPackageFileCompleteFileNameWithPathNotEncrypted = BmsSharedData.AuditPackagesFolder + "\" + "POAccrualPkg_NotEncrypted.xml"
+            LocalPOAccrualPackageFileCompleteFileNameWithPath = TorsatraSharedData.AuditPackagesFolder + "\" + "POAccrualPkg.xml"
+            LocalPOAccrualPackageFileCompleteFileNameWithPathNotEncrypted = TorsatraSharedData.AuditPackagesFolder + "\" + "POAccrualPkg_NotEncrypted.xml"
 
             Me.LoadPackagefromFile()
             ' The package id is recorded after the file load and before the background run starts.

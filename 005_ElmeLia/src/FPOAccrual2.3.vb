@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Data.SqlClient
-Imports BMScommon.BmsSharedData
+Imports BMScommon.TorsatraSharedData
 Imports BMScommon.Models.PoAccrual
 Imports BMScommon.SqlScriptsExecutor
 Imports TorroRo

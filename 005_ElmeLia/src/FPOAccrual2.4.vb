@@ -363,7 +363,7 @@ Partial Public Class FPOAccrual2
 
 
             ' A failed file save only shows a message; the cloud post is still attempted.
-            If Not oGenericPackageManager.SavePOAccrualPackageToFileOk(oPoAccrualPackageDTO, LocalPOAccrualPackageFileCompleteFileNameWithPath, LocalPOAccrualPackageFileCompleteFileNameWithPathNotEncrypted, BMScommon.BmsSharedData.AuditPackagesBackupsFolder) Then
+            If Not oGenericPackageManager.SavePOAccrualPackageToFileOk(oPoAccrualPackageDTO, LocalPOAccrualPackageFileCompleteFileNameWithPath, LocalPOAccrualPackageFileCompleteFileNameWithPathNotEncrypted, BMScommon.TorsatraSharedData.AuditPackagesBackupsFolder) Then
                 MsgBox("There was a problem saving the package to file.", MsgBoxStyle.Information, "BMS365")
             End If
 

@@ -12,13 +12,13 @@ namespace QuaveTra {
         static void Main() {
             AddOnsManager oAddOnsManager = new AddOnsManager();
 
-            //If Main, the entry point - is executed by an external library, load required values from Bms's BmsSharedData
+            //If Main, the entry point - is executed by an external library, load required values from Bms's TorsatraSharedData
             if (Assembly.GetExecutingAssembly().EntryPoint == null) {
-                BmsSharedData.SqlServerName = "sqlhost.example";
-                BmsSharedData.CurrentUser = "SYSADM";
-                BmsSharedData.SysadmPassword = "<SYSADM_PASSWORD>";
-                BmsSharedData.SqlDatabasesArray = new string[] { "DEMO908SP2", "BMS", "OBDAVAN", "OBDAVIA" };
-                BmsSharedData.InitializeFoldersAndConfigDb("BMSStdModAI", @"D:\Ficticious V drive\DotNetApps\Z-VisualAI", null);
+                TorsatraSharedData.SqlServerName = "sqlhost.example";
+                TorsatraSharedData.CurrentUser = "SYSADM";
+                TorsatraSharedData.SysadmPassword = "<SYSADM_PASSWORD>";
+                TorsatraSharedData.SqlDatabasesArray = new string[] { "DEMO908SP2", "BMS", "OBDAVAN", "OBDAVIA" };
+                TorsatraSharedData.InitializeFoldersAndConfigDb("BMSStdModAI", @"D:\Ficticious V drive\DotNetApps\Z-VisualAI", null);
                 // The resolver is hooked only in the hosted case, so assemblies the host cannot
                 // find are resolved by the add-ons manager.
                 AppDomain.CurrentDomain.AssemblyResolve += new ResolveEventHandler(oAddOnsManager.ResolveMissingAssembly);

@@ -17,7 +17,7 @@ using System.IO.Compression;
 
 namespace BMScommon
 {
-    public static class BmsSharedData
+    public static class TorsatraSharedData
     {
         //  Main App Folder represents the Folder containing the app EXE, the App Phisically & Logically Installed
         // In cases the BmsSharedData is not properly initialized, you MUST call the InitializeFoldersAndConfigDb()         
@@ -36,6 +36,7 @@ namespace BMScommon
             set => mainAppFolder = string.IsNullOrEmpty(mainAppFolder) ? value ?? throw new ArgumentNullException(nameof(value)) : throw new InvalidOperationException("MainAppFolder can only be set once.");
         }
         public static SQLiteConnection BmsConfigDbConnection { get; set; }
+        public static SQLiteConnection TorsatraConfigDbConnection { get => BmsConfigDbConnection; set => BmsConfigDbConnection = value; }
         public static string SqlServerName { get; set; }
         public static string[] SqlDatabasesArray { get; set; }
         public static string SysadmPassword { get; set; }
@@ -62,6 +63,7 @@ namespace BMScommon
         public static string StandardModulesFolder => Path.Combine(MainAppFolder, "BmsStandardModules");
         public static string RevealDashboardsFolder => Path.Combine(MainAppFolder, "BmsKpisReveal");
         public static string RevealDashboardsBmsTemplatesFolder => Path.Combine(RevealDashboardsFolder, "BmsTemplates");
+        public static string RevealDashboardsTorsatraTemplatesFolder => RevealDashboardsBmsTemplatesFolder;
 
         //BMS SSRS REPORT FILES
         public static string RdlFilesFolder => Path.Combine(MainAppFolder, "BmsRdlFiles");
@@ -595,7 +597,7 @@ namespace BMScommon
                 DateTime lastExistingBackUpDate = DateTime.Now.AddDays(-10);
                 // A missing backups folder throws here and ends in the warning dialog.
                 // InitializeFoldersAndConfigDb creates that folder.
-                foreach (var fileWithPath in Directory.GetFiles(BmsSharedData.ConfigFilesBackupsFolder, "BmsConfigDb*.zip"))
+                foreach (var fileWithPath in Directory.GetFiles(TorsatraSharedData.ConfigFilesBackupsFolder, "BmsConfigDb*.zip"))
                 {
                     // Creation time, not last write time, decides the age of a backup.
                     DateTime lastModification = File.GetCreationTime(fileWithPath);
@@ -616,7 +618,7 @@ namespace BMScommon
                 // Names follow BmsConfigDb__SNAPSHOT__yyyyMMddHHmmss.zip. FileMode.Create
                 // overwrites, so two backups made in the same second keep only the last.
                 string fileName = fileNameAlone + "__SNAPSHOT__" + date + ".zip";
-                string destinationFile = Path.Combine(BmsSharedData.ConfigFilesBackupsFolder, fileName);
+                string destinationFile = Path.Combine(TorsatraSharedData.ConfigFilesBackupsFolder, fileName);
 
                 using (FileStream fw = new FileStream(destinationFile, FileMode.Create))
                 using (ZipArchive zip = new ZipArchive(fw, ZipArchiveMode.Create))
@@ -636,7 +638,7 @@ namespace BMScommon
         /// Runs only while SqlServerName is null. If the folders were already initialized, the call
         /// below returns at once, yet the fixed test values are still assigned.
         /// </summary>
-        public static void InitializeBmsSharedDataForTestingIfNotAlready(bool usePassword)
+        public static void InitializeBmsSharedDataForTestingIfNotAlready(bool usePassword = false)
         {
             if (SqlServerName == null)
             {

@@ -12,7 +12,7 @@ namespace BMScommon
         /// Fills dt from Oracle. The adapter opens and closes the connection itself. Errors are
         /// shown in dialogs and not rethrown, so the caller may get a partly filled table.
         /// </summary>
-        public static void GenericTableFillerOracle(ref DataTable dt, OracleCommand oOracleCommand, string oCstring, bool oClearTableBeforeFilling)
+        public static void GenericTableFillerOracle(ref DataTable dt, OracleCommand oOracleCommand, string oCstring, bool oClearTableBeforeFilling = true, bool showErrorMsgInCaller = false)
         {
             // ADO.NET timeouts are in seconds, so 300000 is about 83 hours.
             oOracleCommand.CommandTimeout = 300000;
@@ -37,6 +37,7 @@ namespace BMScommon
                     }
                     catch (Exception ex)
                     {
+                        if (showErrorMsgInCaller) throw;
                         MessageBox.Show("Oracle Data Adapter failed to fill " + dt.TableName + "  -  " + ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error);
                         if (dt.HasErrors)
                         {

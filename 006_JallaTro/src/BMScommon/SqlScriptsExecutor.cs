@@ -17,7 +17,7 @@ namespace BMScommon
         /// Fills dt from SQL Server after rejecting text that contains a data-changing keyword.
         /// Failures are rethrown as ApplicationException.
         /// </summary>
-        public static void GenericTableFillerSql(ref DataTable dt, SqlCommand oSqlCommand, string oCstring, bool oClearTableBeforeFilling)
+        public static void GenericTableFillerSql(ref DataTable dt, SqlCommand oSqlCommand, string oCstring, bool oClearTableBeforeFilling = true, bool _useLongTimeout = false, bool showErrorMsgInCaller = false)
         {
 
             if (string.IsNullOrWhiteSpace(oCstring))
@@ -58,7 +58,7 @@ namespace BMScommon
             else
             {
 
-                oSqlCommand.CommandTimeout = 600;
+                oSqlCommand.CommandTimeout = _useLongTimeout ? 0 : 600;
                 oSqlCommand.CommandType = CommandType.Text;
 
                 // Clearing happens only after the keyword checks pass, so a rejected query leaves
@@ -348,7 +348,7 @@ namespace BMScommon
         /// One part failing does not stop later parts, because its error comes back inside the
         /// output.
         /// </summary>
-        public static string RunSqlScripts(string sqlScript, string connectionString, List<SqlParameter> Parameters)
+        public static string RunSqlScripts(string sqlScript, string connectionString, List<SqlParameter> Parameters = null)
         {
             try
             {

@@ -2,7 +2,7 @@ using Microsoft.ApplicationInsights;
 using System;
 using System.Deployment.Application;
 
-namespace JallaTro
+namespace BMScommon
 {
     public class Chiv
     {
@@ -45,7 +45,7 @@ namespace JallaTro
             set { _tclient = value; }
         }
 
-        public void TrackAppEvent(string eventDescription)
+        public void TE(string eventDescription)
         {
             try
             {

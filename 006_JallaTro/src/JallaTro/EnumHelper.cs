@@ -1,7 +1,7 @@
 using System;
 using System.ComponentModel;
 
-namespace JallaTro
+namespace BMScommon
 {
     public class EnumHelper
     {

@@ -1,4 +1,4 @@
-namespace JallaTro
+namespace BMScommon
 {
     public class MainAppInfo
     {

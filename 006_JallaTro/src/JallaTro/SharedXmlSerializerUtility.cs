@@ -6,7 +6,7 @@ using System.Text;
 using System.Xml.Serialization;
 using Dapper.Contrib.Extensions;
 
-namespace JallaTro
+namespace BMScommon
 {
     /// <summary>
     /// Saves and loads objects as XML with XmlSerializer, either plain or through EncryptXml, and

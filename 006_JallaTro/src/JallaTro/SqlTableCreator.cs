@@ -4,7 +4,7 @@ using System.Data;
 using System.Data.SqlClient;
 using System.Windows.Forms;
 
-namespace JallaTro
+namespace BMScommon
 {
     /// <summary>
     /// Builds CREATE TABLE scripts from either a schema table, whose rows describe columns, or from

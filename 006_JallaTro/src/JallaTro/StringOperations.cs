@@ -3,7 +3,7 @@ using System.Net;
 using System.Text.RegularExpressions;
 using HtmlAgilityPack;
 
-namespace JallaTro
+namespace BMScommon
 {
     public static class StringOperations
     {

@@ -9,7 +9,7 @@ using System.Data;
 using System.Deployment.Application;
 using System.Globalization;
 
-namespace JallaTro
+namespace BMScommon
 {
     public static class TorsatraSharedData
     {

@@ -4,7 +4,7 @@ using System.Data;
 using System.Windows.Forms;
 using Oracle.ManagedDataAccess.Client;
 
-namespace JallaTro
+namespace BMScommon
 {
     /// <summary>
     /// Holds company details read through the SYSADM connection strings; RefreshVisualInfo fills

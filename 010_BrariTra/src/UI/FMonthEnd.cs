@@ -170,18 +170,18 @@ namespace BrariTra.UI
         {
             try
             {
-                BmsSharedData.InitializeBmsSharedDataForTestingIfNotAlready();
+                TorsatraSharedData.InitializeBmsSharedDataForTestingIfNotAlready();
                 if (RevealSdkSettings.DataProvider == null)
                 {
                     RevealSdkSettings.DataProvider = new UltraGridDataProvider();
                 }
 
                 RevealSdkSettings.License = "YOUR_REVEAL_SDK_LICENSE";
-                CMBO_DATABASES.DataSource = BmsSharedData.SqlDatabasesArray;
+                CMBO_DATABASES.DataSource = TorsatraSharedData.SqlDatabasesArray;
                 // Selecting the first database raises ValueChanged, which builds the connection
                 // string and loads sites. An empty list leaves nothing selected.
-                if (BmsSharedData.SqlDatabasesArray.Length > 0) CMBO_DATABASES.Text = BmsSharedData.SqlDatabasesArray[0];
-                Services.SqliteDataAccess.mySQLiteConnection = BmsSharedData.BmsConfigDbConnection;
+                if (TorsatraSharedData.SqlDatabasesArray.Length > 0) CMBO_DATABASES.Text = TorsatraSharedData.SqlDatabasesArray[0];
+                Services.SqliteDataAccess.mySQLiteConnection = TorsatraSharedData.BmsConfigDbConnection;
                 Services.SqliteDataAccess.RunInitialDbVerification();
                 AddEmbeddedDashboardToThisForm();
 
@@ -219,9 +219,9 @@ namespace BrariTra.UI
                 CalendarComboCopyToPeriod.Format = "MMM yyyy";
 
                 // The config database is backed up each time the form loads.
-                BmsSharedData.BackupBmsConfigDb();
+                TorsatraSharedData.BackupBmsConfigDb();
 
-                ChkShowCurrentUserTasks.Text = $"Show Tasks for current user only ({BmsSharedData.CurrentUser})";
+                ChkShowCurrentUserTasks.Text = $"Show Tasks for current user only ({TorsatraSharedData.CurrentUser})";
 
                 ShowChangesLogs();
 
@@ -233,7 +233,7 @@ namespace BrariTra.UI
             {
                 var msg = "Uh-oh, something went wrong while opening Month-End module" + Environment.NewLine + exc.Message;
                 if (exc.InnerException != null) msg += @": " + exc.InnerException.Message;
-                BmsSharedData.LOG_TO_FILE(msg);
+                TorsatraSharedData.LOG_TO_FILE(msg);
                 MessageBox.Show(msg, (@"BMS365"), MessageBoxButtons.OK, MessageBoxIcon.Information);
                 oChiv?.TE(msg);
             }
@@ -248,7 +248,7 @@ namespace BrariTra.UI
             var rdlFilesToSave = new string[] { "DGV_CURRENT_MONTHEND.rdl", "DGV_MONTHEND_SUMMARIES.rdl" };
             foreach (String fileName in rdlFilesToSave)
             {
-                var fullFileNameRdlToSave = Path.Combine(BmsSharedData.GridSsrsForGridsFolder, fileName);
+                var fullFileNameRdlToSave = Path.Combine(TorsatraSharedData.GridSsrsForGridsFolder, fileName);
                 if (File.Exists(fullFileNameRdlToSave)) continue;
                 var assembly = Assembly.GetExecutingAssembly();
                 var resourceName = "BrariTra.Resources." + fileName;
@@ -276,7 +276,7 @@ namespace BrariTra.UI
         /// </summary>
         private async void CMBO_DATABASES_ValueChanged(object sender, EventArgs e)
         {
-            cstringSysadm = "Data Source=" + BmsSharedData.SqlServerName + @";Initial Catalog=" + CMBO_DATABASES.Text + @";Persist Security Info=True;User ID=SYSADM;Password=" + BmsSharedData.SysadmPassword + @";Connect Timeout=15";
+            cstringSysadm = "Data Source=" + TorsatraSharedData.SqlServerName + @";Initial Catalog=" + CMBO_DATABASES.Text + @";Persist Security Info=True;User ID=SYSADM;Password=" + TorsatraSharedData.SysadmPassword + @";Connect Timeout=15";
 
             Step_02a_RefreshSelectedParameters();
             await PopulateComboSites();
@@ -400,7 +400,7 @@ namespace BrariTra.UI
                 case @"TaskProgress":
                     if (e.Cell.Value.ToString() == @"Done") e.Cell.Row.Cells["CompletedDate"].Value = DateTime.Now;
                     var trackingCell = e.Cell.Row.Cells["TaskChangesTracking"];
-                    var change = "Status changed to " + e.Cell.Row.Cells["TaskProgress"].Value + " by user: " + BmsSharedData.CurrentUser + " on " + DateTime.Now;
+                    var change = "Status changed to " + e.Cell.Row.Cells["TaskProgress"].Value + " by user: " + TorsatraSharedData.CurrentUser + " on " + DateTime.Now;
                     // Tracking entries are separated by CRLF, and the first entry has no leading
                     // break.
                     trackingCell.Value = string.IsNullOrEmpty(trackingCell.Text) ? change : trackingCell.Text + "\r\n" + change;

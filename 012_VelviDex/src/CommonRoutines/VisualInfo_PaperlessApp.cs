@@ -86,7 +86,7 @@ namespace VelviDex.CommonRoutines
                 
                 // Errors are logged and shown, not thrown, so rows processed before the failure
                 // keep their values.
-                BmsSharedData.LOG_TO_FILE(msg);
+                TorsatraSharedData.LOG_TO_FILE(msg);
                 MessageBox.Show(msg, "BMS365", MessageBoxButtons.OK, MessageBoxIcon.Stop);
             }
         }

@@ -778,7 +778,7 @@ namespace VelviDex.Settings
         }
 
         /// <summary>
-        /// Copies the current encrypted config file into BmsSharedData.ConfigFilesBackupsFolder,
+        /// Copies the current encrypted config file into TorsatraSharedData.ConfigFilesBackupsFolder,
         /// not into the config file's own folder. The name pattern is
         /// &lt;name&gt;_YYYY_MM_DD_HHMMSS&lt;ext&gt;, with the month, day and time parts
         /// zero-padded to two digits.
@@ -800,7 +800,7 @@ namespace VelviDex.Settings
                 pathDirectory = Path.GetDirectoryName(MainAppSettings.ConfigEncryptedFilePath);
                 fileName = Path.GetFileNameWithoutExtension(MainAppSettings.ConfigEncryptedFilePath);
                 fileExtension = Path.GetExtension(MainAppSettings.ConfigEncryptedFilePath);
-                fileNameBackup = BmsSharedData.ConfigFilesBackupsFolder + @"\" + fileName + "_" + timeStamp + fileExtension;
+                fileNameBackup = TorsatraSharedData.ConfigFilesBackupsFolder + @"\" + fileName + "_" + timeStamp + fileExtension;
 
                 // File.Copy does not overwrite. A second backup within the same second, or a
                 // missing source file, throws an exception, which the catch below reports as a

@@ -1,9 +1,9 @@
-namespace JallaTro.ServiceReference1 {
+namespace BMScommon.ServiceReference1 {
     
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
     [System.CodeDom.Compiler.GeneratedCodeAttribute("System.ServiceModel", "4.0.0.0")]
-    public class ValidateLicenseSvcSoapClient : System.ServiceModel.ClientBase<JallaTro.ServiceReference1.ValidateLicenseSvcSoap>, JallaTro.ServiceReference1.ValidateLicenseSvcSoap {
+    public class ValidateLicenseSvcSoapClient : System.ServiceModel.ClientBase<BMScommon.ServiceReference1.ValidateLicenseSvcSoap>, BMScommon.ServiceReference1.ValidateLicenseSvcSoap {
         
         public ValidateLicenseSvcSoapClient() {
         }

@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.IO;
 using System.Windows.Forms;
 
-namespace JallaTro.SingleSignOn
+namespace BMScommon.SingleSignOn
 {
     /// <summary>
     /// Holds the user-to-network-login mappings kept in the encrypted file at

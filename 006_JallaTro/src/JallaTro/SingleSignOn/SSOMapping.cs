@@ -1,4 +1,4 @@
-namespace JallaTro.SingleSignOn
+namespace BMScommon.SingleSignOn
 {
     /// <summary>
     /// One pair linking a VisualUserId to a NetworkLogin, stored as part of the SSO list.

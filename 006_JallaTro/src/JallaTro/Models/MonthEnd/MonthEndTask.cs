@@ -4,7 +4,7 @@ using System.ComponentModel.DataAnnotations;
 using System.Runtime.CompilerServices;
 using Dapper.Contrib.Extensions;
 
-namespace JallaTro.Models.MonthEnd;
+namespace BMScommon.Models.MonthEnd;
 
 /// <summary>
 /// Month-end task row for Dapper.Contrib. Setters of editable fields mark the task dirty and stamp

@@ -4,7 +4,7 @@ using System.Linq;
 using System.Security.Cryptography;
 using System.Text;
 
-namespace VelviDex.Settings
+namespace BMScommon
 {
     /// <summary>
     /// Stores the settings file as Base64 text of AES-CBC ciphertext, with the key and IV both

@@ -1,0 +1,70 @@
+// Stand-in for Infragistics.Documents.Excel.Workbook and its worksheet collection: an xlsx workbook kept by ClosedXML.
+using System.IO;
+using ClosedXML.Excel;
+
+namespace Infragistics.Documents.Excel
+{
+    public enum WorkbookFormat
+    {
+        Excel2007
+    }
+
+    public class Workbook
+    {
+        internal readonly XLWorkbook Book;
+
+        public Workbook() : this(new XLWorkbook()) { }
+
+        private Workbook(XLWorkbook book)
+        {
+            Book = book;
+            Worksheets = new WorksheetCollection(this);
+        }
+
+        public WorksheetCollection Worksheets { get; }
+
+        public static Workbook Load(string fileName, object loadOptions = null)
+        {
+            using (var stream = new FileStream(fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+                return Load(stream, loadOptions);
+        }
+
+        public static Workbook Load(Stream stream, object loadOptions = null)
+        {
+            return new Workbook(new XLWorkbook(stream));
+        }
+
+        // Always written as xlsx, whatever the file's extension.
+        public void Save(string fileName)
+        {
+            using (var stream = new FileStream(fileName, FileMode.Create, FileAccess.Write))
+                Save(stream);
+        }
+
+        public void Save(Stream stream)
+        {
+            Book.SaveAs(stream);
+        }
+    }
+
+    public class WorksheetCollection
+    {
+        private readonly Workbook _workbook;
+
+        internal WorksheetCollection(Workbook workbook)
+        {
+            _workbook = workbook;
+        }
+
+        public int Count => _workbook.Book.Worksheets.Count;
+
+        public Worksheet this[int index] => Worksheet.For(_workbook.Book.Worksheet(index + 1));
+
+        public Worksheet this[string name] => Worksheet.For(_workbook.Book.Worksheet(name));
+
+        public Worksheet Add(string name)
+        {
+            return Worksheet.For(_workbook.Book.Worksheets.Add(name));
+        }
+    }
+}

@@ -1,0 +1,101 @@
+// Stands in for the value editors of Infragistics.Win.UltraWinEditors (UltraNumericEditor on NumericUpDown, UltraDateTimeEditor on DateTimePicker, UltraColorPicker on Button), Infragistics.Win.UltraWinSchedule.UltraCalendarCombo (on DateTimePicker) and Infragistics.Win.UltraWinProgressBar.UltraProgressBar (on ProgressBar).
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Infragistics.Win.UltraWinEditors
+{
+    public class UltraNumericEditor : NumericUpDown
+    {
+        private readonly AppearanceSlot appearance;
+        public UltraNumericEditor()
+        {
+            appearance = new AppearanceSlot(() => Appearance.ApplyTo(this));
+            Minimum = decimal.MinValue; Maximum = decimal.MaxValue;
+        }
+        public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
+        public bool UseAppStyling { get; set; } = true;
+        public new object Value { get { return base.Value; } set { base.Value = value == null || value is DBNull ? 0 : Convert.ToDecimal(value); } }
+        public object MinValue { get { return Minimum; } set { Minimum = Convert.ToDecimal(value); } }
+        public object MaxValue { get { return Maximum; } set { Maximum = Convert.ToDecimal(value); } }
+    }
+
+    public class UltraDateTimeEditor : DateTimePicker
+    {
+        private readonly AppearanceSlot appearance;
+        public UltraDateTimeEditor() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); }
+        public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
+        public bool UseAppStyling { get; set; } = true;
+        public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
+        public new object Value { get { return base.Value; } set { if (value != null && !(value is DBNull)) base.Value = Convert.ToDateTime(value); } }
+        public DateTime DateTime { get { return base.Value; } set { base.Value = value; } }
+    }
+
+    public enum ColorPickerStyle { Default, ColorPickerAndTextEditor, ColorPickerOnly }
+
+    /// <summary>A button that shows its colour and lets the user choose another.</summary>
+    public class UltraColorPicker : Button
+    {
+        private Color color = Color.Black;
+        public UltraColorPicker() { Click += (s, e) => Choose(); }
+        public Color Color { get { return color; } set { color = value; BackColor = value; Text = value.IsEmpty ? "" : value.IsNamedColor ? value.Name : ColorTranslator.ToHtml(value); ColorChanged?.Invoke(this, EventArgs.Empty); } }
+        public object Value { get { return Color; } set { Color = value is Color c ? c : value == null || value is DBNull ? Color.Empty : ColorTranslator.FromHtml(value.ToString()); } }
+        public ColorPickerStyle Style { get; set; }
+        public Appearance NullTextAppearance { get; set; } = new Appearance();
+        public UIElementBorderStyle BorderStyle { get; set; }
+        public bool UseAppStyling { get; set; } = true;
+        public event EventHandler ColorChanged;
+
+        private void Choose()
+        {
+            using (var d = new ColorDialog { Color = color, FullOpen = true })
+                if (d.ShowDialog(FindForm()) == DialogResult.OK) Color = d.Color;
+        }
+    }
+}
+
+namespace Infragistics.Win.UltraWinSchedule
+{
+    public class UltraCalendarCombo : DateTimePicker
+    {
+        private readonly AppearanceSlot appearance;
+        public UltraCalendarCombo() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); Format = DateTimePickerFormat.Short; }
+        public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
+        public int NonAutoSizeHeight { get; set; }
+        public List<CalendarCombo.DateButton> DateButtons { get; } = new List<CalendarCombo.DateButton>();
+        public new object Value { get { return base.Value; } set { if (value != null && !(value is DBNull)) base.Value = Convert.ToDateTime(value); } }
+    }
+}
+
+namespace Infragistics.Win.UltraWinSchedule.CalendarCombo
+{
+    public enum DateButtonType { Today, None, Custom }
+
+    public class DateButton
+    {
+        public DateButtonType Type { get; set; }
+        public string Caption { get; set; }
+    }
+}
+
+namespace Infragistics.Win.UltraWinProgressBar
+{
+    public enum ProgressBarStyle { Default, Continuous, Segmented, SegmentedPartial }
+
+    public class UltraProgressBar : System.Windows.Forms.ProgressBar
+    {
+        private ProgressBarStyle style;
+        public UltraProgressBar() { }
+        public new ProgressBarStyle Style
+        {
+            get { return style; }
+            set { style = value; base.Style = value == ProgressBarStyle.Continuous ? System.Windows.Forms.ProgressBarStyle.Continuous : System.Windows.Forms.ProgressBarStyle.Blocks; }
+        }
+        public string PercentFormat { get; set; }
+        public bool TextVisible { get; set; } = true;
+        public Appearance FillAppearance { get; set; } = new Appearance();
+        public bool UseAppStyling { get; set; } = true;
+    }
+}

@@ -1,0 +1,127 @@
+// Stands in for the controls of Infragistics.Win.Misc (UltraButton, UltraPanel, UltraLabel, UltraGroupBox, UltraSplitter, UltraDropDownButton, UltraTile, UltraTilePanel…), each on the nearest standard control.
+using System;
+using System.ComponentModel;
+using System.Drawing;
+using System.Windows.Forms;
+
+namespace Infragistics.Win.Misc
+{
+    public enum GroupBoxBorderStyle { Default, None, Rectangular, RectangularSolid, RectangularDoubleSolid, Rounded, HeaderSolid, Office2003Ribbon, Office2007Ribbon }
+    public enum SplitButtonDisplayStyle { Default, DropDownButtonOnly, DropDown, SplitButton }
+
+    public class UltraButton : Button
+    {
+        private readonly AppearanceSlot appearance;
+        public UltraButton() { appearance = new AppearanceSlot(ApplyAppearance); }
+
+        public new Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
+        public Appearance HotTrackAppearance { get; set; } = new Appearance();
+        public Appearance PressedAppearance { get; set; } = new Appearance();
+        public UIElementButtonStyle ButtonStyle { get; set; }
+        public bool ShowFocusRect { get; set; } = true;
+        public bool ShowOutline { get; set; } = true;
+        public bool UseAppStyling { get; set; } = true;
+        public DefaultableBoolean UseOsThemes { get; set; }
+        public bool UseHotTracking { get; set; }
+        public bool WrapText { get; set; } = true;
+        public Size ImageSize { get; set; } = new Size(16, 16);
+
+        private void ApplyAppearance()
+        {
+            var a = appearance.Value;
+            a.ApplyTo(this);
+            var img = a.GetImage();
+            if (img != null) { Image = img; TextImageRelation = TextImageRelation.ImageBeforeText; }
+            if (a.TextHAlign != HAlign.Default || a.TextVAlign != VAlign.Default)
+                TextAlign = Infragistics.Win.Appearance.ToContentAlignment(a.TextHAlign, a.TextVAlign, ContentAlignment.MiddleCenter);
+        }
+    }
+
+    public class UltraPanel : Panel
+    {
+        private readonly AppearanceSlot appearance;
+        public UltraPanel()
+        {
+            ClientArea = new Panel { Dock = DockStyle.Fill };
+            Controls.Add(ClientArea);
+            appearance = new AppearanceSlot(() => Appearance.ApplyTo(this));
+        }
+
+        /// <summary>The panel that holds the child controls.</summary>
+        public Panel ClientArea { get; }
+        public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
+        public new UIElementBorderStyle BorderStyle
+        {
+            get { return borderStyle; }
+            set { borderStyle = value; base.BorderStyle = value == UIElementBorderStyle.None || value == UIElementBorderStyle.Default ? System.Windows.Forms.BorderStyle.None : System.Windows.Forms.BorderStyle.FixedSingle; }
+        }
+        private UIElementBorderStyle borderStyle;
+        public bool UseAppStyling { get; set; } = true;
+        public new bool AutoScroll { get { return ClientArea.AutoScroll; } set { ClientArea.AutoScroll = value; } }
+    }
+
+    public class UltraLabel : Label
+    {
+        private readonly AppearanceSlot appearance;
+        public UltraLabel() { appearance = new AppearanceSlot(ApplyAppearance); }
+        public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
+        public UIElementBorderStyle BorderStyleInner { get; set; }
+        public UIElementBorderStyle BorderStyleOuter { get; set; }
+        public bool UseAppStyling { get; set; } = true;
+        public bool WrapText { get; set; } = true;
+
+        private void ApplyAppearance()
+        {
+            var a = appearance.Value;
+            a.ApplyTo(this);
+            var img = a.GetImage();
+            if (img != null) { Image = img; ImageAlign = Infragistics.Win.Appearance.ToContentAlignment(a.ImageHAlign, a.ImageVAlign, ContentAlignment.MiddleLeft); }
+            if (a.TextHAlign != HAlign.Default || a.TextVAlign != VAlign.Default)
+                TextAlign = Infragistics.Win.Appearance.ToContentAlignment(a.TextHAlign, a.TextVAlign, ContentAlignment.TopLeft);
+        }
+    }
+
+    public class UltraGroupBox : GroupBox
+    {
+        private readonly AppearanceSlot appearance;
+        public UltraGroupBox() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); }
+        public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
+        public Appearance HeaderAppearance { get; set; } = new Appearance();
+        public Appearance ContentAreaAppearance { get; set; } = new Appearance();
+        public GroupBoxBorderStyle BorderStyle { get; set; }
+        public bool UseAppStyling { get; set; } = true;
+    }
+
+    public class UltraSplitter : Splitter
+    {
+        public bool UseAppStyling { get; set; } = true;
+        public bool RestoreExtent { get; set; }
+        public bool CollapseUIType { get; set; }
+    }
+
+    public class UltraTilePanel : Panel
+    {
+        public UltraTilePanel() { AutoScroll = true; }
+        public TileCollection Tiles { get { return new TileCollection(this); } }
+    }
+
+    public class TileCollection
+    {
+        private readonly UltraTilePanel owner;
+        internal TileCollection(UltraTilePanel owner) { this.owner = owner; }
+        public void Add(UltraTile tile) { owner.Controls.Add(tile); }
+        public void AddRange(UltraTile[] tiles) { owner.Controls.AddRange(tiles); }
+    }
+
+    public class UltraTile : Panel
+    {
+        public UltraTile() { Caption = ""; }
+        public UltraTile(string caption) { Caption = caption; }
+        public string Caption { get { return Text; } set { Text = value; } }
+        public Control Control
+        {
+            get { return Controls.Count > 0 ? Controls[0] : null; }
+            set { Controls.Clear(); if (value != null) { value.Dock = DockStyle.Fill; Controls.Add(value); } }
+        }
+    }
+}
