@@ -1,5 +1,4 @@
 using System;
-using Infragistics.Win.UltraWinSchedule;
 
 namespace Infragistics.Win.UltraWinGanttView
 {

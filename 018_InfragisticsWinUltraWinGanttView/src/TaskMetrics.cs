@@ -1,4 +1,3 @@
-using Infragistics.Win.UltraWinSchedule;
 using Infragistics.Shared;
 using System.Drawing;
 

@@ -43,6 +43,7 @@ namespace Northwoods.GoXam
 
     public class Node : Part
     {
+        public bool IsExpandedTree { get; set; }
         public static Point GetLocation(DependencyObject element) => default;
         public static void SetLocation(DependencyObject element, Point value) { }
     }
@@ -89,5 +90,6 @@ namespace Northwoods.GoXam.Layout
 
     public class TreeVertex
     {
+        public Node Node { get; set; }
     }
 }

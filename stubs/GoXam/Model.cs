@@ -9,6 +9,8 @@ namespace Northwoods.GoXam.Model
 {
     public interface IDiagramModel
     {
+        void StartTransaction(string name);
+        void CommitTransaction(string name);
     }
 
     public class GraphModelNodeData<TKey>
@@ -19,6 +21,9 @@ namespace Northwoods.GoXam.Model
         public Point Location { get; set; }
         public IList<TKey> FromKeys { get; set; } = new ObservableCollection<TKey>();
         public IList<TKey> ToKeys { get; set; } = new ObservableCollection<TKey>();
+        public bool IsSubGraph { get; set; }
+        public bool IsSubGraphExpanded { get; set; }
+        public TKey SubGraphKey { get; set; }
     }
 
     public class TreeModelNodeData<TKey>
@@ -37,6 +42,7 @@ namespace Northwoods.GoXam.Model
         public string Text { get; set; }
         public string Category { get; set; }
         public Point Location { get; set; }
+        protected void RaisePropertyChanged(string propertyName, object oldValue, object newValue) { }
     }
 
     public class GraphLinksModelLinkData<TNodeKey, TPortKey>
@@ -49,12 +55,20 @@ namespace Northwoods.GoXam.Model
 
     public class GraphModel<TNodeData, TNodeKey> : IDiagramModel
     {
+        public void StartTransaction(string name) { }
+        public void CommitTransaction(string name) { }
         public System.Collections.IEnumerable NodesSource { get; set; }
+        public bool Modifiable { get; set; }
+        public string NodeKeyPath { get; set; }
+        public string ToNodesPath { get; set; }
         public void AddNode(TNodeData nodeData) { }
+        public void AddToNodeKey(TNodeData nodeData, TNodeKey key) { }
     }
 
     public class TreeModel<TNodeData, TNodeKey> : IDiagramModel
     {
+        public void StartTransaction(string name) { }
+        public void CommitTransaction(string name) { }
         public System.Collections.IEnumerable NodesSource { get; set; }
         public void AddNode(TNodeData nodeData) { }
     }

@@ -56,11 +56,7 @@ namespace Infragistics.Documents.Excel
             _workbook = workbook;
         }
 
-        public int Count => _workbook.Book.Worksheets.Count;
-
         public Worksheet this[int index] => Worksheet.For(_workbook.Book.Worksheet(index + 1));
-
-        public Worksheet this[string name] => Worksheet.For(_workbook.Book.Worksheet(name));
 
         public Worksheet Add(string name)
         {

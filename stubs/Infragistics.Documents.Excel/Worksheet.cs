@@ -51,12 +51,9 @@ namespace Infragistics.Documents.Excel
     {
         internal WorksheetRow(IXLWorksheet sheet, int index)
         {
-            Index = index;
             Cells = new WorksheetCellCollection(sheet, index);
             CellFormat = new WorksheetCellFormat(() => sheet.Row(index + 1).Style);
         }
-
-        public int Index { get; }
 
         public WorksheetCellCollection Cells { get; }
 

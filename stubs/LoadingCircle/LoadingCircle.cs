@@ -9,7 +9,7 @@ namespace LoadingCircle
 {
     public class LoadingCircle : Control
     {
-        public enum StylePresets { Custom, Firefox }
+        public enum StylePresets { Firefox }
 
         private readonly Timer timer = new Timer();
         private int position;

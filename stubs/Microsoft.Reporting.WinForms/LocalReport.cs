@@ -78,6 +78,7 @@ namespace Microsoft.Reporting.WinForms
             Definition().Descendants().Where(x => x.Name.LocalName == "DataSet")
                 .Select(x => (string)x.Attribute("Name")).ToList();
 
+        // The callers pick Excel at position 0 and PDF at position 3.
         public RenderingExtension[] ListRenderingExtensions() => new[]
         {
             new RenderingExtension("Excel"), new RenderingExtension("EXCELOPENXML"),
@@ -134,10 +135,6 @@ namespace Microsoft.Reporting.WinForms
 
     public class ReportDataSource
     {
-        public ReportDataSource() { }
-        public ReportDataSource(string name) { Name = name; }
-        public ReportDataSource(string name, object dataSourceValue) { Name = name; Value = dataSourceValue; }
-
         public string Name { get; set; }
         public object Value { get; set; }
     }
@@ -146,14 +143,11 @@ namespace Microsoft.Reporting.WinForms
 
     public class ReportParameter
     {
-        public ReportParameter() { }
-        public ReportParameter(string name) { Name = name; }
         public ReportParameter(string name, string value) : this(name, value, true) { }
-        public ReportParameter(string name, string value, bool visible) { Name = name; Values.Add(value); Visible = visible; }
+        public ReportParameter(string name, string value, bool visible) { Name = name; Values.Add(value); }
 
         public string Name { get; set; }
         public System.Collections.Specialized.StringCollection Values { get; } = new System.Collections.Specialized.StringCollection();
-        public bool Visible { get; set; } = true;
     }
 
     public class ReportParameterInfo
@@ -172,7 +166,7 @@ namespace Microsoft.Reporting.WinForms
     public class RenderingExtension
     {
         internal RenderingExtension(string name) { Name = name; }
-        public string Name { get; }
+        internal string Name { get; }
     }
 
     public class Warning { }

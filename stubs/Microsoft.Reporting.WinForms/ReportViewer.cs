@@ -30,7 +30,7 @@ namespace Microsoft.Reporting.WinForms
         public ProcessingMode ProcessingMode { get; set; }
         public ZoomMode ZoomMode { get; set; } = ZoomMode.Percent;
         public int ZoomPercent { get; set; } = 100;
-        public DisplayMode DisplayMode { get; private set; }
+        private DisplayMode displayMode;
         public bool ShowContextMenu { get; set; } = true;
         public bool ShowToolBar { get; set; } = true;
         public bool ShowBackButton { get; set; } = true;
@@ -46,7 +46,7 @@ namespace Microsoft.Reporting.WinForms
         public bool ShowStopButton { get; set; } = true;
         public bool ShowZoomControl { get; set; } = true;
 
-        public void SetDisplayMode(DisplayMode mode) => DisplayMode = mode;
+        public void SetDisplayMode(DisplayMode mode) => displayMode = mode;
 
         public void RefreshReport()
         {

@@ -15,7 +15,7 @@ namespace Syncfusion.Windows.Forms.Barcode
         Code128A, Code128B, Code128C, DataMatrix, QRBarcode, UpcBarcode
     }
 
-    public enum BarcodeTextAlignment { Left, Center, Right }
+    public enum BarcodeTextAlignment { Center }
 
     public enum DataMatrixEncoding { ASCII }
 
@@ -35,7 +35,7 @@ namespace Syncfusion.Windows.Forms.Barcode
 
         public SfBarcode()
         {
-            SetStyle(ControlStyles.ResizeRedraw | ControlStyles.OptimizedDoubleBuffer, true);
+            SetStyle(ControlStyles.AllPaintingInWmPaint | ControlStyles.OptimizedDoubleBuffer | ControlStyles.ResizeRedraw | ControlStyles.UserPaint, true);
         }
 
         public BarcodeSymbolType Symbology
@@ -80,8 +80,8 @@ namespace Syncfusion.Windows.Forms.Barcode
                 },
                 Renderer = new BitmapRenderer { Foreground = DarkBarColor, Background = LightBarColor, TextFont = Font }
             };
-            if (symbology == BarcodeSymbolType.Code39Extended)
-                writer.Options.Hints[EncodeHintType.CODE39_EXTENDED_MODE] = true;
+            if (format == BarcodeFormat.CODE_128)
+                writer.Options.Hints[EncodeHintType.FORCE_CODE_SET] = symbology.ToString().Substring(7);
             return writer.Write(Text ?? "");
         }
 

@@ -10,9 +10,9 @@ namespace BravoBex.Settings_eBoard
     {
         [Description("Gross Profit")]
         GrossProfit,
-        [Description("Cash Disbursements")]
+        [Description("Audits (Financial)")]
         Audits_Financial,
-        [Description("Cash Receipts")]
+        [Description("Receivables")]
         Receivables,
         [Description("General Ledger")]
         LEDGER,

@@ -1,5 +1,4 @@
 using System.ComponentModel;
-using Infragistics.Controls.Editors;
 using BMScommon.Annotations;
 using BravoBex.AppSettings;
 

@@ -1,5 +1,5 @@
 using System.ComponentModel;
-using Infragistics.Controls.Editors;
+using BMScommon.Annotations;
 
 namespace VelviDex.Settings
 {

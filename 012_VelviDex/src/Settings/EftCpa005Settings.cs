@@ -2,7 +2,7 @@ using System;
 using System.ComponentModel; // needed for DisplayName and Description attributes
 using System.Xml.Serialization;
 using VelviDex.Settings;
-using Infragistics.Controls.Editors;
+using BMScommon.Annotations;
 using System.Runtime.CompilerServices;
 
 

@@ -3,7 +3,7 @@ using System.ComponentModel; // needed for DisplayName and Description attribute
 using System.Runtime.CompilerServices; // need for NotifyPropertyChanged Attribute
 using System.Xml.Serialization;
 using VelviDex.Settings;
-using Infragistics.Controls.Editors;
+using BMScommon.Annotations;
 
 namespace VelviDex.Settings
 {

@@ -2,7 +2,6 @@ using System;
 using System.Linq;
 using System.ComponentModel;
 using Oracle.ManagedDataAccess.Client;
-using BMS.Common;
 
 namespace VelviDex.Settings
 {
@@ -167,17 +166,17 @@ namespace VelviDex.Settings
         {
         }
         [DisplayName("Site Id: ")]
-        [Infragistics.Controls.Editors.PropertySortOrder(1)]
+        [BMScommon.Annotations.PropertySortOrder(1)]
         [Description("This is the Site Id for this specific Email Account.")]
         public string SiteId { get; set; }
 
         [DisplayName("Smtp Login (User Name): ")]
         [Description("Email Account to be used for sending emails from this Site Id")]
-        [Infragistics.Controls.Editors.PropertySortOrder(2)]
+        [BMScommon.Annotations.PropertySortOrder(2)]
         public string SmtpUserName { get; set; }
 
         [DisplayName("Smtp Password: ")]
-        [Infragistics.Controls.Editors.PropertySortOrder(3)]
+        [BMScommon.Annotations.PropertySortOrder(3)]
         public string SmtpPassword { get; set; }
 
         public override string ToString()

@@ -1,4 +1,4 @@
-using Infragistics.Controls.Editors;
+using BMScommon.Annotations;
 using System;
 using System.Linq;
 using System.Windows;

@@ -1,4 +1,3 @@
-using BMS.Common.Helpers;
 using System.ComponentModel;
 
 namespace VelviDex.Settings

@@ -1,7 +1,6 @@
 using System;
 using System.Collections;
 using System.Collections.Generic;
-using Infragistics.Olap.FlatData.Internal;
 
 namespace Infragistics.Olap.FlatData.Adapters
 {

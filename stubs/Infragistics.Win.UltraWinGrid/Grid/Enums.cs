@@ -11,13 +11,13 @@ namespace Infragistics.Win.UltraWinGrid
     public enum ButtonDisplayStyle { Default, Always }
     public enum CellClickAction { Default, CellSelect, EditAndSelectText, RowSelect }
     public enum ClippingOverride { Default, Yes }
-    public enum ColumnStyle { Default, Button, DropDownList, TextBox }
+    public enum ColumnStyle { Default, Button, DropDownList, DropDownValidate, TextBox }
     public enum ExcludeFromColumnChooser { Default, False, True }
     public enum FilterComparisionOperator { Equals, NotEquals, LessThan, LessThanOrEqualTo, GreaterThan, GreaterThanOrEqualTo, Like, NotLike, Match, DoesNotMatch, StartsWith, DoesNotStartWith, EndsWith, DoesNotEndWith, Contains, DoesNotContain, Custom }
     public enum GridRowType { Default, GroupByRow }
     public enum GroupByMode { Default, Value }
     public enum GroupBySummaryDisplayStyle { Default, SummaryCells }
-    public enum HeaderClickAction { Default, SortMulti, SortSingle }
+    public enum HeaderClickAction { Default, Select, SortMulti, SortSingle }
     public enum HeaderPlacement { Default, FixedOnTop, OncePerRowIsland, RepeatOnBreak }
     public enum MergedCellContentArea { Default, VisibleRect }
     public enum MergedCellEvaluationType { Default, MergeSameText }
@@ -29,8 +29,8 @@ namespace Infragistics.Win.UltraWinGrid
     public enum RowLayoutSizing { Default, Both, Horizontal }
     public enum RowLayoutStyle { Default, ColumnLayout, GroupLayout }
     public enum RowSelectorHeaderStyle { Default, ColumnChooserButton, ExtendFirstColumn, SeparateElement }
-    public enum RowSelectorNumberStyle { Default, RowIndex }
-    public enum RowSizing { Default, AutoFree }
+    public enum RowSelectorNumberStyle { Default, None, RowIndex, RowNumbers, VisibleIndex }
+    public enum RowSizing { Default, AutoFree, Free, Fixed }
     public enum ScrollBounds { Default, ScrollToFill, ScrollToLastItem }
     public enum ScrollStyle { Default, Immediate }
     public enum SelectType { Default, Single, SingleAutoDrag }
@@ -41,7 +41,7 @@ namespace Infragistics.Win.UltraWinGrid
     public enum SummaryType { Sum, Count, Average, Minimum, Maximum, Formula, Custom }
     public enum TipStyle { Default, Hide }
     public enum UltraComboStyle { Default, DropDownList }
-    public enum UltraGridAction { Default, AboveCell, BelowCell, CommitRow, EnterEditMode, ExitEditMode, NextCellByTab, PrevCellByTab }
+    public enum UltraGridAction { Default, AboveCell, BelowCell, CommitRow, EnterEditMode, ExitEditMode, FirstCellInRow, NextCellByTab, PrevCellByTab, SelectAllText }
     public enum ViewStyle { Default, SingleBand }
     public enum ViewStyleBand { Default, OutlookGroupBy }
 }

@@ -18,8 +18,8 @@ namespace Infragistics.Win
         public Appearance(string key) : this() { Key = key; }
 
         /// <summary>Raised when a setting that changes how the owner draws is changed.</summary>
-        internal event EventHandler Changed;
-        internal void OnChanged() { Changed?.Invoke(this, EventArgs.Empty); }
+        public event EventHandler Changed;
+        public void OnChanged() { Changed?.Invoke(this, EventArgs.Empty); }
 
         public string Key { get; set; }
         public Color BackColor { get { return backColor; } set { backColor = value; OnChanged(); } }
@@ -50,14 +50,14 @@ namespace Infragistics.Win
         public void ResetFontData() { FontData.Reset(); }
 
         /// <summary>The image as a drawable image (an Image, or an Icon), else null.</summary>
-        internal Image GetImage()
+        public Image GetImage()
         {
             if (image is Image img) return img;
             if (image is Icon ico) return ico.ToBitmap();
             return null;
         }
 
-        internal static ContentAlignment ToContentAlignment(HAlign h, VAlign v, ContentAlignment fallback)
+        public static ContentAlignment ToContentAlignment(HAlign h, VAlign v, ContentAlignment fallback)
         {
             if (h == HAlign.Default && v == VAlign.Default) return fallback;
             int col = h == HAlign.Left ? 0 : h == HAlign.Right ? 2 : h == HAlign.Center ? 1 : ((int)Math.Log((int)fallback, 2) % 4);
@@ -66,7 +66,7 @@ namespace Infragistics.Win
         }
 
         /// <summary>Applies the colours and font to a standard control.</summary>
-        internal void ApplyTo(Control c)
+        public void ApplyTo(Control c)
         {
             if (c == null) return;
             if (!backColor.IsEmpty) c.BackColor = backColor;
@@ -77,7 +77,7 @@ namespace Infragistics.Win
         }
 
         /// <summary>Applies the colours, font and alignment to a grid cell style.</summary>
-        internal void ApplyTo(DataGridViewCellStyle s, Font baseFont)
+        public void ApplyTo(DataGridViewCellStyle s, Font baseFont)
         {
             if (s == null) return;
             if (!backColor.IsEmpty) s.BackColor = backColor;
@@ -116,18 +116,27 @@ namespace Infragistics.Win
 
         public void Reset() { bold = italic = underline = strikeout = DefaultableBoolean.Default; name = null; sizeInPoints = 0; Changed(); }
 
-        private void Changed() { owner?.OnChanged(); }
+        private void Changed() { cachedFont = null; owner?.OnChanged(); }
 
         private static DefaultableBoolean ParseBool(string s)
         {
             return (DefaultableBoolean)Enum.Parse(typeof(DefaultableBoolean), s, true);
         }
 
+        private Font cachedBase, cachedFont;
+
         /// <summary>A font from the base font with these settings, or null when nothing is set.</summary>
-        internal Font ToFont(Font baseFont)
+        public Font ToFont(Font baseFont)
         {
             if (bold == 0 && italic == 0 && underline == 0 && strikeout == 0 && string.IsNullOrEmpty(name) && sizeInPoints <= 0) return null;
             baseFont = baseFont ?? Control.DefaultFont;
+            if (cachedFont != null && ReferenceEquals(cachedBase, baseFont)) return cachedFont;
+            cachedBase = baseFont;
+            return cachedFont = MakeFont(baseFont);
+        }
+
+        private Font MakeFont(Font baseFont)
+        {
             FontStyle st = baseFont.Style;
             st = Set(st, FontStyle.Bold, bold);
             st = Set(st, FontStyle.Italic, italic);
@@ -156,13 +165,13 @@ namespace Infragistics.Win
 namespace Infragistics.Win
 {
     /// <summary>Holds an owner's appearance and applies it whenever it is replaced or changed.</summary>
-    internal sealed class AppearanceSlot
+    public sealed class AppearanceSlot
     {
         private Appearance value;
         private readonly Action apply;
         private readonly EventHandler handler;
 
-        internal AppearanceSlot(Action apply)
+        public AppearanceSlot(Action apply)
         {
             this.apply = apply;
             handler = (s, e) => apply();
@@ -170,7 +179,7 @@ namespace Infragistics.Win
             value.Changed += handler;
         }
 
-        internal Appearance Value
+        public Appearance Value
         {
             get { return value; }
             set

@@ -58,7 +58,7 @@ namespace Infragistics.Win
         }
 
         /// <summary>Numbers, dates and booleans compare by value (an empty compare value counts as 0); other values as text.</summary>
-        internal static int Compare(object value, object compareValue, StringComparison cmpType)
+        public static int Compare(object value, object compareValue, StringComparison cmpType)
         {
             if (value is IConvertible && !(value is string) && !(value is bool) && !(value is DateTime))
             {
@@ -99,7 +99,7 @@ namespace Infragistics.Win
         public void Add(ICondition condition, Appearance appearance) { items.Add(new KeyValuePair<ICondition, Appearance>(condition, appearance)); }
 
         /// <summary>The appearances whose conditions the value meets.</summary>
-        internal IEnumerable<Appearance> Matches(object value)
+        public IEnumerable<Appearance> Matches(object value)
         {
             foreach (var kv in items)
             {

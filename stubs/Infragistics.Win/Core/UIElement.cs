@@ -42,6 +42,9 @@ namespace Infragistics.Win
             if (c != null && c.IsHandleCreated) c.Invalidate(Rect.IsEmpty ? c.ClientRectangle : Rect);
         }
 
+        /// <summary>The deepest element at the point (this element when no child holds it).</summary>
+        public virtual UIElement ElementFromPoint(Point point) { return Rect.IsEmpty || Rect.Contains(point) ? this : null; }
+
         public virtual void Dispose() { }
     }
 
@@ -96,5 +99,22 @@ namespace Infragistics.Shared
     /// <summary>Customized resource strings of an assembly (the joined vendor parts keep one per assembly).</summary>
     public class ResourceCustomizer
     {
+    }
+}
+
+namespace Infragistics.Win
+{
+    /// <summary>What changed in a control's settings, as a path of property names.</summary>
+    public class ChangeInfo
+    {
+        public ChangeInfo(string path) { Path = path; }
+        public string Path { get; }
+        public override string ToString() { return Path; }
+    }
+
+    public class PropertyChangedEventArgs : EventArgs
+    {
+        public PropertyChangedEventArgs(ChangeInfo changeInfo) { ChangeInfo = changeInfo; }
+        public ChangeInfo ChangeInfo { get; }
     }
 }

@@ -26,7 +26,7 @@ namespace Infragistics.Win
         private readonly List<ValueListItem> list = new List<ValueListItem>();
 
         /// <summary>Raised after the items changed.</summary>
-        internal event EventHandler Changed;
+        public event EventHandler Changed;
         private void OnChanged() { Changed?.Invoke(this, EventArgs.Empty); }
 
         public ValueListItem this[int index] { get { return list[index]; } }
@@ -43,7 +43,7 @@ namespace Infragistics.Win
         public bool Contains(ValueListItem item) { return list.Contains(item); }
 
         /// <summary>The first item whose data value equals the value, else null.</summary>
-        internal ValueListItem FindByValue(object value)
+        public ValueListItem FindByValue(object value)
         {
             foreach (var it in list) if (Equals(it.DataValue, value) || (it.DataValue != null && value != null && it.DataValue.ToString() == value.ToString())) return it;
             return null;
@@ -72,9 +72,13 @@ namespace Infragistics.Win
         public ValueListItemsCollection ValueListItems { get; } = new ValueListItemsCollection();
         public ValueListDisplayStyle DisplayStyle { get; set; }
         public ValueListSortStyle SortStyle { get; set; }
+        /// <summary>The index of the item chosen in the list (set by the owner that shows it), or -1.</summary>
+        public int SelectedItemIndex { get; set; } = -1;
+        public object GetValue(int index) { return index >= 0 && index < ValueListItems.Count ? ValueListItems[index].DataValue : null; }
+        public void ResetValueListItems() { ValueListItems.Clear(); }
 
         /// <summary>The display text of the item with the given data value, else the value as text.</summary>
-        internal string GetText(object value)
+        public string GetText(object value)
         {
             var it = ValueListItems.FindByValue(value);
             return it != null ? it.DisplayText : Convert.ToString(value);

@@ -102,6 +102,9 @@ namespace Infragistics.Win.UltraWinEditors
         /// <summary>The items whose check box is checked (when CheckBoxStyle is CheckBox).</summary>
         public List<ValueListItem> CheckedItems { get { return Items.Where(i => checkedItems.Contains(i)).ToList(); } }
 
+        /// <summary>Clears the value and the text.</summary>
+        public void Clear() { SelectedIndex = -1; Text = ""; }
+
         public event CancelEventHandler BeforeDropDown;
         public event EventHandler ValueChanged;
 

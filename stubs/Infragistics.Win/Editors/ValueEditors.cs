@@ -3,6 +3,7 @@ using System;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Drawing;
+using System.Linq;
 using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinEditors
@@ -18,6 +19,19 @@ namespace Infragistics.Win.UltraWinEditors
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
         public bool UseAppStyling { get; set; } = true;
         public new object Value { get { return base.Value; } set { base.Value = value == null || value is DBNull ? 0 : Convert.ToDecimal(value); } }
+        /// <summary>A .NET number format; the editor shows as many decimals as it asks for.</summary>
+        public string FormatString
+        {
+            get { return formatString; }
+            set
+            {
+                formatString = value;
+                int dot = value == null ? -1 : value.IndexOf('.');
+                DecimalPlaces = dot < 0 ? 0 : value.Substring(dot + 1).TakeWhile(ch => ch == '0' || ch == '#').Count();
+                ThousandsSeparator = value != null && value.Contains(",");
+            }
+        }
+        private string formatString;
         public object MinValue { get { return Minimum; } set { Minimum = Convert.ToDecimal(value); } }
         public object MaxValue { get { return Maximum; } set { Maximum = Convert.ToDecimal(value); } }
     }
@@ -61,9 +75,15 @@ namespace Infragistics.Win.UltraWinSchedule
     public class UltraCalendarCombo : DateTimePicker
     {
         private readonly AppearanceSlot appearance;
-        public UltraCalendarCombo() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); Format = DateTimePickerFormat.Short; }
+        public UltraCalendarCombo() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); base.Format = DateTimePickerFormat.Short; }
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
         public int NonAutoSizeHeight { get; set; }
+        /// <summary>A date format ("MMM yyyy" …) shown as the picker's custom format.</summary>
+        public new string Format
+        {
+            get { return base.Format == DateTimePickerFormat.Custom ? CustomFormat : null; }
+            set { if (string.IsNullOrEmpty(value)) base.Format = DateTimePickerFormat.Short; else { CustomFormat = value; base.Format = DateTimePickerFormat.Custom; } }
+        }
         public List<CalendarCombo.DateButton> DateButtons { get; } = new List<CalendarCombo.DateButton>();
         public new object Value { get { return base.Value; } set { if (value != null && !(value is DBNull)) base.Value = Convert.ToDateTime(value); } }
     }

@@ -18,6 +18,7 @@ namespace Infragistics.Win.Misc
         public Appearance HotTrackAppearance { get; set; } = new Appearance();
         public Appearance PressedAppearance { get; set; } = new Appearance();
         public UIElementButtonStyle ButtonStyle { get; set; }
+        public DefaultableBoolean UseFlatMode { get; set; }
         public bool ShowFocusRect { get; set; } = true;
         public bool ShowOutline { get; set; } = true;
         public bool UseAppStyling { get; set; } = true;
@@ -96,13 +97,35 @@ namespace Infragistics.Win.Misc
     {
         public bool UseAppStyling { get; set; } = true;
         public bool RestoreExtent { get; set; }
+        public Appearance ButtonAppearance { get; set; } = new Appearance();
+        public Color DragIndicatorColor { get; set; }
         public bool CollapseUIType { get; set; }
     }
 
+    /// <summary>Lays its tiles out in a grid of NormalModeDimensions cells, each at its PositionInNormalMode.</summary>
     public class UltraTilePanel : Panel
     {
+        private Size dimensions;
         public UltraTilePanel() { AutoScroll = true; }
         public TileCollection Tiles { get { return new TileCollection(this); } }
+        public Size NormalModeDimensions { get { return dimensions; } set { dimensions = value; PerformLayout(); } }
+
+        protected override void OnLayout(LayoutEventArgs levent)
+        {
+            base.OnLayout(levent);
+            var tiles = new System.Collections.Generic.List<UltraTile>();
+            foreach (Control c in Controls) if (c is UltraTile t) tiles.Add(t);
+            if (tiles.Count == 0) return;
+            int cols = dimensions.Width > 0 ? dimensions.Width : (int)Math.Ceiling(Math.Sqrt(tiles.Count));
+            int rows = dimensions.Height > 0 ? dimensions.Height : (int)Math.Ceiling(tiles.Count / (double)cols);
+            var area = DisplayRectangle;
+            int w = area.Width / Math.Max(1, cols), h = area.Height / Math.Max(1, rows);
+            for (int i = 0; i < tiles.Count; i++)
+            {
+                var p = tiles[i].PositionSet ? tiles[i].PositionInNormalMode : new Point(i % cols, i / cols);
+                tiles[i].Bounds = new Rectangle(area.Left + p.X * w, area.Top + p.Y * h, w, h);
+            }
+        }
     }
 
     public class TileCollection
@@ -118,6 +141,9 @@ namespace Infragistics.Win.Misc
         public UltraTile() { Caption = ""; }
         public UltraTile(string caption) { Caption = caption; }
         public string Caption { get { return Text; } set { Text = value; } }
+        private Point position;
+        internal bool PositionSet { get; private set; }
+        public Point PositionInNormalMode { get { return position; } set { position = value; PositionSet = true; Parent?.PerformLayout(); } }
         public Control Control
         {
             get { return Controls.Count > 0 ? Controls[0] : null; }

@@ -19,6 +19,7 @@ namespace Infragistics.Win.Printing
 {
     public class UltraPrintPreviewDialog : PrintPreviewDialog
     {
+        public bool ThumbnailAreaVisible { get; set; }
     }
 }
 

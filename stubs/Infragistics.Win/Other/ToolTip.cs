@@ -17,6 +17,14 @@ namespace Infragistics.Win.UltraWinToolTip
         public string ToolTipTitle { get; set; }
         public ToolTipImage ToolTipImage { get; set; }
         public DefaultableBoolean Enabled { get; set; }
+        public Appearance Appearance { get; set; } = new Appearance();
+        public ToolTipTextStyle ToolTipTextStyle { get; set; }
+        /// <summary>The tip as formatted text; the tip shows it as plain text.</summary>
+        public string ToolTipTextFormatted
+        {
+            get { return ToolTipText; }
+            set { ToolTipText = System.Net.WebUtility.HtmlDecode(System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(value ?? "", @"<br\s*/?>", "\n", System.Text.RegularExpressions.RegexOptions.IgnoreCase), "<[^>]*>", "")); }
+        }
     }
 
     public class UltraToolTipManager : ToolTip

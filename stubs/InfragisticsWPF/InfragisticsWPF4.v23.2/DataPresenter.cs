@@ -57,6 +57,12 @@ namespace Infragistics.Windows.DataPresenter
     {
         public FieldCollection Fields { get; } = new FieldCollection();
         public ObservableCollection<FieldItem> FieldItems { get; } = new ObservableCollection<FieldItem>();
+        public ObservableCollection<RecordFilter> RecordFilters { get; } = new ObservableCollection<RecordFilter>();
+    }
+
+    public class RecordFilter
+    {
+        public void Clear() { }
     }
 
     public class FieldCollection : ObservableCollection<Field>
@@ -128,18 +134,18 @@ namespace Infragistics.Windows.DataPresenter.Events
 
 namespace Infragistics.Windows.DataPresenter.ExcelExporter
 {
-    // The Excel values (ExcelDefaultableBoolean, CellBorderLineStyle, FillPatternStyle, WorkbookFormat) belong to
-    // the workbook library's stand-in, so they are taken here as plain objects.
+    using Infragistics.Documents.Excel;
+
     public class FormatSettings
     {
-        public object ShrinkToFit { get; set; }
-        public object BorderStyle { get; set; }
+        public ExcelDefaultableBoolean ShrinkToFit { get; set; }
+        public CellBorderLineStyle BorderStyle { get; set; }
         public Color BorderColor { get; set; }
         public Color FontColor { get; set; }
         public FontWeight FontWeight { get; set; }
         public Color FillPatternBackgroundColor { get; set; }
         public Color FillPatternForegroundColor { get; set; }
-        public object FillPattern { get; set; }
+        public FillPatternStyle FillPattern { get; set; }
     }
 
     public class DataPresenterExcelExporter
@@ -147,7 +153,7 @@ namespace Infragistics.Windows.DataPresenter.ExcelExporter
         public event EventHandler<CellExportingEventArgs> CellExporting;
         public static void SetExcelCellFormatSettings(FieldSettings fieldSettings, FormatSettings settings) { }
         public static void SetExcelLabelFormatSettings(FieldSettings fieldSettings, FormatSettings settings) { }
-        public void Export(DataPresenterBase dataPresenter, string fileName, object workbookFormat) { }
+        public void Export(DataPresenterBase dataPresenter, string fileName, WorkbookFormat workbookFormat) { }
     }
 
     public class CellExportingEventArgs : EventArgs

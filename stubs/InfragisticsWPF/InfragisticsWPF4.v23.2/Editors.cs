@@ -1,5 +1,5 @@
 // Compile-only stand-in for the outside WPF editors (Infragistics.Controls.Editors: XamPropertyGrid with its
-// filter conditions, property items and sort-order attributes, XamSyntaxEditor, XamNumericSlider): the members
+// filter conditions and property items, XamSyntaxEditor, XamNumericSlider): the members
 // the parts' XAML and code set or call. WPF does not run under Mono.
 using System;
 using System.Collections.Generic;
@@ -51,21 +51,6 @@ namespace Infragistics.Controls.Editors
     public class PropertyGridComparisonCondition : ComparisonCondition
     {
         public PropertyGridComparisonCondition(ComparisonOperator comparisonOperator, object value) : base(comparisonOperator, value) { }
-    }
-
-    [AttributeUsage(AttributeTargets.Property)]
-    public class PropertySortOrderAttribute : Attribute
-    {
-        public PropertySortOrderAttribute(int order) { Order = order; }
-        public int Order { get; }
-    }
-
-    [AttributeUsage(AttributeTargets.Class, AllowMultiple = true)]
-    public class CategorySortOrderAttribute : Attribute
-    {
-        public CategorySortOrderAttribute(string category, int order) { Category = category; Order = order; }
-        public string Category { get; }
-        public int Order { get; }
     }
 
     public class XamSyntaxEditor : Control

@@ -1,6 +1,6 @@
 // Compile-only stand-in for the outside WPF radial gauge (Infragistics.Controls.Gauges.XamRadialGauge and
-// XamRadialGaugeRange): the members 001's UC_Gauge sets. The vendor copy in 045_Gauges needs the library's
-// missing core and lacks these members, so it is not used.
+// XamRadialGaugeRange): the members 001's UC_Gauge and FInventoryBackdated set. The vendor copy in 045_Gauges
+// needs the library's missing core and lacks these members, so it is not used.
 using System.Collections.ObjectModel;
 using System.Windows;
 using System.Windows.Controls;
@@ -13,6 +13,7 @@ namespace Infragistics.Controls.Gauges
         public double MinimumValue { get; set; }
         public double MaximumValue { get; set; }
         public double Value { get; set; }
+        public double LabelInterval { get; set; }
         public ObservableCollection<XamRadialGaugeRange> Ranges { get; } = new ObservableCollection<XamRadialGaugeRange>();
     }
 

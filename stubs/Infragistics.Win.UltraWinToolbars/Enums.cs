@@ -1,0 +1,24 @@
+// Stand-in for the enums of Infragistics.Win.UltraWinToolbars that the designers set.
+namespace Infragistics.Win.UltraWinToolbars
+{
+    public enum DockedPosition { Left, Right, Top, Bottom, Floating }
+    public enum ToolDisplayStyle { Default, DefaultForToolType, ImageOnlyOnToolbars, ImageAndText, TextOnlyAlways, TextOnlyInMenus }
+    public enum RibbonToolSize { Default, ImageOnly, Normal, Large }
+    public enum MenuAnimationStyle { SystemDefault, None, Random, Unfold, Slide, Fade }
+    public enum RuntimeCustomizationOptions { None = 0, AllowCustomizeDialog = 1, AllowAltClickToolDragging = 2, AllowImageEditing = 4, AllowToolbarCustomization = 8, AllowAll = 15 }
+    public enum ToolbarStyle { Default, Office2000, OfficeXP, Office2003, VisualStudio2005, Office2007, Office2010, Office2013, WindowsVista, ScenicRibbon }
+    public enum MenuMergeType { Default, Add, Replace, MergeItems, Remove }
+    public enum FileMenuStyle { Default, None, ApplicationMenu, ApplicationMenu2010 }
+    public enum RibbonGroupLayoutAlignment { Default, Near, Center, Far, StartToFill }
+    public enum RibbonGroupToolLayoutDirection { Default, Vertical, Horizontal, TopToBottom, LeftToRight }
+    public enum GrabHandleStyle { Default, None, Standard, Office2000, Office2003, VisualStudio2005 }
+    public enum VerticalDisplayStyle { Default, Rotate, Stack, Hide }
+    public enum ToolSortingPrecedence { Default, Key, Caption }
+    public enum RibbonDisplayMode { Default, Normal, Minimized }
+    public enum MiniToolbarAutoShow { Default, None, Always }
+    public enum Office2007UICompatibility { Default, False, True }
+    public enum StateButtonMenuDisplayStyle { Default, DisplayCheckmark, DisplayToolImage }
+    public enum PopupMenuStyle { Default, Menu, Toolbar, Gallery }
+    public enum DropDownArrowStyle { Default, None, Standard, Segmented }
+    public enum ToolTipDisplayStyle { Default, Standard, Formatted }
+}
