@@ -79,7 +79,7 @@ public partial class UcAppSettings
         // Each filter method replaces the whole filter, so only one filter is active at a time.
         XamPropertyGrid1.ItemFilters = null;
 
-        if (ViewModel.MainAppSettings.DatabasePlatfrormType == DatabasePlatfrormTypes.SqlServer)
+        if (ViewModel.MainAppSettings.DatabasePlatfrormType == DatabasePlatform.SqlServer)
         {
             // The wildcards match any name that contains "Oracle".
             ICondition oracleFilter = new ComparisonCondition(ComparisonOperator.NotLike, "*Oracle*");

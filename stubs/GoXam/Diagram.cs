@@ -1,7 +1,6 @@
 // Compile-only stand-in for the outside WPF diagram library Northwoods GoXam (Northwoods.GoXam: Diagram, parts,
 // nodes, links and their attached properties, template dictionary): the members 009's and 032's XAML and code
 // set or call. WPF does not run under Mono, so nothing here draws.
-using System;
 using System.Collections.Generic;
 using System.Windows;
 using System.Windows.Controls;
@@ -11,7 +10,6 @@ using Northwoods.GoXam.Model;
 
 [assembly: XmlnsDefinition("http://schemas.nwoods.com/GoXam", "Northwoods.GoXam")]
 [assembly: XmlnsDefinition("http://schemas.nwoods.com/GoXam", "Northwoods.GoXam.Layout")]
-[assembly: XmlnsDefinition("http://schemas.nwoods.com/GoXam", "Northwoods.GoXam.Model")]
 
 namespace Northwoods.GoXam
 {
@@ -26,6 +24,7 @@ namespace Northwoods.GoXam
         public IEnumerable<Node> Nodes => new List<Node>();
         public void StartTransaction(string name) { }
         public void CommitTransaction(string name) { }
+        // A licence registration: takes the key and changes nothing.
         public static string LicenseKeyForDLL(string key) => null;
     }
 

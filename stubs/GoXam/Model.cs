@@ -63,6 +63,7 @@ namespace Northwoods.GoXam.Model
         public string ToNodesPath { get; set; }
         public void AddNode(TNodeData nodeData) { }
         public void AddToNodeKey(TNodeData nodeData, TNodeKey key) { }
+        public TNodeData FindNodeByKey(TNodeKey key) => default;
     }
 
     public class TreeModel<TNodeData, TNodeKey> : IDiagramModel

@@ -15,8 +15,9 @@ namespace Microsoft.Reporting.WinForms
             FontResolver.Install();
             var document = new PdfDocument();
             document.Info.Title = content.Title ?? "";
-            var titleFont = new XFont("DejaVu Sans", 14, XFontStyleEx.Bold);
-            var font = new XFont("DejaVu Sans", 8, XFontStyleEx.Regular);
+            var unicode = new XPdfFontOptions(PdfFontEncoding.Unicode);
+            var titleFont = new XFont("DejaVu Sans", 14, XFontStyleEx.Bold, unicode);
+            var font = new XFont("DejaVu Sans", 8, XFontStyleEx.Regular, unicode);
             const double margin = 36, lineHeight = 11;
             bool landscape = content.Tables.Any(t => t.Columns.Length > 6);
 

@@ -48,10 +48,21 @@ namespace Microsoft.Reporting.WinForms
 
         public void SetDisplayMode(DisplayMode mode) => displayMode = mode;
 
+        // A report that can't be read shows its error in the viewer, as RefreshReport throws none.
         public void RefreshReport()
         {
-            var content = LocalReport.Content();
             Clear();
+            ReportContent content;
+            try
+            {
+                content = LocalReport.Content();
+            }
+            catch (Exception ex)
+            {
+                header.Text = "An error occurred during local report processing." + Environment.NewLine + ex.Message;
+                header.Height = 3 * (Font.Height + 2) + 8;
+                return;
+            }
             header.Text = string.Join(Environment.NewLine,
                 new[] { content.Title }.Concat(content.Parameters.Select(p => p.Key + ": " + p.Value)));
             header.Height = (content.Parameters.Count + 1) * (Font.Height + 2) + 8;

@@ -98,11 +98,11 @@ namespace Microsoft.Web.WebView2.WinForms
             NavigationCompleted?.Invoke(this, new CoreWebView2NavigationCompletedEventArgs());
         }
 
-        // The page as text: no head, scripts or styles; blocks and line breaks become new lines.
+        // The page as text: no head, scripts or styles; blocks and line breaks start new lines.
         private new void Show()
         {
             var text = Regex.Replace(html, @"<(head|script|style)\b.*?</\1\s*>", "", RegexOptions.Singleline | RegexOptions.IgnoreCase);
-            text = Regex.Replace(text, @"<br\s*/?>|</(p|div|h\d|li|tr|title)\s*>", "\n", RegexOptions.IgnoreCase);
+            text = Regex.Replace(text, @"<br\s*/?>|</?(p|div|h\d|li|tr)\b[^>]*>", "\n", RegexOptions.IgnoreCase);
             text = WebUtility.HtmlDecode(Regex.Replace(text, @"<[^>]*>", ""));
             text = Regex.Replace(Regex.Replace(text, @"[ \t]+", " "), @"\s*\n\s*", "\r\n").Trim();
             view.Text = text;

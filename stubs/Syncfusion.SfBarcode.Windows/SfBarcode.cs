@@ -1,11 +1,10 @@
 // Stand-in for Syncfusion.Windows.Forms.Barcode.SfBarcode: a control that draws its Text as the
 // chosen barcode through ZXing.Net and gives it as an image.
 using System;
+using System.Collections.Generic;
 using System.Drawing;
 using System.Windows.Forms;
 using ZXing;
-using ZXing.Common;
-using ZXing.Rendering;
 
 namespace Syncfusion.Windows.Forms.Barcode
 {
@@ -64,25 +63,35 @@ namespace Syncfusion.Windows.Forms.Barcode
             base.OnTextChanged(e);
         }
 
+        // The bars come from ZXing.Net's encoder and are drawn here; for linear codes the text
+        // goes below them when DisplayText is set.
         public Image ToImage()
         {
             var format = Format(symbology);
-            bool twoDimensional = format == BarcodeFormat.QR_CODE || format == BarcodeFormat.DATA_MATRIX;
-            var writer = new BarcodeWriter
-            {
-                Format = format,
-                Options = new EncodingOptions
-                {
-                    Width = Math.Max(1, Width),
-                    Height = Math.Max(1, Height),
-                    Margin = 1,
-                    PureBarcode = twoDimensional || !DisplayText
-                },
-                Renderer = new BitmapRenderer { Foreground = DarkBarColor, Background = LightBarColor, TextFont = Font }
-            };
+            bool linear = format != BarcodeFormat.QR_CODE && format != BarcodeFormat.DATA_MATRIX;
+            int textHeight = linear && DisplayText ? Font.Height + (int)TextGapHeight : 0;
+            var hints = new Dictionary<EncodeHintType, object> { [EncodeHintType.MARGIN] = 1 };
             if (format == BarcodeFormat.CODE_128)
-                writer.Options.Hints[EncodeHintType.FORCE_CODE_SET] = symbology.ToString().Substring(7);
-            return writer.Write(Text ?? "");
+                hints[EncodeHintType.FORCE_CODE_SET] = symbology.ToString().Substring(7);
+            var matrix = new MultiFormatWriter().encode(Text ?? "", format, Math.Max(1, Width), Math.Max(1, Height - textHeight), hints);
+            var image = new Bitmap(matrix.Width, matrix.Height + textHeight);
+            using (var g = Graphics.FromImage(image))
+            using (var dark = new SolidBrush(DarkBarColor))
+            {
+                g.Clear(LightBarColor);
+                for (int y = 0; y < matrix.Height; y++)
+                    for (int x = 0; x < matrix.Width; x++)
+                    {
+                        int start = x;
+                        while (x < matrix.Width && matrix[x, y]) x++;
+                        if (x > start) g.FillRectangle(dark, start, y, x - start, 1);
+                    }
+                if (textHeight > 0)
+                    using (var text = new SolidBrush(TextColor))
+                        g.DrawString(Text, Font, text, new RectangleF(0, matrix.Height + TextGapHeight, image.Width, Font.Height),
+                            new StringFormat { Alignment = StringAlignment.Center });
+            }
+            return image;
         }
 
         private static BarcodeFormat Format(BarcodeSymbolType type)

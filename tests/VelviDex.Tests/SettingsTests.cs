@@ -48,7 +48,7 @@ namespace VelviDex.Tests
             Assert.Equal("secret-pw", loaded.MainAppSettingsNotInGrid.SysadmPassword);
             Assert.Equal("ACME", loaded.AchConfigSettings.CompanyName);
             Assert.Equal(587, loaded.InvoiceSettings.SmtpPort);
-            Assert.Equal(@"C:\App\PDF Files\Quotes".Replace("Quotes", "Customer Quotes"), loaded.QuoteSettinqs.PdfFileFolderPath);
+            Assert.Equal(@"C:\App\PDF Files\Customer Quotes", loaded.QuoteSettinqs.PdfFileFolderPath);
             Assert.Contains(new Permission { Module = AppModule.Quotes, UserId = "ANN" }, loaded.Permissions);
         }
     }

@@ -67,6 +67,22 @@ namespace VelviDex.Settings
         /// default.
         /// </summary>
         [Description("Month-End")]
-        MonthEnd
+        MonthEnd,
+        [Description("All modules")]
+        Gral,
+        [Description("Settings menu")]
+        MenuSettings,
+        [Description("Operations - Add")]
+        OperationsAdd,
+        [Description("Operations - Edit")]
+        OperationsEdit,
+        [Description("Operations - Delete")]
+        OperationsDelete,
+        [Description("Operations - View")]
+        OperationsView,
+        [Description("Wire Transfers")]
+        WireTransfers,
+        [Description("Vendor Invoices")]
+        VendorInvoices
     }
 }

@@ -1,3 +1,5 @@
+using System.Xml.Serialization;
+
 namespace VelviDex.Settings
 {
     /// <summary>
@@ -5,7 +7,12 @@ namespace VelviDex.Settings
     /// </summary>
     public enum DatabasePlatform
     {
-        SQL,
-        Oracle
+        // Settings files keep the earlier name SQL.
+        [XmlEnum("SQL")]
+        SqlServer,
+        Oracle,
+        OracleEbsi,
+        SqlServerExpress,
+        Torsatra
     }
 }

@@ -76,7 +76,23 @@ namespace VelviDex.Settings
             /// </summary>
             [Browsable(true)]
             [Description("Not Grouped")]
-            NotGrouped = 13
+            NotGrouped = 13,
+
+            [Browsable(false)]
+            [Description("By Id, oldest date")]
+            id_date_oldest = 14,
+
+            [Browsable(false)]
+            [Description("By date, oldest first, then by Id")]
+            date_id_oldest = 15,
+
+            [Browsable(false)]
+            [Description("By Id (stage 2)")]
+            id_nodategroupStage2 = 16,
+
+            [Browsable(false)]
+            [Description("By Bank Account Id")]
+            BankAccountId = 17
         };
 
         public FolderStructure()

@@ -12,6 +12,10 @@ namespace VelviDex.Settings
         [Description("A - Do Not allow back-dating")]
         DonotAllowBackDating,
         [Description("B - Allow back-dating")]
-        AllowBackDating
+        AllowBackDating,
+        [Description("C - Subtract only discounts and payments")]
+        SubstractOnlyDiscountsAndPayments,
+        [Description("D - Receivable amount excluding taxes")]
+        HasReceivableAmountExcludingTaxes
     }
 }

@@ -14,6 +14,10 @@ namespace VelviDex.Settings
         [Description("PPD-Prearranged Payments and Deposit entries for consumer items")]
         PPD,
         [Description("Hybrid-Hybrid mode for verification only")]
-        Hybrid
+        Hybrid,
+        [Description("IAT-International ACH Transactions")]
+        IAT,
+        [Description("None")]
+        NONE
     }
 }

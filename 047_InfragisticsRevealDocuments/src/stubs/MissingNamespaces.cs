@@ -1,6 +1,4 @@
 // Stands in for namespaces of the vendor core that no part holds: the built files name them in a using
 // directive only. Empty declarations, so those files compile as they are.
 
-namespace Infragistics.Reveal.Documents.Core.BinaryUtilities { }
-namespace Infragistics.Reveal.Documents.Core.Text { }
 namespace Infragistics.Reveal.Documents.OfficeOpenXml.Core.PartManagers { }

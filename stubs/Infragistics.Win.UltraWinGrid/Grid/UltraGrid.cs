@@ -209,9 +209,14 @@ namespace Infragistics.Win.UltraWinGrid
                     RebuildColumns();
                     return;
                 }
-                var bs = new BindingSource();
-                bs.DataSource = dataSource;
-                if (!string.IsNullOrEmpty(dataMember)) bs.DataMember = dataMember;
+                // A BindingSource of the form is used as it is, so that the controls bound to it follow the grid's row.
+                var bs = dataSource as BindingSource;
+                if (bs == null || !string.IsNullOrEmpty(dataMember))
+                {
+                    bs = new BindingSource();
+                    bs.DataSource = dataSource;
+                    if (!string.IsNullOrEmpty(dataMember)) bs.DataMember = dataMember;
+                }
                 bindingSource = bs;
 
                 var props = bs.GetItemProperties(null);
@@ -220,7 +225,7 @@ namespace Infragistics.Win.UltraWinGrid
                 band.Key = key;
                 band.ItemProperties = props;
                 var bands = new List<UltraGridBand> { band };
-                if (bs.List is DataView dv && dv.Table != null)
+                if (DataViewOf(bs) is DataView dv && dv.Table != null)
                     foreach (DataRelation rel in dv.Table.ChildRelations)
                     {
                         var child = PickBand(rel.RelationName, bands.Count);
@@ -243,9 +248,17 @@ namespace Infragistics.Win.UltraWinGrid
             RefreshSummaries();
         }
 
+        /// <summary>The DataView under the binding (also through a BindingSource of the form), or null.</summary>
+        private static DataView DataViewOf(BindingSource bs)
+        {
+            object list = bs?.List;
+            for (int i = 0; i < 4 && list is BindingSource inner; i++) list = inner.List;
+            return list as DataView;
+        }
+
         private static string ListName(BindingSource bs)
         {
-            if (bs.List is DataView dv && dv.Table != null) return dv.Table.TableName;
+            if (DataViewOf(bs) is DataView dv && dv.Table != null) return dv.Table.TableName;
             string name = ListBindingHelper.GetListName(bs.List, null);
             return string.IsNullOrEmpty(name) ? "Band 0" : name;
         }
@@ -333,7 +346,7 @@ namespace Infragistics.Win.UltraWinGrid
         /// <summary>The column's values in all rows of the data, whatever the filters.</summary>
         internal IEnumerable<object> DataRowsUnfiltered(UltraGridColumn column)
         {
-            if (bindingSource?.List is DataView dv && dv.Table != null && column.IsBound && dv.Table.Columns.Contains(column.Property.Name))
+            if (DataViewOf(bindingSource) is DataView dv && dv.Table != null && column.IsBound && dv.Table.Columns.Contains(column.Property.Name))
                 return dv.Table.Rows.Cast<DataRow>().Where(r => r.RowState != DataRowState.Deleted).Select(r => r[column.Property.Name]);
             return dataRows.Select(r => r.GetValue(column));
         }
@@ -371,6 +384,7 @@ namespace Infragistics.Win.UltraWinGrid
             if (View.IsCurrentCellInEditMode) View.CancelEdit();
             foreach (DataGridViewColumn vc in View.Columns) if (vc.Tag is UltraGridColumn old) old.ViewColumn = null;
             View.Columns.Clear();
+            fitWeights.Clear();
             if (band != null)
             {
                 foreach (var col in band.OrderedColumns())
@@ -451,16 +465,8 @@ namespace Infragistics.Win.UltraWinGrid
             var selType = bov != null && bov.SelectTypeRow != SelectType.Default ? bov.SelectTypeRow : ov.SelectTypeRow;
             View.MultiSelect = selType != SelectType.Single && selType != SelectType.SingleAutoDrag;
             View.ColumnHeadersVisible = Band0 == null || Band0.ColHeadersVisible;
-            switch (lay.AutoFitStyle)
-            {
-                case AutoFitStyle.ResizeAllColumns: View.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill; break;
-                default: View.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None; break;
-            }
-            if (lay.AutoFitStyle == AutoFitStyle.ExtendLastColumn)
-            {
-                var last = View.Columns.GetLastColumn(DataGridViewElementStates.Visible, DataGridViewElementStates.None);
-                foreach (DataGridViewColumn vc in View.Columns) vc.AutoSizeMode = vc == last ? DataGridViewAutoSizeColumnMode.Fill : DataGridViewAutoSizeColumnMode.NotSet;
-            }
+            View.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None;
+            FitColumns();
             if (!lay.Appearance.BackColor.IsEmpty) View.BackgroundColor = lay.Appearance.BackColor;
             ov.CellAppearance.ApplyTo(View.DefaultCellStyle, Font);
             bov?.CellAppearance.ApplyTo(View.DefaultCellStyle, Font);
@@ -475,6 +481,41 @@ namespace Infragistics.Win.UltraWinGrid
             footer.RowHeadersVisible = View.RowHeadersVisible;
             footer.RowHeadersWidth = View.RowHeadersWidth;
         }
+
+        /// <summary>AutoFitStyle: ResizeAllColumns shares the width among the visible columns by their widths; ExtendLastColumn widens the last one.</summary>
+        private void FitColumns()
+        {
+            var style = DisplayLayout.AutoFitStyle;
+            if (style != AutoFitStyle.ResizeAllColumns && style != AutoFitStyle.ExtendLastColumn || fitting) return;
+            var cols = View.Columns.Cast<DataGridViewColumn>().Where(c => c.Visible).OrderBy(c => c.DisplayIndex).ToList();
+            if (cols.Count == 0) return;
+            int avail = View.ClientSize.Width - (View.RowHeadersVisible ? View.RowHeadersWidth : 0) - 2;
+            if (View.Controls.OfType<VScrollBar>().Any(v => v.Visible)) avail -= SystemInformation.VerticalScrollBarWidth;
+            if (avail <= cols.Count * 10) return;
+            fitting = true;
+            try
+            {
+                if (style == AutoFitStyle.ExtendLastColumn)
+                {
+                    int others = cols.Take(cols.Count - 1).Sum(c => c.Width);
+                    var last = cols.Last();
+                    if (others + last.Width < avail) last.Width = avail - others;
+                    return;
+                }
+                float total = cols.Sum(c => fitWeights.TryGetValue(c, out var w) ? w : (fitWeights[c] = c.Width));
+                int used = 0;
+                for (int i = 0; i < cols.Count; i++)
+                {
+                    int w = i == cols.Count - 1 ? avail - used : (int)(avail * fitWeights[cols[i]] / total);
+                    cols[i].Width = Math.Max(cols[i].MinimumWidth, w);
+                    used += cols[i].Width;
+                }
+            }
+            finally { fitting = false; }
+        }
+
+        private bool fitting;
+        private readonly Dictionary<DataGridViewColumn, float> fitWeights = new Dictionary<DataGridViewColumn, float>();
 
         private static DefaultableBoolean Pick(DefaultableBoolean? band, DefaultableBoolean layout)
         {
@@ -514,16 +555,16 @@ namespace Infragistics.Win.UltraWinGrid
             binding = true;
             try
             {
-                if (bs.SupportsSorting && (bs.List is DataView || sortCols.Count <= 1))
+                if (DataViewOf(bs) is DataView dv)
                 {
-                    if (sortCols.Count == 0) { if (!string.IsNullOrEmpty(bs.Sort)) bs.RemoveSort(); }
-                    else if (bs.List is DataView) bs.Sort = sort;
-                    else bs.ApplySort(sortCols[0].Property, sortCols[0].sortDescending ? ListSortDirection.Descending : ListSortDirection.Ascending);
-                }
-                if (bs.SupportsFiltering && bs.List is DataView)
-                {
+                    if ((dv.Sort ?? "") != sort) dv.Sort = sort;
                     string filter = FilterExpression(band);
-                    if (filter != (bs.Filter ?? "")) bs.Filter = filter.Length == 0 ? null : filter;
+                    if ((dv.RowFilter ?? "") != filter) dv.RowFilter = filter;
+                }
+                else if (bs.SupportsSorting && sortCols.Count <= 1)
+                {
+                    if (sortCols.Count == 0) { if (bs.IsSorted) bs.RemoveSort(); }
+                    else bs.ApplySort(sortCols[0].Property, sortCols[0].sortDescending ? ListSortDirection.Descending : ListSortDirection.Ascending);
                 }
             }
             finally { binding = wasBinding; }
@@ -819,6 +860,7 @@ namespace Infragistics.Win.UltraWinGrid
             }
             footer.Height = lines * (footer.RowTemplate.Height + 1) + 2;
             footer.Visible = lines > 0;
+            footer.CurrentCell = null;
             footer.ClearSelection();
         }
 
@@ -928,7 +970,9 @@ namespace Infragistics.Win.UltraWinGrid
             };
             View.SelectionChanged += (s, e) => { if (!binding) AfterSelectChange?.Invoke(this, new AfterSelectChangeEventArgs(typeof(UltraGridRow))); };
             View.ColumnHeaderMouseClick += OnHeaderClick;
-            View.ColumnWidthChanged += (s, e) => SyncFooterColumns();
+            View.ColumnWidthChanged += (s, e) => { if (!fitting) { fitWeights[e.Column] = e.Column.Width; FitColumns(); } SyncFooterColumns(); };
+            View.Resize += (s, e) => FitColumns();
+            View.ColumnStateChanged += (s, e) => FitColumns();
             View.ColumnDisplayIndexChanged += (s, e) => { if (footer.Columns.Count == View.Columns.Count) SyncFooterColumns(); };
             View.ColumnStateChanged += (s, e) => SyncFooterColumns();
             View.Scroll += (s, e) => { if (e.ScrollOrientation == ScrollOrientation.HorizontalScroll) footer.HorizontalScrollingOffset = View.HorizontalScrollingOffset; };

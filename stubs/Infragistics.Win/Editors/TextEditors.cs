@@ -112,11 +112,12 @@ namespace Infragistics.Win.UltraWinEditors
             for (int i = 0; i < Items.Count; i++)
             {
                 int index = i;
-                var rb = new RadioButton { Text = Items[i].DisplayText, AutoSize = true, Location = new Point(x, y), Checked = i == checkedIndex };
+                var size = TextRenderer.MeasureText(Items[i].DisplayText, Font);
+                var rb = new RadioButton { Text = Items[i].DisplayText, Location = new Point(x, y), Size = new Size(size.Width + 24, size.Height + 6), Checked = i == checkedIndex };
                 rb.CheckedChanged += (s, e) => { if (!building && rb.Checked) CheckedIndex = index; };
                 Controls.Add(rb);
-                if (vertical) y += rb.PreferredSize.Height + ItemSpacingVertical;
-                else x += rb.PreferredSize.Width + ItemSpacingHorizontal + 4;
+                if (vertical) y += size.Height + 6 + ItemSpacingVertical;
+                else x += size.Width + 24 + ItemSpacingHorizontal;
             }
             building = false;
             if (checkedIndex >= Items.Count) CheckedIndex = -1;

@@ -7,8 +7,6 @@ using System.Windows.Input;
 using Infragistics.Controls.Charts;
 using Infragistics.Windows.DataPresenter;
 using Infragistics.Windows.DataPresenter.ExcelExporter;
-using Infragistics.Windows.Editors;
-using Infragistics.Windows.Helpers;
 using System.Windows.Forms;
 using Binding = System.Windows.Data.Binding;
 using KeyEventArgs = System.Windows.Input.KeyEventArgs;

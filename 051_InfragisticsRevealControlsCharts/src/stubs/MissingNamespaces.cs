@@ -1,0 +1,12 @@
+// Stands in for namespaces of the vendor core that no part holds: the built files name them in a using
+// directive only. Empty declarations, so those files compile as they are.
+
+namespace Infragistics.Collections { }
+namespace Infragistics.Reveal.Controls.Charts.DataAdapters { }
+namespace Infragistics.Reveal.Controls.Charts.Util { }
+namespace Infragistics.Reveal.Controls.DataSource { }
+namespace Infragistics.Reveal.Controls.Localization { }
+namespace Infragistics.Reveal.Controls.Toolbar { }
+namespace Infragistics.Reveal.Core.Help { }
+namespace Infragistics.Reveal.Helpers { }
+namespace JavaStubImpl { }
