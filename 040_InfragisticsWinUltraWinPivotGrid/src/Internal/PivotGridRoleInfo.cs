@@ -1,8 +1,6 @@
 using System.Windows.Forms;
 using Infragistics.Win;
-using Infragistics.Win.AppStyling;
 using System.Diagnostics.CodeAnalysis;
-using Infragistics.Win.AppStyling.Definitions;
 
 namespace Infragistics.Win.UltraWinPivotGrid.Internal
 {

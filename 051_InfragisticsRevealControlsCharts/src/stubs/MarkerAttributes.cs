@@ -17,6 +17,26 @@ internal sealed class ObfuscationPrefixAttribute : System.Attribute { public Obf
 internal sealed class SwiftClassBoundInterfaceAttribute : System.Attribute { public SwiftClassBoundInterfaceAttribute(params object[] args) { } }
 [System.AttributeUsage(System.AttributeTargets.All, AllowMultiple = true)]
 internal sealed class SwiftWidgetAttribute : System.Attribute { public SwiftWidgetAttribute(params object[] args) { } }
+namespace System.Runtime.CompilerServices {
+[System.AttributeUsage(System.AttributeTargets.All, AllowMultiple = true)]
+internal sealed class TSDontTranslateAttribute : System.Attribute { public TSDontTranslateAttribute(params object[] args) { } }
+}
+namespace System.Runtime.CompilerServices {
+[System.AttributeUsage(System.AttributeTargets.All, AllowMultiple = true)]
+internal sealed class TreatAsPXAttribute : System.Attribute { public TreatAsPXAttribute(params object[] args) { } }
+}
+namespace System.Runtime.CompilerServices {
+[System.AttributeUsage(System.AttributeTargets.All, AllowMultiple = true)]
+internal sealed class UwpWidgetAttribute : System.Attribute { public UwpWidgetAttribute(params object[] args) { } }
+}
+namespace System.Runtime.CompilerServices {
+[System.AttributeUsage(System.AttributeTargets.All, AllowMultiple = true)]
+internal sealed class WFWidgetAttribute : System.Attribute { public WFWidgetAttribute(params object[] args) { } }
+}
+namespace System.Runtime.CompilerServices {
+[System.AttributeUsage(System.AttributeTargets.All, AllowMultiple = true)]
+internal sealed class XamWidgetAttribute : System.Attribute { public XamWidgetAttribute(params object[] args) { } }
+}
 [System.AttributeUsage(System.AttributeTargets.All, AllowMultiple = true)]
 internal sealed class TSWidgetAttribute : System.Attribute { public TSWidgetAttribute(params object[] args) { } public object Category; public object Name; }
 [System.AttributeUsage(System.AttributeTargets.All, AllowMultiple = true)]

@@ -332,7 +332,16 @@ namespace Infragistics.Win.UltraWinGrid
                 var r = dataRows[e.NewIndex];
                 if (!settingValue) InitializeRow?.Invoke(this, new InitializeRowEventArgs(r, true));
             }
-            else if (e.ListChangedType != ListChangedType.PropertyDescriptorChanged) BuildRows();
+            else if (e.ListChangedType == ListChangedType.Reset || e.ListChangedType == ListChangedType.PropertyDescriptorAdded
+                || e.ListChangedType == ListChangedType.PropertyDescriptorDeleted || e.ListChangedType == ListChangedType.PropertyDescriptorChanged)
+            {
+                // The list behind a BindingSource of the form may have been replaced by one with other fields.
+                var now = string.Join("|", bindingSource.GetItemProperties(null).Cast<PropertyDescriptor>().Select(p => p.Name));
+                var before = Band0?.ItemProperties == null ? "" : string.Join("|", Band0.ItemProperties.Cast<PropertyDescriptor>().Select(p => p.Name));
+                if (now != before) { Bind(); return; }
+                BuildRows();
+            }
+            else BuildRows();
             RefreshSummaries();
         }
 

@@ -14,7 +14,7 @@ namespace Infragistics.Win.Misc
         private readonly AppearanceSlot appearance;
         public UltraButton() { appearance = new AppearanceSlot(ApplyAppearance); }
 
-        public new Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
+        public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
         public Appearance HotTrackAppearance { get; set; } = new Appearance();
         public Appearance PressedAppearance { get; set; } = new Appearance();
         public UIElementButtonStyle ButtonStyle { get; set; }

@@ -3,7 +3,6 @@ using System.Collections.Generic;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Converters;
 using Newtonsoft.Json.Linq;
-using Infragistics.ReportPlus.Common.Extensions;
 
 namespace Infragistics.ReportPlus.DataLayer
 {

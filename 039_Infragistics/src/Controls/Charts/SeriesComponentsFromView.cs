@@ -1,5 +1,3 @@
-using Infragistics.Portable.Graphics.Text;
-
 namespace Infragistics.Controls.Charts
 {
 	/// <summary>

@@ -1,9 +1,4 @@
-using Infragistics.ReportPlus.DataLayer.Api;
-using Infragistics.ReportPlus.DataLayer.Helpers;
-using Infragistics.ReportPlus.DataLayer.Impl;
 using System;
-using Infragistics.ReportPlus.DashboardModel;
-using Infragistics.ReportPlus.DashboardModel.Util;
 using System.IO;
 using System.Reflection;
 
