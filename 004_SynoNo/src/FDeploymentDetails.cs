@@ -10,6 +10,7 @@ using Infragistics.Win.Misc;
 using Infragistics.Win.UltraWinGrid;
 using Microsoft.Win32;
 using File = System.IO.File;
+using BmsAppDeploymentDetail = SynoNo.TorsatraAppDeploymentDetail;
 
 namespace SynoNo
 {
@@ -34,6 +35,7 @@ namespace SynoNo
         /// </summary>
         public FDeploymentDetails(List<BmsAppDeploymentDetail> myBmsAppDeploymentDetails)
         {
+            InitializeComponent();
             _myBmsAppDeploymentDetails = myBmsAppDeploymentDetails;
         }
 
@@ -96,6 +98,7 @@ namespace SynoNo
                 SettingName = "Executing Assembly Name",
                 SettingValue = Assembly.GetExecutingAssembly().FullName + "ver: " + Assembly.GetExecutingAssembly().GetName().Version
             };
+            _myBmsAppDeploymentDetails.Add(oExecAssembly);
 
             var oLocalUserAppDataPath = new BmsAppDeploymentDetail
             {

@@ -2,6 +2,9 @@
 using System.IO;
 using ClosedXML.Excel;
 
+// The spreadsheet control stand-in shows and edits the ClosedXML sheets behind these classes.
+[assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Infragistics.Win.UltraWinSpreadsheet")]
+
 namespace Infragistics.Documents.Excel
 {
     public enum WorkbookFormat
@@ -25,8 +28,12 @@ namespace Infragistics.Documents.Excel
 
         public static Workbook Load(string fileName, object loadOptions = null)
         {
+            // ClosedXML reads the loaded stream again when the workbook is saved, so the file is kept as a copy in memory.
+            var copy = new MemoryStream();
             using (var stream = new FileStream(fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-                return Load(stream, loadOptions);
+                stream.CopyTo(copy);
+            copy.Position = 0;
+            return Load(copy, loadOptions);
         }
 
         public static Workbook Load(Stream stream, object loadOptions = null)
@@ -37,7 +44,8 @@ namespace Infragistics.Documents.Excel
         // Always written as xlsx, whatever the file's extension.
         public void Save(string fileName)
         {
-            using (var stream = new FileStream(fileName, FileMode.Create, FileAccess.Write))
+            // Read access too: ClosedXML reopens the written copy of a loaded workbook to update it.
+            using (var stream = new FileStream(fileName, FileMode.Create, FileAccess.ReadWrite))
                 Save(stream);
         }
 

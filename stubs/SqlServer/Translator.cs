@@ -171,7 +171,16 @@ namespace SqlServerStandIn
                             sel.Add(sql + " AS " + Quote(name ?? "__c" + n));
                             break;
                         }
-                    default: throw No(el, "an assignment mixed with a result set");
+                    case SelectSetVariable sv:
+                        {
+                            if (sv.AssignmentKind != AssignmentKind.Equals) throw No(sv);
+                            var sql = Expr(sv.Expression, sc, out var t);
+                            cols.Add(new Col(sv.Variable.Name, t));
+                            anon.Add(true);
+                            sel.Add(sql + " AS " + Quote("__v" + n));
+                            break;
+                        }
+                    default: throw No(el);
                 }
             }
             var sb = new System.Text.StringBuilder("SELECT ");
@@ -186,7 +195,9 @@ namespace SqlServerStandIn
             }
             if (qs.HavingClause != null) sb.Append(" HAVING ").Append(Bool(qs.HavingClause.SearchCondition, sc));
             var sql0 = sb.ToString();
-            if (qs.OrderByClause != null) sb.Append(OrderBy(qs.OrderByClause, sc));
+            if (qs.OrderByClause != null) sb.Append(" ORDER BY " + string.Join(", ", qs.OrderByClause.OrderByElements.Select(o =>
+                (o.Expression is ColumnReferenceExpression c && c.MultiPartIdentifier?.Count == 1 && cols.Any(x => x.Name.Equals(c.MultiPartIdentifier.Identifiers[0].Value, StringComparison.OrdinalIgnoreCase))
+                    ? Quote(c.MultiPartIdentifier.Identifiers[0].Value) : Expr(o.Expression, sc, out _)) + (o.SortOrder == SortOrder.Descending ? " DESC" : ""))));
             if (qs.TopRowFilter != null)
             {
                 var top = qs.TopRowFilter;
@@ -257,16 +268,23 @@ namespace SqlServerStandIn
 
         // ---- expressions ----
 
-        TType Lookup(IList<Identifier> ids, Scope sc)
+        // The type of a column, and for a bare name the alias of the one source that has it (so that SQLite never finds it ambiguous).
+        TType Lookup(IList<Identifier> ids, Scope sc, out string owner)
         {
             string col = ids.Last().Value, q = ids.Count >= 2 ? ids[ids.Count - 2].Value : null;
+            owner = null;
             for (var x = sc; x != null; x = x.Parent)
-                foreach (var src in x.Sources)
-                    if (src.Cols != null && (q == null || src.Alias.Equals(q, StringComparison.OrdinalIgnoreCase)))
-                    {
-                        var c = src.Cols.FirstOrDefault(c => c.Name.Equals(col, StringComparison.OrdinalIgnoreCase));
-                        if (c != null) return c.Type;
-                    }
+            {
+                var hits = x.Sources.Where(src => q == null || src.Alias.Equals(q, StringComparison.OrdinalIgnoreCase))
+                    .Select(src => (src, c: src.Cols?.FirstOrDefault(c => c.Name.Equals(col, StringComparison.OrdinalIgnoreCase)))).ToList();
+                var found = hits.Where(h => h.c != null).ToList();
+                if (found.Count > 0)
+                {
+                    if (q == null && found.Count == 1 && hits.All(h => h.src.Cols != null)) owner = found[0].src.Alias;
+                    return found[0].c.Type;
+                }
+                if (hits.Any(h => h.src.Cols == null)) return null;
+            }
             return null;
         }
 
@@ -279,8 +297,8 @@ namespace SqlServerStandIn
                     {
                         if (c.ColumnType != ColumnType.Regular || c.MultiPartIdentifier == null) throw No(c);
                         var ids = c.MultiPartIdentifier.Identifiers;
-                        t = Lookup(ids, sc);
-                        return ids.Count == 1 ? Quote(ids[0].Value) : Quote(ids[ids.Count - 2].Value) + "." + Quote(ids.Last().Value);
+                        t = Lookup(ids, sc, out var owner);
+                        return ids.Count == 1 ? (owner != null ? Quote(owner) + "." : "") + Quote(ids[0].Value) : Quote(ids[ids.Count - 2].Value) + "." + Quote(ids.Last().Value);
                     }
                 case IntegerLiteral i:
                     t = long.Parse(i.Value) > int.MaxValue ? TType.BigInt : TType.Int; return i.Value;
@@ -526,8 +544,8 @@ namespace SqlServerStandIn
                 case "varbinary": return "CAST(" + x + " AS BLOB)";
                 default:
                     {
-                        int len = t.Len > 0 ? t.Len : dt is ParameterizedDataTypeReference pd && pd.Parameters.Count > 0 ? 0 : 30;
-                        if (t.Len == 0 || t.Len == 1 && !(dt is ParameterizedDataTypeReference p1 && p1.Parameters.Count > 0)) t = t with { Len = 30 };
+                        if (!(dt is ParameterizedDataTypeReference pd && pd.Parameters.Count > 0)) t = t with { Len = 30 };
+                        int len = Math.Max(t.Len, 0);
                         var srcName = src == null ? "" : src.Name == "decimal" ? $"decimal({src.Prec},{src.Scale})" : src.Name;
                         return "tsql_tostr(" + x + ", '" + srcName + "', " + len + ", " + st + ")";
                     }

@@ -2,4 +2,3 @@
 // directive only. Empty declarations, so those files compile as they are.
 
 namespace Infragistics.Reveal.Shared { }
-namespace Infragistics.Reveal.Windows.Themes { }

@@ -2,11 +2,5 @@
 // directive only. Empty declarations, so those files compile as they are.
 
 namespace Infragistics.Collections { }
-namespace Infragistics.Reveal.Controls.Charts.DataAdapters { }
 namespace Infragistics.Reveal.Controls.Charts.Util { }
-namespace Infragistics.Reveal.Controls.DataSource { }
-namespace Infragistics.Reveal.Controls.Localization { }
-namespace Infragistics.Reveal.Controls.Toolbar { }
-namespace Infragistics.Reveal.Core.Help { }
-namespace Infragistics.Reveal.Helpers { }
 namespace JavaStubImpl { }
