@@ -55,8 +55,8 @@ namespace SqlServerStandIn
             c.CreateFunction("tsql_newid", () => Guid.NewGuid().ToString().ToUpperInvariant());
             c.CreateFunction("tsql_concat", (object[] a) => string.Concat(a.Select(x => N(x) == null ? "" : Str(x))), true);
             c.CreateFunction("tsql_format", (object v, string f) => N(v) switch { null => null, string s when Dates.TryParse(s, out var d) => d.ToString(f, En), double d => d.ToString(f, En), long l => l.ToString(f, En), var o => Str(o) }, true);
-            c.CreateAggregate("tsql_stdev", (0L, 0.0, 0.0), ((long n, double s, double q) a, double? x) => x == null ? a : (a.n + 1, a.s + x.Value, a.q + x.Value * x.Value),
-                a => a.n < 2 ? null : (double?)Math.Sqrt(Math.Max(0, (a.q - a.s * a.s / a.n) / (a.n - 1))), true);
+            c.CreateAggregate("tsql_stdev", (n: 0L, s: 0.0, q: 0.0), ((long n, double s, double q) a, double? x) => x == null ? a : (a.n + 1, a.s + x.Value, a.q + x.Value * x.Value),
+                ((long n, double s, double q) a) => a.n < 2 ? null : (double?)Math.Sqrt(Math.Max(0, (a.q - a.s * a.s / a.n) / (a.n - 1))), true);
         }
 
         static object N(object v) => v is DBNull ? null : v;

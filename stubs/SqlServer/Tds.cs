@@ -177,7 +177,7 @@ namespace SqlServerStandIn
         }
     }
 
-    sealed class TdsException : Exception
+    class TdsException : Exception
     {
         public int Number;
         public TdsException(string message, int number = 50000) : base(message) { Number = number; }

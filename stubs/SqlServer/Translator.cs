@@ -503,7 +503,9 @@ namespace SqlServerStandIn
                 case "STDEV": t = TType.Float; sql = Simple("tsql_stdev"); break;
                 case "ROW_NUMBER": case "RANK": case "DENSE_RANK": t = TType.BigInt; sql = name.ToLowerInvariant() + "()"; break;
                 case "NTILE": t = TType.BigInt; sql = Simple("ntile"); break;
-                case "LAG": case "LEAD": case "FIRST_VALUE": case "LAST_VALUE": sql = name.ToLowerInvariant() + "(" + string.Join(", ", p.Select((x, i) => { var v = Expr(x, sc, out var tx); if (i == 0) t = tx; return v; })) + ")"; break;
+                case "LAG": case "LEAD": case "FIRST_VALUE": case "LAST_VALUE":
+                    sql = name.ToLowerInvariant() + "(" + Expr(p[0], sc, out t) + string.Concat(p.Skip(1).Select(x => ", " + Expr(x, sc, out _))) + ")";
+                    break;
                 default: throw No(f, "the function " + name);
             }
             if (f.OverClause != null) sql += " " + Over(f.OverClause, sc);

@@ -62,6 +62,18 @@ namespace Syncfusion.UI.Xaml.Diagram
         public DataTemplate ContentTemplate { get; set; }
         public object Annotations { get; set; }
         public StyleId ThemeStyleId { get; set; }
+        public object Ports { get; set; }
+    }
+
+    public class NodePortViewModel
+    {
+        public object ID { get; set; }
+        public double NodeOffsetX { get; set; }
+        public double NodeOffsetY { get; set; }
+    }
+
+    public class PortCollection : ObservableCollection<NodePortViewModel>
+    {
     }
 
     public class ConnectorViewModel : DependencyObject

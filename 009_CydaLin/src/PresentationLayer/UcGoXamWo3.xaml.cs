@@ -9,7 +9,6 @@ using System.Collections.Generic;
 using BMScommon;
 using CydaLin.LogicOnly.DiagramBuilders;
 using System.IO;
-using CydaLin.LogicOnly.DataAccess;
 using BMScommon.JsonHelper;
 using CydaLin.LogicOnly.Enums;
 using CydaLin.LogicOnly.LogicExtender;
@@ -22,7 +21,6 @@ using Form = System.Windows.Forms.Form;
 
 
 using CydaLin.Properties;
-using BMScommon.TorsatraVariables;
 using Infragistics.Windows.DataPresenter;
 
 namespace CydaLin.PresentationLayer

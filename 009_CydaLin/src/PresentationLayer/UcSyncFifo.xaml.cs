@@ -1,3 +1,4 @@
+using System.Linq;
 using System.Windows;
 using System.Windows.Controls;
 using CydaLin.LogicOnly.DiagramBuilders;
@@ -61,23 +62,36 @@ namespace CydaLin.PresentationLayer
 			var builder = new GenericDiagramBuilder()
 			{
 				ConnectionStringSysadmSql = vm.ConnectionStringSysadmSql,
-				DiagramType = BmsDiagramType.FiFoTree
+				DiagramType = TorsatraDiagramType.FiFoTree
 			};
 
 			builder.Step_0_InitializeDiagramBuilder(
 				vm.RootNode,
-				suppressBlankDataContainers: false,
-				populateTemplateProperties : true
+				useGraphModel: false,
+				populateChildren: true
 			);
 
 
 			// The builder must fill vm.RootNode before it is turned into diagram items.
-			vm.PopulateDiagramFromBmsGenericNode(vm.RootNode);
+			vm.PopulateDiagramFromTorsatraGenericNode(vm.RootNode);
 
 			vm.TotalNodes = builder.LastNodeIdAdded;
 		}
 
 
+
+		/// <summary>
+		/// Brings the node drawn for the given key (the transaction id in the FIFO diagram) to the
+		/// middle of the view; a key with no node leaves the view as it is.
+		/// </summary>
+		public void CenterSelectedNode(string id)
+		{
+			var node = (vm.Nodes as NodeCollection)?.FirstOrDefault(n => Equals(n.ID, id));
+			if (node == null) return;
+
+			// OffsetX and OffsetY are the node's centre.
+			(MySfDiagram.Info as IGraphInfo).BringIntoCenter(new Rect(node.OffsetX - node.UnitWidth / 2, node.OffsetY - node.UnitHeight / 2, node.UnitWidth, node.UnitHeight));
+		}
 
 		private void BtnFitAll_Click(object sender, RoutedEventArgs e)
 		{

@@ -27,10 +27,10 @@ namespace CydaLin.PresentationLayer
             // The layout is refreshed after the tree changes so the new nodes get placed.
             XamDiagram1.RefreshLayout();
         }
-        private void BuildDiagram(BmsGenericNode bmsGenericNode)
+        private void BuildDiagram(TorsatraGenericNode bmsGenericNode)
         {
             GenericDiagramBuilder diag = new GenericDiagramBuilder();
-            diag.DiagramType = BmsDiagramType.WOTreeWithTransactions;
+            diag.DiagramType = TorsatraDiagramType.WOTreeWithTransactions;
 
             // IsChecked is null only for an indeterminate checkbox; that state counts as checked,
             // so operations are shown unless the box is explicitly cleared.

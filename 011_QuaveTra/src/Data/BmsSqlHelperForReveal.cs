@@ -5,6 +5,7 @@ using System.Data.SqlClient;
 using System.Windows;
 using BMScommon;
 using QuaveTra.Utilities;
+using BravoBex.RevealDashboards;
 
 namespace QuaveTra.Data
 {
@@ -14,7 +15,7 @@ namespace QuaveTra.Data
     /// </summary>
     public class BmsSqlHelperForReveal
     {
-        public List<BmsSqlView> GetAllBmsSqlViewsAndStoredProcFromServer(BmsRevealConfigParameters RevealConfigParameters)
+        public List<BmsSqlView> GetAllBmsSqlViewsAndStoredProcFromServer(TorsatraRevealConfigParameters RevealConfigParameters)
         {
             try
             {
@@ -75,7 +76,7 @@ ORDER BY type,
             }
         }
 
-        public int DropSpecificSqlViewOrStoredProcFromServer(BmsRevealConfigParameters RevealConfigParameters, string ViewName, string SqlObjectType)
+        public int DropSpecificSqlViewOrStoredProcFromServer(TorsatraRevealConfigParameters RevealConfigParameters, string ViewName, string SqlObjectType)
         {
             try
             {
@@ -122,7 +123,7 @@ ORDER BY type,
             }
         }
 
-        public int CreateOrUpdateStandardSqlViewsInServer(BmsRevealConfigParameters RevealConfigParameters )
+        public int CreateOrUpdateStandardSqlViewsInServer(TorsatraRevealConfigParameters RevealConfigParameters )
         {
             try
             {
@@ -133,21 +134,21 @@ ORDER BY type,
                                 "Connect Timeout = 15";
 
                 int SuccessfullViewsCreated = 0;
-                BmsStandardViewsCollection BmsStandardViews;
+                TorsatraStandardViewsCollection BmsStandardViews;
 
                 string StdBmsViewsPath = RevealConfigParameters.DashboardsFolderCompletePath + @"\Templates\BmsStd_ViewsForDashboards.bsv";
                 
                 // Without the template file, the built-in set of standard views is used.
                 if (System.IO.File.Exists(StdBmsViewsPath)) 
                 {
-                    BmsStandardViews = SharedXmlSerializerUtility.LoadFromXml<BmsStandardViewsCollection>(StdBmsViewsPath);
+                    BmsStandardViews = SharedXmlSerializerUtility.LoadFromXml<TorsatraStandardViewsCollection>(StdBmsViewsPath);
                 }
                 else
                 {
-                    BmsStandardViews = new BmsStandardViewsCollection(true);
+                    BmsStandardViews = new TorsatraStandardViewsCollection(true);
                 }
 
-                foreach (BmsSqlView BmsSqlViewToDo in BmsStandardViews)
+                foreach (TorsatraSqlView BmsSqlViewToDo in BmsStandardViews)
                 {
                     SqlScriptsExecutor.RunSqlScripts(BmsSqlViewToDo.Query, SqlAdminConnectStr);
                     // A failing script throws out of the loop, so the method returns 0 even though

@@ -1,5 +1,6 @@
 using QuaveTra.Data;
 using QuaveTra.Utilities;
+using BravoBex.RevealDashboards;
 using Reveal.Sdk;
 using Reveal.Sdk.Data;
 using Reveal.Sdk.Data.Microsoft.SqlServer;
@@ -41,9 +42,9 @@ namespace QuaveTra.UI
                     oUserName = "SYSADM",
                     oSysadmPwdVisual = _torsatraRevealConfigParameters.SysadmPwdVisual
                 };
-                RevealSdkSettings.DataSourceProvider = new TorsatraDataSourceProvider()
+                RevealSdkSettings.DataSourceProvider = new BmsDataSourceProvider()
                 {
-                    oTorsatraRevealConfigParameters = _torsatraRevealConfigParameters
+                    oBmsRevealConfigParameters = _torsatraRevealConfigParameters
                 };
                 RevealSdkSettings.DataSources.RegisterMicrosoftSqlServer();
                 // Only editing, adding visualizations and Save As follow EnableEditingDashboard.

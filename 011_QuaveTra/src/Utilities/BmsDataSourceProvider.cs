@@ -10,7 +10,7 @@ namespace QuaveTra.Utilities {
     /// NullReferenceException.
     /// </summary>
     public class BmsDataSourceProvider : IRVDataSourceProvider {
-        public BmsRevealConfigParameters oBmsRevealConfigParameters;
+        public TorsatraRevealConfigParameters oBmsRevealConfigParameters;
         /// <summary>
         /// Global filter changes leave the item as it is.
         /// </summary>

@@ -3,7 +3,7 @@ namespace QuaveTra.Utilities {
     /// Shared settings. DashboardsPermissionsFolderCompletePath is used as a file path, not a
     /// folder.
     /// </summary>
-    public class BmsRevealConfigParameters {
+    public class TorsatraRevealConfigParameters {
         // SQL Server name and database to connect to
         public string SqlServerNameVisual { get; set; }
         public string DatabaseNameVisual { get; set; }

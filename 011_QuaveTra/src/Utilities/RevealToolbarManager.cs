@@ -56,7 +56,7 @@ namespace QuaveTra.Utilities
 
                 // The shared config must be set on DashboardUtility before the list of runnable
                 // dashboards is requested.
-                DashboardUtility._TorsatraRevealConfigParameters = oTorsatraRevealConfigParameters;
+                DashboardUtility._BmsRevealConfigParameters = oTorsatraRevealConfigParameters;
                 List<string> dashboardsAvailableForCurrentUser = DashboardUtility.GetListOfDashboardsCurrentUserCanRun(oCurrentUser);
 
                 // Sorting full paths, subfolders included, sets the button order and so the

@@ -22,7 +22,7 @@ namespace QuaveTra.Utilities {
         /// Must be assigned before any method here is called; a null value throws a
         /// NullReferenceException.
         /// </summary>
-        public static BmsRevealConfigParameters _BmsRevealConfigParameters;
+        public static TorsatraRevealConfigParameters _BmsRevealConfigParameters;
 
         /// <summary>
         /// Get collection of dashboards

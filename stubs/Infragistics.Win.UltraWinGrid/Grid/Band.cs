@@ -164,7 +164,7 @@ namespace Infragistics.Win.UltraWinGrid
         internal void SetPosition(int position) { visiblePosition = position; }
     }
 
-    public class UltraGridColumn
+    public class UltraGridColumn : Infragistics.Win.CalcEngine.IFormulaProvider
     {
         private bool hidden;
         private int width;
@@ -215,6 +215,13 @@ namespace Infragistics.Win.UltraWinGrid
         public object ValueList { get { return valueList; } set { valueList = value; Band?.Grid?.RebuildColumns(); } }
         public object EditorComponent { get; set; }
         public object DefaultCellValue { get; set; }
+
+        private string formula;
+
+        /// <summary>A formula over the band's other columns ([key]); the column shows its value for each row.</summary>
+        public string Formula { get { return formula; } set { formula = value; Band?.Grid?.Invalidate(true); Band?.Grid?.RefreshSummaries(); } }
+
+        public IEnumerable<string> Operands { get { return Band == null ? Enumerable.Empty<string>() : Band.Columns.Where(c => c != this).Select(c => "[" + c.Key + "]").ToList(); } }
         public ButtonDisplayStyle ButtonDisplayStyle { get; set; }
         public ColumnAutoSizeMode AutoSizeMode { get; set; }
         public GroupByMode GroupByMode { get; set; }

@@ -81,8 +81,32 @@ namespace Infragistics.Win.UltraWinGrid
                 }
                 return column.Property.GetValue(ListObject);
             }
+            if (!string.IsNullOrEmpty(column.Formula)) return FormulaValue(column.Formula);
             object v;
             return UnboundValues.TryGetValue(column.Key, out v) ? v : column.DefaultCellValue;
+        }
+
+        /// <summary>The value of a column formula for this row: each [column key] takes this row's value.</summary>
+        private object FormulaValue(string formula)
+        {
+            var expression = System.Text.RegularExpressions.Regex.Replace(formula, @"\[(?://)?([^\]]+)\]", m =>
+            {
+                var col = Band.Columns.Find(m.Groups[1].Value);
+                if (col == null || !string.IsNullOrEmpty(col.Formula)) return m.Value;
+                var value = GetValue(col);
+                if (value == null || value is DBNull) return "0";
+                if (value is string text) return "'" + text.Replace("'", "''") + "'";
+                if (value is DateTime date) return "#" + date.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) + "#";
+                return Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture);
+            });
+            try
+            {
+                return new DataTable().Compute(expression, null);
+            }
+            catch (Exception)
+            {
+                return DBNull.Value;
+            }
         }
 
         internal void SetValue(UltraGridColumn column, object value)

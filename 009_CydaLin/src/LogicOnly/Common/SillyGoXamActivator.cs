@@ -1,8 +1,5 @@
-using CydaLin.CloudManual._Common;
 using CydaLin.LogicOnly.Common;
 using CydaLin.LogicOnly.Enums;
-using CydaLin.LogicOnly.Models;
-using CydaLin.LogicOnly.Repository.Dapper.SqlRepo;
 using Dapper;
 using Northwoods.GoXam;
 using System.Windows.Controls;

@@ -1,10 +1,7 @@
 using CydaLin.LogicOnly.Enums;
-using CydaLin.LogicOnly.Models;
-using CydaLin.LogicOnly.Repository;
 using Northwoods.GoXam.Model;
 using Northwoods.GoXam;
 using System.Windows.Media;
-using CydaLin.CloudManual;
 using System.Windows;
 using System.Windows.Media.Effects;
 
@@ -16,7 +13,7 @@ namespace CydaLin.LogicOnly.Common
         /// Maps a node type to its background brush taken from bmsNodeStyles. A null bmsNodeStyles
         /// throws for every listed type, but not for the fallback branch, which never reads it.
         /// </summary>
-        public static Brush AssignBackgroundToNode(NodeType nodeType, BmsNodeStyles bmsNodeStyles)
+        public static Brush AssignBackgroundToNode(NodeType nodeType, TorsatraNodeStyles bmsNodeStyles)
         {
             switch (nodeType)
             {

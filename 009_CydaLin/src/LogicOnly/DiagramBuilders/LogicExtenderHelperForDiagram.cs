@@ -312,7 +312,7 @@ namespace CydaLin.LogicOnly.DiagramBuilders
                 // ExtraField is merged rather than replaced, so values from several queries
                 // accumulate on one node; an existing key is overwritten.
                 if (node.ExtraField == null) node.ExtraField = new ExpandoObject();
-                IDictionary<string, object> ExtraField = node.ExtraField;
+                IDictionary<string, object> ExtraField = (IDictionary<string, object>)node.ExtraField;
                 foreach (DataColumn column in auxDataTable.Columns)
                 {
                     if (ExtraField.ContainsKey(column.ColumnName))

@@ -5,7 +5,7 @@ namespace CydaLin.LogicOnly.Enums
     /// <summary>
     /// Description text is the display label; the numeric values identify each diagram kind.
     /// </summary>
-    public enum BmsDiagramType
+    public enum TorsatraDiagramType
     {
         /// <summary>
         /// Numbers are explicit so reordering members keeps existing values.

@@ -1,3 +1,4 @@
+using BravoBex.FancyCharts.Common;
 using Infragistics.Controls.Schedules;
 using System;
 
