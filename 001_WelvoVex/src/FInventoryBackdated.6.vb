@@ -155,51 +155,6 @@ ORDER BY D.Account
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Parses a comma-separated site list. Tokens may be wrapped in single quotes, with '' standing
-    ''' for one quote. Example: "'A', 'B''C', D" gives A, B'C and D. Blank entries are skipped, and
-    ''' null or empty input gives an empty list.
-    ''' </summary>
-    Private Shared Function SplitSiteList(sCsv As String) As System.Collections.Generic.List(Of String)
-        Dim oSites As New System.Collections.Generic.List(Of String)
-        If String.IsNullOrEmpty(sCsv) Then Return oSites
-        Dim i As Integer = 0
-        While i < sCsv.Length
-            Dim c As Char = sCsv(i)
-            ' Separators and whitespace between tokens are skipped, so ",," adds no empty entry.
-            If Char.IsWhiteSpace(c) OrElse c = ","c Then
-                i += 1
-            ElseIf c = "'"c Then
-                Dim sb As New System.Text.StringBuilder()
-                i += 1
-                ' An unterminated quote takes the rest of the string as the token. Spaces inside
-                ' quotes are kept.
-                While i < sCsv.Length
-                    If sCsv(i) = "'"c Then
-                        If i + 1 < sCsv.Length AndAlso sCsv(i + 1) = "'"c Then
-                            sb.Append("'"c)
-                            i += 2
-                        Else
-                            i += 1
-                            Exit While
-                        End If
-                    Else
-                        sb.Append(sCsv(i))
-                        i += 1
-                    End If
-                End While
-                oSites.Add(sb.ToString())
-            Else
-                ' An unquoted token runs to the next comma and is trimmed. Any quote inside it is
-                ' kept as a literal character.
-                Dim iEnd As Integer = sCsv.IndexOf(","c, i)
-                If iEnd < 0 Then iEnd = sCsv.Length
-                oSites.Add(sCsv.Substring(i, iEnd - i).Trim())
-                i = iEnd
-            End If
-        End While
-        Return oSites
-    End Function
 
 
 

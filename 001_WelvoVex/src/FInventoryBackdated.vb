@@ -46,7 +46,7 @@ Partial Public Class FInventoryBackdated
     Dim oSelectedSites As List(Of String) = New List(Of String)
     Dim oSelectedSitesCSV As String = ""
 
-    Private _FreezeGridColumns As Boolean
+    Private FreezeGridColumns As Boolean
 
     ''' <summary>
     ''' Designer controls exist only after InitializeComponent has run, so any code added here that

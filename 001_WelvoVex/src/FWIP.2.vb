@@ -9,8 +9,6 @@ Imports Infragistics.Win.UltraWinGrid
 Partial Public Class FWIP
     Inherits System.Windows.Forms.Form
 
-    Private Property m_Progress As FProgress
-
     Private Sub REFRESH_WIP()
         Try
             'INITIALIZE

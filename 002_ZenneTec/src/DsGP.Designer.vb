@@ -79,8 +79,8 @@ Partial Public Class DsGP
             If (Not (ds.Tables("ACCOUNT_PERIOD")) Is Nothing) Then
                 MyBase.Tables.Add(New ACCOUNT_PERIODDataTable(ds.Tables("ACCOUNT_PERIOD")))
             End If
-            If (Not (ds.Tables("BMS_GROSS_PROFIT")) Is Nothing) Then
-                MyBase.Tables.Add(New DW_GROSS_PROFITDataTable(ds.Tables("BMS_GROSS_PROFIT")))
+            If (Not (ds.Tables("TORSATRA_GROSS_PROFIT")) Is Nothing) Then
+                MyBase.Tables.Add(New DW_GROSS_PROFITDataTable(ds.Tables("TORSATRA_GROSS_PROFIT")))
             End If
             If (Not (ds.Tables("DW_GROSS_PROFIT_SUMMARY")) Is Nothing) Then
                 MyBase.Tables.Add(New DW_GROSS_PROFIT_SUMMARYDataTable(ds.Tables("DW_GROSS_PROFIT_SUMMARY")))
@@ -163,7 +163,7 @@ Partial Public Class DsGP
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0"),  _
      Global.System.ComponentModel.Browsable(false),  _
      Global.System.ComponentModel.DesignerSerializationVisibility(Global.System.ComponentModel.DesignerSerializationVisibility.Content)>  _
-    Public ReadOnly Property BMS_GROSS_PROFIT() As DW_GROSS_PROFITDataTable
+    Public ReadOnly Property TORSATRA_GROSS_PROFIT() As DW_GROSS_PROFITDataTable
         Get
             Return Me.tableDW_GROSS_PROFIT
         End Get
@@ -282,8 +282,8 @@ Partial Public Class DsGP
             If (Not (ds.Tables("ACCOUNT_PERIOD")) Is Nothing) Then
                 MyBase.Tables.Add(New ACCOUNT_PERIODDataTable(ds.Tables("ACCOUNT_PERIOD")))
             End If
-            If (Not (ds.Tables("BMS_GROSS_PROFIT")) Is Nothing) Then
-                MyBase.Tables.Add(New DW_GROSS_PROFITDataTable(ds.Tables("BMS_GROSS_PROFIT")))
+            If (Not (ds.Tables("TORSATRA_GROSS_PROFIT")) Is Nothing) Then
+                MyBase.Tables.Add(New DW_GROSS_PROFITDataTable(ds.Tables("TORSATRA_GROSS_PROFIT")))
             End If
             If (Not (ds.Tables("DW_GROSS_PROFIT_SUMMARY")) Is Nothing) Then
                 MyBase.Tables.Add(New DW_GROSS_PROFIT_SUMMARYDataTable(ds.Tables("DW_GROSS_PROFIT_SUMMARY")))
@@ -356,7 +356,7 @@ Partial Public Class DsGP
                 Me.tableACCOUNT_PERIOD.InitVars
             End If
         End If
-        Me.tableDW_GROSS_PROFIT = CType(MyBase.Tables("BMS_GROSS_PROFIT"),DW_GROSS_PROFITDataTable)
+        Me.tableDW_GROSS_PROFIT = CType(MyBase.Tables("TORSATRA_GROSS_PROFIT"),DW_GROSS_PROFITDataTable)
         If (initTable = true) Then
             If (Not (Me.tableDW_GROSS_PROFIT) Is Nothing) Then
                 Me.tableDW_GROSS_PROFIT.InitVars
@@ -442,7 +442,7 @@ Partial Public Class DsGP
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-    Private Function ShouldSerializeBMS_GROSS_PROFIT() As Boolean
+    Private Function ShouldSerializeTORSATRA_GROSS_PROFIT() As Boolean
         Return false
     End Function
     
@@ -531,11 +531,38 @@ Partial Public Class DsGP
         Me.GP_1.DIST_NET_LABORColumn.Expression = "DIST_LABOR_COST - PRIOR_DIST_LABOR"
         Me.GP_1.DIST_NET_BURDENColumn.Expression = "DIST_BURDEN_COST - PRIOR_DIST_BURDEN"
         Me.GP_1.DIST_NET_SERVICEColumn.Expression = "DIST_SERVICE_COST - PRIOR_DIST_SERVICE"
-        Me.BMS_GROSS_PROFIT.GPColumn.Expression = "SALES_AMOUNT-COST"
-        Me.BMS_GROSS_PROFIT.GP_PERCENTColumn.Expression = "iif (SALES_AMOUNT<>0,(SALES_AMOUNT-COST)/SALES_AMOUNT,0)"
+        Me.TORSATRA_GROSS_PROFIT.GPColumn.Expression = "SALES_AMOUNT-COST"
+        Me.TORSATRA_GROSS_PROFIT.GP_PERCENTColumn.Expression = "iif (SALES_AMOUNT<>0,(SALES_AMOUNT-COST)/SALES_AMOUNT,0)"
         Me.GP_MFG.TOTAL_COSTColumn.Expression = "ACT_MATERIAL_COST + ACT_LABOR_COST + ACT_BURDEN_COST + ACT_SERVICE_COST"
         Me.GP_MFG.GrossProfitAmountColumn.Expression = "SalesAmount - TOTAL_COST"
     End Sub
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub CURRENCYRowChangeEventHandler(ByVal sender As Object, ByVal e As CURRENCYRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub SHIPMENT_DETAILRowChangeEventHandler(ByVal sender As Object, ByVal e As SHIPMENT_DETAILRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub GP_2RowChangeEventHandler(ByVal sender As Object, ByVal e As GP_2RowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub GP_1RowChangeEventHandler(ByVal sender As Object, ByVal e As GP_1RowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub ACCOUNT_PERIODRowChangeEventHandler(ByVal sender As Object, ByVal e As ACCOUNT_PERIODRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub DW_GROSS_PROFITRowChangeEventHandler(ByVal sender As Object, ByVal e As DW_GROSS_PROFITRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub DW_GROSS_PROFIT_SUMMARYRowChangeEventHandler(ByVal sender As Object, ByVal e As DW_GROSS_PROFIT_SUMMARYRowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub SHIPTO_INFORowChangeEventHandler(ByVal sender As Object, ByVal e As SHIPTO_INFORowChangeEvent)
+    
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
+    Public Delegate Sub GP_MFGRowChangeEventHandler(ByVal sender As Object, ByVal e As GP_MFGRowChangeEvent)
     
     '''<summary>
     '''Represents the strongly named DataTable class.

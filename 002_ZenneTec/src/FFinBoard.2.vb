@@ -14,7 +14,6 @@ Partial Public Class FFinBoard
 
   Private WithEvents m_Progress As FProgress
 
-  Private Property oAllControlsLoaded As Boolean
 
   Private Sub FFinBoard_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

@@ -219,9 +219,9 @@ Public Class AppVersionCtrol
             End If
 
             'TORSATRA Official App 
-            Dim BCC As New BlobContainerClient(New System.Uri(oAzureContainerMainAppUpdateUrl), Nothing)
+            Dim BCC As New BlobContainerClient(New System.Uri(oAzureContainerMainAppUpdateUrl), CType(Nothing, BlobClientOptions))
             If IsCustomApp Then 'Custom app
-                BCC = New BlobContainerClient(New System.Uri(oAzureContainerCustomAddOnsUpdateUrl), Nothing)
+                BCC = New BlobContainerClient(New System.Uri(oAzureContainerCustomAddOnsUpdateUrl), CType(Nothing, BlobClientOptions))
             End If
 
             Dim blobs = BCC.GetBlobs().Where(Function(x) x.Name.Contains(AzureFileNamePrefix))
@@ -267,7 +267,7 @@ Public Class AppVersionCtrol
 
     Public Sub VerifyAddOnsVersionFromAzure(oAddOnsUpdateUrl As String, DestinationFolder As String)
         Try
-            Dim blobClient = New BlobContainerClient(New System.Uri(oAddOnsUpdateUrl), Nothing)
+            Dim blobClient = New BlobContainerClient(New System.Uri(oAddOnsUpdateUrl), CType(Nothing, BlobClientOptions))
             ' Only names starting with "TORSATRAAddOn" count as add-ons; every other match sets the
             ' dashboards flag.
             Dim blobs = blobClient.GetBlobs().Where(Function(x) (x.Name.StartsWith("TORSATRAAddOn") Or x.Name.EndsWith("rdash") Or x.Name.EndsWith("dei") Or x.Name.EndsWith("bsv")))

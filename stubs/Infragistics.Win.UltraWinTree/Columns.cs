@@ -172,7 +172,7 @@ namespace Infragistics.Win.UltraWinTree
             foreach (var node in tree.AllNodes())
             {
                 if (mode == ColumnAutoSizeMode.VisibleNodes && !node.IsShownInView()) continue;
-                width = Math.Max(width, System.Windows.Forms.TextRenderer.MeasureText(node.Cells[column].Text, tree.Font).Width);
+                width = Math.Max(width, System.Windows.Forms.TextRenderer.MeasureText(node.Cells.TextOf(column), tree.Font).Width);
             }
             LayoutInfo.PreferredLabelSize = new Size(width + 8, LayoutInfo.PreferredLabelSize.Height);
             LayoutInfo.PreferredCellSize = new Size(width + 8, LayoutInfo.PreferredCellSize.Height);
@@ -258,7 +258,7 @@ namespace Infragistics.Win.UltraWinTree
                 }
                 catch (Exception ex) when (ex is FormatException || ex is InvalidCastException || ex is OverflowException)
                 {
-                    Node.Control?.OnDataError(new DataErrorEventArgs(this, ex.Message));
+                    Node.Tree?.RaiseDataError(new DataErrorEventArgs(this, ex.Message));
                     return;
                 }
                 this.value = converted;
@@ -272,9 +272,9 @@ namespace Infragistics.Win.UltraWinTree
             return Convert.ChangeType(value, System.Nullable.GetUnderlyingType(type) ?? type, culture);
         }
 
-        public void Activate() => Node.Control?.ActivateCell(this);
-        public void BeginEdit() => Node.Control?.BeginEdit(this);
-        public void EndEdit(bool cancelEdit) => Node.Control?.EndEdit(cancelEdit);
+        public void Activate() => Node.Tree?.ActivateCell(this);
+        public void BeginEdit() => Node.Tree?.BeginEdit(this);
+        public void EndEdit(bool cancelEdit) => Node.Tree?.EndEdit(cancelEdit);
     }
 
     /// <summary>A node's cells: one per column of the tree's root column set, made when first asked for.</summary>
@@ -289,7 +289,7 @@ namespace Infragistics.Win.UltraWinTree
         }
 
         private TreeColumnsCollection Columns =>
-            node.Control?.ColumnSettings.RootColumnSet.Columns ?? throw new InvalidOperationException("The node is in no tree, so it has no cells.");
+            node.Tree?.ColumnSettings.RootColumnSet.Columns ?? throw new InvalidOperationException("The node is in no tree, so it has no cells.");
 
         public UltraTreeNodeCell this[string key] => this[Columns[key]];
         public UltraTreeNodeCell this[int index] => this[Columns[index]];
@@ -304,7 +304,13 @@ namespace Infragistics.Win.UltraWinTree
             }
         }
 
-        public bool Exists(string key) => node.Control?.ColumnSettings.RootColumnSet.Columns.Exists(key) == true;
+        /// <summary>The column's cell if it was made, else null.</summary>
+        internal UltraTreeNodeCell Find(UltraTreeNodeColumn column) =>
+            cells.TryGetValue(column.Key ?? "", out var cell) && cell.Column == column ? cell : null;
+
+        internal string TextOf(UltraTreeNodeColumn column) => Find(column)?.Text ?? column.Display(null);
+
+        public bool Exists(string key) => node.Tree?.ColumnSettings.RootColumnSet.Columns.Exists(key) == true;
 
         /// <summary>The cells that hold a value, without making cells for the others.</summary>
         internal IEnumerable<UltraTreeNodeCell> Filled => cells.Values.Where(c => c.Value != null && !(c.Value is DBNull));

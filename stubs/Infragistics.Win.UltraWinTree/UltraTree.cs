@@ -66,6 +66,7 @@ namespace Infragistics.Win.UltraWinTree
         public ShowExpansionIndicator ShowExpansionIndicator { get => showExpansionIndicator; set { showExpansionIndicator = value; Changed?.Invoke(); } }
         public Appearance NodeAppearance { get => nodeAppearance ?? (nodeAppearance = new Appearance()); set { nodeAppearance = value; Changed?.Invoke(); } }
         internal Appearance OwnNodeAppearance => nodeAppearance;
+        public bool HasNodeAppearance => nodeAppearance != null;
         public int ItemHeight { get => itemHeight; set { itemHeight = value; Changed?.Invoke(); } }
         public Appearance ActiveNodeAppearance { get; set; } = new Appearance();
         public Appearance SelectedNodeAppearance { get; set; } = new Appearance();
@@ -85,6 +86,15 @@ namespace Infragistics.Win.UltraWinTree
         public Size ImageSize { get; set; }
         public NodeDoubleClickAction NodeDoubleClickAction { get; set; }
         public AllowAutoDragExpand AllowAutoDragExpand { get; set; }
+
+        public void ResetAppearances()
+        {
+            nodeAppearance = null;
+            ActiveNodeAppearance = new Appearance();
+            SelectedNodeAppearance = new Appearance();
+            HotTrackingNodeAppearance = new Appearance();
+            Changed?.Invoke();
+        }
     }
 
     public class UltraTree : TreeView, ISupportInitialize
@@ -442,6 +452,11 @@ namespace Infragistics.Win.UltraWinTree
             Controls.Add(editor);
             editor.Focus();
             AfterCellEnterEditMode?.Invoke(this, new AfterCellEnterEditModeEventArgs(cell));
+        }
+
+        internal void EndEdit(UltraTreeNode node, bool cancel)
+        {
+            if (editingCell?.Node == node) EndEdit(cancel);
         }
 
         internal void EndEdit(bool cancel)

@@ -58,7 +58,7 @@ namespace Infragistics.Win.UltraWinTree
             }
         }
 
-        public string Text { get => text; set { text = value; Changed(); } }
+        public string Text { get => text ?? ""; set { text = value; Changed(); } }
         public object Tag { get; set; }
         public TreeNodesCollection Nodes { get; }
         public TreeNodeCellsCollection Cells { get; }
@@ -103,10 +103,10 @@ namespace Infragistics.Win.UltraWinTree
             foreach (var child in Nodes.ToList()) child.CollapseAll();
         }
 
-        public CheckState CheckedState { get => checkState; set => SetCheckedState(value, true); }
+        public CheckState CheckedState { get => checkState; set => SetCheckedState(value, true, true); }
 
         /// <summary>Sets the check state and raises AfterCheck; a Synchronized node passes it on to its children and sums it up in its parents.</summary>
-        internal void SetCheckedState(CheckState value, bool down)
+        private void SetCheckedState(CheckState value, bool down, bool up)
         {
             if (value == checkState) return;
             checkState = value;
@@ -122,12 +122,12 @@ namespace Infragistics.Win.UltraWinTree
             tree.RaiseAfterCheck(new NodeEventArgs(this));
             if (tree.EffectiveNodeStyle(this) != NodeStyle.Synchronized) return;
             if (down && value != CheckState.Indeterminate)
-                foreach (var child in Nodes.ToList()) child.SetCheckedState(value, true);
+                foreach (var child in Nodes.ToList()) child.SetCheckedState(value, true, false);
             var parent = Parent;
-            if (parent != null)
+            if (up && parent != null)
             {
                 var states = parent.Nodes.Select(n => n.CheckedState).Distinct().ToList();
-                parent.SetCheckedState(states.Count == 1 ? states[0] : CheckState.Indeterminate, false);
+                parent.SetCheckedState(states.Count == 1 ? states[0] : CheckState.Indeterminate, false, true);
             }
         }
 
@@ -214,6 +214,7 @@ namespace Infragistics.Win.UltraWinTree
         public void BringCellIntoView(UltraTreeNodeColumn column) => BringIntoView();
         public void ActivateCell(UltraTreeNodeColumn column) => Cells[column].Activate();
         public void BeginCellEdit(UltraTreeNodeColumn column) => Cells[column].BeginEdit();
+        public void EndCellEdit(bool cancelEdit) => Tree?.EndEdit(this, cancelEdit);
     }
 
     /// <summary>A node's images: Image or Icon objects, or keys/indexes into the tree's ImageList.</summary>

@@ -62,7 +62,7 @@ namespace SqlServerStandIn
             catch (Exception e) when (IsSqlError(e)) { Error(e, line); return false; }
         }
 
-        static bool IsSqlError(Exception e) => e is TdsException or SqliteException or NotSupportedException or FormatException or InvalidCastException or OverflowException;
+        static bool IsSqlError(Exception e) => e is not (ReturnSignal or LoopSignal or NestedFailure);
 
         void Done(int status, int curCmd, long count) =>
             w.Done(DoneToken, Tds.DoneMore | status | (noCount || status == Tds.DoneError ? 0 : Tds.DoneCount) | (tranCount > 0 ? Tds.DoneInXact : 0), curCmd, count);
@@ -334,7 +334,7 @@ namespace SqlServerStandIn
         {
             if (t.IsString)
             {
-                int max = rows.Max(r => r[i] == null ? 0 : t.TryFromStore(r[i], out var v) ? ((string)v).Length : 0);
+                int max = rows.Select(r => r[i] != null && t.TryFromStore(r[i], out var v) ? ((string)v).Length : 0).DefaultIfEmpty(0).Max();
                 bool ansi = t.Wire == Wire.Ansi && rows.All(r => r[i] == null || t.TryFromStore(r[i], out var v) && Tds.Ansi.GetString(Tds.Ansi.GetBytes((string)v)) == (string)v);
                 if (!ansi && t.Wire == Wire.Ansi) t = t with { Name = t.Name == "char" ? "nchar" : "nvarchar" };
                 if (t.Len >= 0 && max > t.Len) t = t with { Len = max };
@@ -343,7 +343,7 @@ namespace SqlServerStandIn
             }
             if (t.Name == "varbinary" && t.Len >= 0)
             {
-                int max = rows.Max(r => r[i] is byte[] b ? b.Length : 0);
+                int max = rows.Select(r => r[i] is byte[] b ? b.Length : 0).DefaultIfEmpty(0).Max();
                 t = t with { Len = max > 8000 ? -1 : Math.Max(Math.Max(max, t.Len), 1) };
             }
             return t;

@@ -40,6 +40,8 @@ namespace SqlServerStandIn
             c.CreateFunction("tsql_replace", (object s, object a, object b) => N(s) == null || N(a) == null || N(b) == null ? null : Str(a).Length == 0 ? Str(s) : Regex.Replace(Str(s), Regex.Escape(Str(a)), Str(b).Replace("$", "$$"), RegexOptions.IgnoreCase), true);
             c.CreateFunction("tsql_left", (object s, long n) => N(s) == null ? null : Str(s).Substring(0, (int)Math.Clamp(n, 0, Str(s).Length)), true);
             c.CreateFunction("tsql_right", (object s, long n) => N(s) == null ? null : Str(s).Substring(Str(s).Length - (int)Math.Clamp(n, 0, Str(s).Length)), true);
+            c.CreateFunction("tsql_stuff", (object s, long start, long len, object r) => N(s) == null || start < 1 || start > Str(s).Length || len < 0 ? null
+                : Str(s).Remove((int)start - 1, (int)Math.Min(len, Str(s).Length - start + 1)).Insert((int)start - 1, N(r) == null ? "" : Str(r)), true);
             c.CreateFunction("tsql_replicate", (object s, long n) => N(s) == null || n < 0 ? null : string.Concat(Enumerable.Repeat(Str(s), (int)n)), true);
             c.CreateFunction("tsql_round", (object x, long n, long trunc) => Round(N(x), n, trunc != 0), true);
             c.CreateFunction("tsql_ceiling", (double? x) => x == null ? null : (double?)Math.Ceiling(x.Value), true);

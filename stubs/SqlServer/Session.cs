@@ -32,7 +32,7 @@ namespace SqlServerStandIn
             lock (gate)
             {
                 using var cmd = s.Db.CreateCommand();
-                cmd.CommandText = "SELECT count(*) FROM sqlite_master WHERE name NOT LIKE '\\_\\_%' ESCAPE '\\'";
+                cmd.CommandText = "SELECT count(*) FROM sqlite_master WHERE type IN ('table', 'view') AND substr(name, 1, 2) <> '__'";
                 if ((long)cmd.ExecuteScalar() == 0 && File.Exists(schemaPath)) s.RunScript(File.ReadAllText(schemaPath));
             }
         }
@@ -303,9 +303,7 @@ CREATE TEMP VIEW IF NOT EXISTS ""INFORMATION_SCHEMA.VIEWS"" AS
 
         static (int, string) Map(SqliteException q)
         {
-            var m = q.Message;
-            var i = m.IndexOf("': ", StringComparison.Ordinal);
-            if (m.StartsWith("SQLite Error")) m = i >= 0 ? m.Substring(i + 3) : m;
+            var m = Regex.Replace(q.Message, @"^SQLite Error \d+: '(.*)'\.?$", "$1", RegexOptions.Singleline);
             Match x;
             if ((x = Regex.Match(m, @"no such table: (?:\w+\.)?(.+)$")).Success) return (208, $"Invalid object name '{x.Groups[1].Value}'.");
             if ((x = Regex.Match(m, @"no such column: (.+)$")).Success) return (207, $"Invalid column name '{x.Groups[1].Value.Split('.').Last()}'.");

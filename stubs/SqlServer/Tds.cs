@@ -135,10 +135,10 @@ namespace SqlServerStandIn
                 case 0x23: case 0x63: case 0x22:
                     {
                         Int(); if (t != 0x22) Bytes(5);
-                        int ptr = Byte();
-                        if (ptr == 0) return (t == 0x22 ? TType.VarBinary(-1) : TType.NVarChar(-1), null);
-                        Bytes(ptr); Bytes(8); var bytes = Bytes(Int());
-                        return t == 0x22 ? (TType.VarBinary(-1), bytes) : (TType.NVarChar(-1), t == 0x63 ? Encoding.Unicode.GetString(bytes) : Tds.Ansi.GetString(bytes));
+                        int n = Int();
+                        var bytes = n < 0 ? null : Bytes(n);
+                        var ty = t == 0x22 ? TType.VarBinary(-1) : TType.NVarChar(-1);
+                        return (ty, bytes == null ? null : t == 0x22 ? bytes : t == 0x63 ? Encoding.Unicode.GetString(bytes) : (object)Tds.Ansi.GetString(bytes));
                     }
                 default: throw new TdsException($"The SQL Server stand-in can't read a parameter of TDS type 0x{t:X2}.");
             }

@@ -142,7 +142,12 @@ namespace SqlServerStandIn
 
         Q Spec(QuerySpecification qs, Scope parent)
         {
-            if (qs.ForClause != null) throw No(qs.ForClause, "FOR XML/JSON");
+            // FOR XML PATH('') of one unnamed column joins the values into one text.
+            bool concat = qs.ForClause != null;
+            if (concat && !(qs.ForClause is XmlForClause xf && xf.Options.Count == 1 && xf.Options[0].OptionKind == XmlForClauseOptions.Path
+                && string.IsNullOrEmpty(xf.Options[0].Value?.Value) && qs.SelectElements.Count == 1
+                && qs.SelectElements[0] is SelectScalarExpression { ColumnName: null or { Value: "text()" } }))
+                throw No(qs.ForClause, "this FOR XML/JSON");
             var sc = new Scope(parent);
             string from = qs.FromClause == null ? "" : " FROM " + string.Join(", ", qs.FromClause.TableReferences.Select(t => Table(t, sc)));
             var sel = new List<string>();
@@ -207,6 +212,9 @@ namespace SqlServerStandIn
                 sb.Append(" LIMIT ").Append(lim);
             }
             else sb.Append(Offset(qs.OffsetClause, sc));
+            if (concat)
+                return new Q("SELECT group_concat(replace(replace(replace(" + Quote(cols[0].Name) + ", '&', '&amp;'), '<', '&lt;'), '>', '&gt;'), '') FROM (" + sb + ")",
+                    new List<Col> { new Col("__c1", TType.NVarChar(-1)) }, new List<bool> { true });
             return new Q(sb.ToString(), cols, anon);
         }
 
@@ -232,6 +240,7 @@ namespace SqlServerStandIn
                     {
                         var l = Table(j.FirstTableReference, sc);
                         var r = Table(j.SecondTableReference, sc);
+                        if (j.SecondTableReference is JoinTableReference) r = "(" + r + ")";
                         var kind = j.QualifiedJoinType switch
                         {
                             QualifiedJoinType.Inner => " INNER JOIN ",
@@ -242,7 +251,7 @@ namespace SqlServerStandIn
                         return l + kind + r + " ON " + Bool(j.SearchCondition, sc);
                     }
                 case UnqualifiedJoin u when u.UnqualifiedJoinType == UnqualifiedJoinType.CrossJoin:
-                    return Table(u.FirstTableReference, sc) + " CROSS JOIN " + Table(u.SecondTableReference, sc);
+                    return Table(u.FirstTableReference, sc) + " CROSS JOIN " + (u.SecondTableReference is JoinTableReference ? "(" + Table(u.SecondTableReference, sc) + ")" : Table(u.SecondTableReference, sc));
                 case JoinParenthesisTableReference p: return "(" + Table(p.Join, sc) + ")";
                 case QueryDerivedTable d:
                     {
@@ -434,7 +443,8 @@ namespace SqlServerStandIn
         }
 
         string Arg(FunctionCall f, int i, Scope sc) => Expr(f.Parameters[i], sc, out _);
-        static string Part(ScalarExpression e) => e is ColumnReferenceExpression c && c.MultiPartIdentifier?.Count == 1 ? "'" + c.MultiPartIdentifier.Identifiers[0].Value + "'" : e is StringLiteral sl ? "'" + sl.Value + "'" : throw No(e, "a date part");
+        static string Part(ScalarExpression e) => e is StringLiteral sl ? "'" + sl.Value + "'"
+            : System.Text.RegularExpressions.Regex.IsMatch(Text(e), @"^[A-Za-z]+$") ? "'" + Text(e) + "'" : throw No(e, "a date part");
 
         string Function(FunctionCall f, Scope sc, out TType t)
         {
@@ -461,6 +471,7 @@ namespace SqlServerStandIn
                 case "CHARINDEX": t = TType.Int; sql = "tsql_charindex(" + Arg(f, 0, sc) + ", " + Arg(f, 1, sc) + ", " + (p.Count > 2 ? Arg(f, 2, sc) : "1") + ")"; break;
                 case "REPLACE": t = TType.NVarChar(8000); sql = Simple("tsql_replace"); break;
                 case "LTRIM": case "RTRIM": case "TRIM": case "UPPER": case "LOWER": sql = name.ToLowerInvariant() + "(" + Expr(p[0], sc, out t) + ")"; break;
+                case "STUFF": t = TType.NVarChar(8000); sql = Simple("tsql_stuff"); break;
                 case "REPLICATE": t = TType.NVarChar(8000); sql = Simple("tsql_replicate"); break;
                 case "SPACE": t = TType.VarChar(8000); sql = "tsql_replicate(' ', " + Arg(f, 0, sc) + ")"; break;
                 case "CHAR": case "NCHAR": t = TType.NChar(1); sql = Simple("char"); break;

@@ -9,6 +9,9 @@ using System.Xml.Serialization;
 using Graphs.DataLayer;
 using Infragistics.Windows.DataPresenter;
 using Graphs.BusinessLayer.Builders;
+using Graphs.BusinessLayer.ViewModels;
+using CydaLin.LogicOnly.DiagramBuilders;
+using NodeType = CydaLin.LogicOnly.Enums.NodeType;
 
 namespace Graphs.PresentationLayer
 {
@@ -17,6 +20,8 @@ namespace Graphs.PresentationLayer
     /// </summary>
     public partial class UcGoXamGeneric : UserControl
     {
+        // The XAML names the view model in its resources, which gives no field: it is read from there.
+        private GenericViewModel viewModel => (GenericViewModel)FindResource("viewModel");
 
         public UcGoXamGeneric()
         {
@@ -156,7 +161,7 @@ namespace Graphs.PresentationLayer
 
             // The builder fills bmsGenericNode's children in place. The conversion below depends
             // on it, so it must run first.
-            builderGenericTree.Step_0_BuildDiagramMainController(viewModel.bmsGenericNode);
+            builderGenericTree.Step_0_InitializeDiagramBuilder(viewModel.bmsGenericNode, false, true);
 
             BmsGenericNodeConverterToGoXamDiagram bmsGenericNodeConverterToGoXamDiagram = new BmsGenericNodeConverterToGoXamDiagram();
 

@@ -1,0 +1,53 @@
+Namespace DsConfigTableAdapters
+
+    '''<summary>
+    '''Represents the connection and command used to retrieve the AG table.
+    '''</summary>
+    Public Class AGTableAdapter
+        Inherits Global.System.ComponentModel.Component
+
+        Private _connection As Global.System.Data.SqlClient.SqlConnection
+
+        Public Property ClearBeforeFill As Boolean = True
+
+        Friend Property Connection() As Global.System.Data.SqlClient.SqlConnection
+            Get
+                If (Me._connection Is Nothing) Then
+                    Me._connection = New Global.System.Data.SqlClient.SqlConnection(Global.WelvoVex.My.MySettings.Default.Cstring)
+                End If
+                Return Me._connection
+            End Get
+            Set
+                Me._connection = value
+            End Set
+        End Property
+
+        Public Overloads Overridable Function Fill(ByVal dataTable As DsConfig.AGDataTable) As Integer
+            Dim command As New Global.System.Data.SqlClient.SqlCommand("SELECT SERIAL_NO, ACTIVATION_KEY, CONFIGURATION_KEY, ID, DBVERSION, GETDATE() AS CurrentDateFromDB, COMPANY_NAME FROM APPLICATION_GLOBAL", Me.Connection)
+            If (Me.ClearBeforeFill = true) Then
+                dataTable.Clear
+            End If
+            Using adapter As New Global.System.Data.SqlClient.SqlDataAdapter(command)
+                Return adapter.Fill(dataTable)
+            End Using
+        End Function
+    End Class
+
+    '''<summary>
+    '''Update order and connection of the designer's TableAdapterManager component.
+    '''</summary>
+    Public Class TableAdapterManager
+        Inherits Global.System.ComponentModel.Component
+
+        Public Enum UpdateOrderOption
+            InsertUpdateDelete = 0
+            UpdateInsertDelete = 1
+        End Enum
+
+        Public Property UpdateOrder As UpdateOrderOption
+
+        Public Property BackupDataSetBeforeUpdate As Boolean
+
+        Public Property Connection As Global.System.Data.SqlClient.SqlConnection
+    End Class
+End Namespace

@@ -1,0 +1,22 @@
+Namespace DsTraceFixTableAdapters
+
+    '''<summary>
+    '''Update order and connection of the designer's TableAdapterManager component.
+    '''</summary>
+    Public Class TableAdapterManager
+        Inherits Global.System.ComponentModel.Component
+
+        Public Enum UpdateOrderOption
+            InsertUpdateDelete = 0
+            UpdateInsertDelete = 1
+        End Enum
+
+        Public Property UpdateOrder As UpdateOrderOption
+
+        Public Property BackupDataSetBeforeUpdate As Boolean
+
+        Public Property Connection As Global.System.Data.SqlClient.SqlConnection
+
+        Public Property TRACE_INV_TRANS_FOR_UPDATETableAdapter As TRACE_INV_TRANS_FOR_UPDATETableAdapter
+    End Class
+End Namespace
