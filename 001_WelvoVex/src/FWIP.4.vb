@@ -47,7 +47,7 @@ Partial Public Class FWIP
         ' first so the formatting applies to the current WIP_CALC rows.
         If AppSettings.ExtendedQueries.Count > 0 Then
             Me.DGV_WIP.DataBind()
-            FormatGridAfterPostProcessing(AppSettings.AppModule.Wip, Me.DsWIP.WIP_CALC, Me.DGV_WIP, oCSTRING_WIP_SYSADM)
+            FormatGridAfterPostProcessing(Settings_Bdi.AppModule.WIP, Me.DsWIP.WIP_CALC, Me.DGV_WIP, oCSTRING_WIP_SYSADM)
         End If
 
         m_Progress.Close()

@@ -22,17 +22,4 @@ Partial Public Class FReportBuilder
     Private WithEvents _frmOutlookCRM1_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
     Private WithEvents _frmOutlookCRM1_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
     Private WithEvents _frmOutlookCRM1_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
-
-    ''' <summary>
-    ''' Both base account properties start as Nothing, not an empty string, until a value is
-    ''' assigned. Code that reads them first has to handle Nothing.
-    ''' </summary>
-    Private Property oBaseAccId As String
-    Private Property oBaseAccDesc As String
-    ''' <summary>
-    ''' Int16 holds only -32768 to 32767. Converting a larger Integer coordinate into these
-    ''' properties overflows instead of being clipped.
-    ''' </summary>
-    Private Property Last_Click_ContextMenu_X As Int16
-    Private Property Last_Click_ContextMenu_Y As Int16
 End Class

@@ -367,14 +367,6 @@ Partial Public Class FReportBuilder
 #End Region
 
 
-  Private Property oBaseAccId As String
-  Private Property oBaseAccDesc As String
-
-
-#Region "CONTEXT MENU STRIP"
-  Private Property Last_Click_ContextMenu_X As Int16
-  Private Property Last_Click_ContextMenu_Y As Int16
-#End Region
 
 
 #Region "ACCOUNT GROUP ACTION"

@@ -9,9 +9,6 @@ Imports System.ComponentModel
 Partial Public Class FReportBuilder
     Inherits System.Windows.Forms.Form
 
-    Private Property Last_Click_ContextMenu_X As Short
-    Private Property Last_Click_ContextMenu_Y As Short
-    Private Property SourceControlForDrapAndDrop As System.Windows.Forms.Control
 
 #Region " EXTERNAL: WHERE USED GROUPS + DELETE GROUP "
     Private Sub EXPAND_SELECTED_Click(sender As Object, e As EventArgs) Handles EXPAND_SELECTED.Click

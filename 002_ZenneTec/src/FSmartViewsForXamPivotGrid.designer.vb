@@ -33,7 +33,7 @@ Partial Class FSmartViewsForXamPivotGrid
         Dim Appearance1 As Infragistics.Win.Appearance = New Infragistics.Win.Appearance()
         Me.DGV_SMARTVIEWS = New Infragistics.Win.UltraWinGrid.UltraGrid()
         Me.SMART_VEWSBindingSource = New System.Windows.Forms.BindingSource(Me.components)
-        Me.DsSmartViews = New ZenneTec.DsSmartViews()
+        Me.DsSmartViews = New TorroRo.DsSmartViews()
         Me.TB_NAME = New Infragistics.Win.UltraWinEditors.UltraTextEditor()
         Me.Btn_Save = New Infragistics.Win.Misc.UltraButton()
         Me.LBL_NAME = New System.Windows.Forms.Label()
@@ -188,7 +188,7 @@ Partial Class FSmartViewsForXamPivotGrid
 
     Friend WithEvents DGV_SMARTVIEWS As Infragistics.Win.UltraWinGrid.UltraGrid
     Friend WithEvents SMART_VEWSBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents DsSmartViews As ZenneTec.DsSmartViews
+    Friend WithEvents DsSmartViews As TorroRo.DsSmartViews
     Friend WithEvents TB_NAME As Infragistics.Win.UltraWinEditors.UltraTextEditor
     Friend WithEvents Btn_Save As Infragistics.Win.Misc.UltraButton
     Friend WithEvents LBL_NAME As System.Windows.Forms.Label

@@ -8,8 +8,6 @@ Imports Infragistics.Win.UltraWinGrid
 Partial Public Class F_GP
     Inherits System.Windows.Forms.Form
 
-    Private Property m_Progress As FProgress
-
 #Region "Infra Grid: Common Filtering"
 #End Region
 

@@ -6,7 +6,7 @@ Partial Public Class Ds
     
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-    Friend Sub InitVars(ByVal initTable As Boolean)
+    Friend Overloads Sub InitVars(ByVal initTable As Boolean)
 	        Me.tableRECEIVABLE_aux_update_printed = CType(MyBase.Tables("RECEIVABLE_aux_update_printed"),RECEIVABLE_aux_update_printedDataTable)
         If (initTable = true) Then
             If (Not (Me.tableRECEIVABLE_aux_update_printed) Is Nothing) Then

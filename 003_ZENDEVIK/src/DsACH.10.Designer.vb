@@ -4,58 +4,58 @@ Option Explicit On
 Partial Public Class DsACH
     Inherits Global.System.Data.DataSet
     
-    Partial Public Class BMS_IATDataTable
-        Inherits Global.System.Data.TypedTableBase(Of BMS_IATRow)
+    Partial Public Class TORSATRA_IATDataTable
+        Inherits Global.System.Data.TypedTableBase(Of TORSATRA_IATRow)
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Function NewBMS_IATRow() As BMS_IATRow
-            Return CType(Me.NewRow,BMS_IATRow)
+        Public Function NewTORSATRA_IATRow() As TORSATRA_IATRow
+            Return CType(Me.NewRow,TORSATRA_IATRow)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Protected Overrides Function NewRowFromBuilder(ByVal builder As Global.System.Data.DataRowBuilder) As Global.System.Data.DataRow
-            Return New BMS_IATRow(builder)
+            Return New TORSATRA_IATRow(builder)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Protected Overrides Function GetRowType() As Global.System.Type
-            Return GetType(BMS_IATRow)
+            Return GetType(TORSATRA_IATRow)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Protected Overrides Sub OnRowChanged(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanged(e)
-            RaiseEvent BMS_IATRowChanged(Me, New BMS_IATRowChangeEvent(CType(e.Row,BMS_IATRow), e.Action))
+            RaiseEvent TORSATRA_IATRowChanged(Me, New TORSATRA_IATRowChangeEvent(CType(e.Row,TORSATRA_IATRow), e.Action))
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Protected Overrides Sub OnRowChanging(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowChanging(e)
-            RaiseEvent BMS_IATRowChanging(Me, New BMS_IATRowChangeEvent(CType(e.Row,BMS_IATRow), e.Action))
+            RaiseEvent TORSATRA_IATRowChanging(Me, New TORSATRA_IATRowChangeEvent(CType(e.Row,TORSATRA_IATRow), e.Action))
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Protected Overrides Sub OnRowDeleted(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowDeleted(e)
-            RaiseEvent BMS_IATRowDeleted(Me, New BMS_IATRowChangeEvent(CType(e.Row,BMS_IATRow), e.Action))
+            RaiseEvent TORSATRA_IATRowDeleted(Me, New TORSATRA_IATRowChangeEvent(CType(e.Row,TORSATRA_IATRow), e.Action))
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Protected Overrides Sub OnRowDeleting(ByVal e As Global.System.Data.DataRowChangeEventArgs)
             MyBase.OnRowDeleting(e)
-            RaiseEvent BMS_IATRowDeleting(Me, New BMS_IATRowChangeEvent(CType(e.Row,BMS_IATRow), e.Action))
+            RaiseEvent TORSATRA_IATRowDeleting(Me, New TORSATRA_IATRowChangeEvent(CType(e.Row,TORSATRA_IATRow), e.Action))
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Sub RemoveBMS_IATRow(ByVal row As BMS_IATRow)
+        Public Sub RemoveTORSATRA_IATRow(ByVal row As TORSATRA_IATRow)
             Me.Rows.Remove(row)
         End Sub
         
@@ -82,7 +82,7 @@ Partial Public Class DsACH
             type.Attributes.Add(attribute1)
             Dim attribute2 As Global.System.Xml.Schema.XmlSchemaAttribute = New Global.System.Xml.Schema.XmlSchemaAttribute()
             attribute2.Name = "tableTypeName"
-            attribute2.FixedValue = "BMS_IATDataTable"
+            attribute2.FixedValue = "TORSATRA_IATDataTable"
             type.Attributes.Add(attribute2)
             type.Particle = sequence
             Dim dsSchema As Global.System.Xml.Schema.XmlSchema = ds.GetSchemaSerializable
@@ -131,22 +131,22 @@ Partial Public Class DsACH
     '''</summary>
     <Global.System.Serializable(),  _
      Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
-    Partial Public Class BMS_EFT80DataTable
-        Inherits Global.System.Data.TypedTableBase(Of BMS_EFT80Row)
+    Partial Public Class TORSATRA_EFT80DataTable
+        Inherits Global.System.Data.TypedTableBase(Of TORSATRA_EFT80Row)
         
-        Private columnBMS_ROWID As Global.System.Data.DataColumn
+        Private columnTORSATRA_ROWID As Global.System.Data.DataColumn
         
-        Private columnBMS_BANK_ACCOUNT_ID As Global.System.Data.DataColumn
+        Private columnTORSATRA_BANK_ACCOUNT_ID As Global.System.Data.DataColumn
         
-        Private columnBMS_CONTROL_NO As Global.System.Data.DataColumn
+        Private columnTORSATRA_CONTROL_NO As Global.System.Data.DataColumn
         
-        Private columnBMS_CREATED_DATE As Global.System.Data.DataColumn
+        Private columnTORSATRA_CREATED_DATE As Global.System.Data.DataColumn
         
-        Private columnBMS_CREATED_BY As Global.System.Data.DataColumn
+        Private columnTORSATRA_CREATED_BY As Global.System.Data.DataColumn
         
-        Private columnBMS_TOTAL_LINE_CHARS As Global.System.Data.DataColumn
+        Private columnTORSATRA_TOTAL_LINE_CHARS As Global.System.Data.DataColumn
         
-        Private columnBMS_RECORD_TYPE As Global.System.Data.DataColumn
+        Private columnTORSATRA_RECORD_TYPE As Global.System.Data.DataColumn
         
         Private columnAll_RecordTypeCode As Global.System.Data.DataColumn
         
@@ -232,7 +232,7 @@ Partial Public Class DsACH
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub New()
             MyBase.New
-            Me.TableName = "BMS_EFT80"
+            Me.TableName = "TORSATRA_EFT80"
             Me.BeginInit
             Me.InitClass
             Me.EndInit
@@ -265,57 +265,57 @@ Partial Public Class DsACH
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_ROWIDColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_ROWIDColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_ROWID
+                Return Me.columnTORSATRA_ROWID
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_BANK_ACCOUNT_IDColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_BANK_ACCOUNT_IDColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_BANK_ACCOUNT_ID
+                Return Me.columnTORSATRA_BANK_ACCOUNT_ID
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_CONTROL_NOColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_CONTROL_NOColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_CONTROL_NO
+                Return Me.columnTORSATRA_CONTROL_NO
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_CREATED_DATEColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_CREATED_DATEColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_CREATED_DATE
+                Return Me.columnTORSATRA_CREATED_DATE
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_CREATED_BYColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_CREATED_BYColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_CREATED_BY
+                Return Me.columnTORSATRA_CREATED_BY
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_TOTAL_LINE_CHARSColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_TOTAL_LINE_CHARSColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_TOTAL_LINE_CHARS
+                Return Me.columnTORSATRA_TOTAL_LINE_CHARS
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_RECORD_TYPEColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_RECORD_TYPEColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_RECORD_TYPE
+                Return Me.columnTORSATRA_RECORD_TYPE
             End Get
         End Property
         
@@ -650,14 +650,14 @@ Partial Public Class DsACH
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Default ReadOnly Property Item(ByVal index As Integer) As BMS_EFT80Row
+        Public Default ReadOnly Property Item(ByVal index As Integer) As TORSATRA_EFT80Row
             Get
-                Return CType(Me.Rows(index),BMS_EFT80Row)
+                Return CType(Me.Rows(index),TORSATRA_EFT80Row)
             End Get
         End Property
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Event BMS_EFT80RowChanging As BMS_EFT80RowChangeEventHandler
+        Public Event TORSATRA_EFT80RowChanging As TORSATRA_EFT80RowChangeEventHandler
         
     End Class
     

@@ -1,24 +1,22 @@
 Partial Public Class DsACH
     Inherits Global.System.Data.DataSet
     
-    Partial Public Class BMS_IATRow
+    Partial Public Class TORSATRA_IATRow
         Inherits Global.System.Data.DataRow
-        
-        Private tableBMS_IAT As BMS_IATDataTable
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Property Fcr_TotalDebitEntryDollarAmountinFile() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Fcr_TotalDebitEntryDollarAmountinFileColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Fcr_TotalDebitEntryDollarAmountinFileColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_TotalDebitEntryDollarAmountinFile' in table 'BMS_IAT' is D"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_TotalDebitEntryDollarAmountinFile' in table 'TORSATRA_IAT' is D"& _ 
                             "BNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Fcr_TotalDebitEntryDollarAmountinFileColumn) = value
+                Me(Me.tableTORSATRA_IAT.Fcr_TotalDebitEntryDollarAmountinFileColumn) = value
             End Set
         End Property
         
@@ -27,14 +25,14 @@ Partial Public Class DsACH
         Public Property Fcr_TotalCreditEntryDollarAmountinFile() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Fcr_TotalCreditEntryDollarAmountinFileColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Fcr_TotalCreditEntryDollarAmountinFileColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_TotalCreditEntryDollarAmountinFile' in table 'BMS_IAT' is D"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_TotalCreditEntryDollarAmountinFile' in table 'TORSATRA_IAT' is D"& _ 
                             "BNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Fcr_TotalCreditEntryDollarAmountinFileColumn) = value
+                Me(Me.tableTORSATRA_IAT.Fcr_TotalCreditEntryDollarAmountinFileColumn) = value
             End Set
         End Property
         
@@ -43,13 +41,13 @@ Partial Public Class DsACH
         Public Property Fcr_Reserved() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Fcr_ReservedColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Fcr_ReservedColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_Reserved' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_Reserved' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Fcr_ReservedColumn) = value
+                Me(Me.tableTORSATRA_IAT.Fcr_ReservedColumn) = value
             End Set
         End Property
         
@@ -58,13 +56,13 @@ Partial Public Class DsACH
         Public Property Add1_RecordTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add1_RecordTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add1_RecordTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_RecordTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_RecordTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add1_RecordTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add1_RecordTypeCodeColumn) = value
             End Set
         End Property
         
@@ -73,13 +71,13 @@ Partial Public Class DsACH
         Public Property Add1_AddendaTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add1_AddendaTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add1_AddendaTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_AddendaTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_AddendaTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add1_AddendaTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add1_AddendaTypeCodeColumn) = value
             End Set
         End Property
         
@@ -88,13 +86,13 @@ Partial Public Class DsACH
         Public Property Add1_TransactionTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add1_TransactionTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add1_TransactionTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_TransactionTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_TransactionTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add1_TransactionTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add1_TransactionTypeCodeColumn) = value
             End Set
         End Property
         
@@ -103,13 +101,13 @@ Partial Public Class DsACH
         Public Property Add1_ForeignPaymentAmount() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add1_ForeignPaymentAmountColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add1_ForeignPaymentAmountColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_ForeignPaymentAmount' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_ForeignPaymentAmount' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add1_ForeignPaymentAmountColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add1_ForeignPaymentAmountColumn) = value
             End Set
         End Property
         
@@ -118,13 +116,13 @@ Partial Public Class DsACH
         Public Property Add1_ForeignTraceNumber() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add1_ForeignTraceNumberColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add1_ForeignTraceNumberColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_ForeignTraceNumber' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_ForeignTraceNumber' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add1_ForeignTraceNumberColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add1_ForeignTraceNumberColumn) = value
             End Set
         End Property
         
@@ -133,14 +131,14 @@ Partial Public Class DsACH
         Public Property Add1_ReceivingCompanyNameIndividualName() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add1_ReceivingCompanyNameIndividualNameColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add1_ReceivingCompanyNameIndividualNameColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_ReceivingCompanyNameIndividualName' in table 'BMS_IAT' is"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_ReceivingCompanyNameIndividualName' in table 'TORSATRA_IAT' is"& _ 
                             " DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add1_ReceivingCompanyNameIndividualNameColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add1_ReceivingCompanyNameIndividualNameColumn) = value
             End Set
         End Property
         
@@ -149,13 +147,13 @@ Partial Public Class DsACH
         Public Property Add1_Reserved() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add1_ReservedColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add1_ReservedColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_Reserved' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_Reserved' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add1_ReservedColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add1_ReservedColumn) = value
             End Set
         End Property
         
@@ -164,13 +162,13 @@ Partial Public Class DsACH
         Public Property Add1_EntryDetailSequenceNumber() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add1_EntryDetailSequenceNumberColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add1_EntryDetailSequenceNumberColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_EntryDetailSequenceNumber' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add1_EntryDetailSequenceNumber' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add1_EntryDetailSequenceNumberColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add1_EntryDetailSequenceNumberColumn) = value
             End Set
         End Property
         
@@ -179,13 +177,13 @@ Partial Public Class DsACH
         Public Property Add2_RecordTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add2_RecordTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add2_RecordTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_RecordTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_RecordTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add2_RecordTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add2_RecordTypeCodeColumn) = value
             End Set
         End Property
         
@@ -194,13 +192,13 @@ Partial Public Class DsACH
         Public Property Add2_AddendaTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add2_AddendaTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add2_AddendaTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_AddendaTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_AddendaTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add2_AddendaTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add2_AddendaTypeCodeColumn) = value
             End Set
         End Property
         
@@ -209,13 +207,13 @@ Partial Public Class DsACH
         Public Property Add2_OriginatorName() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add2_OriginatorNameColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add2_OriginatorNameColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_OriginatorName' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_OriginatorName' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add2_OriginatorNameColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add2_OriginatorNameColumn) = value
             End Set
         End Property
         
@@ -224,13 +222,13 @@ Partial Public Class DsACH
         Public Property Add2_Reserved() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add2_ReservedColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add2_ReservedColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_Reserved' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_Reserved' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add2_ReservedColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add2_ReservedColumn) = value
             End Set
         End Property
         
@@ -239,13 +237,13 @@ Partial Public Class DsACH
         Public Property Add2_OriginatorStreetAddress() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add2_OriginatorStreetAddressColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add2_OriginatorStreetAddressColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_OriginatorStreetAddress' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_OriginatorStreetAddress' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add2_OriginatorStreetAddressColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add2_OriginatorStreetAddressColumn) = value
             End Set
         End Property
         
@@ -254,13 +252,13 @@ Partial Public Class DsACH
         Public Property Add2_Reserved2() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add2_Reserved2Column),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add2_Reserved2Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_Reserved2' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_Reserved2' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add2_Reserved2Column) = value
+                Me(Me.tableTORSATRA_IAT.Add2_Reserved2Column) = value
             End Set
         End Property
         
@@ -269,13 +267,13 @@ Partial Public Class DsACH
         Public Property Add2_EntryDetailSequenceNumber() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add2_EntryDetailSequenceNumberColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add2_EntryDetailSequenceNumberColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_EntryDetailSequenceNumber' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add2_EntryDetailSequenceNumber' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add2_EntryDetailSequenceNumberColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add2_EntryDetailSequenceNumberColumn) = value
             End Set
         End Property
         
@@ -284,13 +282,13 @@ Partial Public Class DsACH
         Public Property Add3_RecordTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add3_RecordTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add3_RecordTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_RecordTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_RecordTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add3_RecordTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add3_RecordTypeCodeColumn) = value
             End Set
         End Property
         
@@ -299,13 +297,13 @@ Partial Public Class DsACH
         Public Property Add3_AddendaTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add3_AddendaTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add3_AddendaTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_AddendaTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_AddendaTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add3_AddendaTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add3_AddendaTypeCodeColumn) = value
             End Set
         End Property
         
@@ -314,14 +312,14 @@ Partial Public Class DsACH
         Public Property Add3_OriginatorCityStateProvince() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add3_OriginatorCityStateProvinceColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add3_OriginatorCityStateProvinceColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_OriginatorCityStateProvince' in table 'BMS_IAT' is DBNull"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_OriginatorCityStateProvince' in table 'TORSATRA_IAT' is DBNull"& _ 
                             ".", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add3_OriginatorCityStateProvinceColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add3_OriginatorCityStateProvinceColumn) = value
             End Set
         End Property
         
@@ -330,14 +328,14 @@ Partial Public Class DsACH
         Public Property Add3_OriginatorCountryPostalCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add3_OriginatorCountryPostalCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add3_OriginatorCountryPostalCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_OriginatorCountryPostalCode' in table 'BMS_IAT' is DBNull"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_OriginatorCountryPostalCode' in table 'TORSATRA_IAT' is DBNull"& _ 
                             ".", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add3_OriginatorCountryPostalCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add3_OriginatorCountryPostalCodeColumn) = value
             End Set
         End Property
         
@@ -346,13 +344,13 @@ Partial Public Class DsACH
         Public Property Add3_Reserved() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add3_ReservedColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add3_ReservedColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_Reserved' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_Reserved' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add3_ReservedColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add3_ReservedColumn) = value
             End Set
         End Property
         
@@ -361,13 +359,13 @@ Partial Public Class DsACH
         Public Property Add3_EntryDetailSequenceNumber() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add3_EntryDetailSequenceNumberColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add3_EntryDetailSequenceNumberColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_EntryDetailSequenceNumber' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add3_EntryDetailSequenceNumber' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add3_EntryDetailSequenceNumberColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add3_EntryDetailSequenceNumberColumn) = value
             End Set
         End Property
         
@@ -376,13 +374,13 @@ Partial Public Class DsACH
         Public Property Add4_RecordTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add4_RecordTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add4_RecordTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_RecordTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_RecordTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add4_RecordTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add4_RecordTypeCodeColumn) = value
             End Set
         End Property
         
@@ -391,13 +389,13 @@ Partial Public Class DsACH
         Public Property Add4_AddendaTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add4_AddendaTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add4_AddendaTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_AddendaTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_AddendaTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add4_AddendaTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add4_AddendaTypeCodeColumn) = value
             End Set
         End Property
         
@@ -406,13 +404,13 @@ Partial Public Class DsACH
         Public Property Add4_OriginatingDFIName() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add4_OriginatingDFINameColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add4_OriginatingDFINameColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_OriginatingDFIName' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_OriginatingDFIName' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add4_OriginatingDFINameColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add4_OriginatingDFINameColumn) = value
             End Set
         End Property
         
@@ -421,14 +419,14 @@ Partial Public Class DsACH
         Public Property Add4_OriginatingDFIIdentificationNumberQualifier() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add4_OriginatingDFIIdentificationNumberQualifierColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add4_OriginatingDFIIdentificationNumberQualifierColumn),String)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_OriginatingDFIIdentificationNumberQualifier' in table 'BMS"& _ 
                             "_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add4_OriginatingDFIIdentificationNumberQualifierColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add4_OriginatingDFIIdentificationNumberQualifierColumn) = value
             End Set
         End Property
         
@@ -437,14 +435,14 @@ Partial Public Class DsACH
         Public Property Add4_OriginatingDFIIdentification() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add4_OriginatingDFIIdentificationColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add4_OriginatingDFIIdentificationColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_OriginatingDFIIdentification' in table 'BMS_IAT' is DBNull"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_OriginatingDFIIdentification' in table 'TORSATRA_IAT' is DBNull"& _ 
                             ".", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add4_OriginatingDFIIdentificationColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add4_OriginatingDFIIdentificationColumn) = value
             End Set
         End Property
         
@@ -453,14 +451,14 @@ Partial Public Class DsACH
         Public Property Add4_OriginatingDFIBranchCountryCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add4_OriginatingDFIBranchCountryCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add4_OriginatingDFIBranchCountryCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_OriginatingDFIBranchCountryCode' in table 'BMS_IAT' is DBN"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_OriginatingDFIBranchCountryCode' in table 'TORSATRA_IAT' is DBN"& _ 
                             "ull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add4_OriginatingDFIBranchCountryCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add4_OriginatingDFIBranchCountryCodeColumn) = value
             End Set
         End Property
         
@@ -469,13 +467,13 @@ Partial Public Class DsACH
         Public Property Add4_Reserved() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add4_ReservedColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add4_ReservedColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_Reserved' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_Reserved' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add4_ReservedColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add4_ReservedColumn) = value
             End Set
         End Property
         
@@ -484,13 +482,13 @@ Partial Public Class DsACH
         Public Property Add4_EntryDetailSequenceNumber() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add4_EntryDetailSequenceNumberColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add4_EntryDetailSequenceNumberColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_EntryDetailSequenceNumber' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add4_EntryDetailSequenceNumber' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add4_EntryDetailSequenceNumberColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add4_EntryDetailSequenceNumberColumn) = value
             End Set
         End Property
         
@@ -499,13 +497,13 @@ Partial Public Class DsACH
         Public Property Add5_RecordTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add5_RecordTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add5_RecordTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add5_RecordTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add5_RecordTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add5_RecordTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add5_RecordTypeCodeColumn) = value
             End Set
         End Property
         
@@ -514,13 +512,13 @@ Partial Public Class DsACH
         Public Property Add5_AddendaTypeCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Add5_AddendaTypeCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Add5_AddendaTypeCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add5_AddendaTypeCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Add5_AddendaTypeCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Add5_AddendaTypeCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Add5_AddendaTypeCodeColumn) = value
             End Set
         End Property
         

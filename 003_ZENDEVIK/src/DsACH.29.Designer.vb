@@ -4,7 +4,7 @@ Option Explicit On
 Partial Public Class DsACH
     Inherits Global.System.Data.DataSet
     
-    Partial Public Class BMS_WIRE_TRANSFER_MT103Row
+    Partial Public Class TORSATRA_WIRE_TRANSFER_MT103Row
         Inherits Global.System.Data.DataRow
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
@@ -12,14 +12,14 @@ Partial Public Class DsACH
         Public Property Block_3_AdditionalTagInformation() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_3_AdditionalTagInformationColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_3_AdditionalTagInformationColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_3_AdditionalTagInformation' in table 'BMS_WIRE_TRANSFER_M"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_3_AdditionalTagInformation' in table 'TORSATRA_WIRE_TRANSFER_M"& _ 
                             "T103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_3_AdditionalTagInformationColumn) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_3_AdditionalTagInformationColumn) = value
             End Set
         End Property
         
@@ -28,14 +28,14 @@ Partial Public Class DsACH
         Public Property Block_4_Beginning() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_BeginningColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_BeginningColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Beginning' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull."& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Beginning' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull."& _ 
                             "", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_BeginningColumn) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_BeginningColumn) = value
             End Set
         End Property
         
@@ -44,13 +44,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_20() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_20Column),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_20Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_20' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_20' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_20Column) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_20Column) = value
             End Set
         End Property
         
@@ -59,14 +59,14 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_21F() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_21FColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_21FColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_21F' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull."& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_21F' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull."& _ 
                             "", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_21FColumn) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_21FColumn) = value
             End Set
         End Property
         
@@ -75,13 +75,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_23E() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_23EColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_23EColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_23E' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_23E' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_23EColumn) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_23EColumn) = value
             End Set
         End Property
         
@@ -90,14 +90,14 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_32A() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_32AColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_32AColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_32A' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull."& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_32A' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull."& _ 
                             "", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_32AColumn) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_32AColumn) = value
             End Set
         End Property
         
@@ -106,13 +106,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_36() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_36Column),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_36Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_36' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_36' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_36Column) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_36Column) = value
             End Set
         End Property
         
@@ -121,13 +121,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_50() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_50Column),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_50Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_50' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_50' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_50Column) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_50Column) = value
             End Set
         End Property
         
@@ -136,13 +136,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_52() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_52Column),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_52Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_52' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_52' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_52Column) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_52Column) = value
             End Set
         End Property
         
@@ -151,13 +151,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_53() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_53Column),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_53Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_53' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_53' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_53Column) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_53Column) = value
             End Set
         End Property
         
@@ -166,13 +166,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_56() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_56Column),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_56Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_56' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_56' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_56Column) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_56Column) = value
             End Set
         End Property
         
@@ -181,13 +181,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_57() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_57Column),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_57Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_57' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_57' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_57Column) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_57Column) = value
             End Set
         End Property
         
@@ -196,13 +196,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_59() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_59Column),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_59Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_59' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_59' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_59Column) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_59Column) = value
             End Set
         End Property
         
@@ -211,13 +211,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_70() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_70Column),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_70Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_70' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_70' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_70Column) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_70Column) = value
             End Set
         End Property
         
@@ -226,13 +226,13 @@ Partial Public Class DsACH
         Public Property Block_4_Tag_71A() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_71AColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_71AColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_71A' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_Tag_71A' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_71AColumn) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_71AColumn) = value
             End Set
         End Property
         
@@ -241,248 +241,248 @@ Partial Public Class DsACH
         Public Property Block_4_End() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_EndColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_EndColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_End' in table 'BMS_WIRE_TRANSFER_MT103' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Block_4_End' in table 'TORSATRA_WIRE_TRANSFER_MT103' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_EndColumn) = value
+                Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_EndColumn) = value
             End Set
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Function IsBMS_CONTROL_NONull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_CONTROL_NOColumn)
+        Public Function IsTORSATRA_CONTROL_NONull() As Boolean
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_CONTROL_NOColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Sub SetBMS_CONTROL_NONull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_CONTROL_NOColumn) = Global.System.Convert.DBNull
+        Public Sub SetTORSATRA_CONTROL_NONull()
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_CONTROL_NOColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Function IsBMS_CREATED_DATENull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_CREATED_DATEColumn)
+        Public Function IsTORSATRA_CREATED_DATENull() As Boolean
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_CREATED_DATEColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Sub SetBMS_CREATED_DATENull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_CREATED_DATEColumn) = Global.System.Convert.DBNull
+        Public Sub SetTORSATRA_CREATED_DATENull()
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_CREATED_DATEColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Function IsBMS_CREATED_BYNull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_CREATED_BYColumn)
+        Public Function IsTORSATRA_CREATED_BYNull() As Boolean
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_CREATED_BYColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Sub SetBMS_CREATED_BYNull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_CREATED_BYColumn) = Global.System.Convert.DBNull
+        Public Sub SetTORSATRA_CREATED_BYNull()
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_CREATED_BYColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Function IsBMS_TOTAL_LINE_CHARSNull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_TOTAL_LINE_CHARSColumn)
+        Public Function IsTORSATRA_TOTAL_LINE_CHARSNull() As Boolean
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_TOTAL_LINE_CHARSColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Sub SetBMS_TOTAL_LINE_CHARSNull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_TOTAL_LINE_CHARSColumn) = Global.System.Convert.DBNull
+        Public Sub SetTORSATRA_TOTAL_LINE_CHARSNull()
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_TOTAL_LINE_CHARSColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Function IsBMS_RECORD_TYPENull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_RECORD_TYPEColumn)
+        Public Function IsTORSATRA_RECORD_TYPENull() As Boolean
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_RECORD_TYPEColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Sub SetBMS_RECORD_TYPENull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.BMS_RECORD_TYPEColumn) = Global.System.Convert.DBNull
+        Public Sub SetTORSATRA_RECORD_TYPENull()
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.TORSATRA_RECORD_TYPEColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_1_SendingFinancialInstitutionInformationNull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_1_SendingFinancialInstitutionInformationColumn)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_1_SendingFinancialInstitutionInformationColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_1_SendingFinancialInstitutionInformationNull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_1_SendingFinancialInstitutionInformationColumn) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_1_SendingFinancialInstitutionInformationColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_2_MessageType_Or_ReceivingFinancialInstitutionInformationNull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_2_MessageType_Or_ReceivingFinancialInstitutionInformationColumn)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_2_MessageType_Or_ReceivingFinancialInstitutionInformationColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_2_MessageType_Or_ReceivingFinancialInstitutionInformationNull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_2_MessageType_Or_ReceivingFinancialInstitutionInformationColumn) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_2_MessageType_Or_ReceivingFinancialInstitutionInformationColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_3_AdditionalTagInformationNull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_3_AdditionalTagInformationColumn)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_3_AdditionalTagInformationColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_3_AdditionalTagInformationNull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_3_AdditionalTagInformationColumn) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_3_AdditionalTagInformationColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_BeginningNull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_BeginningColumn)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_BeginningColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_BeginningNull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_BeginningColumn) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_BeginningColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_20Null() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_20Column)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_20Column)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_20Null()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_20Column) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_20Column) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_21FNull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_21FColumn)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_21FColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_21FNull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_21FColumn) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_21FColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_23ENull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_23EColumn)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_23EColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_23ENull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_23EColumn) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_23EColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_32ANull() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_32AColumn)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_32AColumn)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_32ANull()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_32AColumn) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_32AColumn) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_36Null() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_36Column)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_36Column)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_36Null()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_36Column) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_36Column) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_50Null() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_50Column)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_50Column)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_50Null()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_50Column) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_50Column) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_52Null() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_52Column)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_52Column)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_52Null()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_52Column) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_52Column) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_53Null() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_53Column)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_53Column)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_53Null()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_53Column) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_53Column) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_56Null() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_56Column)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_56Column)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_56Null()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_56Column) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_56Column) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_57Null() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_57Column)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_57Column)
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub SetBlock_4_Tag_57Null()
-            Me(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_57Column) = Global.System.Convert.DBNull
+            Me(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_57Column) = Global.System.Convert.DBNull
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Function IsBlock_4_Tag_59Null() As Boolean
-            Return Me.IsNull(Me.tableBMS_WIRE_TRANSFER_MT103.Block_4_Tag_59Column)
+            Return Me.IsNull(Me.tableTORSATRA_WIRE_TRANSFER_MT103.Block_4_Tag_59Column)
         End Function
         
     End Class

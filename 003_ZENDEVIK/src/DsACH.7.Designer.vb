@@ -4,26 +4,8 @@ Option Explicit On
 Partial Public Class DsACH
     Inherits Global.System.Data.DataSet
     
-    Partial Public Class BMS_IATDataTable
-        Inherits Global.System.Data.TypedTableBase(Of BMS_IATRow)
-        
-        Private columnAdd6_ReceiverStreetAddress As Global.System.Data.DataColumn
-        
-        Private columnAdd6_Reserved As Global.System.Data.DataColumn
-        
-        Private columnAdd6_EntryDetailSequenceNumber As Global.System.Data.DataColumn
-        
-        Private columnAdd7_RecordTypeCode As Global.System.Data.DataColumn
-        
-        Private columnAdd7_AddendaTypeCode As Global.System.Data.DataColumn
-        
-        Private columnAdd7_ReceiverCityStateProvince As Global.System.Data.DataColumn
-        
-        Private columnAdd7_ReceiverCountryPostalCode As Global.System.Data.DataColumn
-        
-        Private columnAdd7_Reserved As Global.System.Data.DataColumn
-        
-        Private columnAdd7_EntryDetailSequenceNumber As Global.System.Data.DataColumn
+    Partial Public Class TORSATRA_IATDataTable
+        Inherits Global.System.Data.TypedTableBase(Of TORSATRA_IATRow)
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
@@ -108,39 +90,27 @@ Partial Public Class DsACH
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Default ReadOnly Property Item(ByVal index As Integer) As BMS_IATRow
+        Public Default ReadOnly Property Item(ByVal index As Integer) As TORSATRA_IATRow
             Get
-                Return CType(Me.Rows(index),BMS_IATRow)
+                Return CType(Me.Rows(index),TORSATRA_IATRow)
             End Get
         End Property
         
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Event BMS_IATRowChanging As BMS_IATRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Event BMS_IATRowChanged As BMS_IATRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Event BMS_IATRowDeleting As BMS_IATRowChangeEventHandler
-        
-        <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Event BMS_IATRowDeleted As BMS_IATRowChangeEventHandler
-        
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Overloads Sub AddBMS_IATRow(ByVal row As BMS_IATRow)
+        Public Overloads Sub AddTORSATRA_IATRow(ByVal row As TORSATRA_IATRow)
             Me.Rows.Add(row)
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Overloads Function AddBMS_IATRow( _
-                    ByVal BMS_BANK_ACCOUNT_ID As String,  _
-                    ByVal BMS_CONTROL_NO As Integer,  _
-                    ByVal BMS_CREATED_DATE As Date,  _
-                    ByVal BMS_CREATED_BY As String,  _
-                    ByVal BMS_TOTAL_LINE_CHARS As Short,  _
-                    ByVal BMS_RECORD_TYPE As String,  _
+        Public Overloads Function AddTORSATRA_IATRow( _
+                    ByVal TORSATRA_BANK_ACCOUNT_ID As String,  _
+                    ByVal TORSATRA_CONTROL_NO As Integer,  _
+                    ByVal TORSATRA_CREATED_DATE As Date,  _
+                    ByVal TORSATRA_CREATED_BY As String,  _
+                    ByVal TORSATRA_TOTAL_LINE_CHARS As Short,  _
+                    ByVal TORSATRA_RECORD_TYPE As String,  _
                     ByVal All_RecordTypeCode As String,  _
                     ByVal Fhr_PriorityCode As String,  _
                     ByVal Fhr_ImmediateDestination As String,  _
@@ -247,18 +217,18 @@ Partial Public Class DsACH
                     ByVal Add7_ReceiverCityStateProvince As String,  _
                     ByVal Add7_ReceiverCountryPostalCode As String,  _
                     ByVal Add7_Reserved As String,  _
-                    ByVal Add7_EntryDetailSequenceNumber As String) As BMS_IATRow
-            Dim rowBMS_IATRow As BMS_IATRow = CType(Me.NewRow,BMS_IATRow)
-            Dim columnValuesArray() As Object = New Object() {Nothing, BMS_BANK_ACCOUNT_ID, BMS_CONTROL_NO, BMS_CREATED_DATE, BMS_CREATED_BY, BMS_TOTAL_LINE_CHARS, BMS_RECORD_TYPE, All_RecordTypeCode, Fhr_PriorityCode, Fhr_ImmediateDestination, Fhr_ImmediateOrigin, Fhr_FileCreationDate, Fhr_FileCreationTime, Fhr_FileIDModifier, Fhr_RecordSize, Fhr_BlockingFactor, Fhr_FormatCode, Fhr_ImmediateDestinationName, Fhr_ImmediateOriginName, Fhr_ReferenceCode, Bhr_ServiceClassCode, Bhr_IatIndicator, Bhr_ForeignExchangeIndicator, Bhr_ForeignExchangeReferenceIndicator, Bhr_ForeignExchangeReference, Bhr_IsoDestinationCountryCode, Bhr_OriginatorIdentification, Bhr_StandardEntryClassCode, Bhr_CompanyEntryDescription, Bhr_IsoOriginatingCurrencyCode, Bhr_IsoDestinationCurrencyCode, Bhr_EffectiveEntryDate, Bhr_SettlementDate, Bhr_OriginatorStatusCode, Bhr_OriginatingDFIIdentification, Bhr_BatchNumber, Edr_TransactionCode, Edr_ReceivingDFIIdentification, Edr_CheckDigit, Edr_NumberofAddendaRecords, Edr_Reserved, Edr_Amount, Edr_DFIAccountNumber, Edr_Reserved2, Edr_GatewayOperatorOFACScreeningIndicator, Edr_SecondaryOFACScreeningIndicator, Edr_AddendaRecordIndicator, Edr_TraceNumber, Bcr_ServiceClassCode, Bcr_EntryAddendaCount, Bcr_EntryHash, Bcr_TotalDebitEntryDollarAmount, Bcr_TotalDCreditEntryDollarAmount, Bcr_CompanyIdentification, Bcr_MessageAuthenticationCode, Bcr_Reserved, Bcr_OriginatingDFIIdentification, Bcr_BatchNumber, Fcr_BatchCount, Fcr_BlockCount, Fcr_EntryAddendaCount, Fcr_EntryHash, Fcr_TotalDebitEntryDollarAmountinFile, Fcr_TotalCreditEntryDollarAmountinFile, Fcr_Reserved, Add1_RecordTypeCode, Add1_AddendaTypeCode, Add1_TransactionTypeCode, Add1_ForeignPaymentAmount, Add1_ForeignTraceNumber, Add1_ReceivingCompanyNameIndividualName, Add1_Reserved, Add1_EntryDetailSequenceNumber, Add2_RecordTypeCode, Add2_AddendaTypeCode, Add2_OriginatorName, Add2_Reserved, Add2_OriginatorStreetAddress, Add2_Reserved2, Add2_EntryDetailSequenceNumber, Add3_RecordTypeCode, Add3_AddendaTypeCode, Add3_OriginatorCityStateProvince, Add3_OriginatorCountryPostalCode, Add3_Reserved, Add3_EntryDetailSequenceNumber, Add4_RecordTypeCode, Add4_AddendaTypeCode, Add4_OriginatingDFIName, Add4_OriginatingDFIIdentificationNumberQualifier, Add4_OriginatingDFIIdentification, Add4_OriginatingDFIBranchCountryCode, Add4_Reserved, Add4_EntryDetailSequenceNumber, Add5_RecordTypeCode, Add5_AddendaTypeCode, Add5_ReceivingDFIName, Add5_ReceivingDFIIdentificationNumberQualifier, Add5_ReceivingDFIIdentificationNumber, Add5_ReceivingDFIBranchCountryCode, Add5_Reserved, Add5_EntryDetailSequenceNumber, Add6_RecordTypeCode, Add6_AddendaTypeCode, Add6_ReceiverIdentificationNumber, Add6_ReceiverStreetAddress, Add6_Reserved, Add6_EntryDetailSequenceNumber, Add7_RecordTypeCode, Add7_AddendaTypeCode, Add7_ReceiverCityStateProvince, Add7_ReceiverCountryPostalCode, Add7_Reserved, Add7_EntryDetailSequenceNumber}
-            rowBMS_IATRow.ItemArray = columnValuesArray
-            Me.Rows.Add(rowBMS_IATRow)
-            Return rowBMS_IATRow
+                    ByVal Add7_EntryDetailSequenceNumber As String) As TORSATRA_IATRow
+            Dim rowTORSATRA_IATRow As TORSATRA_IATRow = CType(Me.NewRow,TORSATRA_IATRow)
+            Dim columnValuesArray() As Object = New Object() {Nothing, TORSATRA_BANK_ACCOUNT_ID, TORSATRA_CONTROL_NO, TORSATRA_CREATED_DATE, TORSATRA_CREATED_BY, TORSATRA_TOTAL_LINE_CHARS, TORSATRA_RECORD_TYPE, All_RecordTypeCode, Fhr_PriorityCode, Fhr_ImmediateDestination, Fhr_ImmediateOrigin, Fhr_FileCreationDate, Fhr_FileCreationTime, Fhr_FileIDModifier, Fhr_RecordSize, Fhr_BlockingFactor, Fhr_FormatCode, Fhr_ImmediateDestinationName, Fhr_ImmediateOriginName, Fhr_ReferenceCode, Bhr_ServiceClassCode, Bhr_IatIndicator, Bhr_ForeignExchangeIndicator, Bhr_ForeignExchangeReferenceIndicator, Bhr_ForeignExchangeReference, Bhr_IsoDestinationCountryCode, Bhr_OriginatorIdentification, Bhr_StandardEntryClassCode, Bhr_CompanyEntryDescription, Bhr_IsoOriginatingCurrencyCode, Bhr_IsoDestinationCurrencyCode, Bhr_EffectiveEntryDate, Bhr_SettlementDate, Bhr_OriginatorStatusCode, Bhr_OriginatingDFIIdentification, Bhr_BatchNumber, Edr_TransactionCode, Edr_ReceivingDFIIdentification, Edr_CheckDigit, Edr_NumberofAddendaRecords, Edr_Reserved, Edr_Amount, Edr_DFIAccountNumber, Edr_Reserved2, Edr_GatewayOperatorOFACScreeningIndicator, Edr_SecondaryOFACScreeningIndicator, Edr_AddendaRecordIndicator, Edr_TraceNumber, Bcr_ServiceClassCode, Bcr_EntryAddendaCount, Bcr_EntryHash, Bcr_TotalDebitEntryDollarAmount, Bcr_TotalDCreditEntryDollarAmount, Bcr_CompanyIdentification, Bcr_MessageAuthenticationCode, Bcr_Reserved, Bcr_OriginatingDFIIdentification, Bcr_BatchNumber, Fcr_BatchCount, Fcr_BlockCount, Fcr_EntryAddendaCount, Fcr_EntryHash, Fcr_TotalDebitEntryDollarAmountinFile, Fcr_TotalCreditEntryDollarAmountinFile, Fcr_Reserved, Add1_RecordTypeCode, Add1_AddendaTypeCode, Add1_TransactionTypeCode, Add1_ForeignPaymentAmount, Add1_ForeignTraceNumber, Add1_ReceivingCompanyNameIndividualName, Add1_Reserved, Add1_EntryDetailSequenceNumber, Add2_RecordTypeCode, Add2_AddendaTypeCode, Add2_OriginatorName, Add2_Reserved, Add2_OriginatorStreetAddress, Add2_Reserved2, Add2_EntryDetailSequenceNumber, Add3_RecordTypeCode, Add3_AddendaTypeCode, Add3_OriginatorCityStateProvince, Add3_OriginatorCountryPostalCode, Add3_Reserved, Add3_EntryDetailSequenceNumber, Add4_RecordTypeCode, Add4_AddendaTypeCode, Add4_OriginatingDFIName, Add4_OriginatingDFIIdentificationNumberQualifier, Add4_OriginatingDFIIdentification, Add4_OriginatingDFIBranchCountryCode, Add4_Reserved, Add4_EntryDetailSequenceNumber, Add5_RecordTypeCode, Add5_AddendaTypeCode, Add5_ReceivingDFIName, Add5_ReceivingDFIIdentificationNumberQualifier, Add5_ReceivingDFIIdentificationNumber, Add5_ReceivingDFIBranchCountryCode, Add5_Reserved, Add5_EntryDetailSequenceNumber, Add6_RecordTypeCode, Add6_AddendaTypeCode, Add6_ReceiverIdentificationNumber, Add6_ReceiverStreetAddress, Add6_Reserved, Add6_EntryDetailSequenceNumber, Add7_RecordTypeCode, Add7_AddendaTypeCode, Add7_ReceiverCityStateProvince, Add7_ReceiverCountryPostalCode, Add7_Reserved, Add7_EntryDetailSequenceNumber}
+            rowTORSATRA_IATRow.ItemArray = columnValuesArray
+            Me.Rows.Add(rowTORSATRA_IATRow)
+            Return rowTORSATRA_IATRow
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Overrides Function Clone() As Global.System.Data.DataTable
-            Dim cln As BMS_IATDataTable = CType(MyBase.Clone,BMS_IATDataTable)
+            Dim cln As TORSATRA_IATDataTable = CType(MyBase.Clone,TORSATRA_IATDataTable)
             cln.InitVars
             Return cln
         End Function
@@ -266,7 +236,7 @@ Partial Public Class DsACH
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
-            Return New BMS_IATDataTable()
+            Return New TORSATRA_IATDataTable()
         End Function
         
     End Class

@@ -94,22 +94,22 @@ Partial Public Class DsWire
     '''</summary>
     <Global.System.Serializable(),  _
      Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedTableSchema")>  _
-    Partial Public Class BMS_WIRE_TRANSFER_MT103DataTable
-        Inherits Global.System.Data.TypedTableBase(Of BMS_WIRE_TRANSFER_MT103Row)
+    Partial Public Class TORSATRA_WIRE_TRANSFER_MT103DataTable
+        Inherits Global.System.Data.TypedTableBase(Of TORSATRA_WIRE_TRANSFER_MT103Row)
         
-        Private columnBMS_ROWID As Global.System.Data.DataColumn
+        Private columnTORSATRA_ROWID As Global.System.Data.DataColumn
         
-        Private columnBMS_BANK_ACCOUNT_ID As Global.System.Data.DataColumn
+        Private columnTORSATRA_BANK_ACCOUNT_ID As Global.System.Data.DataColumn
         
-        Private columnBMS_CONTROL_NO As Global.System.Data.DataColumn
+        Private columnTORSATRA_CONTROL_NO As Global.System.Data.DataColumn
         
-        Private columnBMS_CREATED_DATE As Global.System.Data.DataColumn
+        Private columnTORSATRA_CREATED_DATE As Global.System.Data.DataColumn
         
-        Private columnBMS_CREATED_BY As Global.System.Data.DataColumn
+        Private columnTORSATRA_CREATED_BY As Global.System.Data.DataColumn
         
-        Private columnBMS_TOTAL_LINE_CHARS As Global.System.Data.DataColumn
+        Private columnTORSATRA_TOTAL_LINE_CHARS As Global.System.Data.DataColumn
         
-        Private columnBMS_RECORD_TYPE As Global.System.Data.DataColumn
+        Private columnTORSATRA_RECORD_TYPE As Global.System.Data.DataColumn
         
         Private columnBlock_1_SendingFinancialInstitutionInformation As Global.System.Data.DataColumn
         
@@ -151,7 +151,7 @@ Partial Public Class DsWire
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Sub New()
             MyBase.New
-            Me.TableName = "BMS_WIRE_TRANSFER_MT103"
+            Me.TableName = "TORSATRA_WIRE_TRANSFER_MT103"
             Me.BeginInit
             Me.InitClass
             Me.EndInit
@@ -184,57 +184,57 @@ Partial Public Class DsWire
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_ROWIDColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_ROWIDColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_ROWID
+                Return Me.columnTORSATRA_ROWID
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_BANK_ACCOUNT_IDColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_BANK_ACCOUNT_IDColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_BANK_ACCOUNT_ID
+                Return Me.columnTORSATRA_BANK_ACCOUNT_ID
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_CONTROL_NOColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_CONTROL_NOColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_CONTROL_NO
+                Return Me.columnTORSATRA_CONTROL_NO
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_CREATED_DATEColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_CREATED_DATEColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_CREATED_DATE
+                Return Me.columnTORSATRA_CREATED_DATE
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_CREATED_BYColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_CREATED_BYColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_CREATED_BY
+                Return Me.columnTORSATRA_CREATED_BY
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_TOTAL_LINE_CHARSColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_TOTAL_LINE_CHARSColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_TOTAL_LINE_CHARS
+                Return Me.columnTORSATRA_TOTAL_LINE_CHARS
             End Get
         End Property
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public ReadOnly Property BMS_RECORD_TYPEColumn() As Global.System.Data.DataColumn
+        Public ReadOnly Property TORSATRA_RECORD_TYPEColumn() As Global.System.Data.DataColumn
             Get
-                Return Me.columnBMS_RECORD_TYPE
+                Return Me.columnTORSATRA_RECORD_TYPE
             End Get
         End Property
         
@@ -393,39 +393,39 @@ Partial Public Class DsWire
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Default ReadOnly Property Item(ByVal index As Integer) As BMS_WIRE_TRANSFER_MT103Row
+        Public Default ReadOnly Property Item(ByVal index As Integer) As TORSATRA_WIRE_TRANSFER_MT103Row
             Get
-                Return CType(Me.Rows(index),BMS_WIRE_TRANSFER_MT103Row)
+                Return CType(Me.Rows(index),TORSATRA_WIRE_TRANSFER_MT103Row)
             End Get
         End Property
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Event BMS_WIRE_TRANSFER_MT103RowChanging As BMS_WIRE_TRANSFER_MT103RowChangeEventHandler
+        Public Event TORSATRA_WIRE_TRANSFER_MT103RowChanging As TORSATRA_WIRE_TRANSFER_MT103RowChangeEventHandler
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Event BMS_WIRE_TRANSFER_MT103RowChanged As BMS_WIRE_TRANSFER_MT103RowChangeEventHandler
+        Public Event TORSATRA_WIRE_TRANSFER_MT103RowChanged As TORSATRA_WIRE_TRANSFER_MT103RowChangeEventHandler
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Event BMS_WIRE_TRANSFER_MT103RowDeleting As BMS_WIRE_TRANSFER_MT103RowChangeEventHandler
+        Public Event TORSATRA_WIRE_TRANSFER_MT103RowDeleting As TORSATRA_WIRE_TRANSFER_MT103RowChangeEventHandler
         
         <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Event BMS_WIRE_TRANSFER_MT103RowDeleted As BMS_WIRE_TRANSFER_MT103RowChangeEventHandler
+        Public Event TORSATRA_WIRE_TRANSFER_MT103RowDeleted As TORSATRA_WIRE_TRANSFER_MT103RowChangeEventHandler
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Overloads Sub AddBMS_WIRE_TRANSFER_MT103Row(ByVal row As BMS_WIRE_TRANSFER_MT103Row)
+        Public Overloads Sub AddTORSATRA_WIRE_TRANSFER_MT103Row(ByVal row As TORSATRA_WIRE_TRANSFER_MT103Row)
             Me.Rows.Add(row)
         End Sub
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
-        Public Overloads Function AddBMS_WIRE_TRANSFER_MT103Row( _
-                    ByVal BMS_BANK_ACCOUNT_ID As String,  _
-                    ByVal BMS_CONTROL_NO As Integer,  _
-                    ByVal BMS_CREATED_DATE As Date,  _
-                    ByVal BMS_CREATED_BY As String,  _
-                    ByVal BMS_TOTAL_LINE_CHARS As Short,  _
-                    ByVal BMS_RECORD_TYPE As String,  _
+        Public Overloads Function AddTORSATRA_WIRE_TRANSFER_MT103Row( _
+                    ByVal TORSATRA_BANK_ACCOUNT_ID As String,  _
+                    ByVal TORSATRA_CONTROL_NO As Integer,  _
+                    ByVal TORSATRA_CREATED_DATE As Date,  _
+                    ByVal TORSATRA_CREATED_BY As String,  _
+                    ByVal TORSATRA_TOTAL_LINE_CHARS As Short,  _
+                    ByVal TORSATRA_RECORD_TYPE As String,  _
                     ByVal Block_1_SendingFinancialInstitutionInformation As String,  _
                     ByVal Block_2_MessageType_Or_ReceivingFinancialInstitutionInformation As String,  _
                     ByVal Block_3_AdditionalTagInformation As String,  _
@@ -443,18 +443,18 @@ Partial Public Class DsWire
                     ByVal Block_4_Tag_59 As String,  _
                     ByVal Block_4_Tag_70 As String,  _
                     ByVal Block_4_Tag_71A As String,  _
-                    ByVal Block_4_End As String) As BMS_WIRE_TRANSFER_MT103Row
-            Dim rowBMS_WIRE_TRANSFER_MT103Row As BMS_WIRE_TRANSFER_MT103Row = CType(Me.NewRow,BMS_WIRE_TRANSFER_MT103Row)
-            Dim columnValuesArray() As Object = New Object() {Nothing, BMS_BANK_ACCOUNT_ID, BMS_CONTROL_NO, BMS_CREATED_DATE, BMS_CREATED_BY, BMS_TOTAL_LINE_CHARS, BMS_RECORD_TYPE, Block_1_SendingFinancialInstitutionInformation, Block_2_MessageType_Or_ReceivingFinancialInstitutionInformation, Block_3_AdditionalTagInformation, Block_4_Beginning, Block_4_Tag_20, Block_4_Tag_21F, Block_4_Tag_23E, Block_4_Tag_32A, Block_4_Tag_36, Block_4_Tag_50, Block_4_Tag_52, Block_4_Tag_53, Block_4_Tag_56, Block_4_Tag_57, Block_4_Tag_59, Block_4_Tag_70, Block_4_Tag_71A, Block_4_End}
-            rowBMS_WIRE_TRANSFER_MT103Row.ItemArray = columnValuesArray
-            Me.Rows.Add(rowBMS_WIRE_TRANSFER_MT103Row)
-            Return rowBMS_WIRE_TRANSFER_MT103Row
+                    ByVal Block_4_End As String) As TORSATRA_WIRE_TRANSFER_MT103Row
+            Dim rowTORSATRA_WIRE_TRANSFER_MT103Row As TORSATRA_WIRE_TRANSFER_MT103Row = CType(Me.NewRow,TORSATRA_WIRE_TRANSFER_MT103Row)
+            Dim columnValuesArray() As Object = New Object() {Nothing, TORSATRA_BANK_ACCOUNT_ID, TORSATRA_CONTROL_NO, TORSATRA_CREATED_DATE, TORSATRA_CREATED_BY, TORSATRA_TOTAL_LINE_CHARS, TORSATRA_RECORD_TYPE, Block_1_SendingFinancialInstitutionInformation, Block_2_MessageType_Or_ReceivingFinancialInstitutionInformation, Block_3_AdditionalTagInformation, Block_4_Beginning, Block_4_Tag_20, Block_4_Tag_21F, Block_4_Tag_23E, Block_4_Tag_32A, Block_4_Tag_36, Block_4_Tag_50, Block_4_Tag_52, Block_4_Tag_53, Block_4_Tag_56, Block_4_Tag_57, Block_4_Tag_59, Block_4_Tag_70, Block_4_Tag_71A, Block_4_End}
+            rowTORSATRA_WIRE_TRANSFER_MT103Row.ItemArray = columnValuesArray
+            Me.Rows.Add(rowTORSATRA_WIRE_TRANSFER_MT103Row)
+            Return rowTORSATRA_WIRE_TRANSFER_MT103Row
         End Function
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Public Overrides Function Clone() As Global.System.Data.DataTable
-            Dim cln As BMS_WIRE_TRANSFER_MT103DataTable = CType(MyBase.Clone,BMS_WIRE_TRANSFER_MT103DataTable)
+            Dim cln As TORSATRA_WIRE_TRANSFER_MT103DataTable = CType(MyBase.Clone,TORSATRA_WIRE_TRANSFER_MT103DataTable)
             cln.InitVars
             Return cln
         End Function
@@ -462,7 +462,7 @@ Partial Public Class DsWire
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "17.0.0.0")>  _
         Protected Overrides Function CreateInstance() As Global.System.Data.DataTable
-            Return New BMS_WIRE_TRANSFER_MT103DataTable()
+            Return New TORSATRA_WIRE_TRANSFER_MT103DataTable()
         End Function
         
     End Class

@@ -6,12 +6,11 @@ Partial Public Class F_01_Invoices
     Inherits System.Windows.Forms.Form
     Implements IExecuteActionsOnSingleDoc
 
-    Dim oBmsSsrsHelper As BmsSsrsHelper
     '''''''''''''''''''''''''''''''''''''''''' LAUNCH FORM CONTROLS - do not change ''''''''
     Private Sub FInvoices_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             oChiv.TE("Open Invoicing")
-            oBmsSsrsHelper = New BmsSsrsHelper
+            oTorsatraSsrsHelper = New TorsatraSsrsHelper
             PACKLISTS_FOR_REFERTableAdapter.Connection.ConnectionString = AppSettings.ConnectionStringSysadmSql
             CUST_ORDER_FOR_REFERTableAdapter.Connection.ConnectionString = AppSettings.ConnectionStringSysadmSql
             Aux_for_Emails652TableAdapter.Connection.ConnectionString = AppSettings.ConnectionStringSysadmSql
@@ -123,7 +122,7 @@ Partial Public Class F_01_Invoices
             ' and subfolder.
             oREPORT_PATH_AND_NAME = GetRdlCompletePath2024(oRdlFilePath, opdf_subfolder, AppSettings.InvoiceSettings)
             ' Only the invoice ID is passed; the other arguments are left blank or False.
-            oBmsSsrsHelper.RenderExportReport(ReportViewer1, oREPORT_PATH_AND_NAME, oREFERENCE_ID, "", "", "", "", "", False, "", False, False, "")
+            oTorsatraSsrsHelper.RenderExportReport(ReportViewer1, oREPORT_PATH_AND_NAME, oREFERENCE_ID, "", "", "", "", "", False, "", False, False, "")
 
         Catch ex As Exception
             MsgBox("Error while selecting row... " & vbCrLf & ex.Message, vbCritical, "BMS365")

@@ -5,7 +5,6 @@ Imports Oracle.ManagedDataAccess.Client
 Partial Public Class F_02_CustStatements
     Inherits System.Windows.Forms.Form
 
-    Dim oBmsSsrsHelper As BmsSsrsHelper
 
 
     Private Sub Step_3_ProcessAllFlaggedDocuments()
@@ -115,9 +114,9 @@ Partial Public Class F_02_CustStatements
                 ' folder and with the same base name as the .pdf path.
                 If oREPORT_PATH_AND_NAME.ToUpper.Contains("EXCEL") Then
                     Dim TargetExcelSpecific = System.IO.Path.GetDirectoryName(TARGET_FULL_PATH_TO_FILE) & "\" & System.IO.Path.GetFileNameWithoutExtension(TARGET_FULL_PATH_TO_FILE) & ".xls"
-                    oBmsSsrsHelper.ExportReport(ReportViewer1.LocalReport, BmsSsrsHelper.rptFormat.Excel, TargetExcelSpecific)
+                    oTorsatraSsrsHelper.ExportReport(ReportViewer1.LocalReport, TorsatraSsrsHelper.rptFormat.Excel, TargetExcelSpecific)
                 Else
-                    oBmsSsrsHelper.ExportReport(ReportViewer1.LocalReport, BmsSsrsHelper.rptFormat.pdf, TARGET_FULL_PATH_TO_FILE)
+                    oTorsatraSsrsHelper.ExportReport(ReportViewer1.LocalReport, TorsatraSsrsHelper.rptFormat.pdf, TARGET_FULL_PATH_TO_FILE)
                 End If
 
                 If CHK_PRINT_HARD_COPIES.Checked Then
@@ -134,7 +133,7 @@ Partial Public Class F_02_CustStatements
                     End If
 
                     If OkToPrint Then
-                        oBmsSsrsHelper.UnifiedPrintHardCopies(TARGET_FULL_PATH_TO_FILE, CInt(TB_NUMBER_OF_COPIES.Text), AppSettings.CustomerStatementSettings.DefaultPrinter)
+                        oTorsatraSsrsHelper.UnifiedPrintHardCopies(TARGET_FULL_PATH_TO_FILE, CInt(TB_NUMBER_OF_COPIES.Text), AppSettings.CustomerStatementSettings.DefaultPrinter)
                     End If
                 End If
 

@@ -4,7 +4,7 @@ Option Explicit On
 Partial Public Class DsACH
     Inherits Global.System.Data.DataSet
     
-    Partial Public Class BMS_IATRow
+    Partial Public Class TORSATRA_IATRow
         Inherits Global.System.Data.DataRow
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
@@ -12,13 +12,13 @@ Partial Public Class DsACH
         Public Property Bhr_StandardEntryClassCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bhr_StandardEntryClassCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bhr_StandardEntryClassCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_StandardEntryClassCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_StandardEntryClassCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bhr_StandardEntryClassCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bhr_StandardEntryClassCodeColumn) = value
             End Set
         End Property
         
@@ -27,13 +27,13 @@ Partial Public Class DsACH
         Public Property Bhr_CompanyEntryDescription() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bhr_CompanyEntryDescriptionColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bhr_CompanyEntryDescriptionColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_CompanyEntryDescription' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_CompanyEntryDescription' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bhr_CompanyEntryDescriptionColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bhr_CompanyEntryDescriptionColumn) = value
             End Set
         End Property
         
@@ -42,14 +42,14 @@ Partial Public Class DsACH
         Public Property Bhr_IsoOriginatingCurrencyCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bhr_IsoOriginatingCurrencyCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bhr_IsoOriginatingCurrencyCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_IsoOriginatingCurrencyCode' in table 'BMS_IAT' is DBNul"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_IsoOriginatingCurrencyCode' in table 'TORSATRA_IAT' is DBNul"& _ 
                             "l.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bhr_IsoOriginatingCurrencyCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bhr_IsoOriginatingCurrencyCodeColumn) = value
             End Set
         End Property
         
@@ -58,14 +58,14 @@ Partial Public Class DsACH
         Public Property Bhr_IsoDestinationCurrencyCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bhr_IsoDestinationCurrencyCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bhr_IsoDestinationCurrencyCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_IsoDestinationCurrencyCode' in table 'BMS_IAT' is DBNul"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_IsoDestinationCurrencyCode' in table 'TORSATRA_IAT' is DBNul"& _ 
                             "l.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bhr_IsoDestinationCurrencyCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bhr_IsoDestinationCurrencyCodeColumn) = value
             End Set
         End Property
         
@@ -74,13 +74,13 @@ Partial Public Class DsACH
         Public Property Bhr_EffectiveEntryDate() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bhr_EffectiveEntryDateColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bhr_EffectiveEntryDateColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_EffectiveEntryDate' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_EffectiveEntryDate' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bhr_EffectiveEntryDateColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bhr_EffectiveEntryDateColumn) = value
             End Set
         End Property
         
@@ -89,13 +89,13 @@ Partial Public Class DsACH
         Public Property Bhr_SettlementDate() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bhr_SettlementDateColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bhr_SettlementDateColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_SettlementDate' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_SettlementDate' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bhr_SettlementDateColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bhr_SettlementDateColumn) = value
             End Set
         End Property
         
@@ -104,13 +104,13 @@ Partial Public Class DsACH
         Public Property Bhr_OriginatorStatusCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bhr_OriginatorStatusCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bhr_OriginatorStatusCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_OriginatorStatusCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_OriginatorStatusCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bhr_OriginatorStatusCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bhr_OriginatorStatusCodeColumn) = value
             End Set
         End Property
         
@@ -119,14 +119,14 @@ Partial Public Class DsACH
         Public Property Bhr_OriginatingDFIIdentification() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bhr_OriginatingDFIIdentificationColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bhr_OriginatingDFIIdentificationColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_OriginatingDFIIdentification' in table 'BMS_IAT' is DBNu"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_OriginatingDFIIdentification' in table 'TORSATRA_IAT' is DBNu"& _ 
                             "ll.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bhr_OriginatingDFIIdentificationColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bhr_OriginatingDFIIdentificationColumn) = value
             End Set
         End Property
         
@@ -135,13 +135,13 @@ Partial Public Class DsACH
         Public Property Bhr_BatchNumber() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bhr_BatchNumberColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bhr_BatchNumberColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_BatchNumber' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bhr_BatchNumber' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bhr_BatchNumberColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bhr_BatchNumberColumn) = value
             End Set
         End Property
         
@@ -150,13 +150,13 @@ Partial Public Class DsACH
         Public Property Edr_TransactionCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_TransactionCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_TransactionCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_TransactionCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_TransactionCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_TransactionCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_TransactionCodeColumn) = value
             End Set
         End Property
         
@@ -165,14 +165,14 @@ Partial Public Class DsACH
         Public Property Edr_ReceivingDFIIdentification() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_ReceivingDFIIdentificationColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_ReceivingDFIIdentificationColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_ReceivingDFIIdentification' in table 'BMS_IAT' is DBNull"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_ReceivingDFIIdentification' in table 'TORSATRA_IAT' is DBNull"& _ 
                             ".", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_ReceivingDFIIdentificationColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_ReceivingDFIIdentificationColumn) = value
             End Set
         End Property
         
@@ -181,13 +181,13 @@ Partial Public Class DsACH
         Public Property Edr_CheckDigit() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_CheckDigitColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_CheckDigitColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_CheckDigit' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_CheckDigit' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_CheckDigitColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_CheckDigitColumn) = value
             End Set
         End Property
         
@@ -196,13 +196,13 @@ Partial Public Class DsACH
         Public Property Edr_NumberofAddendaRecords() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_NumberofAddendaRecordsColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_NumberofAddendaRecordsColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_NumberofAddendaRecords' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_NumberofAddendaRecords' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_NumberofAddendaRecordsColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_NumberofAddendaRecordsColumn) = value
             End Set
         End Property
         
@@ -211,13 +211,13 @@ Partial Public Class DsACH
         Public Property Edr_Reserved() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_ReservedColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_ReservedColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_Reserved' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_Reserved' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_ReservedColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_ReservedColumn) = value
             End Set
         End Property
         
@@ -226,13 +226,13 @@ Partial Public Class DsACH
         Public Property Edr_Amount() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_AmountColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_AmountColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_Amount' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_Amount' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_AmountColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_AmountColumn) = value
             End Set
         End Property
         
@@ -241,13 +241,13 @@ Partial Public Class DsACH
         Public Property Edr_DFIAccountNumber() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_DFIAccountNumberColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_DFIAccountNumberColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_DFIAccountNumber' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_DFIAccountNumber' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_DFIAccountNumberColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_DFIAccountNumberColumn) = value
             End Set
         End Property
         
@@ -256,13 +256,13 @@ Partial Public Class DsACH
         Public Property Edr_Reserved2() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_Reserved2Column),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_Reserved2Column),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_Reserved2' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_Reserved2' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_Reserved2Column) = value
+                Me(Me.tableTORSATRA_IAT.Edr_Reserved2Column) = value
             End Set
         End Property
         
@@ -271,14 +271,14 @@ Partial Public Class DsACH
         Public Property Edr_GatewayOperatorOFACScreeningIndicator() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_GatewayOperatorOFACScreeningIndicatorColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_GatewayOperatorOFACScreeningIndicatorColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_GatewayOperatorOFACScreeningIndicator' in table 'BMS_IAT' "& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_GatewayOperatorOFACScreeningIndicator' in table 'TORSATRA_IAT' "& _ 
                             "is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_GatewayOperatorOFACScreeningIndicatorColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_GatewayOperatorOFACScreeningIndicatorColumn) = value
             End Set
         End Property
         
@@ -287,14 +287,14 @@ Partial Public Class DsACH
         Public Property Edr_SecondaryOFACScreeningIndicator() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_SecondaryOFACScreeningIndicatorColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_SecondaryOFACScreeningIndicatorColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_SecondaryOFACScreeningIndicator' in table 'BMS_IAT' is DBN"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_SecondaryOFACScreeningIndicator' in table 'TORSATRA_IAT' is DBN"& _ 
                             "ull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_SecondaryOFACScreeningIndicatorColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_SecondaryOFACScreeningIndicatorColumn) = value
             End Set
         End Property
         
@@ -303,13 +303,13 @@ Partial Public Class DsACH
         Public Property Edr_AddendaRecordIndicator() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_AddendaRecordIndicatorColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_AddendaRecordIndicatorColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_AddendaRecordIndicator' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_AddendaRecordIndicator' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_AddendaRecordIndicatorColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_AddendaRecordIndicatorColumn) = value
             End Set
         End Property
         
@@ -318,13 +318,13 @@ Partial Public Class DsACH
         Public Property Edr_TraceNumber() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Edr_TraceNumberColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Edr_TraceNumberColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_TraceNumber' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Edr_TraceNumber' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Edr_TraceNumberColumn) = value
+                Me(Me.tableTORSATRA_IAT.Edr_TraceNumberColumn) = value
             End Set
         End Property
         
@@ -333,13 +333,13 @@ Partial Public Class DsACH
         Public Property Bcr_ServiceClassCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_ServiceClassCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_ServiceClassCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_ServiceClassCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_ServiceClassCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_ServiceClassCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_ServiceClassCodeColumn) = value
             End Set
         End Property
         
@@ -348,13 +348,13 @@ Partial Public Class DsACH
         Public Property Bcr_EntryAddendaCount() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_EntryAddendaCountColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_EntryAddendaCountColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_EntryAddendaCount' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_EntryAddendaCount' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_EntryAddendaCountColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_EntryAddendaCountColumn) = value
             End Set
         End Property
         
@@ -363,13 +363,13 @@ Partial Public Class DsACH
         Public Property Bcr_EntryHash() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_EntryHashColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_EntryHashColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_EntryHash' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_EntryHash' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_EntryHashColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_EntryHashColumn) = value
             End Set
         End Property
         
@@ -378,13 +378,13 @@ Partial Public Class DsACH
         Public Property Bcr_TotalDebitEntryDollarAmount() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_TotalDebitEntryDollarAmountColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_TotalDebitEntryDollarAmountColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_TotalDebitEntryDollarAmount' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_TotalDebitEntryDollarAmount' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_TotalDebitEntryDollarAmountColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_TotalDebitEntryDollarAmountColumn) = value
             End Set
         End Property
         
@@ -393,14 +393,14 @@ Partial Public Class DsACH
         Public Property Bcr_TotalDCreditEntryDollarAmount() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_TotalDCreditEntryDollarAmountColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_TotalDCreditEntryDollarAmountColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_TotalDCreditEntryDollarAmount' in table 'BMS_IAT' is DBNul"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_TotalDCreditEntryDollarAmount' in table 'TORSATRA_IAT' is DBNul"& _ 
                             "l.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_TotalDCreditEntryDollarAmountColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_TotalDCreditEntryDollarAmountColumn) = value
             End Set
         End Property
         
@@ -409,13 +409,13 @@ Partial Public Class DsACH
         Public Property Bcr_CompanyIdentification() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_CompanyIdentificationColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_CompanyIdentificationColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_CompanyIdentification' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_CompanyIdentification' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_CompanyIdentificationColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_CompanyIdentificationColumn) = value
             End Set
         End Property
         
@@ -424,13 +424,13 @@ Partial Public Class DsACH
         Public Property Bcr_MessageAuthenticationCode() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_MessageAuthenticationCodeColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_MessageAuthenticationCodeColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_MessageAuthenticationCode' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_MessageAuthenticationCode' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_MessageAuthenticationCodeColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_MessageAuthenticationCodeColumn) = value
             End Set
         End Property
         
@@ -439,13 +439,13 @@ Partial Public Class DsACH
         Public Property Bcr_Reserved() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_ReservedColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_ReservedColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_Reserved' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_Reserved' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_ReservedColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_ReservedColumn) = value
             End Set
         End Property
         
@@ -454,14 +454,14 @@ Partial Public Class DsACH
         Public Property Bcr_OriginatingDFIIdentification() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_OriginatingDFIIdentificationColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_OriginatingDFIIdentificationColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_OriginatingDFIIdentification' in table 'BMS_IAT' is DBNu"& _ 
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_OriginatingDFIIdentification' in table 'TORSATRA_IAT' is DBNu"& _ 
                             "ll.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_OriginatingDFIIdentificationColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_OriginatingDFIIdentificationColumn) = value
             End Set
         End Property
         
@@ -470,13 +470,13 @@ Partial Public Class DsACH
         Public Property Bcr_BatchNumber() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Bcr_BatchNumberColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Bcr_BatchNumberColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_BatchNumber' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Bcr_BatchNumber' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Bcr_BatchNumberColumn) = value
+                Me(Me.tableTORSATRA_IAT.Bcr_BatchNumberColumn) = value
             End Set
         End Property
         
@@ -485,13 +485,13 @@ Partial Public Class DsACH
         Public Property Fcr_BatchCount() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Fcr_BatchCountColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Fcr_BatchCountColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_BatchCount' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_BatchCount' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Fcr_BatchCountColumn) = value
+                Me(Me.tableTORSATRA_IAT.Fcr_BatchCountColumn) = value
             End Set
         End Property
         
@@ -500,13 +500,13 @@ Partial Public Class DsACH
         Public Property Fcr_BlockCount() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Fcr_BlockCountColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Fcr_BlockCountColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_BlockCount' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_BlockCount' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Fcr_BlockCountColumn) = value
+                Me(Me.tableTORSATRA_IAT.Fcr_BlockCountColumn) = value
             End Set
         End Property
         
@@ -515,13 +515,13 @@ Partial Public Class DsACH
         Public Property Fcr_EntryAddendaCount() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Fcr_EntryAddendaCountColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Fcr_EntryAddendaCountColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_EntryAddendaCount' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_EntryAddendaCount' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Fcr_EntryAddendaCountColumn) = value
+                Me(Me.tableTORSATRA_IAT.Fcr_EntryAddendaCountColumn) = value
             End Set
         End Property
         
@@ -530,13 +530,13 @@ Partial Public Class DsACH
         Public Property Fcr_EntryHash() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableBMS_IAT.Fcr_EntryHashColumn),String)
+                    Return CType(Me(Me.tableTORSATRA_IAT.Fcr_EntryHashColumn),String)
                 Catch e As Global.System.InvalidCastException
-                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_EntryHash' in table 'BMS_IAT' is DBNull.", e)
+                    Throw New Global.System.Data.StrongTypingException("The value for column 'Fcr_EntryHash' in table 'TORSATRA_IAT' is DBNull.", e)
                 End Try
             End Get
             Set
-                Me(Me.tableBMS_IAT.Fcr_EntryHashColumn) = value
+                Me(Me.tableTORSATRA_IAT.Fcr_EntryHashColumn) = value
             End Set
         End Property
         

@@ -14,23 +14,6 @@ Imports Infragistics.Win.UltraWinToolbars
 Partial Public Class FPOAccrual2
     Inherits System.Windows.Forms.Form
 
-    Private Property oDetailTables As List(Of DataTable)
-
-    'UI atrribue that stores the start date
-
-    'UI attribute that stores the enddate
-
-    ' represents the package stored in the cloud for PO accrual module.
-    ' This package contains the defined tests/rules that need to be executed
-    ' to get the final Po Accrual figures and reconciliation file
-    Private Property oPoAccrualPackageDTO As PoAccrualPackageDTO
-
-    ' stores the name of the file that gets selected by user when uploading from file
-    Private Property oFileName As String
-
-    ' helper atribute to implement some help methods quickly for this module
-    Private Property oPOAccrualHelper As POAccrualHelper
-
 #Region "Methods"
 
     ' do simple parameter verification before gettingg into preocess

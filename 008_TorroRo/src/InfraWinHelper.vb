@@ -238,7 +238,7 @@ Public Module InfraWinHelper
 
 	''' <summary>
 	''' Reads the control's calculated fields into oDsFormulas and, on a grid, adds each as a
-	''' formula column with its type, decimals and description.
+	''' formula column with its type, decimals, description and position.
 	''' </summary>
 	Public Sub AddCalculatedFieldsToControlCommon(oControl As Control, oDsFormulas As DsFormulas)
 		Try
@@ -259,7 +259,8 @@ Public Module InfraWinHelper
 						Case "Bit" : .DataType = GetType(Boolean)
 					End Select
 					If Not oFormula.IsDescriptionNull Then .Header.ToolTipText = oFormula.Description
-					.Formula = oFormula.FormulaExpression
+					.Header.VisiblePosition = oFormula.PositionInGrid
+					.Formula = If(oFormula.IsFormulaExpressionNull, "", oFormula.FormulaExpression)
 				End With
 			Next
 		Catch ex As Exception

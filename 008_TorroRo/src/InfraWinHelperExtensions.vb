@@ -23,6 +23,7 @@ Public Module InfraWinHelperExtensions
 	''' <summary>
 	''' Errors are shown in a message box and not rethrown.
 	''' </summary>
+	<System.Runtime.CompilerServices.Extension()>
 	Public Sub BmsApplyFormat(oDGV As UltraGrid, Optional AddExcelBehaviour As Boolean = False, Optional UpdateRowCountLabelMethod As Action = Nothing)
 		Try
 
@@ -39,7 +40,8 @@ Public Module InfraWinHelperExtensions
 	''' <summary>
 	''' The grid must already have a Parent. Any failure is shown in a message box and not rethrown.
 	''' </summary>
-	Public Sub BmsAddMagicToDgv(oDGV As UltraGrid, Optional oRowCountLabel As Label = Nothing)
+	<System.Runtime.CompilerServices.Extension()>
+	Public Sub TorsatraAddMagicToDgv(oDGV As UltraGrid, Optional oRowCountLabel As Label = Nothing)
 		Try
 			Dim LabelAppearance As New Infragistics.Win.Appearance ' change font sixt for buttons and combos
 			LabelAppearance.FontData.SizeInPoints = 7
@@ -171,7 +173,8 @@ Public Module InfraWinHelperExtensions
 #End Region
 
 #Region " count Rows "
-	Public Sub BmsGetDgvRowCount(oDGV As UltraGrid, LabelToUpdate As Label, Optional LabelWording As String = "Total rows: ", Optional AddGroupsCount As Boolean = False, Optional UpdateUltraGridBandZeroCaption As Boolean = False)
+	<System.Runtime.CompilerServices.Extension()>
+	Public Sub TorsatraGetDgvRowCount(oDGV As UltraGrid, LabelToUpdate As Label, Optional LabelWording As String = "Total rows: ", Optional AddGroupsCount As Boolean = False, Optional UpdateUltraGridBandZeroCaption As Boolean = False)
 		Try
 
 			Dim _sRows As String = ""

@@ -292,7 +292,6 @@ namespace Infragistics.Win.UltraWinTree
             node.Tree?.ColumnSettings.RootColumnSet.Columns ?? throw new InvalidOperationException("The node is in no tree, so it has no cells.");
 
         public UltraTreeNodeCell this[string key] => this[Columns[key]];
-        public UltraTreeNodeCell this[int index] => this[Columns[index]];
 
         public UltraTreeNodeCell this[UltraTreeNodeColumn column]
         {

@@ -7,7 +7,7 @@ namespace Infragistics.Win.UltraWinTree
     public enum UltraTreeDisplayStyle { Standard, WindowsVista }
     public enum NodeConnectorStyle { None, Solid }
     public enum ButtonDisplayStyle { Default, Always, Automatic }
-    public enum ColumnAutoSizeMode { Default, AllNodes, VisibleNodes, SiblingNodesOnly, BestFit, Header }
+    public enum ColumnAutoSizeMode { AllNodes, VisibleNodes, SiblingNodesOnly, BestFit, Header }
     public enum AllowCellEdit { Default, Disabled, AllowEdit, Full, Always, ExceptActiveCellByMouseClick }
     public enum SelectType { Single, SingleAutoDrag }
     public enum NodeStyle { Default, Standard, CheckBox, Synchronized }

@@ -54,6 +54,7 @@ namespace SqlServerStandIn
             if (script.Batches.Count > 1) { Error(new TdsException("Incorrect syntax near 'GO'.", 102), script.Batches[1].StartLine); return false; }
             try
             {
+                Hoist(script);
                 foreach (var st in script.Batches.SelectMany(b => b.Statements)) Exec(st);
                 return true;
             }
@@ -78,7 +79,7 @@ namespace SqlServerStandIn
                 case UpdateStatement up: Dml(tr.Update(up), tr, 0xC5); break;
                 case DeleteStatement del: Dml(tr.Delete(del), tr, 0xC4); break;
                 case DeclareVariableStatement d:
-                    foreach (var v in d.Declarations) Declare(v.VariableName.Value, Translator.Type(v.DataType), v.Value == null ? null : Eval(v.Value));
+                    foreach (var v in d.Declarations.Where(v => v.Value != null)) Assign(v.VariableName.Value, Eval(v.Value));
                     break;
                 case SetVariableStatement sv:
                     {
@@ -112,6 +113,7 @@ namespace SqlServerStandIn
                 case PredicateSetStatement ps:
                     if ((ps.Options & SetOptions.NoCount) != 0) noCount = ps.IsOn;
                     if ((ps.Options & SetOptions.FmtOnly) != 0) fmtOnly = ps.IsOn;
+                    if ((ps.Options & SetOptions.NoBrowsetable) != 0) browse = ps.IsOn;
                     break;
                 case SetRowCountStatement rc when rc.NumberRows is IntegerLiteral { Value: "0" }: break;
                 case SetOnOffStatement or SetTransactionIsolationLevelStatement or SetCommandStatement or SetTextSizeStatement: break;
@@ -182,6 +184,23 @@ namespace SqlServerStandIn
             }
         }
 
+        // T-SQL declares a variable for the whole batch or procedure, wherever its DECLARE stands and whether it runs or not.
+        void Hoist(TSqlFragment f)
+        {
+            var v = new Declarations();
+            f.Accept(v);
+            foreach (var d in v.Found) Declare(d.VariableName.Value, Translator.Type(d.DataType), null);
+        }
+
+        sealed class Declarations : TSqlFragmentVisitor
+        {
+            public readonly List<DeclareVariableElement> Found = new();
+            public override void Visit(DeclareVariableElement node) { if (node is not ProcedureParameter) Found.Add(node); }
+            public override void ExplicitVisit(CreateProcedureStatement node) { }
+            public override void ExplicitVisit(AlterProcedureStatement node) { }
+            public override void ExplicitVisit(CreateOrAlterProcedureStatement node) { }
+        }
+
         object Eval(ScalarExpression e)
         {
             var tr = new Translator(this);
@@ -221,9 +240,11 @@ namespace SqlServerStandIn
                 rowCount = n;
                 return;
             }
+            // With NO_BROWSETABLE (CommandBehavior.KeyInfo) a query of one table tells its table, base columns and key.
+            string table = browse && sel.QueryExpression is QuerySpecification { FromClause.TableReferences: [NamedTableReference nt] } ? nt.SchemaObject.BaseIdentifier.Value : null;
             using (var cmd = Command(fmtOnly ? "SELECT * FROM (" + q.Sql + ") LIMIT 0" : q.Sql, tr.Vars))
             using (var rd = cmd.ExecuteReader())
-                rowCount = ResultSet(rd, q);
+                rowCount = ResultSet(rd, q, table);
             Done(0, 0xC1, rowCount);
         }
 
@@ -276,7 +297,7 @@ namespace SqlServerStandIn
         // ---- result sets ----
 
         // Sends the rows of a reader with the column types the query shows (or SQLite's column types, or the values' own).
-        long ResultSet(SqliteDataReader rd, Q q)
+        long ResultSet(SqliteDataReader rd, Q q, string table = null)
         {
             int n = rd.FieldCount;
             var decl = Enumerable.Range(0, n).Select(i => { try { return rd.GetDataTypeName(i); } catch (Exception) { return null; } }).ToList();
@@ -299,9 +320,23 @@ namespace SqlServerStandIn
             w.Byte(0x81); w.UShort(n);
             for (int i = 0; i < n; i++)
             {
-                w.Int(0); w.UShort(match && q.Cols[i].Identity ? 0x0011 : 0x0009);
+                w.Int(0); w.UShort(!match ? 0x0009 : q.Cols[i].Identity ? 0x0011 : q.Cols[i].Base != null ? 0x0009 : 0x0001);
                 w.TypeInfo(types[i]);
                 w.BVarChar(match && q.Anonymous[i] ? "" : match ? q.Cols[i].Name : rd.GetName(i));
+            }
+            if (table != null && match)
+            {
+                w.Byte(0xA4); w.UShort(1 + 2 + table.Length * 2); w.Byte(1); w.UsVarChar(table);
+                var info = new Tds();
+                for (int i = 0; i < n; i++)
+                {
+                    var c = q.Cols[i];
+                    bool renamed = c.Base != null && !c.Base.Equals(c.Name, StringComparison.Ordinal);
+                    info.Byte(i + 1); info.Byte(c.Base != null ? 1 : 0); info.Byte((c.Key ? 0x08 : 0) | (c.Base == null ? 0x04 : 0) | (renamed ? 0x20 : 0));
+                    if (renamed) info.BVarChar(c.Base);
+                }
+                var bytes = info.Take();
+                w.Byte(0xA5); w.UShort(bytes.Length); w.Bytes(bytes);
             }
             foreach (var row in rows)
             {
@@ -402,7 +437,7 @@ namespace SqlServerStandIn
         {
             var script = Parse(text, out var errors);
             if (errors.Count > 0) throw new TdsException(errors[0].Message, 102);
-            try { foreach (var st in script.Batches.SelectMany(b => b.Statements)) Exec(st); }
+            try { Hoist(script); foreach (var st in script.Batches.SelectMany(b => b.Statements)) Exec(st); }
             catch (ReturnSignal) { }
             return true;
         }
@@ -427,9 +462,10 @@ namespace SqlServerStandIn
                 frame[p.Name] = new Var { Type = t, Value = t.ToStore(p.Value) };
             }
             var saved = vars;
+            var options = (noCount, fmtOnly, browse);
             vars = frame;
             try { ok = Run(text); }
-            finally { vars = saved; }
+            finally { vars = saved; (noCount, fmtOnly, browse) = options; }
             return frame;
         }
 
@@ -453,11 +489,12 @@ namespace SqlServerStandIn
             foreach (var a in args.Where(a => a.Name != null && !frame.ContainsKey(a.Name)))
                 throw new TdsException($"{a.Name} is not a parameter for procedure {name}.", 8145);
             var saved = vars;
+            var options = (noCount, fmtOnly, browse);
             vars = frame;
             long status = 0;
-            try { foreach (var st in body.StatementList.Statements) Exec(st); }
+            try { Hoist(body.StatementList); foreach (var st in body.StatementList.Statements) Exec(st); }
             catch (ReturnSignal r) { status = r.Value ?? 0; }
-            finally { vars = saved; }
+            finally { vars = saved; (noCount, fmtOnly, browse) = options; }
             return (status, frame);
         }
 

@@ -60,7 +60,7 @@ namespace SqlServerStandIn
         Dictionary<string, Var> vars = new(StringComparer.OrdinalIgnoreCase);
         readonly Dictionary<string, List<Col>> columns = new(StringComparer.OrdinalIgnoreCase);
         readonly HashSet<string> attached = new(StringComparer.OrdinalIgnoreCase);
-        bool noCount, fmtOnly, silent;
+        bool noCount, fmtOnly, browse;
         int tranCount;
         long rowCount, tranId;
         int errorNumber;
@@ -173,7 +173,7 @@ namespace SqlServerStandIn
             foreach (var t in Strings("SELECT name FROM temp.sqlite_master WHERE type = 'table'")) Exec("DROP TABLE temp." + Translator.Quote(t));
             columns.Clear();
             vars = new(StringComparer.OrdinalIgnoreCase);
-            noCount = fmtOnly = false;
+            noCount = fmtOnly = browse = false;
             if (loginDatabase != null && !loginDatabase.Equals(Database, StringComparison.OrdinalIgnoreCase)) Use(loginDatabase);
         }
 
@@ -225,7 +225,7 @@ CREATE TEMP VIEW IF NOT EXISTS ""INFORMATION_SCHEMA.VIEWS"" AS
             if (rows.Count == 0) return null;
             bool onePk = rows.Count(x => x.pk > 0) == 1;
             c = rows.Select(x => x.pk > 0 && onePk && x.type.Equals("INTEGER", StringComparison.OrdinalIgnoreCase)
-                ? new Col(x.name, TType.Int, true) : new Col(x.name, TType.Parse(x.type))).ToList();
+                ? new Col(x.name, TType.Int, true, x.name, true) : new Col(x.name, TType.Parse(x.type), false, x.name, x.pk > 0)).ToList();
             return columns[key] = c;
         }
 

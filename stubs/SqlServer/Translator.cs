@@ -8,7 +8,8 @@ using Microsoft.SqlServer.TransactSql.ScriptDom;
 
 namespace SqlServerStandIn
 {
-    sealed record Col(string Name, TType Type, bool Identity = false);
+    // A result or table column; Base is the table column it shows (for browse-mode metadata), Key marks a primary-key column.
+    sealed record Col(string Name, TType Type, bool Identity = false, string Base = null, bool Key = false);
 
     // The result of a query: its SQL and its columns (Anonymous: a column SQL Server sends without a name).
     sealed record Q(string Sql, List<Col> Cols, List<bool> Anonymous);
@@ -113,11 +114,12 @@ namespace SqlServerStandIn
                         };
                         var cols = l.Cols.Select((c, i) => i < r.Cols.Count ? c with { Type = TType.Higher(c.Type, r.Cols[i].Type) } : c).ToList();
                         var q = new Q(l.Sql + op + r.Sql, cols, l.Anonymous);
-                        if (b.OrderByClause == null && b.OffsetClause == null) return q;
+                        if (b.OffsetClause != null) throw No(b.OffsetClause, "OFFSET … FETCH");
+                        if (b.OrderByClause == null) return q;
                         var order = b.OrderByClause == null ? "" : " ORDER BY " + string.Join(", ", b.OrderByClause.OrderByElements.Select(o =>
                             (o.Expression is ColumnReferenceExpression c && c.MultiPartIdentifier != null ? Quote(c.MultiPartIdentifier.Identifiers.Last().Value) : Expr(o.Expression, new Scope(parent), out _))
                             + (o.SortOrder == SortOrder.Descending ? " DESC" : "")));
-                        return q with { Sql = q.Sql + order + Offset(b.OffsetClause, new Scope(parent)) };
+                        return q with { Sql = q.Sql + order };
                     }
                 default: throw No(qe);
             }
@@ -125,11 +127,11 @@ namespace SqlServerStandIn
 
         Q Tail(Q inner, QueryExpression outer, Scope parent)
         {
-            if (outer.OrderByClause == null && outer.OffsetClause == null) return inner;
+            if (outer.OffsetClause != null) throw No(outer.OffsetClause, "OFFSET … FETCH");
+            if (outer.OrderByClause == null) return inner;
             var sc = new Scope(parent);
             sc.Sources.Add(new Source { Alias = "__p", Cols = inner.Cols });
-            var order = outer.OrderByClause == null ? "" : OrderBy(outer.OrderByClause, sc);
-            return inner with { Sql = "SELECT * FROM (" + inner.Sql + ") AS \"__p\"" + order + Offset(outer.OffsetClause, sc) };
+            return inner with { Sql = "SELECT * FROM (" + inner.Sql + ") AS \"__p\"" + OrderBy(outer.OrderByClause, sc) };
         }
 
         // A member of UNION/EXCEPT/INTERSECT: SQLite takes no parentheses or ORDER BY there, so those become a subquery.
@@ -170,8 +172,10 @@ namespace SqlServerStandIn
                     case SelectScalarExpression sse:
                         {
                             var sql = Expr(sse.Expression, sc, out var t);
-                            string name = sse.ColumnName?.Value ?? (sse.Expression is ColumnReferenceExpression cr && cr.ColumnType == ColumnType.Regular ? cr.MultiPartIdentifier.Identifiers.Last().Value : null);
-                            cols.Add(new Col(name ?? "__c" + n, t));
+                            var cr = sse.Expression as ColumnReferenceExpression;
+                            string name = sse.ColumnName?.Value ?? (cr?.ColumnType == ColumnType.Regular ? cr.MultiPartIdentifier.Identifiers.Last().Value : null);
+                            var baseCol = cr?.ColumnType == ColumnType.Regular ? Lookup(cr.MultiPartIdentifier.Identifiers, sc, out _) : null;
+                            cols.Add(baseCol != null ? baseCol with { Name = name } : new Col(name ?? "__c" + n, t));
                             anon.Add(name == null);
                             sel.Add(sql + " AS " + Quote(name ?? "__c" + n));
                             break;
@@ -211,7 +215,7 @@ namespace SqlServerStandIn
                 if (top.Percent) lim = "(SELECT (COUNT(*) * (" + lim + ") + 99) / 100 FROM (" + sql0 + "))";
                 sb.Append(" LIMIT ").Append(lim);
             }
-            else sb.Append(Offset(qs.OffsetClause, sc));
+            else if (qs.OffsetClause != null) throw No(qs.OffsetClause, "OFFSET … FETCH");
             if (concat)
                 return new Q("SELECT group_concat(replace(replace(replace(" + Quote(cols[0].Name) + ", '&', '&amp;'), '<', '&lt;'), '>', '&gt;'), '') FROM (" + sb + ")",
                     new List<Col> { new Col("__c1", TType.NVarChar(-1)) }, new List<bool> { true });
@@ -219,8 +223,6 @@ namespace SqlServerStandIn
         }
 
         string OrderBy(OrderByClause ob, Scope sc) => " ORDER BY " + string.Join(", ", ob.OrderByElements.Select(o => Expr(o.Expression, sc, out _) + (o.SortOrder == SortOrder.Descending ? " DESC" : "")));
-
-        string Offset(OffsetClause o, Scope sc) => o == null ? "" : " LIMIT " + (o.FetchExpression == null ? "-1" : Expr(o.FetchExpression, sc, out _)) + " OFFSET " + Expr(o.OffsetExpression, sc, out _);
 
         string Where(WhereClause w, Scope sc) => w.Cursor != null ? throw No(w, "WHERE CURRENT OF") : Bool(w.SearchCondition, sc);
 
@@ -262,15 +264,6 @@ namespace SqlServerStandIn
                         var sql = d.Columns.Count == 0 ? q.Sql : "SELECT " + string.Join(", ", q.Cols.Select((c, i) => Quote(c.Name) + " AS " + Quote(cols[i].Name))) + " FROM (" + q.Sql + ")";
                         return "(" + sql + ") AS " + Quote(alias);
                     }
-                case InlineDerivedTable v:
-                    {
-                        var alias = v.Alias.Value;
-                        var rows = v.RowValues.Select(r => "(" + string.Join(", ", r.ColumnValues.Select(c => Expr(c, sc, out _))) + ")").ToList();
-                        var names = v.Columns.Select(c => c.Value).ToList();
-                        var types = v.RowValues[0].ColumnValues.Select(c => { Expr(c, sc, out var t); return t; }).ToList();
-                        sc.Sources.Add(new Source { Alias = alias, Cols = names.Select((x, i) => new Col(x, types.ElementAtOrDefault(i))).ToList() });
-                        return "(SELECT " + string.Join(", ", names.Select((x, i) => "column" + (i + 1) + " AS " + Quote(x))) + " FROM (VALUES " + string.Join(", ", rows) + ")) AS " + Quote(alias);
-                    }
                 default: throw No(tr);
             }
         }
@@ -278,7 +271,7 @@ namespace SqlServerStandIn
         // ---- expressions ----
 
         // The type of a column, and for a bare name the alias of the one source that has it (so that SQLite never finds it ambiguous).
-        TType Lookup(IList<Identifier> ids, Scope sc, out string owner)
+        Col Lookup(IList<Identifier> ids, Scope sc, out string owner)
         {
             string col = ids.Last().Value, q = ids.Count >= 2 ? ids[ids.Count - 2].Value : null;
             owner = null;
@@ -290,7 +283,7 @@ namespace SqlServerStandIn
                 if (found.Count > 0)
                 {
                     if (q == null && found.Count == 1 && hits.All(h => h.src.Cols != null)) owner = found[0].src.Alias;
-                    return found[0].c.Type;
+                    return found[0].c;
                 }
                 if (hits.Any(h => h.src.Cols == null)) return null;
             }
@@ -306,7 +299,7 @@ namespace SqlServerStandIn
                     {
                         if (c.ColumnType != ColumnType.Regular || c.MultiPartIdentifier == null) throw No(c);
                         var ids = c.MultiPartIdentifier.Identifiers;
-                        t = Lookup(ids, sc, out var owner);
+                        t = Lookup(ids, sc, out var owner)?.Type;
                         return ids.Count == 1 ? (owner != null ? Quote(owner) + "." : "") + Quote(ids[0].Value) : Quote(ids[ids.Count - 2].Value) + "." + Quote(ids.Last().Value);
                     }
                 case IntegerLiteral i:
@@ -353,12 +346,6 @@ namespace SqlServerStandIn
                         return "coalesce(" + string.Join(", ", parts) + ")";
                     }
                 case NullIfExpression ni: return "nullif(" + Expr(ni.FirstExpression, sc, out t) + ", " + Expr(ni.SecondExpression, sc, out _) + ")";
-                case IIfCall ii:
-                    {
-                        var a = Expr(ii.ThenExpression, sc, out var ta); var b2 = Expr(ii.ElseExpression, sc, out var tb);
-                        t = TType.Higher(ta, tb);
-                        return "(CASE WHEN " + Bool(ii.Predicate, sc) + " THEN " + a + " ELSE " + b2 + " END)";
-                    }
                 case SearchedCaseExpression sce:
                     {
                         var sb = new System.Text.StringBuilder("(CASE");
@@ -416,7 +403,7 @@ namespace SqlServerStandIn
                 case BinaryExpressionType.Add:
                     if (tl != null && tl.IsDate && tr != null && tr.IsNumeric) return "tsql_dateadd('day', " + r + ", " + l + ")";
                     if (tr != null && tr.IsDate && tl != null && tl.IsNumeric) return "tsql_dateadd('day', " + l + ", " + r + ")";
-                    if (tl != null && tr != null && tl.IsString && tr.IsString) { t = TType.NVarChar(8000); return "(" + l + " || " + r + ")"; }
+                    if (tl != null && tr != null && tl.IsString && tr.IsString) { t = t with { Name = t.Name.TrimStart('n') == "char" ? t.Name.Replace("char", "varchar") : t.Name, Len = tl.Len < 0 || tr.Len < 0 ? -1 : tl.Len + tr.Len }; return "(" + l + " || " + r + ")"; }
                     if (tl != null && tr != null && tl.IsNumeric && tr.IsNumeric) { t = Arith(tl, tr, '+'); return "(" + l + " + " + r + ")"; }
                     if (tl != null && tl.IsString && (tr == null) || tr != null && tr.IsString && tl == null) { t = TType.NVarChar(8000); return "(" + l + " || " + r + ")"; }
                     return "tsql_add(" + l + ", " + r + ")";
@@ -464,28 +451,15 @@ namespace SqlServerStandIn
                 case "DATEPART": t = TType.Int; sql = "tsql_datepart(" + Part(p[0]) + ", " + Arg(f, 1, sc) + ")"; break;
                 case "DATENAME": t = TType.NVarChar(30); sql = "tsql_datename(" + Part(p[0]) + ", " + Arg(f, 1, sc) + ")"; break;
                 case "YEAR": case "MONTH": case "DAY": t = TType.Int; sql = "tsql_datepart('" + name + "', " + Arg(f, 0, sc) + ")"; break;
-                case "EOMONTH": t = TType.Date; sql = "tsql_eomonth(" + Arg(f, 0, sc) + ", " + (p.Count > 1 ? Arg(f, 1, sc) : "0") + ")"; break;
                 case "LEN": t = TType.Int; sql = Simple("tsql_len"); break;
-                case "DATALENGTH": t = TType.Int; sql = Simple("tsql_datalength"); break;
                 case "SUBSTRING": t = TType.NVarChar(8000); sql = Simple("substr"); break;
                 case "CHARINDEX": t = TType.Int; sql = "tsql_charindex(" + Arg(f, 0, sc) + ", " + Arg(f, 1, sc) + ", " + (p.Count > 2 ? Arg(f, 2, sc) : "1") + ")"; break;
                 case "REPLACE": t = TType.NVarChar(8000); sql = Simple("tsql_replace"); break;
                 case "LTRIM": case "RTRIM": case "TRIM": case "UPPER": case "LOWER": sql = name.ToLowerInvariant() + "(" + Expr(p[0], sc, out t) + ")"; break;
-                case "STUFF": t = TType.NVarChar(8000); sql = Simple("tsql_stuff"); break;
                 case "REPLICATE": t = TType.NVarChar(8000); sql = Simple("tsql_replicate"); break;
-                case "SPACE": t = TType.VarChar(8000); sql = "tsql_replicate(' ', " + Arg(f, 0, sc) + ")"; break;
                 case "CHAR": case "NCHAR": t = TType.NChar(1); sql = Simple("char"); break;
-                case "ASCII": case "UNICODE": t = TType.Int; sql = Simple("unicode"); break;
                 case "ROUND": sql = "tsql_round(" + Expr(p[0], sc, out t) + ", " + Arg(f, 1, sc) + ", " + (p.Count > 2 ? Arg(f, 2, sc) : "0") + ")"; break;
-                case "ABS": sql = "abs(" + Expr(p[0], sc, out t) + ")"; break;
-                case "CEILING": case "FLOOR": case "SIGN": sql = "tsql_" + name.ToLowerInvariant() + "(" + Expr(p[0], sc, out t) + ")"; break;
-                case "POWER": case "SQRT": t = TType.Float; sql = Simple("tsql_" + name.ToLowerInvariant()); break;
                 case "QUOTENAME": t = TType.NVarChar(258); sql = Simple("tsql_quotename"); break;
-                case "ISNUMERIC": t = TType.Int; sql = Simple("tsql_isnumeric"); break;
-                case "ISDATE": t = TType.Int; sql = Simple("tsql_isdate"); break;
-                case "NEWID": t = TType.NVarChar(36); sql = "tsql_newid()"; break;
-                case "CONCAT": t = TType.NVarChar(8000); sql = Simple("tsql_concat"); break;
-                case "FORMAT": t = TType.NVarChar(4000); sql = Simple("tsql_format"); break;
                 case "OBJECT_ID":
                     t = TType.Int;
                     sql = "(SELECT object_id FROM " + Quote(s.CatalogView("sys.objects", f)) + " WHERE name = tsql_objname(" + Arg(f, 0, sc) + ") COLLATE TSQL"
@@ -495,8 +469,6 @@ namespace SqlServerStandIn
                 case "USER_NAME": case "SUSER_NAME": case "SUSER_SNAME": t = TType.NVarChar(128); sql = "'" + s.User.Replace("'", "''") + "'"; break;
                 case "HOST_NAME": t = TType.NVarChar(128); sql = "'localhost'"; break;
                 case "SCOPE_IDENTITY": case "IDENT_CURRENT": t = TType.Decimal(38, 0); sql = "last_insert_rowid()"; break;
-                case "ERROR_MESSAGE": t = TType.NVarChar(4000); Vars.Add("@@ERROR_MESSAGE"); sql = "@__error_message"; break;
-                case "ERROR_NUMBER": t = TType.Int; Vars.Add("@@ERROR"); sql = "@__error"; break;
                 case "SUM": case "MIN": case "MAX":
                     sql = name.ToLowerInvariant() + "(" + (f.UniqueRowFilter == UniqueRowFilter.Distinct ? "DISTINCT " : "") + Expr(p[0], sc, out t) + ")";
                     if (name == "SUM" && t?.Name == "decimal") t = TType.Decimal(38, t.Scale);
@@ -512,11 +484,7 @@ namespace SqlServerStandIn
                     sql = "count(" + (f.UniqueRowFilter == UniqueRowFilter.Distinct ? "DISTINCT " : "") + (p.Count == 1 && p[0] is ColumnReferenceExpression { ColumnType: ColumnType.Wildcard } ? "*" : Arg(f, 0, sc)) + ")";
                     break;
                 case "STDEV": t = TType.Float; sql = Simple("tsql_stdev"); break;
-                case "ROW_NUMBER": case "RANK": case "DENSE_RANK": t = TType.BigInt; sql = name.ToLowerInvariant() + "()"; break;
-                case "NTILE": t = TType.BigInt; sql = Simple("ntile"); break;
-                case "LAG": case "LEAD": case "FIRST_VALUE": case "LAST_VALUE":
-                    sql = name.ToLowerInvariant() + "(" + Expr(p[0], sc, out t) + string.Concat(p.Skip(1).Select(x => ", " + Expr(x, sc, out _))) + ")";
-                    break;
+                case "ROW_NUMBER": t = TType.BigInt; sql = "row_number()"; break;
                 default: throw No(f, "the function " + name);
             }
             if (f.OverClause != null) sql += " " + Over(f.OverClause, sc);
@@ -606,8 +574,6 @@ namespace SqlServerStandIn
                         return "(" + x + coll + (ip.NotDefined ? " NOT IN (" : " IN (") + list + "))";
                     }
                 case ExistsPredicate ex: return "(EXISTS (" + Query(ex.Subquery.QueryExpression, sc).Sql + "))";
-                case SubqueryComparisonPredicate sq when sq.ComparisonType == BooleanComparisonType.Equals && sq.SubqueryComparisonPredicateType == SubqueryComparisonPredicateType.Any:
-                    return "(" + Expr(sq.Expression, sc, out _) + " IN (" + Query(sq.Subquery.QueryExpression, sc).Sql + "))";
                 default: throw No(b);
             }
         }

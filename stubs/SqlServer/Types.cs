@@ -168,7 +168,12 @@ namespace SqlServerStandIn
         public const string Format = "yyyy-MM-dd HH:mm:ss.fff";
         static readonly string[] Formats = { Format, "yyyy-MM-dd HH:mm:ss", "yyyy-MM-dd HH:mm", "yyyy-MM-dd", "yyyy-MM-ddTHH:mm:ss.FFFFFFF", "yyyy-MM-ddTHH:mm:ss", "yyyyMMdd", "yyyyMMdd HH:mm:ss", "yyyyMMdd HH:mm:ss.fff", "yyyy/MM/dd", "yyyy/MM/dd HH:mm:ss", "yyyy-MM-dd HH:mm:ss.FFFFFFF" };
 
-        public static string Text(DateTime d) => d.ToString(Format, CultureInfo.InvariantCulture);
+        // SQL Server keeps datetime in 1/300 seconds: values are rounded so, and so compare equal after a round trip.
+        public static string Text(DateTime d)
+        {
+            long t300 = (long)Math.Round(d.TimeOfDay.Ticks * 300.0 / TimeSpan.TicksPerSecond);
+            return new DateTime(d.Date.Ticks + (long)Math.Round(t300 * (double)TimeSpan.TicksPerSecond / 300)).ToString(Format, CultureInfo.InvariantCulture);
+        }
 
         // Texts as SQL Server reads them with its us_english settings (month first), and ISO forms.
         public static bool TryParse(string s, out DateTime d)

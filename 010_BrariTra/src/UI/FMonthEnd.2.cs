@@ -2,6 +2,7 @@ using BrariTra.Models;
 using BrariTra.Services;
 using QuaveTra.UI;
 using BMScommon.Models;
+using BMScommon.Models.MonthEnd;
 using BMScommon;
 using TorroRo;
 using Dapper;

@@ -48,7 +48,7 @@ namespace BrariTra.UI
         {
             try
             {
-                myCurrentMonthTasks = await SqliteDataAccess.GetMonthEndTasks(currentDatabase, currentSiteId, currentYear, currentMonth);
+                myCurrentMonthTasks = new System.ComponentModel.BindingList<BMScommon.Models.MonthEnd.MonthEndTask>(await SqliteDataAccess.GetMonthEndTasks(currentDatabase, currentSiteId, currentYear, currentMonth));
                 // The handler is attached to the newly returned list, so list changes raise
                 // MyCurrentMonthTasksOnListChanged.
                 myCurrentMonthTasks.ListChanged += MyCurrentMonthTasksOnListChanged;

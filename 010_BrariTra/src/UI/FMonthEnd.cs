@@ -451,6 +451,18 @@ namespace BrariTra.UI
             IsDataDirty = true;
             ChangeAppearanceIfIsDirty();
         }
+
+        /// <summary>
+        /// Edits of the master list are written to the config database as they are made; a new row
+        /// is written once it has a name.
+        /// </summary>
+        private void MyMonthEndMasterTasksOnListChanged(object sender, ListChangedEventArgs e)
+        {
+            if (e.ListChangedType != ListChangedType.ItemChanged && e.ListChangedType != ListChangedType.ItemAdded) return;
+            var masterTask = myMonthEndMasterTasks[e.NewIndex];
+            if (string.IsNullOrEmpty(masterTask.Name)) return;
+            Services.SqliteDataAccess.SaveMasterTask(masterTask);
+        }
         #endregion
 
         /// <summary>
@@ -460,7 +472,7 @@ namespace BrariTra.UI
         private async Task Step_01_GetMasterListAsync()
         {
             myMonthEndMasterTasks = new BindingList<MonthEndMasterTask>((List<MonthEndMasterTask>) await Services.SqliteDataAccess.GetDefinitionFromMasterTasksAsync());
-            DGV_MASTER_TASKS.DataSource = myMonthEndMasterTasks;
+            monthEndMasterTaskBindingSource.DataSource = myMonthEndMasterTasks;
             myMonthEndMasterTasks.ListChanged += MyMonthEndMasterTasksOnListChanged;
         }
 
@@ -525,8 +537,8 @@ namespace BrariTra.UI
                 // Every load builds a new BindingList, and the ListChanged subscription below is
                 // attached to that new list. This is what lets the handler follow the current
                 // period.
-                myCurrentMonthTasks = new BindingList<MonthEndTask>((List<MonthEndTask>) await Services.SqliteDataAccess.GetMonthEndTasksAsync(currentDatabase, currentSiteId, currentYear, currentMonth));
-                DGV_CURRENT_MONTHEND.DataSource = myCurrentMonthTasks;
+                myCurrentMonthTasks = new BindingList<MonthEndTask>((List<MonthEndTask>) await Services.SqliteDataAccess.GetMonthEndTasks(currentDatabase, currentSiteId, currentYear, currentMonth));
+                monthEndTasksBindingSource.DataSource = myCurrentMonthTasks;
                 myCurrentMonthTasks.ListChanged += MyCurrentMonthTasksOnListChanged;
             }
             catch (Exception exc)

@@ -61,7 +61,7 @@ namespace QuaveTra.Utilities {
             if (!File.Exists(_BmsRevealConfigParameters.DashboardsPermissionsFolderCompletePath)) {
                 return dashboards;
             }
-            PermissionCtrol.DsPermissions.DASHBOARD_PERMISSION_CTROLDataTable dpTable = EncryptXml.DecryptObjectFromFile<PermissionCtrol.DsPermissions.DASHBOARD_PERMISSION_CTROLDataTable>(_BmsRevealConfigParameters.DashboardsPermissionsFolderCompletePath);
+            PermissionCtrol.DsPermissions.DASHBOARD_PERMISSION_CTROLDataTable dpTable = SharedXmlSerializerUtility.LoadFromEncryptedXml<PermissionCtrol.DsPermissions.DASHBOARD_PERMISSION_CTROLDataTable>(_BmsRevealConfigParameters.DashboardsPermissionsFolderCompletePath);
             // Quotes are doubled for the filter expression: a'b becomes 'a''b'. A null id matches
             // rows with an empty userId. Titles are returned, not paths, and duplicates are kept.
             dashboards.AddRange(dpTable.Select("userId = '" + (userId ?? "").Replace("'", "''") + "'").Select(dr => dr["DashboardTitle"].ToString()));

@@ -42,6 +42,6 @@ namespace Infragistics.Win.UltraWinGrid
     public enum TipStyle { Default, Hide }
     public enum UltraComboStyle { Default, DropDownList }
     public enum UltraGridAction { Default, AboveCell, BelowCell, CommitRow, EnterEditMode, ExitEditMode, FirstCellInRow, NextCellByTab, PrevCellByTab, SelectAllText }
-    public enum ViewStyle { Default, SingleBand }
+    public enum ViewStyle { Default, SingleBand, MultiBand }
     public enum ViewStyleBand { Default, OutlookGroupBy }
 }

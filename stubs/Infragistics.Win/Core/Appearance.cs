@@ -17,6 +17,16 @@ namespace Infragistics.Win
         public Appearance() { FontData = new FontData(this); }
         public Appearance(string key) : this() { Key = key; }
 
+        /// <summary>A copy of this appearance: every setting, no handlers.</summary>
+        public Appearance Clone()
+        {
+            var copy = (Appearance)MemberwiseClone();
+            copy.Changed = null;
+            copy.FontData = new FontData(copy);
+            copy.FontData.CopyFrom(FontData);
+            return copy;
+        }
+
         /// <summary>Raised when a setting that changes how the owner draws is changed.</summary>
         public event EventHandler Changed;
         public void OnChanged() { Changed?.Invoke(this, EventArgs.Empty); }
@@ -34,7 +44,7 @@ namespace Infragistics.Win
         public Alpha BorderAlpha { get; set; }
         public Alpha ForegroundAlpha { get; set; }
         public Alpha ThemedElementAlpha { get; set; }
-        public FontData FontData { get; }
+        public FontData FontData { get; private set; }
         public object Image { get { return image; } set { image = value; OnChanged(); } }
         public HAlign ImageHAlign { get; set; }
         public VAlign ImageVAlign { get; set; }
@@ -102,6 +112,8 @@ namespace Infragistics.Win
         private float sizeInPoints;
 
         internal FontData(Appearance owner) { this.owner = owner; }
+
+        internal void CopyFrom(FontData other) { bold = other.bold; italic = other.italic; underline = other.underline; strikeout = other.strikeout; name = other.name; sizeInPoints = other.sizeInPoints; }
 
         public DefaultableBoolean Bold { get { return bold; } set { bold = value; Changed(); } }
         public DefaultableBoolean Italic { get { return italic; } set { italic = value; Changed(); } }
