@@ -210,7 +210,7 @@ ORDER BY WIP_BALANCE.POSTING_DATE
 
 
             Dim oNodeInfo As New Graphs.BusinessLayer.Common.TorsatraTreeModelNodeData
-            oNodeInfo.NodeType = Graphs.BusinessLayer.Enums.NodeType.WorkOrder
+            oNodeInfo.NodeType = Graphs.BusinessLayer.Enums.NodeType.WorkOrderHeader
             oNodeInfo.Info.BaseId = oBASE_ID
             oNodeInfo.Info.LotId = oLOT_ID
             oNodeInfo.Info.SpliId = oSPLIT_ID

@@ -158,17 +158,17 @@ Public Class EmailSender
                         ' GUID folder. It is saved again before each email.
                         If oModuleSettings.ModuleName = VelviDex.Settings.AppModule.Invoices Then
                             AttachmentPath = tempMergedPDFDir & "\Multiple Invoices.pdf"
-                        ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.CustomerOrders Then
+                        ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.COAck Then
                             AttachmentPath = tempMergedPDFDir & "\Multiple Customer Orders.pdf"
-                        ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.PurchaseOrders Then
+                        ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.POAck Then
                             AttachmentPath = tempMergedPDFDir & "\Multiple Purchase Orders.pdf"
-                        ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.PaymentNotifications Then
+                        ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.PaymentNotications Then
                             AttachmentPath = tempMergedPDFDir & "\Multiple Payment Notifications.pdf"
                         ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.Quotes Then
                             AttachmentPath = tempMergedPDFDir & "\Multiple Quotes.pdf"
                         ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.Packlists Then
                             AttachmentPath = tempMergedPDFDir & "\Multiple Packlists.pdf"
-                        ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.CustomerInvoices Then
+                        ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.Invoices Then
                         ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.VendorInvoices Then
                         End If
 

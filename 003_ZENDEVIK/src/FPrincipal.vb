@@ -133,8 +133,8 @@ Public Class FPrincipal
 
             ' Under ClickOnce the deployment version is shown; otherwise the assembly version is
             ' shown.
-            If My.Application.IsNetworkDeployed Then
-                oVER = My.Application.Deployment.CurrentVersion
+            If System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed Then
+                oVER = System.Deployment.Application.ApplicationDeployment.CurrentDeployment.CurrentVersion
             Else
                 oVER = My.Application.Info.Version
             End If
@@ -777,27 +777,27 @@ Public Class FPrincipal
                         Else : MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Settings Menu.", MsgBoxStyle.Information, "TELVENEX")
                         End If
                     Case "Customer Statements"
-                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.CustomerStatements, USUARIO) Then
+                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.CustomerStatement, USUARIO) Then
                             OPEN_CUSTOMER_STATEMENTS()
                         Else : MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Settings Menu.", MsgBoxStyle.Information, "TELVENEX")
                         End If
                     Case "CO Acknowledgements"
-                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.CoAcknowleddgements, USUARIO) Then
+                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.COAck, USUARIO) Then
                             OPEN_CO_ACKNOWLEDGEMENTS()
                         Else : MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Settings Menu.", MsgBoxStyle.Information, "TELVENEX")
                         End If
                     Case "RMA"
-                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.ReturnMaterial, USUARIO) Then
+                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.RMA, USUARIO) Then
                             OPEN_RMA()
                         Else : MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Settings Menu.", MsgBoxStyle.Information, "TELVENEX")
                         End If
                     Case "PO Acknowledgements"
-                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.PoAknowledgements, USUARIO) Then
+                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.POAck, USUARIO) Then
                             OPEN_PO_ACKNOWLEDGEMENT()
                         Else : MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Settings Menu.", MsgBoxStyle.Information, "TELVENEX")
                         End If
                     Case "Payments"
-                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.PaymentNotifications, USUARIO) Then
+                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.PaymentNotications, USUARIO) Then
                             OPEN_PAYMENTS()
                         Else : MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Settings Menu.", MsgBoxStyle.Information, "TELVENEX")
                         End If
@@ -826,7 +826,7 @@ Public Class FPrincipal
                         Else : MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Settings Menu.", MsgBoxStyle.Information, "TELVENEX")
                         End If
                     Case "Travellers"
-                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.WoTravellers, USUARIO) Then
+                        If HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.Travellers, USUARIO) Then
                             OPEN_TRAVELLERS()
                         Else : MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Settings Menu.", MsgBoxStyle.Information, "TELVENEX")
                         End If

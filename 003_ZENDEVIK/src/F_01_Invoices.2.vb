@@ -281,4 +281,268 @@ ORDER BY RECEIVABLE.INVOICE_ID
             MsgBox("Error while gathering emails addresses." & vbCrLf & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Oracle counterpart of the SQL Server invoice query (before version 709: no site filter).
+    ''' </summary>
+    Private Sub FILL_DOCS_FROM_ORACLE(ByVal dt As DataTable, ByVal oDATE As Date, ByVal oTYPE1 As String, ByVal oTYPE2 As String, ByVal oINVOICE_ID As String)
+
+        Try
+            dt.Clear()
+
+            Dim oSQL As String = <s><![CDATA[
+
+SELECT        RECEIVABLE.INVOICE_ID, RECEIVABLE.CUSTOMER_ID, RECEIVABLE.TYPE, RECEIVABLE.INVOICE_DATE, RECEIVABLE.TOTAL_AMOUNT, RECEIVABLE.CREATE_DATE, NVL(RECEIVABLE.USER_ID, '-')
+                         AS USER_ID, RECEIVABLE.PRINTED_DATE, '-' AS emailAddress, CUSTOMER.NAME AS CUST_NAME, RECEIVABLE.CURRENCY_ID, CASE WHEN RECEIVABLE.USER_ID = 'BMSEVR' OR
+                         RECEIVABLE.USER_ID LIKE '%_.' THEN 'Y' ELSE 'N' END AS Printed_by_QUASATOR, RECEIVABLE.ENTITY_ID, NVL(CURRENCY.S_CURRENCY, '-') AS Currency_Symbol
+FROM            RECEIVABLE INNER JOIN
+                         CUSTOMER ON RECEIVABLE.CUSTOMER_ID = CUSTOMER.ID INNER JOIN
+                         CURRENCY ON RECEIVABLE.CURRENCY_ID = CURRENCY.ID
+WHERE        (RECEIVABLE.INVOICE_DATE >= :oDATE) AND (RECEIVABLE.TYPE LIKE :oTYPE1 OR
+                         RECEIVABLE.TYPE LIKE :oTYPE2) AND (RECEIVABLE.INVOICE_ID LIKE :oINVOICE_ID) AND (RECEIVABLE.STATUS <> 'X')
+ORDER BY RECEIVABLE.INVOICE_ID
+
+ ]]></s>.Value
+
+            If Me.ChkDateRangeInv.Checked Then
+                oSQL = oSQL.Replace("RECEIVABLE.INVOICE_DATE >= :oDATE", "RECEIVABLE.INVOICE_DATE = :oDATE")
+            End If
+
+            Dim OracleConnection1 = New Oracle.ManagedDataAccess.Client.OracleConnection(AppSettings.ConnectionStringSysadmOracle)
+
+            Dim OracleCommand1 As Oracle.ManagedDataAccess.Client.OracleCommand = OracleConnection1.CreateCommand
+            OracleCommand1.BindByName = True
+            OracleCommand1.CommandText = oSQL
+            OracleCommand1.CommandType = CommandType.Text
+
+            OracleCommand1.Parameters.Add("oDATE", Oracle.ManagedDataAccess.Client.OracleDbType.Date)
+            OracleCommand1.Parameters.Add("oTYPE1", Oracle.ManagedDataAccess.Client.OracleDbType.Varchar2)
+            OracleCommand1.Parameters.Add("oTYPE2", Oracle.ManagedDataAccess.Client.OracleDbType.Varchar2)
+            OracleCommand1.Parameters.Add("oINVOICE_ID", Oracle.ManagedDataAccess.Client.OracleDbType.Varchar2)
+
+            OracleCommand1.Parameters("oDATE").Value = oDATE
+            OracleCommand1.Parameters("oTYPE1").Value = oTYPE1
+            OracleCommand1.Parameters("oTYPE2").Value = oTYPE2
+            OracleCommand1.Parameters("oINVOICE_ID").Value = oINVOICE_ID
+
+            Dim OracleDataAdapter1 As New Oracle.ManagedDataAccess.Client.OracleDataAdapter(OracleCommand1)
+
+            OracleDataAdapter1.Fill(dt)
+            OracleConnection1.Close()
+            OracleConnection1.Dispose()
+
+        Catch ex As Exception
+            MsgBox("Error while gathering data from Oracle" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "BMS365")
+        End Try
+
+    End Sub
+
+    ''' <summary>
+    ''' The pack lists shipped on the invoice, separated by ", ".
+    ''' </summary>
+    Private Function PACKLIST_REFERENCES(ByVal oINVOICE_ID As String) As String
+        Dim oREFERENCES As String = ""
+        If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.oracle Then Return oREFERENCES
+        Me.PACKLISTS_FOR_REFERTableAdapter.Fill(Me.Ds.PACKLISTS_FOR_REFER, oINVOICE_ID)
+        For Each oROW As Ds.PACKLISTS_FOR_REFERRow In Me.Ds.PACKLISTS_FOR_REFER
+            oREFERENCES = oREFERENCES & oROW.PACKLIST_ID & ", "
+        Next
+        Return oREFERENCES.TrimEnd(" "c, ","c)
+    End Function
+
+    ''' <summary>
+    ''' The customer orders shipped on the invoice, separated by ", ".
+    ''' </summary>
+    Private Function CUST_ORDER_REFERENCES(ByVal oINVOICE_ID As String) As String
+        Dim oREFERENCES As String = ""
+        If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.oracle Then Return oREFERENCES
+        Me.CUST_ORDER_FOR_REFERTableAdapter.Fill(Me.Ds.CUST_ORDER_FOR_REFER, oINVOICE_ID)
+        For Each oROW As Ds.CUST_ORDER_FOR_REFERRow In Me.Ds.CUST_ORDER_FOR_REFER
+            oREFERENCES = oREFERENCES & oROW.CUST_ORDER_ID & ", "
+        Next
+        Return oREFERENCES.TrimEnd(" "c, ","c)
+    End Function
+
+    Private Sub Step_3_ProcessAllFlaggedDocuments()
+
+        Try
+            If (From D As Ds.RECEIVABLERow In Me.Ds.RECEIVABLE Where D.Flag = True).Count = 0 Then
+                MsgBox("There are no flagged documents...", MsgBoxStyle.Information, "BMS365")
+                Exit Sub
+            End If
+
+            Dim oACTIVE_DOCS_LIST = (From D As Ds.RECEIVABLERow In Me.Ds.RECEIVABLE
+                                     Where D.Flag = True
+                                     Select D.INVOICE_ID, D.CUSTOMER_ID, D.INVOICE_DATE, D.RdlSubfolder, D.RdlFileCompletePath).ToList
+
+            For Each oDOC In oACTIVE_DOCS_LIST
+
+                LabelCurrentlyDoing.Text = "Creating PDF file for " & oDOC.INVOICE_ID
+                LabelCurrentlyDoing.Refresh()
+
+                Dim oDATE As String = oDOC.INVOICE_DATE.Year & "-" & oDOC.INVOICE_DATE.Month.ToString.PadLeft(2, "0") & "-" & oDOC.INVOICE_DATE.Day.ToString.PadLeft(2, "0")
+
+                Dim oFOLDER_PATH As String = FUNC_PATH_TO_FOLDER(AppSettings.InvoiceSettings, oDOC.CUSTOMER_ID, oDATE, "CustOrVendName", "BankAccount")
+                Dim oPDF_FILE_NAME As String = oFOLDER_PATH & "\" & oDOC.INVOICE_ID & ".pdf"
+
+                CREATE_FOLDER_FOR_PDF_FILES(oFOLDER_PATH)
+
+                oREPORT_PATH_AND_NAME = GetRdlCompletePath2024(oDOC.RdlFileCompletePath, oDOC.RdlSubfolder, AppSettings.InvoiceSettings)
+                oTorsatraSsrsHelper.RenderExportReport(Me.ReportViewer1, oREPORT_PATH_AND_NAME, oDOC.INVOICE_ID, "", "", "", "", "", True, oPDF_FILE_NAME, False, False, "")
+
+                If Me.CHK_PRINT_HARD_COPIES.Checked Then
+                    If Not IsNumeric(Me.TB_NUMBER_OF_COPIES.Text) OrElse CInt(Me.TB_NUMBER_OF_COPIES.Text) < 1 Then
+                        MsgBox("Please enter number of copies to print.", MsgBoxStyle.Critical, "BMS365")
+                    Else
+                        oTorsatraSsrsHelper.UnifiedPrintHardCopies(oPDF_FILE_NAME, CInt(Me.TB_NUMBER_OF_COPIES.Text), AppSettings.InvoiceSettings.DefaultPrinter)
+                    End If
+                End If
+
+                If AppSettings.MainAppSettings.EnableLogging Then
+                    LOG_TO_FILE("Processed Invoice: - Cust: " & oDOC.CUSTOMER_ID & " - Invoice: " & oDOC.INVOICE_ID)
+                End If
+
+            Next
+
+            If Me.CHK_GENERATE_EMAIL_WITH_ATTACHMENT.Checked Then
+                If Not AppSettings.InvoiceSettings.UseSmtpInsteadOfOutlook AndAlso OUTLOOK_RUNNING() = False Then
+                    MsgBox("Outlook must be open before running this app. Please try again...", MsgBoxStyle.Information)
+                    Exit Sub
+                End If
+
+                If AppSettings.InvoiceSettings.ForceSendReceiveAfterProcessing AndAlso MessageBox.Show("All flagged documents will be sent out. Proceed?", "BMS365", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then
+                    Exit Sub
+                End If
+
+                If Step_4_GenerateAndSendEmails() <> "Ok" Then
+                    MsgBox("The process did not finish successfully.", MsgBoxStyle.Critical, "Paperless")
+                    Exit Sub
+                End If
+            End If
+
+            ' Invoices already flagged by the email sender are not flagged a second time.
+            If Not (Me.CHK_GENERATE_EMAIL_WITH_ATTACHMENT.Checked AndAlso AppSettings.InvoiceSettings.FlagInvoicesAsProcessedAsSoonAsAnEmailGetsCreated) Then
+                Step_5_RunPostProcessing()
+            End If
+
+            Step_1_RefreshDocumentList()
+
+            LabelCurrentlyDoing.Text = ""
+            LabelCurrentlyDoing.Refresh()
+
+        Catch ex As Exception
+            MsgBox("Error while processing documents" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "BMS365")
+        End Try
+
+    End Sub
+
+    Private Function Step_4_GenerateAndSendEmails() As String
+        Try
+            If Me.CHK_CONSOLIDATE_EMAILS_BY_CUSTOMER.Checked = False Then
+                Me.CHK_MERGE_PDF_FILES.Checked = False
+            End If
+
+            Dim oDOCS_LIST = (From D As Ds.RECEIVABLERow In Me.Ds.RECEIVABLE
+                              Where D.Flag = True
+                              Select D.INVOICE_ID, D.CUSTOMER_ID, D.INVOICE_DATE, D.emailAddress, D.CUST_NAME, D).ToList
+
+            If AppSettings.InvoiceSettings.ForceSendReceiveAfterProcessing Or Not AppSettings.InvoiceSettings.KeepEmailsOpen Or AppSettings.InvoiceSettings.UseSmtpInsteadOfOutlook Then
+                For Each oDOC In oDOCS_LIST
+                    If Not IsValidEmailAddress(oDOC.emailAddress) Then
+                        MsgBox("The email address associated with Invoice " & oDOC.INVOICE_ID & " is not valid or empty. In batch processing mode all the selected documents must have a valid email address. This process will be cancelled. ", MsgBoxStyle.Information, "BMS365")
+                        Return "Failed"
+                    End If
+                Next
+            End If
+
+            Dim oEmailSender As New EmailSender
+
+            For Each oDOC In oDOCS_LIST
+
+                Dim oDATE As String = oDOC.INVOICE_DATE.Year & "-" & oDOC.INVOICE_DATE.Month.ToString.PadLeft(2, "0") & "-" & oDOC.INVOICE_DATE.Day.ToString.PadLeft(2, "0")
+
+                ' The same path as Step 3 wrote the PDF to.
+                Dim oPDF_FILE_NAME As String = FUNC_PATH_TO_FOLDER(AppSettings.InvoiceSettings, oDOC.CUSTOMER_ID, oDATE, "CustOrVendName", "BankAccount") & "\" & oDOC.INVOICE_ID & ".pdf"
+
+                oEmailSender.DocList.Add(New DocToSend With {
+                    .DocId = oDOC.INVOICE_ID,
+                    .CustomerOrVendorId = oDOC.CUSTOMER_ID,
+                    .CustomerOrVendorName = oDOC.CUST_NAME,
+                    .CompletePathToFile = oPDF_FILE_NAME,
+                    .SendTo = oDOC.emailAddress,
+                    .OtherReference = If(oDOC.D.IsCustOrdersNull, "", oDOC.D.CustOrders),
+                    .CompleteDocRow = oDOC.D
+                })
+
+            Next
+
+            Return oEmailSender.SendEmailByOutlookOrSmtp(AppSettings.InvoiceSettings, CHK_CONSOLIDATE_EMAILS_BY_CUSTOMER.Checked, CHK_MERGE_PDF_FILES.Checked)
+
+        Catch ex As Exception
+            MsgBox("Error while generating Invoice emails" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "BMS365")
+            Return "Failed"
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Flags each flagged invoice as processed (USER_ID ends in "_."), so no dunning letter is sent
+    ''' for it automatically. Invoices already flagged are left as they are.
+    ''' </summary>
+    Private Sub Step_5_RunPostProcessing()
+        Try
+            If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.oracle Then Exit Sub
+
+            If MessageBox.Show("Were all the flagged Invoices processed correctly?" & vbCrLf & "They will be flagged as processed.", "BMS365", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then
+                Exit Sub
+            End If
+
+            For Each oDOC As Ds.RECEIVABLERow In (From D As Ds.RECEIVABLERow In Me.Ds.RECEIVABLE Where D.Flag = True).ToList
+                If oDOC.IsPrinted_by_QUASATORNull OrElse oDOC.Printed_by_QUASATOR <> "Y" Then
+                    FlagIndividualInvoiceAsProcessed(oDOC.INVOICE_ID)
+                End If
+            Next
+
+        Catch ex As Exception
+            MsgBox("Error while running post-processing actions " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "BMS365")
+        End Try
+    End Sub
+
+    Public Sub Step_6_ExecuteActionsOnSingleDocId_Part_A(oAutomationHelper_TypedParametersSet As AutomationHelper_TypedParametersSet) Implements IExecuteActionsOnSingleDoc.Step_6_ExecuteActionsOnSingleDocId_Part_A
+
+        Dim oView As Boolean = oAutomationHelper_TypedParametersSet.oActions.Contains("VIEW")
+        Dim oClipboard As Boolean = oAutomationHelper_TypedParametersSet.oActions.Contains("CLIPBOARD")
+        Dim oPrint As Boolean = oAutomationHelper_TypedParametersSet.oActions.Contains("PRINT")
+
+        ' Copying and printing both need the rendered report, so either one forces the view path.
+        If oClipboard Or oPrint Then
+            oView = True
+        End If
+
+        If oView Then
+            Step_6_ExecuteActionsOnSingleDocId_Part_B(oAutomationHelper_TypedParametersSet.oDocId, oClipboard, oPrint)
+        End If
+
+    End Sub
+
+    Private Sub Step_6_ExecuteActionsOnSingleDocId_Part_B(ByVal oDocId As String, oCopyToClipboard As Boolean, oPrint As Boolean)
+        Try
+            Dim oDOC = (From D As Ds.RECEIVABLERow In Me.Ds.RECEIVABLE Where D.INVOICE_ID = oDocId).FirstOrDefault
+            ' An unknown DocId exits silently without rendering anything.
+            If oDOC Is Nothing Then Exit Sub
+
+            Dim oDATE As String = oDOC.INVOICE_DATE.Year & "-" & oDOC.INVOICE_DATE.Month.ToString.PadLeft(2, "0") & "-" & oDOC.INVOICE_DATE.Day.ToString.PadLeft(2, "0")
+
+            Dim oFOLDER_PATH As String = FUNC_PATH_TO_FOLDER(AppSettings.InvoiceSettings, oDOC.CUSTOMER_ID, oDATE, "CustOrVendName", "BankAccount")
+            Dim oPDF_FILE_NAME As String = oFOLDER_PATH & "\" & oDOC.INVOICE_ID & ".pdf"
+
+            CREATE_FOLDER_FOR_PDF_FILES(oFOLDER_PATH)
+
+            oREPORT_PATH_AND_NAME = GetRdlCompletePath2024(If(oDOC.IsRdlFileCompletePathNull, "", oDOC.RdlFileCompletePath), If(oDOC.IsRdlSubfolderNull, "", oDOC.RdlSubfolder), AppSettings.InvoiceSettings)
+
+            oTorsatraSsrsHelper.RenderExportReport(ReportViewer1, oREPORT_PATH_AND_NAME, oDOC.INVOICE_ID, "", "", "", "", "", True, oPDF_FILE_NAME, oCopyToClipboard, oPrint, AppSettings.InvoiceSettings.DefaultPrinter)
+
+        Catch ex As Exception
+            MsgBox("Error while Generating PDF and copying to clipboard. " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "BMS365")
+        End Try
+    End Sub
 End Class

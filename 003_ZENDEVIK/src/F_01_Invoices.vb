@@ -293,4 +293,44 @@ Partial Public Class F_01_Invoices
         Ds.RECEIVABLE.Clear()
         UpdateGridRowCountLabelAction()
     End Sub
+
+    ''' <summary>
+    ''' The caption tells which date comparison Step 1 applies: the day itself when checked, the
+    ''' day and later otherwise.
+    ''' </summary>
+    Private Sub AdjustDatesRange()
+        If ChkDateRangeInv.Checked Then
+            ChkDateRangeInv.Text = "Invoice Date (=):"
+        Else
+            ChkDateRangeInv.Text = "Invoice Date (= or later than):"
+        End If
+    End Sub
+
+    Private Sub Btn_Refresh_Document_List_Click(sender As Object, e As EventArgs) Handles Btn_Refresh_Document_List.Click
+        Step_1_RefreshDocumentList()
+    End Sub
+
+    Private Sub Btn_Prepare_PDF_Files_Click(sender As Object, e As EventArgs) Handles Btn_Prepare_PDF_Files.Click
+        If DGV_RECEIVABLE.Rows.FilteredInNonGroupByRowCount = 0 Then Exit Sub
+        Step_3_ProcessAllFlaggedDocuments()
+    End Sub
+
+    Private Sub Btn_Exp_Excel_Click(sender As Object, e As EventArgs) Handles Btn_Exp_Excel.Click
+        Try
+            TorroRo.InfraWinHelper.ExcelExporterCommon(DGV_RECEIVABLE, "", False, False)
+        Catch ex As Exception
+            MsgBox("Error while exporting to Excel..." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "BMS365")
+        End Try
+    End Sub
+
+    Private Sub BtnCreateAndCopyPDF_Click(sender As Object, e As EventArgs) Handles BtnCreateAndCopyPDF.Click
+        ' With no active row the button does nothing.
+        If Not IsNothing(DGV_RECEIVABLE.ActiveRow) Then
+            Step_6_ExecuteActionsOnSingleDocId_Part_B(DGV_RECEIVABLE.ActiveRow.Cells("INVOICE_ID").Value.ToString, True, False)
+        End If
+    End Sub
+
+    Private Sub LBL_appStylistRuntime_DoubleClick(sender As Object, e As EventArgs) Handles LBL_appStylistRuntime.DoubleClick
+        AppStylistRuntime1.ShowRuntimeApplicationStylingEditor(Me, "Application Stylist")
+    End Sub
 End Class

@@ -251,7 +251,7 @@ Partial Public Class F_02_CustStatements
 
             ' In this mode a past date is reset to today before loading. The reset fires
             ' ValueChanged, which clears the table, but that happens before the fill below.
-            If AppSettings.CustomerStatementSettings.LogicForCustomerStatements = LogicForCustomerStatementsEnum.AsOfStatementDate Then
+            If AppSettings.CustomerStatementSettings.LogicForCustomerStatements = LogicForCustomerStatementsEnum.DonotAllowBackDating Then
                 If CDate(oDATE_FILTER.Value) < Today.Date Then
                     MsgBox("The Statement date cannot be prior to today's date.", MsgBoxStyle.Information, "QUASATOR")
                     oDATE_FILTER.Value = Today.Date
@@ -284,7 +284,7 @@ Partial Public Class F_02_CustStatements
                     row.SITE_ID = ""
                 End If
 
-                Dim lastSentDate = GetLastSentDateFromSqliteConfigDb(AppModule.Module5CustStatements, row.SITE_ID, row.CURRENCY_ID, row.CUSTOMER_ID, "")
+                Dim lastSentDate = GetLastSentDateFromSqliteConfigDb(AppModule.CustomerStatement, row.SITE_ID, row.CURRENCY_ID, row.CUSTOMER_ID, "")
                 ' LastSent is left as loaded when no send is recorded.
                 If lastSentDate.HasValue Then
                     row.LastSent = lastSentDate.Value
@@ -304,7 +304,7 @@ Partial Public Class F_02_CustStatements
             End If
 
             If AppSettings.ExtendedQueries.Count > 0 Then
-                AddInfoWithLogicExtender(AppModule.Module5CustStatements, Ds.CUST_STATEMENT, DGV_CUST_STATEMENT)
+                AddInfoWithLogicExtender(AppModule.CustomerStatement, Ds.CUST_STATEMENT, DGV_CUST_STATEMENT)
             End If
 
             Step_2a_HighlightEmailsWithProblems(DGV_CUST_STATEMENT)

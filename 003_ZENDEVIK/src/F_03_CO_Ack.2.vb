@@ -212,12 +212,12 @@ WHERE        (CUSTOMER_ORDER.ID LIKE @oDOC_ID)
                 HideTotalsIfMoreThanOneCurrency(.DGV_CUSTOMER_ORDERS)
 
                 ' Report subfolders are set per row before the email addresses are filled in.
-                VelviDex.CommonRoutines.VisualInfo_PaperlessApp.UpdateRdlSubFolder(.Ds.CUSTOMER_ORDERS, VelviDex.Settings.AppModule.CO_Acknowledge, AppSettings.ConnectionStringSysadmSql)
+                VelviDex.CommonRoutines.VisualInfo_PaperlessApp.UpdateRdlSubFolder(.Ds.CUSTOMER_ORDERS, VelviDex.Settings.AppModule.COAck, AppSettings.ConnectionStringSysadmSql)
 
-                ' Three email sources exist. BcsCustomer copies each order's own contact email,
+                ' Three email sources exist. CustomerOrderHeader copies each order's own contact email,
                 ' which the query already turns from NULL into an empty string. Otherwise the
                 ' source depends on the database version.
-                If AppSettings.CoAckSettings.EmailSource = VelviDex.Settings.EmailSourceForCustomersEnum.BcsCustomer Then
+                If AppSettings.CoAckSettings.EmailSource = VelviDex.Settings.EmailSourceForCustomersEnum.CustomerOrderHeader Then
                     For i As Integer = 0 To .Ds.CUSTOMER_ORDERS.Count - 1
                         ' update the current Email Address in the grid
                         .Ds.CUSTOMER_ORDERS(i).emailAddress = .Ds.CUSTOMER_ORDERS(i).CO_Email
@@ -236,7 +236,7 @@ WHERE        (CUSTOMER_ORDER.ID LIKE @oDOC_ID)
                 End If
 
                 If AppSettings.ExtendedQueries.Count > 0 Then
-                    AddInfoWithLogicExtender(VelviDex.Settings.AppModule.CO_Acknowledge, .Ds.CUSTOMER_ORDERS, .DGV_CUSTOMER_ORDERS)
+                    AddInfoWithLogicExtender(VelviDex.Settings.AppModule.COAck, .Ds.CUSTOMER_ORDERS, .DGV_CUSTOMER_ORDERS)
                 End If
                 .TB_PDF_FOLDER_HYPERLINK.Clear()
                 ' The rows were just replaced, so any earlier select-all state no longer applies.

@@ -342,7 +342,7 @@ ORDER BY PURCHASE_ORDER.VENDOR_ID, PO_ID
                 ' Extra columns from the configured queries are added only after the fill, because
                 ' they are attached to rows already in the table.
                 If AppSettings.ExtendedQueries.Count > 0 Then
-                    AddInfoWithLogicExtender(Settings.AppModule.Purchase, Ds.PURCHASE_ORDERS, DGV_PURCHASE_ORDERS)
+                    AddInfoWithLogicExtender(Settings.AppModule.POAck, Ds.PURCHASE_ORDERS, DGV_PURCHASE_ORDERS)
                 End If
 
                 'TORSATRA-3199
@@ -352,7 +352,7 @@ ORDER BY PURCHASE_ORDER.VENDOR_ID, PO_ID
                     ' row count when signing is enabled. The vendor summary branch never sets this
                     ' column.
                     For i As Integer = 0 To Ds.PURCHASE_ORDERS.Count - 1
-                        Ds.PURCHASE_ORDERS(i)("DocuSignEnvelopeInfo") = oUserCustomizableFields.GetDocuSignEnvelopeReference(Settings.AppModule.Purchase, oPoDocuSignCustomizableUdfId, Ds.PURCHASE_ORDERS(i).PO_ID, AppSettings.ConnectionStringSysadmSql)
+                        Ds.PURCHASE_ORDERS(i)("DocuSignEnvelopeInfo") = oUserCustomizableFields.GetDocuSignEnvelopeReference(Settings.AppModule.POAck, oPoDocuSignCustomizableUdfId, Ds.PURCHASE_ORDERS(i).PO_ID, AppSettings.ConnectionStringSysadmSql)
                     Next
                 End If
 

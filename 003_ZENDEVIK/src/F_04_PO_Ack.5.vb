@@ -197,7 +197,7 @@ Partial Public Class F_04_PO_Ack
                     PostProcessActions(oPURCH_ORDER_ID:=oPurchOrderId)
 
                     If AppSettings.PostProcessorScripts.Count > 0 Then
-                        Module1.RunPostProcessorScripts(VelviDex.Settings.AppModule.PoAcknowledgements, oPurchOrderId, vRowView.Item(i).Row)
+                        Module1.RunPostProcessorScripts(VelviDex.Settings.AppModule.POAck, oPurchOrderId, vRowView.Item(i).Row)
                     End If
                 Next
             End If

@@ -369,7 +369,7 @@ ORDER BY CHECK_NO
             Step_2_UpdateEmailAddresses()
 
             If AppSettings.ExtendedQueries.Count > 0 Then
-                AddInfoWithLogicExtender(VelviDex.Settings.AppModule.Payment, Ds.PAYMENTS, DGV_PAYMENT)
+                AddInfoWithLogicExtender(VelviDex.Settings.AppModule.PaymentNotications, Ds.PAYMENTS, DGV_PAYMENT)
             End If
 
             TB_PDF_FOLDER_HYPERLINK.Clear()

@@ -273,7 +273,7 @@ Partial Public Class F_06_ACH
 
             Call ClearData()
             ' Any platform value other than Sql takes the Oracle path.
-            If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.Sql Then
+            If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.SqlServer Then
                 GetUnprocessedChequesSQL()
             Else
                 GetUnprocessedChequesOracle()

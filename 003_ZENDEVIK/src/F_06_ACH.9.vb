@@ -188,13 +188,13 @@ Partial Public Class F_06_ACH
             dr.Add6_RecordTypeCode = "7"
             dr.Add6_AddendaTypeCode = "15"
             Select Case AppSettings.IatConfigSettings.ReceiverIdentificationNumberSource
-                Case ReceiverIdentificationNumberSourceEnum.PaymentControlNumber
+                Case ReceiverIdentificationNumberSourceEnum.ControlNumber
                     ' With no Case Else, a source value other than these three leaves this field
                     ' unset on the row.
                     dr.Add6_ReceiverIdentificationNumber = oControlNo.ToString().PadRight(15, " "c).Substring(0, 15)
-                Case ReceiverIdentificationNumberSourceEnum.VendorReferenceCode
+                Case ReceiverIdentificationNumberSourceEnum.PayeeRefCode
                     dr.Add6_ReceiverIdentificationNumber = oPayeeRefCode.PadRight(15, " "c).Substring(0, 15)
-                Case ReceiverIdentificationNumberSourceEnum.Empty
+                Case ReceiverIdentificationNumberSourceEnum.Blank
                     ' An empty string padded to 15 is already exactly 15 characters, so no
                     ' truncation is needed.
                     dr.Add6_ReceiverIdentificationNumber = String.Empty.PadRight(15, " "c)

@@ -317,7 +317,7 @@ WHERE     (SHIPPER.SHIPPED_DATE >= @oSHIPPED_DATE) AND (SHIPPER.SITE_ID LIKE @oS
             End If
 
             If AppSettings.ExtendedQueries.Count > 0 Then
-                AddInfoWithLogicExtender(VelviDex.Settings.AppModule.QUASATOR, Me.Ds.PACKLISTS, Me.DGV_PACKLISTS)
+                AddInfoWithLogicExtender(VelviDex.Settings.AppModule.PackLists, Me.Ds.PACKLISTS, Me.DGV_PACKLISTS)
             End If
 
             Me.TB_PDF_FOLDER_HYPERLINK.Clear()
@@ -337,7 +337,7 @@ WHERE     (SHIPPER.SHIPPED_DATE >= @oSHIPPED_DATE) AND (SHIPPER.SITE_ID LIKE @oS
 
             If Me.Ds.PACKLISTS.Count = 0 Then Exit Sub
 
-            If AppSettings.PackListSettinqs.EmailSource = EmailSourceForPackListEnumConverter.CustomersMain Then
+            If AppSettings.PackListSettinqs.EmailSource = EmailSourceForPackListEnumConverter.CustomerMaintenance Then
                 Dim oCUST_LIST = (From C In Me.Ds.PACKLISTS Group C By C.CUSTOMER_ID Into Group Select CUSTOMER_ID, Count = Group.Count).Select(Function(b) b.CUSTOMER_ID)
 
                 Dim oDV As New DataView(Me.Ds.PACKLISTS)

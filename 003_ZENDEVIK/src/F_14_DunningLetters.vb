@@ -374,7 +374,7 @@ ORDER BY
                     If Me.Ds.DUNNING_LETTERS(A).IsRdlSubfolderNull Then Me.Ds.DUNNING_LETTERS(A).RdlSubfolder = ""
                     ' The lookup key is module, site, currency and customer. A row with no stored
                     ' record keeps LastSent empty.
-                    Dim lastTimeSent As Date? = GetLastSentDateFromSqliteConfigDb(VelviDex.Settings.AppModule.DunningLetter, Me.Ds.DUNNING_LETTERS(A).SITE_ID, Me.Ds.DUNNING_LETTERS(A).CURRENCY_ID, Me.Ds.DUNNING_LETTERS(A).CUSTOMER_ID, "")
+                    Dim lastTimeSent As Date? = GetLastSentDateFromSqliteConfigDb(VelviDex.Settings.AppModule.DunningLetters, Me.Ds.DUNNING_LETTERS(A).SITE_ID, Me.Ds.DUNNING_LETTERS(A).CURRENCY_ID, Me.Ds.DUNNING_LETTERS(A).CUSTOMER_ID, "")
                     If lastTimeSent.HasValue Then Me.Ds.DUNNING_LETTERS(A).LastSent = lastTimeSent.Value
                 Next
             End If
@@ -540,7 +540,7 @@ ORDER BY
                     ' Last-sent dates are only written when the sender returned "Ok". They are
                     ' stamped with today's date, not the cutoff date.
                     For Each doc In oListOfDocs
-                        UpdateLastSentDateInSqliteConfigDb(VelviDex.Settings.AppModule.DunningLetter, doc.SITE_ID, doc.CURRENCY_ID, doc.CUSTOMER_ID, "", Now.Date)
+                        UpdateLastSentDateInSqliteConfigDb(VelviDex.Settings.AppModule.DunningLetters, doc.SITE_ID, doc.CURRENCY_ID, doc.CUSTOMER_ID, "", Now.Date)
                     Next
                     MsgBox("Emails were sent successfully.", MsgBoxStyle.Information, "TORSATRA365")
                 Else

@@ -762,7 +762,7 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
             For Each oPostProcessorScript As VelviDex.Settings.PostProcessorScript In AppSettings.PostProcessorScripts.Where(Function(x) x.Module = oCallingModule And x.IsActive)
                 If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.Torsatra Then
                     Select Case oCallingModule
-                        Case VelviDex.Settings.AppModule.PO
+                        Case VelviDex.Settings.AppModule.POAck
                             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                             'The WHERE should contain    @PO_ID   because it is used to provide the Doc Id
                             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -796,7 +796,7 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
                                 End If
                             End If
 
-                        Case VelviDex.Settings.AppModule.CustStmt
+                        Case VelviDex.Settings.AppModule.CustomerStatement
                             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                             'The WHERE should contain    @CUSTOMER_ID   because it is used to provide the Doc Id
                             'CUSTOMER also provides the TempEmailSentTimeStamp, so it can also contain 
@@ -842,7 +842,7 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
                     End Select
                 Else 'Oracle
                     Select Case oCallingModule
-                        Case VelviDex.Settings.AppModule.CustStmt
+                        Case VelviDex.Settings.AppModule.CustomerStatement
                             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                             'The WHERE should contain    @CUSTOMER_ID   because it is used to provide the Doc Id
                             'CUSTOMER also provides the TempEmailSentTimeStamp, so it can also contain 
@@ -971,13 +971,13 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
             Dim updateSql As String = ""
             Dim insertSql As String = ""
             Select Case oAppmodule
-                Case AppModule.CustStmt
+                Case AppModule.CustomerStatement
                     updateSql = "UPDATE PaperlessDocumentsLastSent SET CustStatementLastSent = @dateValue WHERE SiteId = @siteId AND CurrencyId = @currencyId AND CustomerId = @customerId"
                     insertSql = "INSERT INTO PaperlessDocumentsLastSent (SiteId, CurrencyId, CustomerId, CustStatementLastSent) VALUES (@siteId, @currencyId, @customerId, @dateValue)"
-                Case AppModule.DunnLetter
+                Case AppModule.DunningLetters
                     updateSql = "UPDATE PaperlessDocumentsLastSent SET DunningLetterLastSent = @dateValue WHERE SiteId = @siteId AND CurrencyId = @currencyId AND CustomerId = @customerId"
                     insertSql = "INSERT INTO PaperlessDocumentsLastSent (SiteId, CurrencyId, CustomerId, DunningLetterLastSent) VALUES (@siteId, @currencyId, @customerId, @dateValue)"
-                Case AppModule.Picklist
+                Case AppModule.PickLists
                     updateSql = "UPDATE PaperlessDocumentsLastSent SET PicklistLastPrintedDate = @dateValue WHERE  CustomerOrderId = @CustomerOrderId"
                     insertSql = "INSERT INTO PaperlessDocumentsLastSent (CustomerOrderId, PicklistLastPrintedDate) VALUES (@CustomerOrderId,@dateValue)"
             End Select
@@ -1011,11 +1011,11 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
 
         Try
             Select Case oAppmodule
-                Case AppModule.CustStmt
+                Case AppModule.CustomerStatement
                     selectSql = "SELECT CustStatementLastSent FROM PaperlessDocumentsLastSent WHERE SiteId = @SiteId AND CurrencyId = @CurrencyId AND CustomerId = @CustomerId;"
-                Case AppModule.DunnLetter
+                Case AppModule.DunningLetters
                     selectSql = "SELECT DunningLetterLastSent FROM PaperlessDocumentsLastSent WHERE SiteId = @SiteId AND CurrencyId = @CurrencyId AND CustomerId = @CustomerId;"
-                Case AppModule.Picklist
+                Case AppModule.PickLists
                     selectSql = "SELECT PicklistLastPrintedDate FROM PaperlessDocumentsLastSent WHERE CustomerOrderId = @CustomerOrderId;"
             End Select
 
@@ -1536,25 +1536,25 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
             Dim oPathToFolder As String = "" 'This is the complete path to the folders that will contain the PDF files
             Dim oRootFolderToStorePdfFiles As String = oModuleSettings.PdfFileFolderPath
             Select Case oModuleSettings.PdfFolderStructure
-                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.id_date 'ie. F:\CustStmt\C0001\20141231
+                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.FirstByCustomerIdThenByDate, VelviDex.Settings.FolderStructure.FolderStructureOptions.FirstByVendorIdThenByDate 'ie. F:\CustStmt\C0001\20141231
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oCUSTOMER_ID_or_VENDOR_ID_or_OTHER_GROUPING + "\" + oDATE_STRING_or_OTHER_GROUPING
-                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.date_id
+                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.FirstByDateThenByCustomerId, VelviDex.Settings.FolderStructure.FolderStructureOptions.FirstByDateThenByVendorId
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oDATE_STRING_or_OTHER_GROUPING + "\" + oCUSTOMER_ID_or_VENDOR_ID_or_OTHER_GROUPING
                 Case VelviDex.Settings.FolderStructure.FolderStructureOptions.id_date_oldest 'ie. F:\CustStmt\C0001\20141231
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oCUSTOMER_ID_or_VENDOR_ID_or_OTHER_GROUPING + "\" + oDATE_STRING_or_OTHER_GROUPING
                 Case VelviDex.Settings.FolderStructure.FolderStructureOptions.date_id_oldest
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oDATE_STRING_or_OTHER_GROUPING + "\" + oCUSTOMER_ID_or_VENDOR_ID_or_OTHER_GROUPING
-                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.idname_date
+                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.FirstByVendorNameThenByDate
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oCUSTOMER_NAME_or_VENDOR_NAME + "\" + oDATE_STRING_or_OTHER_GROUPING
-                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.date_idname
+                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.FirstByDateThenByVendorName
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oDATE_STRING_or_OTHER_GROUPING + "\" + oCUSTOMER_NAME_or_VENDOR_NAME
-                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.id_nodategroup
+                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.ByCustomerId, VelviDex.Settings.FolderStructure.FolderStructureOptions.ByVendorId
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oCUSTOMER_ID_or_VENDOR_ID_or_OTHER_GROUPING
                 Case VelviDex.Settings.FolderStructure.FolderStructureOptions.id_nodategroupStage2
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oCUSTOMER_ID_or_VENDOR_ID_or_OTHER_GROUPING
-                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.date_nodategroup
+                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.ByDate
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oDATE_STRING_or_OTHER_GROUPING
-                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.MainPdfFolderNoSubfolders
+                Case VelviDex.Settings.FolderStructure.FolderStructureOptions.NotGrouped
                     oPathToFolder = oRootFolderToStorePdfFiles
                 Case VelviDex.Settings.FolderStructure.FolderStructureOptions.BankAccountId
                     oPathToFolder = oRootFolderToStorePdfFiles + "\" + oCUSTOMER_ID_or_VENDOR_ID_or_OTHER_GROUPING

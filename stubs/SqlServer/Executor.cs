@@ -14,7 +14,6 @@ namespace SqlServerStandIn
     sealed partial class Session
     {
         int depth, line = 1;
-        readonly HashSet<string> savepoints = new(StringComparer.OrdinalIgnoreCase);
         static readonly Dictionary<string, TSqlScript> parsed = new();
 
         int DoneToken => depth > 0 ? 0xFF : 0xFD;
@@ -63,7 +62,7 @@ namespace SqlServerStandIn
             catch (Exception e) when (IsSqlError(e)) { Error(e, line); return false; }
         }
 
-        static bool IsSqlError(Exception e) => e is not (ReturnSignal or LoopSignal or NestedFailure);
+        static bool IsSqlError(Exception e) => e is not (ReturnSignal or NestedFailure);
 
         void Done(int status, int curCmd, long count) =>
             w.Done(DoneToken, Tds.DoneMore | status | (noCount || status == Tds.DoneError ? 0 : Tds.DoneCount) | (tranCount > 0 ? Tds.DoneInXact : 0), curCmd, count);
@@ -99,15 +98,6 @@ namespace SqlServerStandIn
                 case IfStatement i:
                     if (Test(i.Predicate)) Exec(i.ThenStatement); else if (i.ElseStatement != null) Exec(i.ElseStatement);
                     break;
-                case WhileStatement wh:
-                    while (Test(wh.Predicate))
-                    {
-                        try { Exec(wh.Statement); }
-                        catch (LoopSignal l) { if (l.Break) break; }
-                    }
-                    break;
-                case BreakStatement: throw new LoopSignal { Break = true };
-                case ContinueStatement: throw new LoopSignal();
                 case BeginEndBlockStatement b: foreach (var x in b.StatementList.Statements) Exec(x); break;
                 case ReturnStatement ret: throw new ReturnSignal { Value = ret.Expression == null ? null : Convert.ToInt64(Eval(ret.Expression)) };
                 case PredicateSetStatement ps:
@@ -115,12 +105,10 @@ namespace SqlServerStandIn
                     if ((ps.Options & SetOptions.FmtOnly) != 0) fmtOnly = ps.IsOn;
                     if ((ps.Options & SetOptions.NoBrowsetable) != 0) browse = ps.IsOn;
                     break;
-                case SetRowCountStatement rc when rc.NumberRows is IntegerLiteral { Value: "0" }: break;
                 case SetOnOffStatement or SetTransactionIsolationLevelStatement or SetCommandStatement or SetTextSizeStatement: break;
                 case BeginTransactionStatement: Begin(); break;
                 case CommitTransactionStatement: Commit(); break;
-                case RollbackTransactionStatement rb: Rollback(rb.Name?.Value); break;
-                case SaveTransactionStatement sv: Exec("SAVEPOINT " + Translator.Quote(sv.Name.Value)); savepoints.Add(sv.Name.Value); break;
+                case RollbackTransactionStatement: Rollback(); break;
                 case CreateTableStatement ct: Exec(tr.CreateTable(ct)); columns.Clear(); break;
                 case DropTableStatement dt:
                     foreach (var o in dt.Objects) Exec("DROP TABLE " + (dt.IsIfExists ? "IF EXISTS " : "") + tr.TableName(o, out _));
@@ -161,25 +149,6 @@ namespace SqlServerStandIn
                 case CreateIndexStatement or DropIndexStatement or SetIdentityInsertStatement: break;
                 case ExecuteStatement ex: Execute(ex.ExecuteSpecification); break;
                 case UseStatement u: Use(u.DatabaseName.Value); break;
-                case PrintStatement pr: w.Message(false, 0, Convert.ToString(Eval(pr.Expression), System.Globalization.CultureInfo.InvariantCulture), ServerName, line); break;
-                case TruncateTableStatement tt: Exec("DELETE FROM " + tr.TableName(tt.TableName, out _)); break;
-                case TryCatchStatement tc:
-                    try { foreach (var x in tc.TryStatements.Statements) Exec(x); }
-                    catch (Exception e) when (IsSqlError(e))
-                    {
-                        (errorNumber, errorMessage) = e is TdsException te ? (te.Number, te.Message) : e is SqliteException se ? Map(se) : (50000, e.Message);
-                        foreach (var x in tc.CatchStatements.Statements) Exec(x);
-                    }
-                    break;
-                case RaiseErrorStatement re:
-                    {
-                        var msg = Convert.ToString(Eval(re.FirstParameter), System.Globalization.CultureInfo.InvariantCulture);
-                        if (Convert.ToInt64(Eval(re.SecondParameter)) < 11) w.Message(false, 50000, msg, ServerName, line);
-                        else throw new TdsException(msg);
-                        break;
-                    }
-                case ThrowStatement th when th.Message != null:
-                    throw new TdsException(Convert.ToString(Eval(th.Message), System.Globalization.CultureInfo.InvariantCulture), (int)Convert.ToInt64(Eval(th.ErrorNumber)));
                 default: throw Translator.No(st);
             }
         }
@@ -565,21 +534,18 @@ namespace SqlServerStandIn
             if (tranCount == 0) throw new TdsException("The COMMIT TRANSACTION request has no corresponding BEGIN TRANSACTION.", 3902);
             if (--tranCount > 0) return;
             Exec("COMMIT");
-            savepoints.Clear();
             w.EnvChangeBytes(9, Array.Empty<byte>(), BitConverter.GetBytes(tranId));
         }
 
-        void Rollback(string savepoint)
+        void Rollback()
         {
-            if (savepoint != null && savepoints.Contains(savepoint)) { Exec("ROLLBACK TO " + Translator.Quote(savepoint)); return; }
             if (tranCount == 0) throw new TdsException("The ROLLBACK TRANSACTION request has no corresponding BEGIN TRANSACTION.", 3903);
             tranCount = 0;
             Exec("ROLLBACK");
-            savepoints.Clear();
             w.EnvChangeBytes(10, Array.Empty<byte>(), BitConverter.GetBytes(tranId));
         }
 
-        // Transaction manager requests of SqlTransaction: begin, commit, rollback, save.
+        // Transaction manager requests of SqlTransaction: begin, commit, rollback.
         void TransactionRequest(byte[] data)
         {
             var r = new TdsReader(data);
@@ -591,9 +557,8 @@ namespace SqlServerStandIn
                 {
                     case 5: r.Byte(); r.BVarChar(); Begin(); break;
                     case 7: { r.BVarChar(); int flags = r.More ? r.Byte() : 0; Commit(); if ((flags & 1) != 0) Begin(); break; }
-                    case 8: { var n = r.BVarChar(); int flags = r.More ? r.Byte() : 0; Rollback(n.Length > 0 ? n : null); if ((flags & 1) != 0) Begin(); break; }
-                    case 9: { var n = r.BVarChar(); Exec("SAVEPOINT " + Translator.Quote(n)); savepoints.Add(n); break; }
-                    default: throw new TdsException($"The SQL Server stand-in has no distributed transactions (request {type}).");
+                    case 8: { r.BVarChar(); int flags = r.More ? r.Byte() : 0; Rollback(); if ((flags & 1) != 0) Begin(); break; }
+                    default: throw new TdsException($"The SQL Server stand-in can't run transaction manager request {type} (save points, distributed transactions).");
                 }
                 w.Done(0xFD, 0, 0, 0);
             }

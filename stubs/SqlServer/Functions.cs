@@ -27,36 +27,21 @@ namespace SqlServerStandIn
             c.CreateFunction("tsql_date", (object v) => N(v) == null ? null : Dates.Store(v, true), true);
             c.CreateFunction("tsql_todt", (object v, long style) => N(v) == null ? null : Dates.Store(v is string s ? ParseStyled(s, style) : v, false), true);
             c.CreateFunction("tsql_getdate", () => Dates.Text(DateTime.Now));
-            c.CreateFunction("tsql_getutcdate", () => Dates.Text(DateTime.UtcNow));
             c.CreateFunction("tsql_dateadd", (string part, object n, object d) => N(n) == null || N(d) == null ? null : Dates.Text(DateAdd(part, Convert.ToDouble(n, Inv), D(d))), true);
             c.CreateFunction("tsql_datediff", (string part, object a, object b) => N(a) == null || N(b) == null ? null : (object)DateDiff(part, D(a), D(b)), true);
             c.CreateFunction("tsql_datepart", (string part, object d) => N(d) == null ? null : (object)DatePart(part, D(d)), true);
             c.CreateFunction("tsql_datename", (string part, object d) => N(d) == null ? null : DateName(part, D(d)), true);
-            c.CreateFunction("tsql_eomonth", (object d, long n) => N(d) == null ? null : Dates.Text(new DateTime(D(d).Year, D(d).Month, 1).AddMonths((int)n + 1).AddDays(-1)), true);
             c.CreateFunction("tsql_add", (object a, object b) => Add(N(a), N(b)), true);
             c.CreateFunction("tsql_len", (object s) => N(s) == null ? null : (object)(long)Str(s).TrimEnd(' ').Length, true);
-            c.CreateFunction("tsql_datalength", (object s) => N(s) == null ? null : (object)(long)(s is byte[] b ? b.Length : Str(s).Length * 2), true);
             c.CreateFunction("tsql_charindex", (object f, object s, long start) => N(f) == null || N(s) == null ? null : (object)(long)(Str(s).IndexOf(Str(f), (int)Math.Clamp(start - 1, 0, Str(s).Length), StringComparison.OrdinalIgnoreCase) + 1), true);
             c.CreateFunction("tsql_replace", (object s, object a, object b) => N(s) == null || N(a) == null || N(b) == null ? null : Str(a).Length == 0 ? Str(s) : Regex.Replace(Str(s), Regex.Escape(Str(a)), Str(b).Replace("$", "$$"), RegexOptions.IgnoreCase), true);
             c.CreateFunction("tsql_left", (object s, long n) => N(s) == null ? null : Str(s).Substring(0, (int)Math.Clamp(n, 0, Str(s).Length)), true);
             c.CreateFunction("tsql_right", (object s, long n) => N(s) == null ? null : Str(s).Substring(Str(s).Length - (int)Math.Clamp(n, 0, Str(s).Length)), true);
-            c.CreateFunction("tsql_stuff", (object s, long start, long len, object r) => N(s) == null || start < 1 || start > Str(s).Length || len < 0 ? null
-                : Str(s).Remove((int)start - 1, (int)Math.Min(len, Str(s).Length - start + 1)).Insert((int)start - 1, N(r) == null ? "" : Str(r)), true);
             c.CreateFunction("tsql_replicate", (object s, long n) => N(s) == null || n < 0 ? null : string.Concat(Enumerable.Repeat(Str(s), (int)n)), true);
             c.CreateFunction("tsql_round", (object x, long n, long trunc) => Round(N(x), n, trunc != 0), true);
-            c.CreateFunction("tsql_ceiling", (double? x) => x == null ? null : (double?)Math.Ceiling(x.Value), true);
-            c.CreateFunction("tsql_floor", (double? x) => x == null ? null : (double?)Math.Floor(x.Value), true);
-            c.CreateFunction("tsql_power", (double? x, double? y) => x == null || y == null ? null : (double?)Math.Pow(x.Value, y.Value), true);
-            c.CreateFunction("tsql_sqrt", (double? x) => x == null ? null : (double?)Math.Sqrt(x.Value), true);
-            c.CreateFunction("tsql_sign", (double? x) => x == null ? null : (double?)Math.Sign(x.Value), true);
             c.CreateFunction("tsql_tostr", (object v, string src, long len, long style) => ToStr(N(v), src, (int)len, (int)style), true);
             c.CreateFunction("tsql_quotename", (object s) => N(s) == null ? null : "[" + Str(s).Replace("]", "]]") + "]", true);
             c.CreateFunction("tsql_objname", (object s) => N(s) == null ? null : Regex.Replace(Str(s), @"^.*\.|[\[\]]", "").Trim(), true);
-            c.CreateFunction("tsql_isnumeric", (object s) => N(s) == null ? 0L : s is long or double ? 1L : double.TryParse(Str(s), NumberStyles.Any, Inv, out _) ? 1L : 0L, true);
-            c.CreateFunction("tsql_isdate", (object s) => N(s) is string t && Dates.TryParse(t, out _) ? 1L : 0L, true);
-            c.CreateFunction("tsql_newid", () => Guid.NewGuid().ToString().ToUpperInvariant());
-            c.CreateFunction("tsql_concat", (object[] a) => string.Concat(a.Select(x => N(x) == null ? "" : Str(x))), true);
-            c.CreateFunction("tsql_format", (object v, string f) => N(v) switch { null => null, string s when Dates.TryParse(s, out var d) => d.ToString(f, En), double d => d.ToString(f, En), long l => l.ToString(f, En), var o => Str(o) }, true);
             c.CreateAggregate("tsql_stdev", (n: 0L, s: 0.0, q: 0.0), ((long n, double s, double q) a, double? x) => x == null ? a : (a.n + 1, a.s + x.Value, a.q + x.Value * x.Value),
                 ((long n, double s, double q) a) => a.n < 2 ? null : (double?)Math.Sqrt(Math.Max(0, (a.q - a.s * a.s / a.n) / (a.n - 1))), true);
         }

@@ -41,7 +41,6 @@ namespace SqlServerStandIn
     sealed class Var { public TType Type; public object Value; }
 
     sealed class ReturnSignal : Exception { public long? Value; }
-    sealed class LoopSignal : Exception { public bool Break; }
 
     sealed partial class Session
     {
@@ -55,7 +54,7 @@ namespace SqlServerStandIn
         int packetSize = 4096;
         public readonly int Spid = Interlocked.Increment(ref spids);
         public SqliteConnection Db;
-        public string Database, User = "dbo";
+        public string Database;
         string loginDatabase;
         Dictionary<string, Var> vars = new(StringComparer.OrdinalIgnoreCase);
         readonly Dictionary<string, List<Col>> columns = new(StringComparer.OrdinalIgnoreCase);
@@ -63,8 +62,6 @@ namespace SqlServerStandIn
         bool noCount, fmtOnly, browse;
         int tranCount;
         long rowCount, tranId;
-        int errorNumber;
-        string errorMessage;
 
         public Session(TcpClient c, Databases d) { client = c; dbs = d; }
 
@@ -113,8 +110,6 @@ namespace SqlServerStandIn
             string Field(int at) { r.Pos = at; int o = r.UShort(), n = r.UShort(); r.Pos = o; return r.Unicode(n); }
             r.Pos = 8;
             int size = r.Int();
-            User = Field(40);
-            if (User.Length == 0) User = "dbo";
             var db = Field(68);
             try
             {
@@ -257,10 +252,10 @@ CREATE TEMP VIEW IF NOT EXISTS ""INFORMATION_SCHEMA.VIEWS"" AS
             {
                 object v = n.ToUpperInvariant() switch
                 {
-                    "@@ROWCOUNT" => rowCount, "@@TRANCOUNT" => (long)tranCount, "@@ERROR" => (long)errorNumber, "@@ERROR_MESSAGE" => errorMessage,
+                    "@@ROWCOUNT" => rowCount, "@@TRANCOUNT" => (long)tranCount,
                     _ => vars[n].Value,
                 };
-                var pn = n.ToUpperInvariant() switch { "@@ROWCOUNT" => "@__rowcount", "@@TRANCOUNT" => "@__trancount", "@@ERROR" => "@__error", "@@ERROR_MESSAGE" => "@__error_message", _ => n };
+                var pn = n.ToUpperInvariant() switch { "@@ROWCOUNT" => "@__rowcount", "@@TRANCOUNT" => "@__trancount", _ => n };
                 cmd.Parameters.AddWithValue(pn, v ?? DBNull.Value);
             }
             return cmd;

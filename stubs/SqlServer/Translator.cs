@@ -116,7 +116,7 @@ namespace SqlServerStandIn
                         var q = new Q(l.Sql + op + r.Sql, cols, l.Anonymous);
                         if (b.OffsetClause != null) throw No(b.OffsetClause, "OFFSET … FETCH");
                         if (b.OrderByClause == null) return q;
-                        var order = b.OrderByClause == null ? "" : " ORDER BY " + string.Join(", ", b.OrderByClause.OrderByElements.Select(o =>
+                        var order = " ORDER BY " + string.Join(", ", b.OrderByClause.OrderByElements.Select(o =>
                             (o.Expression is ColumnReferenceExpression c && c.MultiPartIdentifier != null ? Quote(c.MultiPartIdentifier.Identifiers.Last().Value) : Expr(o.Expression, new Scope(parent), out _))
                             + (o.SortOrder == SortOrder.Descending ? " DESC" : "")));
                         return q with { Sql = q.Sql + order };
@@ -318,9 +318,12 @@ namespace SqlServerStandIn
                 case NullLiteral: return "NULL";
                 case BinaryLiteral bl: t = TType.VarBinary(-1); return "X'" + bl.Value.Substring(2) + "'";
                 case VariableReference vr:
-                    t = s.VarType(vr.Name) ?? throw new TdsException($"Must declare the scalar variable \"{vr.Name}\".", 137);
-                    Vars.Add(vr.Name);
-                    return vr.Name;
+                    {
+                        t = s.VarType(vr.Name) ?? throw new TdsException($"Must declare the scalar variable \"{vr.Name}\".", 137);
+                        var name = s.VarName(vr.Name);
+                        Vars.Add(name);
+                        return name;
+                    }
                 case GlobalVariableExpression g: return Global(g, out t);
                 case ParenthesisExpression p: return "(" + Expr(p.Expression, sc, out t) + ")";
                 case UnaryExpression u:
@@ -336,16 +339,6 @@ namespace SqlServerStandIn
                 case ConvertCall cv: return Convert(cv.DataType, cv.Parameter, cv.Style, sc, out t);
                 case TryCastCall tc: return Convert(tc.DataType, tc.Parameter, null, sc, out t);
                 case TryConvertCall tv: return Convert(tv.DataType, tv.Parameter, tv.Style, sc, out t);
-                case ParameterlessCall pc:
-                    if (pc.ParameterlessCallType == ParameterlessCallType.CurrentTimestamp) { t = TType.DateTime; return "tsql_getdate()"; }
-                    t = TType.NVarChar(128); return "'" + s.User.Replace("'", "''") + "'";
-                case CoalesceExpression co:
-                    {
-                        var parts = new List<string>();
-                        foreach (var x in co.Expressions) { parts.Add(Expr(x, sc, out var tx)); t = TType.Higher(t, tx); }
-                        return "coalesce(" + string.Join(", ", parts) + ")";
-                    }
-                case NullIfExpression ni: return "nullif(" + Expr(ni.FirstExpression, sc, out t) + ", " + Expr(ni.SecondExpression, sc, out _) + ")";
                 case SearchedCaseExpression sce:
                     {
                         var sb = new System.Text.StringBuilder("(CASE");
@@ -384,11 +377,7 @@ namespace SqlServerStandIn
             {
                 case "@@ROWCOUNT": Vars.Add("@@ROWCOUNT"); return "@__rowcount";
                 case "@@TRANCOUNT": Vars.Add("@@TRANCOUNT"); return "@__trancount";
-                case "@@ERROR": Vars.Add("@@ERROR"); return "@__error";
-                case "@@IDENTITY": t = TType.Decimal(38, 0); return "last_insert_rowid()";
-                case "@@SPID": return s.Spid.ToString();
                 case "@@VERSION": t = TType.NVarChar(300); return "'" + Session.Version + "'";
-                case "@@SERVERNAME": t = TType.NVarChar(128); return "'" + Session.ServerName + "'";
                 default: throw No(g);
             }
         }
@@ -403,7 +392,7 @@ namespace SqlServerStandIn
                 case BinaryExpressionType.Add:
                     if (tl != null && tl.IsDate && tr != null && tr.IsNumeric) return "tsql_dateadd('day', " + r + ", " + l + ")";
                     if (tr != null && tr.IsDate && tl != null && tl.IsNumeric) return "tsql_dateadd('day', " + l + ", " + r + ")";
-                    if (tl != null && tr != null && tl.IsString && tr.IsString) { t = t with { Name = t.Name.TrimStart('n') == "char" ? t.Name.Replace("char", "varchar") : t.Name, Len = tl.Len < 0 || tr.Len < 0 ? -1 : tl.Len + tr.Len }; return "(" + l + " || " + r + ")"; }
+                    if (tl != null && tr != null && tl.IsString && tr.IsString) { t = t with { Name = t.Name switch { "char" => "varchar", "nchar" => "nvarchar", var x => x }, Len = tl.Len < 0 || tr.Len < 0 ? -1 : tl.Len + tr.Len }; return "(" + l + " || " + r + ")"; }
                     if (tl != null && tr != null && tl.IsNumeric && tr.IsNumeric) { t = Arith(tl, tr, '+'); return "(" + l + " + " + r + ")"; }
                     if (tl != null && tl.IsString && (tr == null) || tr != null && tr.IsString && tl == null) { t = TType.NVarChar(8000); return "(" + l + " || " + r + ")"; }
                     return "tsql_add(" + l + ", " + r + ")";
@@ -444,8 +433,7 @@ namespace SqlServerStandIn
             switch (name)
             {
                 case "ISNULL": sql = "ifnull(" + Expr(p[0], sc, out t) + ", " + Expr(p[1], sc, out var t1) + ")"; t ??= t1; break;
-                case "GETDATE": case "SYSDATETIME": t = TType.DateTime; sql = "tsql_getdate()"; break;
-                case "GETUTCDATE": case "SYSUTCDATETIME": t = TType.DateTime; sql = "tsql_getutcdate()"; break;
+                case "GETDATE": t = TType.DateTime; sql = "tsql_getdate()"; break;
                 case "DATEADD": t = TType.DateTime; sql = "tsql_dateadd(" + Part(p[0]) + ", " + Arg(f, 1, sc) + ", " + Arg(f, 2, sc) + ")"; break;
                 case "DATEDIFF": t = TType.Int; sql = "tsql_datediff(" + Part(p[0]) + ", " + Arg(f, 1, sc) + ", " + Arg(f, 2, sc) + ")"; break;
                 case "DATEPART": t = TType.Int; sql = "tsql_datepart(" + Part(p[0]) + ", " + Arg(f, 1, sc) + ")"; break;
@@ -458,6 +446,7 @@ namespace SqlServerStandIn
                 case "LTRIM": case "RTRIM": case "TRIM": case "UPPER": case "LOWER": sql = name.ToLowerInvariant() + "(" + Expr(p[0], sc, out t) + ")"; break;
                 case "REPLICATE": t = TType.NVarChar(8000); sql = Simple("tsql_replicate"); break;
                 case "CHAR": case "NCHAR": t = TType.NChar(1); sql = Simple("char"); break;
+                case "ABS": sql = "abs(" + Expr(p[0], sc, out t) + ")"; break;
                 case "ROUND": sql = "tsql_round(" + Expr(p[0], sc, out t) + ", " + Arg(f, 1, sc) + ", " + (p.Count > 2 ? Arg(f, 2, sc) : "0") + ")"; break;
                 case "QUOTENAME": t = TType.NVarChar(258); sql = Simple("tsql_quotename"); break;
                 case "OBJECT_ID":
@@ -465,10 +454,6 @@ namespace SqlServerStandIn
                     sql = "(SELECT object_id FROM " + Quote(s.CatalogView("sys.objects", f)) + " WHERE name = tsql_objname(" + Arg(f, 0, sc) + ") COLLATE TSQL"
                         + (p.Count > 1 ? " AND type = " + Arg(f, 1, sc) + " COLLATE TSQL" : "") + ")";
                     break;
-                case "DB_NAME": t = TType.NVarChar(128); sql = "'" + s.Database.Replace("'", "''") + "'"; break;
-                case "USER_NAME": case "SUSER_NAME": case "SUSER_SNAME": t = TType.NVarChar(128); sql = "'" + s.User.Replace("'", "''") + "'"; break;
-                case "HOST_NAME": t = TType.NVarChar(128); sql = "'localhost'"; break;
-                case "SCOPE_IDENTITY": case "IDENT_CURRENT": t = TType.Decimal(38, 0); sql = "last_insert_rowid()"; break;
                 case "SUM": case "MIN": case "MAX":
                     sql = name.ToLowerInvariant() + "(" + (f.UniqueRowFilter == UniqueRowFilter.Distinct ? "DISTINCT " : "") + Expr(p[0], sc, out t) + ")";
                     if (name == "SUM" && t?.Name == "decimal") t = TType.Decimal(38, t.Scale);
