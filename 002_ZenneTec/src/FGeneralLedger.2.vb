@@ -105,6 +105,16 @@ Partial Public Class FGeneralLedger
    End Sub
 
    ''' <summary>
+   ''' The designer binds Checked to a setting, so this also fires while the form loads; the split
+   ''' runs only once the form is shown and no worker is busy.
+   ''' </summary>
+   Private Sub CHK_SPLIT_REF_INTO_COLUMNS_CheckedChanged(sender As Object, e As EventArgs) Handles CHK_SPLIT_REF_INTO_COLUMNS.CheckedChanged
+      If Not oFormAfterShown OrElse Worker.IsBusy OrElse BGW_SplitColumns.IsBusy Then Exit Sub
+      SplitColumnsMainCaller()
+      My.Settings.Save()
+   End Sub
+
+   ''' <summary>
    ''' One handler serves all three grids, so a filter on any of them updates the counts.
    ''' </summary>
    Private Sub DGV_ACCOUNT_SUMMARY_AfterRowFilterChanged(sender As Object, e As Infragistics.Win.UltraWinGrid.AfterRowFilterChangedEventArgs) Handles DGV_ACCOUNT_SUMMARY.AfterRowFilterChanged, DGV_BATCHES.AfterRowFilterChanged, DGV_DETAILS_GL.AfterRowFilterChanged

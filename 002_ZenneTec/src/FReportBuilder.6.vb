@@ -89,10 +89,9 @@ Partial Public Class FReportBuilder
         Dim bAccId = oFinBoardHelper.AccountTable.Item(i).ID
         Dim bDetails_Reports As String = ""
 
-        ' Only account detail lines with an account column for this account match. The result is
-        ' one title per matching line, so a report that uses the account on two lines yields its
-        ' title twice.
-        Dim bListOfReportsWithAccount = From R In Module1.oTorsatraFinancialReportList.ReportDefinitions From RL In R.Lines Where RL.LineType = TorsatraFinancialReportLineTypeEnum.eAccountDetail AndAlso RL.Columns.Any(Function(RCol) RCol.Type = TorsatraFinancialReportColumnTypeEnum.AccountColumn AndAlso RCol.AccountId = bAccId) Select R.Title
+        ' Only lines whose node is this account match. The result is one title per matching
+        ' line, so a report that uses the account on two lines yields its title twice.
+        Dim bListOfReportsWithAccount = From R In Module1.oTorsatraFinancialReportList.ReportDefinitions From RL In R.Lines Where RL.NodeKey = bAccId Select R.Title
 
         For Each x In bListOfReportsWithAccount
           bDetails_Reports += x & vbCrLf

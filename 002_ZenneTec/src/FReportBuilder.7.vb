@@ -102,7 +102,7 @@ Partial Public Class FReportBuilder
                 Dim NEW_RPT_ID As Int16
                 ' Max runs over the untyped column values, e.g. "GRP_007" gives 8 and then
                 ' "GRP_008".
-                Dim LAST_GRP_ID = Aggregate A In oPUBLIC_TABLE_ACC_GROUP Into Max(A("GROUP_ID"))
+                Dim LAST_GRP_ID = Aggregate A In oPUBLIC_TABLE_ACC_GROUP Select CStr(A("GROUP_ID")) Into Max()
                 NEW_RPT_ID = Convert.ToInt16(CStr(LAST_GRP_ID).Replace("GRP_", "")) + 1
                 Return "GRP_" & NEW_RPT_ID.ToString().PadLeft(3, "0"c)
             Else

@@ -5,4 +5,5 @@ Public Enum FReportsListCalledFrom
     ReportBuilder
     ReportBuilderTemplatesOnly
     FinBoard
+    None
 End Enum

@@ -110,7 +110,7 @@ Public Class FSmartViewsForXamPivotGrid
             ' A three-letter pattern such as "*.viw" also matches longer extensions that begin
             ' with "viw". Only the top folder is searched.
             For Each fi As IO.FileInfo In di.GetFiles("*.viw")
-                Dim row As DsSmartViews.SMART_VEWSRow = CType(DsSmartViews.SMART_VEWS.NewRow, DsSmartViews.SMART_VEWSRow)
+                Dim row As TorroRo.DsSmartViews.SMART_VEWSRow = CType(DsSmartViews.SMART_VEWS.NewRow, TorroRo.DsSmartViews.SMART_VEWSRow)
                 row.SMARTVIEW_NAME = IO.Path.GetFileNameWithoutExtension(fi.Name)
                 row.FILE_PATH = fi.FullName
                 DsSmartViews.SMART_VEWS.Rows.Add(row)

@@ -18,7 +18,7 @@ Imports System.Data.Sql
 Imports System.Threading
 Imports Infragistics.Documents.Excel
 Imports QuaveTra
-Imports Reveal.UI.Sdk
+Imports Reveal.Sdk
 Imports Infragistics.Win.UltraWinTree
 Imports ElmeLia
 

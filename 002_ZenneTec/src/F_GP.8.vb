@@ -339,7 +339,7 @@ GROUP BY SITE_ID + ', ' FOR XML PATH('')
             ' Queries run per module in StartingColumnPosition order, so later queries place their
             ' columns after earlier ones.
             For Each oExtendedQuery In (From s In Module1.AppSettings.ExtendedQueries
-                                        Where s.AppModule = oCallingModule
+                                        Where s.Module = oCallingModule
                                         Order By s.StartingColumnPosition)
                 Dim oNewDt As New DataTable
                 ' Finds @name tokens in the query text. Each one that names a column of dt is

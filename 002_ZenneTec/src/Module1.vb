@@ -411,8 +411,6 @@ Module Module1
             e.DefaultLogicalPageLayoutInfo.FitWidthToPages = 1
             e.DefaultLogicalPageLayoutInfo.PageHeader = PUBLIC_GENERIC_DGV.Text
             e.DefaultLogicalPageLayoutInfo.PageFooter = "Page <#>."
-            e.PrintDocument.DocumentName = PUBLIC_GENERIC_DGV.Text
-            e.PrintDocument.DefaultPageSettings.Landscape = True
         Catch ex As Exception
             MsgBox("Error while printing" & vbCrLf & ex.Message)
         End Try

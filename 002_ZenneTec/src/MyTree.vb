@@ -486,7 +486,7 @@ Public Class MyTree
 
     End Sub
 
-    Public Overloads Sub ApplyDefaultPropertiesAndBehaviour(ByVal AllowEditions As Boolean, oAutoFitColumnsEnum As Infragistics.Win.UltraWinTree.AutoFitColumns)
+    Public Overloads Sub ApplyDefaultPropertiesAndBehaviour(ByVal AllowEditions As Boolean, Optional oAutoFitColumnsEnum As Infragistics.Win.UltraWinTree.AutoFitColumns = Infragistics.Win.UltraWinTree.AutoFitColumns.None)
         Try
             Me.Override.HotTracking = Infragistics.Win.DefaultableBoolean.True
             Me.Override.HotTrackingNodeAppearance.BackColor = System.Drawing.ColorTranslator.FromHtml("#66EE9F")

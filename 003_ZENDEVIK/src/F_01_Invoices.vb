@@ -75,7 +75,7 @@ Partial Public Class F_01_Invoices
         Me.WindowState = FormWindowState.Maximized
     End Sub
     Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        TorroRo.InfraWinHelperExtensions.BmsAddMagicToDgv(DGV_RECEIVABLE, LBL_TOT_ROWS_DGV)
+        TorroRo.InfraWinHelperExtensions.TorsatraAddMagicToDgv(DGV_RECEIVABLE, LBL_TOT_ROWS_DGV)
     End Sub
     Private Sub FInvoices_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         TorroRo.InfraWinHelper.SaveGridLayoutCommon(DGV_RECEIVABLE)
@@ -281,7 +281,7 @@ Partial Public Class F_01_Invoices
     End Sub
 
     Private Sub UpdateGridRowCountLabelAction()
-        TorroRo.InfraWinHelperExtensions.BmsGetDgvRowCount(DGV_RECEIVABLE, LBL_TOT_ROWS_DGV, "Total rows: ", False, False)
+        TorroRo.InfraWinHelperExtensions.TorsatraGetDgvRowCount(DGV_RECEIVABLE, LBL_TOT_ROWS_DGV, "Total rows: ", False, False)
         ' With no visible rows, the preview is cleared so it never shows an invoice the grid no
         ' longer lists.
         If DGV_RECEIVABLE.Rows.FilteredInNonGroupByRowCount = 0 Then ReportViewer1.Clear()

@@ -493,4 +493,33 @@ Partial Public Class F_03_CO_Ack
         End If
 
     End Sub
+
+    Private Sub Step_6_ExecuteActionsOnSingleDocId_Part_B(ByVal oDocId As String, oCopyToClipboard As Boolean, oPrint As Boolean)
+        Try
+            Dim oDocument = Ds.CUSTOMER_ORDERS.Where(Function(D) D.CO_ID = oDocId).FirstOrDefault
+            ' An unknown DocId exits silently without rendering anything.
+            If oDocument Is Nothing Then
+                Exit Sub
+            End If
+
+            Dim oDate As String = CStr(oDocument.ORDER_DATE.Year) & "-" & oDocument.ORDER_DATE.Month.ToString.PadLeft(2, "0"c) & "-" & oDocument.ORDER_DATE.Day.ToString.PadLeft(2, "0"c)
+            Dim oRDLC_SUBFOLDER As String = If(oDocument.IsRdlSubfolderNull, "", oDocument.RdlSubfolder)
+
+            Dim oDestinationFolder As String = FUNC_PATH_TO_FOLDER(AppSettings.CoAckSettings, oDocument.CUSTOMER_ID, oDate, "CustOrVendName", "BankAccount")
+            Dim oPdfPathToFile As String = oDestinationFolder & "\" & oDocument.CO_ID & ".pdf"
+
+            CREATE_FOLDER_FOR_PDF_FILES(oDestinationFolder)
+
+            If oRDLC_SUBFOLDER <> "" AndAlso My.Computer.FileSystem.FileExists(TorsatraSharedData.RdlFilesFolder & "\" & oRDLC_SUBFOLDER & "\" & AppSettings.CoAckSettings.ReportName) Then
+                oREPORT_PATH_AND_NAME = TorsatraSharedData.RdlFilesFolder & "\" & oRDLC_SUBFOLDER & "\" & AppSettings.CoAckSettings.ReportName
+            Else
+                oREPORT_PATH_AND_NAME = TorsatraSharedData.RdlFilesFolder & "\" & AppSettings.CoAckSettings.ReportName
+            End If
+
+            oTorsatraSsrsHelper.RenderExportReport(ReportViewer1, oREPORT_PATH_AND_NAME, oDocument.CO_ID, "", "", "", "", "", True, oPdfPathToFile, oCopyToClipboard, oPrint, AppSettings.CoAckSettings.DefaultPrinter)
+
+        Catch ex As Exception
+            MsgBox("Error while Generating PDF and copying to clipboard. " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+        End Try
+    End Sub
 End Class

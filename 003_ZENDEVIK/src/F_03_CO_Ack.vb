@@ -19,7 +19,7 @@ Partial Public Class F_03_CO_Ack
     Private oREPORT_PATH_AND_NAME As String
     Private oTorsatraSsrsHelper As TorsatraSsrsHelper
 
-    Private Sub F_03_CO_Ack_Load(sender As Object, e As EventArgs)
+    Private Sub F_03_CO_Ack_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             ' Turned off before GetCustomerList fills Ds.CUSTOMER, so rows that break a key,
             ' uniqueness or relation constraint in the dataset do not make the fill throw.
@@ -63,7 +63,7 @@ Partial Public Class F_03_CO_Ack
         End Try
     End Sub
 
-    Private Sub F_03_CO_Ack_Activated(sender As Object, e As EventArgs)
+    Private Sub F_03_CO_Ack_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         ' Keeps the top panel at no more than 90% of the form, so the report viewer stays visible
         ' when the saved splitter location is taller than the form. For example, a height of 800
         ' caps the panel at 720.
@@ -72,11 +72,11 @@ Partial Public Class F_03_CO_Ack
         End If
     End Sub
 
-    Private Sub Form_Shown(sender As Object, e As EventArgs)
+    Private Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         DGV_CUSTOMER_ORDERS.TorsatraAddMagicToDgv(LBL_TOT_ROWS_DGV)
     End Sub
 
-    Private Sub F_03_CO_Ack_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub F_03_CO_Ack_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         TorroRo.InfraWinHelper.SaveGridLayoutCommon(DGV_CUSTOMER_ORDERS)
         ' The percent is only saved in Percent mode, so the last stored percent is kept for when
         ' that mode is chosen again.
@@ -108,7 +108,7 @@ Partial Public Class F_03_CO_Ack
             strPdfPath = strYear & "-" & strMonth & "-" & strDay
 
             TB_PDF_FOLDER_HYPERLINK.Text = FUNC_PATH_TO_FOLDER(AppSettings.CoAckSettings, oCustomerId, strPdfPath,
-                                                               NameOf(oCustomerTable.CustOrVendName), NameOf(oCustomerTable.BankAccount))
+                                                               "CustOrVendName", "BankAccount")
 
             ' The report in the row's RdlSubfolder is used only when that subfolder is named and
             ' the file exists there. Otherwise the shared report in the root folder is used.
@@ -219,7 +219,7 @@ Partial Public Class F_03_CO_Ack
         End If
     End Sub
 
-    Private Sub F_03_CO_Ack_Resize(sender As Object, e As EventArgs)
+    Private Sub F_03_CO_Ack_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         ' Centres the picture horizontally with a fixed offset. For example, a form width of 1000
         ' puts it at x = 456.
         PictureBox1.Location = New Point(Me.Width / 2 - 44, 5)
@@ -274,5 +274,30 @@ Partial Public Class F_03_CO_Ack
         UpdateGridRowCountLabelAction()
     End Sub
 
+    Private Sub Btn_Refresh_Document_List_Click(sender As Object, e As EventArgs) Handles Btn_Refresh_Document_List.Click
+        Step_1_RefreshDocumentList()
+    End Sub
 
+    Private Sub Btn_Prepare_PDF_Files_Click(sender As Object, e As EventArgs) Handles Btn_Prepare_PDF_Files.Click
+        Step_3_ProcessAllFlaggedDocuments()
+    End Sub
+
+    Private Sub Btn_Exp_Excel_Click(sender As Object, e As EventArgs) Handles Btn_Exp_Excel.Click
+        Try
+            TorroRo.InfraWinHelper.ExcelExporterCommon(DGV_CUSTOMER_ORDERS, "", False, False)
+        Catch ex As Exception
+            MsgBox("Error while exporting to Excel..." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+        End Try
+    End Sub
+
+    Private Sub BtnCreateAndCopyPDF_Click(sender As Object, e As EventArgs) Handles BtnCreateAndCopyPDF.Click
+        ' With no active row the button does nothing.
+        If Not IsNothing(DGV_CUSTOMER_ORDERS.ActiveRow) Then
+            Step_6_ExecuteActionsOnSingleDocId_Part_B(DGV_CUSTOMER_ORDERS.ActiveRow.Cells("CO_ID").Value.ToString, True, False)
+        End If
+    End Sub
+
+    Private Sub OpenFileDialog1_FileOk(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles OpenFileDialog1.FileOk
+        System.Diagnostics.Process.Start(OpenFileDialog1.FileName)
+    End Sub
 End Class

@@ -61,10 +61,10 @@ Partial Public Class F_04_PO_Ack
                                               Where D.Flag
                                               Select PO_ID = D.PO_ID,
                                                   VENDOR_ID = D.VENDOR_ID,
-                                                  VendorName = D.NAME,
+                                                  VendorName = D.VendorName,
                                                   ORDER_DATE = D.ORDER_DATE,
-                                                  emailAddress = D.VENDOR_EMAIL,
-                                                  RdlSubfolder = D.RDL_SUBFOLDER,
+                                                  emailAddress = D.emailAddress,
+                                                  RdlSubfolder = D.RdlSubfolder,
                                                   S1 = D(sName)
                                               Order By S1 Ascending, VENDOR_ID Ascending)
 
@@ -73,10 +73,10 @@ Partial Public Class F_04_PO_Ack
                                               Where D.Flag
                                               Select PO_ID = D.PO_ID,
                                                   VENDOR_ID = D.VENDOR_ID,
-                                                  VendorName = D.NAME,
+                                                  VendorName = D.VendorName,
                                                   ORDER_DATE = D.ORDER_DATE,
-                                                  emailAddress = D.VENDOR_EMAIL,
-                                                  RdlSubfolder = D.RDL_SUBFOLDER,
+                                                  emailAddress = D.emailAddress,
+                                                  RdlSubfolder = D.RdlSubfolder,
                                                   S1 = D(sName)
                                               Order By S1 Descending, VENDOR_ID Ascending)
             End If

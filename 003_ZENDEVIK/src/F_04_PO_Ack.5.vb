@@ -113,13 +113,11 @@ Partial Public Class F_04_PO_Ack
             Dim oVendorName As String = ""
             Dim oDocId As String = ""
 
-            ' Summaries are ordered by S1 descending and then by VENDOR_ID.
+            ' Summaries are ordered by VENDOR_ID. Step 3 files them under today's date.
             Dim query = (From D In Me.Ds.VENDOR_SUMMARY
                Where D.Flag
-               Select D, D.Flag, D.ORDER_DATE, D.VENDOR_ID, D.VendorName, D.MonthString, D.YearString, D.emailAddress,
-               D.S1, D.S2, D.S3, D.S4, D.S5, D.S6, D.S7, D.S8,
-               D.S9, D.S10, D.S11, D.S12
-               Order By D.S1 Descending, D.VENDOR_ID
+               Select D, D.Flag, ORDER_DATE = Now, D.VENDOR_ID, VendorName = D.NAME, D.emailAddress
+               Order By VENDOR_ID
                )
 
             ' This is the same all-or-nothing address check as for orders, but it uses the vendor

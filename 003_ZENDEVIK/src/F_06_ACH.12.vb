@@ -17,7 +17,7 @@ Partial Public Class F_06_ACH
                 Exit Function
             End If
 
-            Dim oPYEMNT_FILE_NAME = oBMS_PREFIX_FLAG + oFileName
+            Dim oPYEMNT_FILE_NAME = oTORSATRA_PREFIX_FLAG + oFileName
             ' Keeps the stored name to at most 15 characters.
             If oPYEMNT_FILE_NAME.Length > 15 Then
                 oPYEMNT_FILE_NAME = oPYEMNT_FILE_NAME.Substring(0, 15)
@@ -112,7 +112,7 @@ WHERE        (PAYMENT_FILENAME LIKE @oEFT_FILTER_MASK + '%')
  ]]></s>.Value
             Dim cmd As New SqlCommand
             cmd.Parameters.Add("@oEFT_FILTER_MASK", SqlDbType.VarChar)
-            cmd.Parameters("@oEFT_FILTER_MASK").Value = oBMS_PREFIX_FLAG + oEftFilePrefix
+            cmd.Parameters("@oEFT_FILTER_MASK").Value = oTORSATRA_PREFIX_FLAG + oEftFilePrefix
             cmd.CommandText = oNextFileNoSql
             Dim oNextNo = BMScommon.SqlScriptsExecutor.GenericExecuteScalarSql(cmd, AppSettings.ConnectionStringSysadmSql, 600)
             If Not IsNothing(oNextNo) Then

@@ -3,16 +3,8 @@ Imports TorroRo.InfraWinHelperExtensions
 Partial Public Class F_06_ACH
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents BMS_ACHBindingSource As System.Windows.Forms.BindingSource
-    Friend WithEvents BMS_IATBindingSource As BindingSource
-    Friend WithEvents BMS_EFT80BindingSource As BindingSource
-    Friend WithEvents BMS_EFT1464BindingSource As BindingSource
-
 
 #Region "Private Implementation"
-
-    Private ReadOnly oBMS_PREFIX_FLAG As String
-
 
     Private Sub DGV_CASH_DISBURSEMENT_AfterRowActivate(sender As Object, e As EventArgs) Handles DGV_CASH_DISBURSEMENT.AfterRowActivate
         Try
@@ -66,7 +58,7 @@ Partial Public Class F_06_ACH
                 ' Replace removes each marker wherever it occurs, not only at the start of the
                 ' name. The remainder must be the bare 8-character name for the ACH/IAT branch
                 ' below.
-                strFileName = DGV_CASH_DISBURSEMENT.ActiveRow.Cells("PAYMENT_FILENAME").Value.ToString.Replace(oBMS_PREFIX_FLAG, "").Replace("ACH_", "").Replace("IAT_", "")
+                strFileName = DGV_CASH_DISBURSEMENT.ActiveRow.Cells("PAYMENT_FILENAME").Value.ToString.Replace(oTORSATRA_PREFIX_FLAG, "").Replace("ACH_", "").Replace("IAT_", "")
             End If
 
             ' Both ACH custom prefixes are stripped whatever account is selected, so IAT and EFT
@@ -195,7 +187,7 @@ Partial Public Class F_06_ACH
     End Sub
 
     Private Sub UpdateGridRowCountLabelAction()
-        DGV_CASH_DISBURSEMENT.BmsGetDgvRowCount(LBL_TOT_ROWS_DGV, "Total rows: ", False, False)
+        DGV_CASH_DISBURSEMENT.TorsatraGetDgvRowCount(LBL_TOT_ROWS_DGV, "Total rows: ", False, False)
     End Sub
 
     ''' <summary>
@@ -204,8 +196,8 @@ Partial Public Class F_06_ACH
     Private Sub ClearData()
         Try
             Me.DsACH.CASH_DISBURSEMENT.Clear()
-            Me.DsACH.BMS_ACH.Clear()
-            Me.DsACH.BMS_IAT.Clear()
+            Me.DsACH.TORSATRA_ACH.Clear()
+            Me.DsACH.TORSATRA_IAT.Clear()
             TBAchFileLink.Clear()
             UpdateGridRowCountLabelAction()
         Catch ex As Exception
@@ -263,27 +255,27 @@ Partial Public Class F_06_ACH
 
                 Case "AchConfigSettings"
                     PrepareToRunACH(AppSettings.AchConfigSettings)
-                    DGV_ACH.DataSource = BMS_ACHBindingSource
+                    DGV_ACH.DataSource = TORSATRA_ACHBindingSource
 
                 Case "Ach_2_ConfigSettings"
                     PrepareToRunACH(AppSettings.Ach_2_ConfigSettings)
-                    DGV_ACH.DataSource = BMS_ACHBindingSource
+                    DGV_ACH.DataSource = TORSATRA_ACHBindingSource
 
                 Case "IatConfigSettings"
                     PrepareToRunIAT()
-                    DGV_ACH.DataSource = BMS_IATBindingSource
+                    DGV_ACH.DataSource = TORSATRA_IATBindingSource
 
                 Case "Eft1ConfigSettings"
                     PrepareToRunEFT(AppSettings.Eft1ConfigSettings)
-                    DGV_ACH.DataSource = BMS_EFT80BindingSource
+                    DGV_ACH.DataSource = TORSATRA_EFT80BindingSource
 
                 Case "Eft2ConfigSettings"
                     PrepareToRunEFT(AppSettings.Eft2ConfigSettings)
-                    DGV_ACH.DataSource = BMS_EFT80BindingSource
+                    DGV_ACH.DataSource = TORSATRA_EFT80BindingSource
 
                 Case "EftCpa005_1_Settings"
                     PrepareToRunEFTCPA005(AppSettings.EftCpa005_1_Settings)
-                    DGV_ACH.DataSource = BMS_EFT1464BindingSource
+                    DGV_ACH.DataSource = TORSATRA_EFT1464BindingSource
 
 
             End Select

@@ -12,15 +12,15 @@ Partial Public Class F_06_ACH
         ReceivingCompanyNameIndividualName As String)
 
         Try
-            Dim dr As DsACH.BMS_IATRow
-            dr = Me.DsACH.BMS_IAT.NewRow
-            dr.BMS_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
-            dr.BMS_CREATED_DATE = Now
-            dr.BMS_CREATED_BY = USUARIO
+            Dim dr As DsACH.TORSATRA_IATRow
+            dr = Me.DsACH.TORSATRA_IAT.NewRow
+            dr.TORSATRA_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
+            dr.TORSATRA_CREATED_DATE = Now
+            dr.TORSATRA_CREATED_BY = USUARIO
             ' The control number is written on all seven addenda rows of a payment, so the rows
             ' can be grouped by payment.
-            dr.BMS_CONTROL_NO = oControlNo
-            dr.BMS_RECORD_TYPE = "Addenda 1"
+            dr.TORSATRA_CONTROL_NO = oControlNo
+            dr.TORSATRA_RECORD_TYPE = "Addenda 1"
 
             dr.Add1_RecordTypeCode = "7"
             dr.Add1_AddendaTypeCode = "10"
@@ -41,7 +41,7 @@ Partial Public Class F_06_ACH
 
             ' The row joins the table only after every field is set, so an exception partway
             ' through leaves the table unchanged.
-            Me.DsACH.BMS_IAT.Rows.Add(dr)
+            Me.DsACH.TORSATRA_IAT.Rows.Add(dr)
         Catch ex As Exception
             ' The error is logged and shown but never rethrown. The caller goes on to the next
             ' addenda, and that payment ends up with fewer than seven rows.
@@ -54,13 +54,13 @@ Partial Public Class F_06_ACH
     Private Sub Insert_Addenda_2(ChequeSequenceNumber As Integer, oControlNo As Integer)
 
         Try
-            Dim dr As DsACH.BMS_IATRow
-            dr = Me.DsACH.BMS_IAT.NewRow
-            dr.BMS_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
-            dr.BMS_CREATED_DATE = Now
-            dr.BMS_CREATED_BY = USUARIO
-            dr.BMS_CONTROL_NO = oControlNo
-            dr.BMS_RECORD_TYPE = "Addenda 2"
+            Dim dr As DsACH.TORSATRA_IATRow
+            dr = Me.DsACH.TORSATRA_IAT.NewRow
+            dr.TORSATRA_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
+            dr.TORSATRA_CREATED_DATE = Now
+            dr.TORSATRA_CREATED_BY = USUARIO
+            dr.TORSATRA_CONTROL_NO = oControlNo
+            dr.TORSATRA_RECORD_TYPE = "Addenda 2"
 
             dr.Add2_RecordTypeCode = "7"
             dr.Add2_AddendaTypeCode = "11"
@@ -70,7 +70,7 @@ Partial Public Class F_06_ACH
             dr.Add2_Reserved2 = String.Empty.PadRight(14, " "c).Substring(0, 14)
             dr.Add2_EntryDetailSequenceNumber = ChequeSequenceNumber.ToString.PadLeft(7, "0"c).Substring(0, 7)
 
-            Me.DsACH.BMS_IAT.Rows.Add(dr)
+            Me.DsACH.TORSATRA_IAT.Rows.Add(dr)
         Catch ex As Exception
             oLOG_MSG = "Error while inserting Addenda 2. " & vbNewLine & ex.Message
             LOG_TO_FILE(oLOG_MSG)
@@ -81,13 +81,13 @@ Partial Public Class F_06_ACH
     Private Sub Insert_Addenda_3(ChequeSequenceNumber As Integer, oControlNo As Integer)
 
         Try
-            Dim dr As DsACH.BMS_IATRow
-            dr = Me.DsACH.BMS_IAT.NewRow
-            dr.BMS_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
-            dr.BMS_CREATED_DATE = Now
-            dr.BMS_CREATED_BY = USUARIO
-            dr.BMS_CONTROL_NO = oControlNo
-            dr.BMS_RECORD_TYPE = "Addenda 3"
+            Dim dr As DsACH.TORSATRA_IATRow
+            dr = Me.DsACH.TORSATRA_IAT.NewRow
+            dr.TORSATRA_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
+            dr.TORSATRA_CREATED_DATE = Now
+            dr.TORSATRA_CREATED_BY = USUARIO
+            dr.TORSATRA_CONTROL_NO = oControlNo
+            dr.TORSATRA_RECORD_TYPE = "Addenda 3"
 
             dr.Add3_RecordTypeCode = "7"
             dr.Add3_AddendaTypeCode = "12"
@@ -96,7 +96,7 @@ Partial Public Class F_06_ACH
             dr.Add3_Reserved = String.Empty.PadRight(14, " "c).Substring(0, 14)
             dr.Add3_EntryDetailSequenceNumber = ChequeSequenceNumber.ToString.PadLeft(7, "0"c).Substring(0, 7)
 
-            Me.DsACH.BMS_IAT.Rows.Add(dr)
+            Me.DsACH.TORSATRA_IAT.Rows.Add(dr)
 
         Catch ex As Exception
             oLOG_MSG = "Error while inserting Addenda 3. " & vbNewLine & ex.Message
@@ -108,13 +108,13 @@ Partial Public Class F_06_ACH
     Private Sub Insert_Addenda_4(ChequeSequenceNumber As Integer, oControlNo As Integer)
 
         Try
-            Dim dr As DsACH.BMS_IATRow
-            dr = Me.DsACH.BMS_IAT.NewRow
-            dr.BMS_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
-            dr.BMS_CREATED_DATE = Now
-            dr.BMS_CREATED_BY = USUARIO
-            dr.BMS_CONTROL_NO = oControlNo
-            dr.BMS_RECORD_TYPE = "Addenda 4"
+            Dim dr As DsACH.TORSATRA_IATRow
+            dr = Me.DsACH.TORSATRA_IAT.NewRow
+            dr.TORSATRA_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
+            dr.TORSATRA_CREATED_DATE = Now
+            dr.TORSATRA_CREATED_BY = USUARIO
+            dr.TORSATRA_CONTROL_NO = oControlNo
+            dr.TORSATRA_RECORD_TYPE = "Addenda 4"
 
             dr.Add4_RecordTypeCode = "7"
             dr.Add4_AddendaTypeCode = "13"
@@ -128,7 +128,7 @@ Partial Public Class F_06_ACH
             dr.Add4_Reserved = String.Empty.PadRight(10, " "c).Substring(0, 10)
             dr.Add4_EntryDetailSequenceNumber = ChequeSequenceNumber.ToString.PadLeft(7, "0"c).Substring(0, 7)
 
-            Me.DsACH.BMS_IAT.Rows.Add(dr)
+            Me.DsACH.TORSATRA_IAT.Rows.Add(dr)
 
         Catch ex As Exception
             oLOG_MSG = "Error while inserting Addenda 4. " & vbNewLine & ex.Message
@@ -143,13 +143,13 @@ Partial Public Class F_06_ACH
         oVendorBankCountryId As String)
 
         Try
-            Dim dr As DsACH.BMS_IATRow
-            dr = Me.DsACH.BMS_IAT.NewRow
-            dr.BMS_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
-            dr.BMS_CREATED_DATE = Now
-            dr.BMS_CREATED_BY = USUARIO
-            dr.BMS_CONTROL_NO = oControlNo
-            dr.BMS_RECORD_TYPE = "Addenda 5"
+            Dim dr As DsACH.TORSATRA_IATRow
+            dr = Me.DsACH.TORSATRA_IAT.NewRow
+            dr.TORSATRA_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
+            dr.TORSATRA_CREATED_DATE = Now
+            dr.TORSATRA_CREATED_BY = USUARIO
+            dr.TORSATRA_CONTROL_NO = oControlNo
+            dr.TORSATRA_RECORD_TYPE = "Addenda 5"
 
             dr.Add5_RecordTypeCode = "7"
             dr.Add5_AddendaTypeCode = "14"
@@ -163,7 +163,7 @@ Partial Public Class F_06_ACH
             dr.Add5_Reserved = String.Empty.PadRight(10, " "c).Substring(0, 10)
             dr.Add5_EntryDetailSequenceNumber = ChequeSequenceNumber.ToString.PadLeft(7, "0"c).Substring(0, 7)
 
-            Me.DsACH.BMS_IAT.Rows.Add(dr)
+            Me.DsACH.TORSATRA_IAT.Rows.Add(dr)
 
         Catch ex As Exception
             oLOG_MSG = "Error while inserting Addenda 5. " & vbNewLine & ex.Message
@@ -177,13 +177,13 @@ Partial Public Class F_06_ACH
         oReceiverStreetAddress As String)
 
         Try
-            Dim dr As DsACH.BMS_IATRow
-            dr = Me.DsACH.BMS_IAT.NewRow
-            dr.BMS_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
-            dr.BMS_CREATED_DATE = Now
-            dr.BMS_CREATED_BY = USUARIO
-            dr.BMS_CONTROL_NO = oControlNo
-            dr.BMS_RECORD_TYPE = "Addenda 6"
+            Dim dr As DsACH.TORSATRA_IATRow
+            dr = Me.DsACH.TORSATRA_IAT.NewRow
+            dr.TORSATRA_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
+            dr.TORSATRA_CREATED_DATE = Now
+            dr.TORSATRA_CREATED_BY = USUARIO
+            dr.TORSATRA_CONTROL_NO = oControlNo
+            dr.TORSATRA_RECORD_TYPE = "Addenda 6"
 
             dr.Add6_RecordTypeCode = "7"
             dr.Add6_AddendaTypeCode = "15"
@@ -203,7 +203,7 @@ Partial Public Class F_06_ACH
             dr.Add6_Reserved = String.Empty.PadRight(34, " "c).Substring(0, 34)
             dr.Add6_EntryDetailSequenceNumber = ChequeSequenceNumber.ToString.PadLeft(7, "0"c).Substring(0, 7)
 
-            Me.DsACH.BMS_IAT.Rows.Add(dr)
+            Me.DsACH.TORSATRA_IAT.Rows.Add(dr)
 
         Catch ex As Exception
             oLOG_MSG = "Error while inserting Addenda 6. " & vbNewLine & ex.Message
@@ -220,13 +220,13 @@ Partial Public Class F_06_ACH
                                         oVendorPostalCode As String)
 
         Try
-            Dim dr As DsACH.BMS_IATRow
-            dr = Me.DsACH.BMS_IAT.NewRow
-            dr.BMS_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
-            dr.BMS_CREATED_DATE = Now
-            dr.BMS_CREATED_BY = USUARIO
-            dr.BMS_CONTROL_NO = oControlNo
-            dr.BMS_RECORD_TYPE = "Addenda 7"
+            Dim dr As DsACH.TORSATRA_IATRow
+            dr = Me.DsACH.TORSATRA_IAT.NewRow
+            dr.TORSATRA_BANK_ACCOUNT_ID = AppSettings.IatConfigSettings.IatVisualBankAccountId
+            dr.TORSATRA_CREATED_DATE = Now
+            dr.TORSATRA_CREATED_BY = USUARIO
+            dr.TORSATRA_CONTROL_NO = oControlNo
+            dr.TORSATRA_RECORD_TYPE = "Addenda 7"
 
             dr.Add7_RecordTypeCode = "7"
             dr.Add7_AddendaTypeCode = "16"
@@ -239,7 +239,7 @@ Partial Public Class F_06_ACH
             dr.Add7_Reserved = String.Empty.PadRight(14, " "c).Substring(0, 14)
             dr.Add7_EntryDetailSequenceNumber = ChequeSequenceNumber.ToString.PadLeft(7, "0"c).Substring(0, 7)
 
-            Me.DsACH.BMS_IAT.Rows.Add(dr)
+            Me.DsACH.TORSATRA_IAT.Rows.Add(dr)
 
         Catch ex As Exception
             oLOG_MSG = "Error while inserting Addenda 7. " & vbNewLine & ex.Message

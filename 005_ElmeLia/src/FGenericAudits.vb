@@ -183,7 +183,7 @@ Public Class FGenericAudits
             Dim oTableName As String = "dt_" & oSequence
 
             ' RUN EXISTING QUERY RESULTS
-            TryCast(DGV_RESULTS.Tag, BmsUltraGridTagObject).GridFriendlyAndDescriptiveName = oStepName
+            TryCast(DGV_RESULTS.Tag, TorsatraUltraGridTagObject).GridFriendlyAndDescriptiveName = oStepName
             ' Results exist only for audits run since the last CLEAR_DATA. Otherwise the grid is
             ' emptied.
             If oDetailTables.Exists(Function(x) x.TableName = oTableName) Then
@@ -225,7 +225,7 @@ Public Class FGenericAudits
             End If
             UC_TextEditorExplanationExecution.XamRichTextEditor1.Document = oDocument
 
-            DGV_RESULTS.Text = TryCast(DGV_RESULTS.Tag, BmsUltraGridTagObject).GridFriendlyAndDescriptiveName & " (" & DGV_RESULTS.Rows.FilteredInNonGroupByRowCount & ")"
+            DGV_RESULTS.Text = TryCast(DGV_RESULTS.Tag, TorsatraUltraGridTagObject).GridFriendlyAndDescriptiveName & " (" & DGV_RESULTS.Rows.FilteredInNonGroupByRowCount & ")"
 
         Catch ex As Exception
             MsgBox("Error while selecting  execution steps..." & vbCrLf & ex.Message)
@@ -286,7 +286,7 @@ Public Class FGenericAudits
     Private Sub UpdateGridRowCountLabelAction()
         '-------------------------------------------------------------------------------------------------------------------------------------------------
         Try
-            DGV_RESULTS.Text = TryCast(DGV_RESULTS.Tag, BmsUltraGridTagObject).GridFriendlyAndDescriptiveName & " (" & DGV_RESULTS.Rows.FilteredInNonGroupByRowCount & ")"
+            DGV_RESULTS.Text = TryCast(DGV_RESULTS.Tag, TorsatraUltraGridTagObject).GridFriendlyAndDescriptiveName & " (" & DGV_RESULTS.Rows.FilteredInNonGroupByRowCount & ")"
         Catch ex As Exception
             MsgBox("Error while updating total rows " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "BMS365")
         End Try
@@ -503,7 +503,7 @@ WHERE        (PAYABLE.POSTING_DATE BETWEEN @oPOST_DATE_START AND @oPOST_DATE_END
 
                 ' The flag is cleared only when the save succeeds. If the save fails, the next
                 ' worker completion tries the download again.
-                If oGenericPackageManager.GenericSavePackageToFileOk(oAuditPackageDTO, LocalAuditsPackageFileCompleteFileNameWithPath, LocalAuditsPackageFileCompleteFileNameWithPathNotEncrypted, TorsatraSharedData.AuditPackagesBackupsFolder) Then oNewAuditPkgAvailable = False
+                If oGenericPackageManager.GenericSavePackageToFileOk(Of Models.Audits.AuditPackageDTO)(oAuditPackageDTO, LocalAuditsPackageFileCompleteFileNameWithPath, LocalAuditsPackageFileCompleteFileNameWithPathNotEncrypted, TorsatraSharedData.AuditPackagesBackupsFolder) Then oNewAuditPkgAvailable = False
 
                 ' Custom audits are appended after the save, so they are never written into
                 ' AuditsPkg.xml.

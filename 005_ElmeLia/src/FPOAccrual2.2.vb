@@ -6,7 +6,7 @@ Imports BMScommon.Models
 Imports BMScommon.Models.PoAccrual
 Imports ElmeLia.FPOAccrual1
 Imports Infragistics.Win.UltraWinGrid
-Imports BMSFinHelperCommon
+Imports TORSATRAFinHelperCommon
 Imports Infragistics.Documents.Excel
 Imports Infragistics.Documents.RichText
 
@@ -151,7 +151,7 @@ Add " - -No Query Required"    to skip the query"
             Dim StepDataTableName As String = "dt_" & Sequence
             ' The name goes on the grid tag before the data source changes, so the caption and
             ' row-count label can use it.
-            TryCast(DGV_RESULTS.Tag, TorroRo.BmsUltraGridTagObject).GridFriendlyAndDescriptiveName = Name
+            TryCast(DGV_RESULTS.Tag, TorroRo.TorsatraUltraGridTagObject).GridFriendlyAndDescriptiveName = Name
             If oDetailTables.Exists(Function(x) x.TableName = StepDataTableName) Then
 
                 Me.DGV_RESULTS.DataSource = oDetailTables.Find(Function(x) x.TableName = StepDataTableName)
@@ -197,7 +197,7 @@ Add " - -No Query Required"    to skip the query"
 
             ' The count excludes filtered-out and group-by rows, giving a caption such as "Step
             ' name (12)".
-            Me.DGV_RESULTS.Text = TryCast(DGV_RESULTS.Tag, TorroRo.BmsUltraGridTagObject).GridFriendlyAndDescriptiveName & " (" & CStr(Me.DGV_RESULTS.Rows.FilteredInNonGroupByRowCount) & ")"
+            Me.DGV_RESULTS.Text = TryCast(DGV_RESULTS.Tag, TorroRo.TorsatraUltraGridTagObject).GridFriendlyAndDescriptiveName & " (" & CStr(Me.DGV_RESULTS.Rows.FilteredInNonGroupByRowCount) & ")"
         Catch ex As Exception
 
             MsgBox("Error while selecting  execution steps (2)." & vbCrLf & ex.Message)

@@ -86,7 +86,7 @@ Partial Public Class FPOAccrual2
     End Sub
 
     Private Sub UpdateGridRowCountLabelAction()
-        DGV_RESULTS.Text = TryCast(DGV_RESULTS.Tag, BmsUltraGridTagObject).GridFriendlyAndDescriptiveName & " (" & CStr(DGV_RESULTS.Rows.FilteredInNonGroupByRowCount) & ")"
+        DGV_RESULTS.Text = TryCast(DGV_RESULTS.Tag, TorsatraUltraGridTagObject).GridFriendlyAndDescriptiveName & " (" & CStr(DGV_RESULTS.Rows.FilteredInNonGroupByRowCount) & ")"
     End Sub
 #Region "Background Worker Methods"
 

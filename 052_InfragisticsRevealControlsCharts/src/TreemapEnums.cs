@@ -241,7 +241,12 @@ public enum TreemapNodeStyleMappingTargetType
 	/// <summary>
 	/// The style mapping will apply to the child nodes only.
 	/// </summary>
-	Child = 2
+	Child = 2,
+
+	/// <summary>
+	/// The style mapping will apply to the labels.
+	/// </summary>
+	Label = 3
 
 }
  /// <summary>

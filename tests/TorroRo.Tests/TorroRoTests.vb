@@ -159,7 +159,8 @@ Public Class TorroRoTests
 		Dim oSSO As New SSO
 		oSSO.SSOMappings.Add(New SSOMapping With {.VisualUserId = firstUser, .NetworkLogin = firstLogin})
 		oSSO.SSOMappings.Add(New SSOMapping With {.VisualUserId = "BOB", .NetworkLogin = "DOMAIN\bob"})
-		Using oForm As New FSingleSignOns With {.oSSO = oSSO, .oAddOnSharedData = New AddOnSharedData With {.SqlServerName = "127.0.0.1,1", .SqlDatabasesArray = {"DB"}}}
+		Using oForm As New FSingleSignOns With {.oSSO = oSSO, .oAddOnSharedData = New AddOnSharedData With {.SqlDatabasesArray = New String() {}}}
+			' No database is named, so the user list fails at once and its message is answered.
 			AnswerMessageBoxes(Sub() oForm.Show(), DialogResult.OK)
 
 			Dim texts As List(Of String) = AnswerMessageBoxes(Sub() DirectCast(oForm.Controls.Find("Btn_Save", True).Single(), Button).PerformClick(), DialogResult.OK)

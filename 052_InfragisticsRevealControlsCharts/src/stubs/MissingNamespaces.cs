@@ -2,3 +2,7 @@
 // directive only. Empty declarations, so those files compile as they are.
 
 namespace Infragistics.Shared { }
+namespace Infragistics.Controls.Charts.Util { }
+namespace Infragistics.Reveal.Serialization { }
+namespace Infragistics.Reveal.Converters { }
+namespace Infragistics.Reveal.UI.Panes { }
