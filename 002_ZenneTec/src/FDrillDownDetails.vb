@@ -36,7 +36,7 @@ Public Class FDrillDownDetails
     ''' </summary>
     Public Property SelectedSitesForInClauseSql As String = ""
     'QUERY_1_ADJ
-    Private oQUERY_1_ADJ As String = <s><![CDATA[
+    Friend Shared oQUERY_1_ADJ As String = <s><![CDATA[
 
 SELECT     1 AS TypeNo, 'Adjustments' AS BATCH_TYPE, 'Trx: ' + CAST(ADJUSTMENT_DIST.TRANSACTION_ID AS varchar(15)) + CHAR(13) + CHAR(10)
                       + 'Type: ' + CASE INVENTORY_TRANS.TYPE WHEN 'I' THEN (CASE INVENTORY_TRANS.class WHEN 'R' THEN 'Receipt' WHEN 'A' THEN 'Adjust-in' ELSE (CASE WHEN
@@ -59,7 +59,7 @@ WHERE     (ADJUSTMENT_DIST.ENTITY_ID = @oENTITY_ID) AND (ADJUSTMENT_DIST.CURRENC
 
 ]]></s>.Value
     'QUERY_2_APC
-    Private oQUERY_2_APC As String = <s><![CDATA[
+    Friend Shared oQUERY_2_APC As String = <s><![CDATA[
 
 SELECT     2 AS TypeNo, 'AP Checks' AS BATCH_TYPE, 'Bank Acc: ' + CAST(CASH_DISBURSE_DIST.BANK_ACCOUNT_ID AS varchar(15)) + CHAR(13) + CHAR(10)
                       + 'Vendor:  ' + ISNULL(CASH_DISBURSEMENT.VENDOR_ID, '') + ' - ' + ISNULL(CASH_DISBURSEMENT.NAME, '') + ' - ' + ISNULL(CASH_DISBURSEMENT.MEMO, '')
@@ -77,7 +77,7 @@ WHERE     (CASH_DISBURSE_DIST.ENTITY_ID = @oENTITY_ID) AND (CASH_DISBURSE_DIST.C
                       (CASH_DISBURSE_DIST.POSTING_STATUS = 'P')
 ]]></s>.Value
     'QUERY_3_API
-    Private oQUERY_3_API As String = <s><![CDATA[
+    Friend Shared oQUERY_3_API As String = <s><![CDATA[
 
 --MODIFIED JAN 28/15
 --MODIFIED JAN 23, 2017 - ADDED INVOICE IN DETAILS  - JANE DOE...
@@ -198,7 +198,7 @@ ORDER BY PAYABLE_DIST.BATCH_ID
 
 ]]></s>.Value
     'QUERY_4_ARC
-    Private oQUERY_4_ARC As String = <s><![CDATA[
+    Friend Shared oQUERY_4_ARC As String = <s><![CDATA[
 
 SELECT     4 AS TypeNo, 'AR Checks' AS BATCH_TYPE, 'Bank Acc: ' + CAST(CASH_RECEIPT.BANK_ACCOUNT_ID AS varchar(15)) + CHAR(13) + CHAR(10)
                       + 'Customer:  ' + ISNULL(CASH_RECEIPT.CUSTOMER_ID, '') + ' - ' + ISNULL(CUSTOMER.NAME, '') + CHAR(13) + CHAR(10)
@@ -218,7 +218,7 @@ WHERE     (CASH_RECEIPT_DIST.ENTITY_ID = @oENTITY_ID) AND (CASH_RECEIPT_DIST.CUR
 
 ]]></s>.Value
     'QUERY_5_ARI
-    Private oQUERY_5_ARI As String = <s><![CDATA[
+    Friend Shared oQUERY_5_ARI As String = <s><![CDATA[
 
 SELECT     5 AS TypeNo, 'Receivables' AS BATCH_TYPE, 'Invoice: ' + RECEIVABLE_DIST.INVOICE_ID + CHAR(13) + CHAR(10)
                       + 'Inv Date: ' + CONVERT(VARCHAR, RECEIVABLE.INVOICE_DATE, 111) + CHAR(13) + CHAR(10)
@@ -236,7 +236,7 @@ WHERE     (RECEIVABLE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (RECEIVABLE_DIST.ENT
 
 ]]></s>.Value
     'QUERY_6_BAJ
-    Private oQUERY_6_BAJ As String = <s><![CDATA[
+    Friend Shared oQUERY_6_BAJ As String = <s><![CDATA[
 
 SELECT     6 AS TypeNo, 'BAnk Adjustment' AS BATCH_TYPE, 'Adjustment Id: ' + CAST(BANK_ADJ_DIST.ADJUSTMENT_ID AS varchar(15)) + CHAR(13) + CHAR(10)
                       + 'Ref:  ' + BANK_ADJUSTMENT.REFERENCE AS REFERENCE_OR_DOC, BANK_ADJ_DIST.AMOUNT, BANK_ADJ_DIST.AMOUNT_TYPE,
@@ -254,11 +254,11 @@ ORDER BY REFERENCE_OR_DOC
 
 ]]></s>.Value
     'QUERY_7_BUR
-    Private oQUERY_7_BUR As String = <s><![CDATA[
+    Friend Shared oQUERY_7_BUR As String = <s><![CDATA[
 
 ]]></s>.Value
     'QUERY_8_FG
-    Private oQUERY_8_FG As String = <s><![CDATA[
+    Friend Shared oQUERY_8_FG As String = <s><![CDATA[
 
 SELECT     8 AS TypeNo, 'Finished Goods (WIP receipts)' AS BATCH_TYPE,
                       'Work Order: ' + WIP_RECEIPT_DIST.WORKORDER_BASE_ID + '\' + WIP_RECEIPT_DIST.WORKORDER_LOT_ID + '-' + WIP_RECEIPT_DIST.WORKORDER_SPLIT_ID AS
@@ -274,7 +274,7 @@ WHERE     (WIP_RECEIPT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (WIP_RECEIPT_DIST.E
 
 ]]></s>.Value
     'QUERY_9_GJ
-    Private oQUERY_9_GJ As String = <s><![CDATA[
+    Friend Shared oQUERY_9_GJ As String = <s><![CDATA[
 
 SELECT     9 AS TypeNo, 'General Journal' AS BATCH_TYPE, 'Trx: ' + CAST(GJ_DIST.GJ_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'Desc:  ' + ISNULL(GJ.DESCRIPTION, '')
                       AS REFERENCE_OR_DOC, GJ_DIST.AMOUNT, GJ_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
@@ -290,7 +290,7 @@ ORDER BY 'Trx: ' + CAST(GJ_DIST.GJ_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'D
 
 ]]></s>.Value
     'QUERY_10_IND
-    Private oQUERY_10_IND As String = <s><![CDATA[
+    Friend Shared oQUERY_10_IND As String = <s><![CDATA[
 
 SELECT     10 AS TypeNo, 'Indirect labor' AS BATCH_TYPE, 'Labor Ticket: ' + CAST(INDIRECT_DIST.TRANSACTION_ID AS varchar(15)) + CHAR(13) + CHAR(10)
                       + 'Employee:  ' + LABOR_TICKET.EMPLOYEE_ID + ' - Dpt: ' + LABOR_TICKET.DEPARTMENT_ID AS REFERENCE_OR_DOC, INDIRECT_DIST.AMOUNT,
@@ -306,11 +306,11 @@ WHERE     (INDIRECT_DIST.ENTITY_ID = @oENTITY_ID) AND (INDIRECT_DIST.CURRENCY_ID
 
 ]]></s>.Value
     'QUERY_11_PRJ
-    Private oQUERY_11_PRJ As String = <s><![CDATA[
+    Friend Shared oQUERY_11_PRJ As String = <s><![CDATA[
 
 ]]></s>.Value
     'QUERY_12_PUR
-    Private oQUERY_12_PUR As String = <s><![CDATA[
+    Friend Shared oQUERY_12_PUR As String = <s><![CDATA[
 
 SELECT     12 AS TypeNo, 'Purchasing' AS BATCH_TYPE, 'PO: ' + PURCHASE_DIST.PURC_ORDER_ID + CHAR(13) + CHAR(10)
                       + 'Vendor:  ' + PURCHASE_ORDER.VENDOR_ID + ' - ' + VENDOR.NAME AS REFERENCE_OR_DOC, PURCHASE_DIST.AMOUNT, PURCHASE_DIST.AMOUNT_TYPE,
@@ -327,7 +327,7 @@ WHERE     (PURCHASE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (PURCHASE_DIST.ENTITY_
 
 ]]></s>.Value
     'QUERY_13_SLS
-    Private oQUERY_13_SLS As String = <s><![CDATA[
+    Friend Shared oQUERY_13_SLS As String = <s><![CDATA[
 
 SELECT     13 AS TypeNo, 'Cost of Goods Sold' AS BATCH_TYPE, 'CO: ' + SHIPMENT_DIST.CUST_ORDER_ID + CHAR(13) + CHAR(10)
                       + 'Customer:  ' + CUSTOMER_ORDER.CUSTOMER_ID + ' - ' + CUSTOMER.NAME AS REFERENCE_OR_DOC, SHIPMENT_DIST.AMOUNT,
@@ -344,7 +344,7 @@ WHERE     (SHIPMENT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (SHIPMENT_DIST.ENTITY_
 
 ]]></s>.Value
     'QUERY_14_WIP
-    Private oQUERY_14_WIP As String = <s><![CDATA[
+    Friend Shared oQUERY_14_WIP As String = <s><![CDATA[
 
 SELECT     14 AS TypeNo, 'WIP (Issue)' AS BATCH_TYPE,
                       'Work Order: ' + WIP_ISSUE_DIST.WORKORDER_BASE_ID + '\' + WIP_ISSUE_DIST.WORKORDER_LOT_ID + '-' + WIP_ISSUE_DIST.WORKORDER_SPLIT_ID AS REFERENCE_OR_DOC,
@@ -360,7 +360,7 @@ WHERE     (WIP_ISSUE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (WIP_ISSUE_DIST.ENTIT
 ]]></s>.Value
 
 #Region " Version 7.1.2 "
-    Private oQUERY_1_ADJ_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_1_ADJ_712 As String = <s><![CDATA[
 
 SELECT        1 AS TypeNo, 'Adjustments' AS BATCH_TYPE, 'Trx: ' + CAST(ADJUSTMENT_DIST.TRANSACTION_ID AS varchar(15)) + CHAR(13) + CHAR(10)
                          + 'Type: ' + CASE INVENTORY_TRANS.TYPE WHEN 'I' THEN (CASE INVENTORY_TRANS.class WHEN 'R' THEN 'Receipt' WHEN 'A' THEN 'Adjust-in' ELSE (CASE WHEN inventory_trans.CUST_ORDER_ID IS NULL
@@ -385,7 +385,7 @@ WHERE        (ADJUSTMENT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (ADJUSTMENT_DIST.
     ''' Site is taken from the CASH_DISBURSEMENT header, not the dist row. The join needs both
     ''' BANK_ACCOUNT_ID and CONTROL_NO to pair a dist row with its cheque.
     ''' </summary>
-    Private oQUERY_2_APC_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_2_APC_712 As String = <s><![CDATA[
 
 SELECT        2 AS TypeNo, 'AP Checks' AS BATCH_TYPE, 'Bank Acc: ' + CAST(CASH_DISBURSE_DIST.BANK_ACCOUNT_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'Vendor:  ' + ISNULL(CASH_DISBURSEMENT.VENDOR_ID, '')
                          + ' - ' + ISNULL(CASH_DISBURSEMENT.NAME, '') + ' - ' + ISNULL(CASH_DISBURSEMENT.MEMO, '') + CHAR(13) + CHAR(10) + 'Cheque No:  ' + CAST(CASH_DISBURSEMENT.CHECK_NO AS varchar(15))
@@ -410,7 +410,7 @@ WHERE        (CASH_DISBURSE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (CASH_DISBURSE
     ''' for a line amount of -50 and -1 for +50. An amount of exactly 0 falls to ELSE 1. Site comes
     ''' from the PAYABLE header, and there is no ENTITY_ID filter.
     ''' </summary>
-    Private oQUERY_3_API_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_3_API_712 As String = <s><![CDATA[
 /*MODIFIED FEB 29/16 for 7.1.2 Multi-site*/
 /*MODIFIED JAN 23, 2017 ADDED INVOICE IN DETAIL FOR JANE DOE -  7.1.2 WAS MODIFIED FOR COMPATIBILTIY*/
 
@@ -463,7 +463,7 @@ ORDER BY PAYABLE_DIST.BATCH_ID
     ''' Receipts are joined on CHECK_ID and CUSTOMER_ID together. CUSTOMER is an inner join, so a
     ''' receipt without a CUSTOMER row is not listed. Site comes from the dist row.
     ''' </summary>
-    Private oQUERY_4_ARC_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_4_ARC_712 As String = <s><![CDATA[
 
 SELECT        4 AS TypeNo, 'AR Checks' AS BATCH_TYPE, 'Bank Acc: ' + CAST(CASH_RECEIPT.BANK_ACCOUNT_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'Customer:  ' + ISNULL(CASH_RECEIPT.CUSTOMER_ID, '')
                          + ' - ' + ISNULL(CUSTOMER.NAME, '') + CHAR(13) + CHAR(10) + 'Cheque No:  ' + CAST(CASH_RECEIPT_DIST.CHECK_ID AS varchar(15)) AS REFERENCE_OR_DOC, CASH_RECEIPT_DIST.AMOUNT,
@@ -482,7 +482,7 @@ WHERE        (CASH_RECEIPT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (CASH_RECEIPT_D
     ''' <summary>
     ''' CONVERT style 111 prints INVOICE_DATE as yyyy/mm/dd.
     ''' </summary>
-    Private oQUERY_5_ARI_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_5_ARI_712 As String = <s><![CDATA[
 
 SELECT
 	5 AS TypeNo
@@ -520,8 +520,8 @@ AND (RECEIVABLE_DIST.POSTING_STATUS = 'P')
 AND (RECEIVABLE_DIST.SITE_ID IN (@oSITES))
 
 ]]></s>.Value
-    Private oQUERY_6_BAJ_712 As String = oQUERY_6_BAJ
-    Private oQUERY_7_BUR_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_6_BAJ_712 As String = oQUERY_6_BAJ
+    Friend Shared oQUERY_7_BUR_712 As String = <s><![CDATA[
 
                                              SELECT        7 AS TypeNo, 'BUR (Project Burden)' AS BATCH_TYPE,
                          'Burden Id: ' + BURDEN_DIST.BURDEN_ID + ' - Category Id: ' + BURDEN_DIST.BURDEN_CATEGORY_ID AS REFERENCE_OR_DOC,
@@ -539,7 +539,7 @@ WHERE        (BURDEN_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (BURDEN_DIST.BATCH_ID
     ''' Base W1, lot 2 and split 0 give "Work Order: W1\2-0". Any NULL part makes the whole
     ''' reference NULL.
     ''' </summary>
-    Private oQUERY_8_FG_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_8_FG_712 As String = <s><![CDATA[
 
 SELECT        8 AS TypeNo, 'Finished Goods (WIP receipts)' AS BATCH_TYPE,
                          'Work Order: ' + WIP_RECEIPT_DIST.WORKORDER_BASE_ID + '\' + WIP_RECEIPT_DIST.WORKORDER_LOT_ID + '-' + WIP_RECEIPT_DIST.WORKORDER_SPLIT_ID AS REFERENCE_OR_DOC,
@@ -557,7 +557,7 @@ WHERE        (WIP_RECEIPT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (WIP_RECEIPT_DIS
     ''' ORDER BY sorts the reference as text, so "Trx: 10" comes before "Trx: 9". Site comes from
     ''' the GJ header.
     ''' </summary>
-    Private oQUERY_9_GJ_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_9_GJ_712 As String = <s><![CDATA[
 
 SELECT        9 AS TypeNo, 'General Journal' AS BATCH_TYPE, 'Trx: ' + CAST(GJ_DIST.GJ_ID AS varchar(15)) + CHAR(13) + CHAR(10) + 'Desc:  ' + ISNULL(GJ.DESCRIPTION, '') AS REFERENCE_OR_DOC, GJ_DIST.AMOUNT,
                          GJ_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
@@ -572,7 +572,7 @@ WHERE        (GJ_DIST.POSTING_STATUS = 'P') AND (GJ_DIST.CURRENCY_ID = @oCURRENC
 ORDER BY REFERENCE_OR_DOC
 
 ]]></s>.Value
-    Private oQUERY_10_IND_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_10_IND_712 As String = <s><![CDATA[
 
 SELECT        10 AS TypeNo, 'Indirect labor' AS BATCH_TYPE, 'Labor Ticket: ' + CAST(INDIRECT_DIST.TRANSACTION_ID AS varchar(15)) + CHAR(13) + CHAR(10)
                          + 'Employee:  ' + LABOR_TICKET.EMPLOYEE_ID + ' - Dpt: ' + LABOR_TICKET.DEPARTMENT_ID AS REFERENCE_OR_DOC, INDIRECT_DIST.AMOUNT, INDIRECT_DIST.AMOUNT_TYPE,
@@ -587,7 +587,7 @@ WHERE        (INDIRECT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (INDIRECT_DIST.GL_A
                          (INDIRECT_DIST.POSTING_STATUS = 'P') AND (INDIRECT_DIST.SITE_ID IN (@oSITES))
 
 ]]></s>.Value
-    Private oQUERY_11_PRJ_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_11_PRJ_712 As String = <s><![CDATA[
 
 SELECT        11 AS TypeNo, 'PRJ (Project)' AS BATCH_TYPE,
                          'Project Id: ' + PROJECT_DIST.PROJECT_ID + ' - Source Type: ' + PROJECT_DIST.SOURCE_TYPE  + ' - Source Id: ' + PROJECT_DIST.SOURCE_ID AS REFERENCE_OR_DOC,
@@ -605,7 +605,7 @@ WHERE        (PROJECT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (PROJECT_DIST.BATCH_
     ''' <summary>
     ''' DOC_ID is PURCHASE_ORDER.ID, which the Purchasing report receives as its first argument.
     ''' </summary>
-    Private oQUERY_12_PUR_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_12_PUR_712 As String = <s><![CDATA[
 
 SELECT        12 AS TypeNo, 'Purchasing' AS BATCH_TYPE, 'PO: ' + PURCHASE_DIST.PURC_ORDER_ID + CHAR(13) + CHAR(10)
                          + 'Vendor:  ' + PURCHASE_ORDER.VENDOR_ID + ' - ' + VENDOR.NAME AS REFERENCE_OR_DOC, PURCHASE_DIST.AMOUNT, PURCHASE_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND
@@ -622,7 +622,7 @@ WHERE        (PURCHASE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (PURCHASE_DIST.BATC
 
 ]]></s>.Value
 
-    Private oQUERY_13_SLS_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_13_SLS_712 As String = <s><![CDATA[
 
 SELECT        13 AS TypeNo, 'Cost of Goods Sold' AS BATCH_TYPE, 'CO: ' + SHIPMENT_DIST.CUST_ORDER_ID + CHAR(13) + CHAR(10)
                          + 'Customer:  ' + CUSTOMER_ORDER.CUSTOMER_ID + ' - ' + CUSTOMER.NAME AS REFERENCE_OR_DOC, SHIPMENT_DIST.AMOUNT, SHIPMENT_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND
@@ -639,7 +639,7 @@ WHERE        (SHIPMENT_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (SHIPMENT_DIST.BATC
 
 ]]></s>.Value
 
-    Private oQUERY_14_WIP_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_14_WIP_712 As String = <s><![CDATA[
 
 SELECT        14 AS TypeNo, 'WIP (Issue)' AS BATCH_TYPE,
                          'Work Order: ' + WIP_ISSUE_DIST.WORKORDER_BASE_ID + '\' + WIP_ISSUE_DIST.WORKORDER_LOT_ID + '-' + WIP_ISSUE_DIST.WORKORDER_SPLIT_ID AS REFERENCE_OR_DOC,
@@ -654,7 +654,7 @@ WHERE        (WIP_ISSUE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (WIP_ISSUE_DIST.BA
 
 ]]></s>.Value
 
-    Private oQUERY_15_PROJ_REV As String = <s><![CDATA[
+    Friend Shared oQUERY_15_PROJ_REV As String = <s><![CDATA[
 
 SELECT        15 AS TypeNo, 'Project Revenue' AS BATCH_TYPE, 'Project: ' + PROJECT_INFO.ID + CHAR(13) + CHAR(10) + 'Description:  ' + PROJECT_INFO.DESCRIPTION + 'TYPE ' + PROJECT_INFO.PROJECT_TYPE AS REFERENCE_OR_DOC,
                           REVENUE_DIST.AMOUNT, REVENUE_DIST.AMOUNT_TYPE, CASE WHEN AMOUNT_TYPE = 'CR' AND (ACCOUNT.TYPE = 'E' OR
@@ -673,7 +673,7 @@ WHERE        (REVENUE_DIST.CURRENCY_ID = @oCURRENCY_ID) AND (REVENUE_DIST.BATCH_
     ''' Type 16 exists only in the site branch, and its site comes from the REVALUE header. The
     ''' DECLARE and SET lines above are SQL comments and do not run.
     ''' </summary>
-    Private oQUERY_16_RVJ_712 As String = <s><![CDATA[
+    Friend Shared oQUERY_16_RVJ_712 As String = <s><![CDATA[
 --declare @oBATCH_ID as varchar (40)
 --declare @oCURRENCY_ID as varchar (40)
 --declare @oGL_ACCOUNT_ID as varchar (40)

@@ -107,8 +107,7 @@ Module Module1
             AppSettings.MainAppSettings.ConfigEncryptedFilePath = TorsatraSharedData.ConfigFilesFolder & "\configEBoard.xml"
             If Not File.Exists(AppSettings.MainAppSettings.ConfigEncryptedFilePath) Then
                 If MessageBox.Show("The configuration file was not found. " & vbNewLine & "Would you like to open the settings window and create it?", "TORSATRA365", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
-                    Dim oFsettings As New FSettings2
-                    oFsettings.ShowDialog()
+                    OPEN_SETTINGS()
                 End If
                 Exit Sub
             End If
@@ -132,8 +131,7 @@ Module Module1
                         MsgBox("You must login as SYSADM", MsgBoxStyle.Information, "TORSATRA365")
                         Exit Sub
                     End If
-                    Dim oFsettings As New FSettings2
-                    oFsettings.ShowDialog()
+                    OPEN_SETTINGS()
                 End If
                 Exit Sub
             End If
@@ -153,6 +151,14 @@ Module Module1
         Catch ex As Exception
             MsgBox("Error while starting the TORSATRA-eBoard app." & vbNewLine & " Please check the settings or delete the config file located within the app main folder and try again." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The settings window hosts WPF: it is opened from here, so that Main runs where WPF can't load.
+    ''' </summary>
+    Private Sub OPEN_SETTINGS()
+        Dim oFsettings As New FSettings2
+        oFsettings.ShowDialog()
     End Sub
 
     ''' <summary>

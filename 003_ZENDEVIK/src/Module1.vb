@@ -158,7 +158,7 @@ Module Module1
 
             Else
                 If MessageBox.Show("The configuration file file was not found. " + vbNewLine + "Would you like to open the settings window and create it?", "TORSATRA365", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = vbYes Then
-                    Dim oFsettings As New FSettings2
+                    Dim oFsettings = My.Forms.FSettings2
                     oFsettings.ShowDialog()
 
                     EXIT_APPLICATION("The application will exit. " + vbNewLine + "Please open it again.")
@@ -201,7 +201,7 @@ Module Module1
                         Exit Sub
                     End If
 
-                    Dim oFsettings As New FSettings2
+                    Dim oFsettings = My.Forms.FSettings2
                     oFsettings.ShowDialog()
 
                     EXIT_APPLICATION("The application will exit.")

@@ -27,7 +27,6 @@ Public Class GenericPackageManager
     Private ReadOnly ApiUrlPostPoAccrualPackages As String = IPAddress & "/api/PoAccrualPackages"
     Private ReadOnly ApiUrlGetLastAuditPackageVersionNo As String = IPAddress & "/api/AuditPackages/GetLastAuditPackageVersionNo"
     Private ReadOnly ApiUrlGetLastAuditPackage As String = IPAddress & "/api/AuditPackages/GetLastAuditPackage"
-    Private ReadOnly ApiUrlGetAppReleaseNotes As String = IPAddress & "/api/AppReleaseNotes"
 
     'PO ACCRUAL PACKAGES
     Public Function LoadPOACcrualPackageFromFile(CompletePathToPOAccrualPackageFile As String) As PoAccrualPackageDTO
@@ -304,13 +303,9 @@ Public Class GenericPackageManager
 
         Try
 
-            Dim client As New WebClient()
-            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-
             ' AppName is appended as a path segment without escaping, so it must not contain
             ' characters such as "/" or "?".
-            Dim Json As String = client.DownloadString(ApiUrlGetAppReleaseNotes & "/" & AppName)
-            Dim oAppReleaseNotes As List(Of AppReleaseNote) = JsonConvert.DeserializeObject(Of List(Of AppReleaseNote))(Json)
+            Dim oAppReleaseNotes As List(Of AppReleaseNote) = BMScommon.Services.ReleaseNotesService.GetReleaseNotes(AppName)
 
 
             ' Nothing comes back for an empty body as well as after an error.

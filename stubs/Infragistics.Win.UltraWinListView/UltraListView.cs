@@ -62,8 +62,11 @@ namespace Infragistics.Win.UltraWinListView
         IEnumerator IEnumerable.GetEnumerator() => list.GetEnumerator();
     }
 
-    public class UltraListView : ListView
+    public class UltraListView : ListView, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private UltraListViewStyle view;
 
         public UltraListView()

@@ -62,8 +62,11 @@ namespace Infragistics.Win.UltraWinStatusBar
         IEnumerator IEnumerable.GetEnumerator() => list.GetEnumerator();
     }
 
-    public class UltraStatusBar : StatusStrip
+    public class UltraStatusBar : StatusStrip, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         public UltraStatusBar()
         {
             Panels = new UltraStatusPanelsCollection(this);

@@ -44,8 +44,11 @@ namespace Infragistics.Win.AppStyling.Runtime
     }
 
     /// <summary>Keeps the style settings given to the standard controls of a form.</summary>
-    public class InboxControlStyler : Component
+    public class InboxControlStyler : Component, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private readonly Dictionary<Control, InboxControlStyleSettings> settings = new Dictionary<Control, InboxControlStyleSettings>();
         public InboxControlStyler() { }
         public InboxControlStyler(IContainer container) { container?.Add(this); }

@@ -14,8 +14,11 @@ namespace Infragistics.Win.UltraWinEditors
         public EditorWithComboValueSource EditorValueSource { get; set; }
     }
 
-    public class UltraComboEditor : ComboBox
+    public class UltraComboEditor : ComboBox, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private readonly AppearanceSlot appearance;
         private DropDownStyle dropDownStyle;
         private AutoCompleteMode autoCompleteMode;

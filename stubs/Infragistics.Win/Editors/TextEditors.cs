@@ -6,8 +6,11 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinEditors
 {
-    public class UltraTextEditor : TextBox
+    public class UltraTextEditor : TextBox, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private readonly AppearanceSlot appearance;
         public UltraTextEditor()
         {
@@ -26,8 +29,11 @@ namespace Infragistics.Win.UltraWinEditors
         public event EventHandler<UIElementEventArgs> MouseEnterElement;
     }
 
-    public class UltraCheckEditor : CheckBox
+    public class UltraCheckEditor : CheckBox, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private readonly AppearanceSlot appearance;
         private EditCheckStyle style;
         public UltraCheckEditor() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); }
@@ -45,8 +51,11 @@ namespace Infragistics.Win.UltraWinEditors
     }
 
     /// <summary>A set of option (radio) buttons, one for each item; the checked item's data value is the value.</summary>
-    public class UltraOptionSet : Panel
+    public class UltraOptionSet : Panel, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private readonly AppearanceSlot appearance;
         private int checkedIndex = -1;
         private bool building;

@@ -36,8 +36,11 @@ namespace Infragistics.Win.UltraWinEditors
         public object MaxValue { get { return Maximum; } set { Maximum = Convert.ToDecimal(value); } }
     }
 
-    public class UltraDateTimeEditor : DateTimePicker
+    public class UltraDateTimeEditor : DateTimePicker, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private readonly AppearanceSlot appearance;
         public UltraDateTimeEditor() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); }
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
@@ -50,8 +53,11 @@ namespace Infragistics.Win.UltraWinEditors
     public enum ColorPickerStyle { Default, ColorPickerAndTextEditor, ColorPickerOnly }
 
     /// <summary>A button that shows its colour and lets the user choose another.</summary>
-    public class UltraColorPicker : Button
+    public class UltraColorPicker : Button, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private Color color = Color.Black;
         public UltraColorPicker() { Click += (s, e) => Choose(); }
         public Color Color { get { return color; } set { color = value; BackColor = value; Text = value.IsEmpty ? "" : value.IsNamedColor ? value.Name : ColorTranslator.ToHtml(value); ColorChanged?.Invoke(this, EventArgs.Empty); } }
@@ -72,8 +78,11 @@ namespace Infragistics.Win.UltraWinEditors
 
 namespace Infragistics.Win.UltraWinSchedule
 {
-    public class UltraCalendarCombo : DateTimePicker
+    public class UltraCalendarCombo : DateTimePicker, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private readonly AppearanceSlot appearance;
         public UltraCalendarCombo() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); base.Format = DateTimePickerFormat.Short; }
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }

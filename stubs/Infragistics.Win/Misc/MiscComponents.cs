@@ -40,8 +40,11 @@ namespace Infragistics.Win.Misc
     }
 
     /// <summary>Lays out the child controls of its container control in rows, left to right.</summary>
-    public class UltraFlowLayoutManager : Component
+    public class UltraFlowLayoutManager : Component, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private Control container;
         public UltraFlowLayoutManager() { }
         public UltraFlowLayoutManager(IContainer container) { container?.Add(this); }

@@ -82,8 +82,11 @@ namespace Infragistics.Win.Misc
         }
     }
 
-    public class UltraGroupBox : GroupBox
+    public class UltraGroupBox : GroupBox, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private readonly AppearanceSlot appearance;
         public UltraGroupBox() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); }
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
@@ -103,8 +106,11 @@ namespace Infragistics.Win.Misc
     }
 
     /// <summary>Lays its tiles out in a grid of NormalModeDimensions cells, each at its PositionInNormalMode.</summary>
-    public class UltraTilePanel : Panel
+    public class UltraTilePanel : Panel, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private Size dimensions;
         public UltraTilePanel() { AutoScroll = true; }
         public TileCollection Tiles { get { return new TileCollection(this); } }

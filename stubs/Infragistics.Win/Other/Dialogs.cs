@@ -84,8 +84,11 @@ namespace Infragistics.Win.FormattedLinkLabel
         }
     }
 
-    public class UltraFormattedTextEditor : TextBox
+    public class UltraFormattedTextEditor : TextBox, System.ComponentModel.ISupportInitialize
     {
+        void System.ComponentModel.ISupportInitialize.BeginInit() { }
+        void System.ComponentModel.ISupportInitialize.EndInit() { }
+
         private readonly AppearanceSlot appearance;
         public UltraFormattedTextEditor() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); Multiline = true; }
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
