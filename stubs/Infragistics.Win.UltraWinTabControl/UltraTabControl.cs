@@ -88,7 +88,7 @@ namespace Infragistics.Win.UltraWinTabControl
         public Appearance Appearance { get; set; } = new Appearance();
         public Appearance SelectedAppearance { get; set; } = new Appearance();
         public int Index => Control?.Tabs.IndexOf(this) ?? -1;
-        public bool Selected => Control != null && Control.SelectedTab == this;
+        public bool Selected { get => Control != null && Control.SelectedTab == this; set { if (value && Control != null) Control.SelectedTab = this; } }
         public bool Active => Control != null && Control.ActiveTab == this;
 
         public string Text
@@ -228,7 +228,7 @@ namespace Infragistics.Win.UltraWinTabControl
         }
 
         public UltraTabsCollection Tabs { get; }
-        public UltraTabSharedControlsPage SharedControlsPage { get; private set; }
+        public UltraTabSharedControlsPage SharedControlsPage { get; set; }
         public ViewStyle ViewStyle { get; set; }
         public UltraTabControlStyle Style { get; set; }
         public TabOrientation TabOrientation { get; set; }

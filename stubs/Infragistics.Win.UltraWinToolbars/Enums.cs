@@ -4,7 +4,7 @@ namespace Infragistics.Win.UltraWinToolbars
     public enum DockedPosition { Left, Right, Top, Bottom, Floating }
     public enum ToolDisplayStyle { Default, DefaultForToolType, ImageOnlyOnToolbars, ImageAndText, TextOnlyAlways, TextOnlyInMenus }
     public enum RibbonToolSize { Default, ImageOnly, Normal, Large }
-    public enum MenuAnimationStyle { SystemDefault, None, Random, Unfold, Slide, Fade }
+    public enum MenuAnimationStyle { SystemDefault, None, Random, Unfold, Slide, Fade, Roll, GlideDown }
     public enum RuntimeCustomizationOptions { None = 0, AllowCustomizeDialog = 1, AllowAltClickToolDragging = 2, AllowImageEditing = 4, AllowToolbarCustomization = 8, AllowAll = 15 }
     public enum ToolbarStyle { Default, Office2000, OfficeXP, Office2003, VisualStudio2005, Office2007, Office2010, Office2013, WindowsVista, ScenicRibbon }
     public enum MenuMergeType { Default, Add, Replace, MergeItems, Remove }

@@ -102,7 +102,7 @@ namespace Infragistics.Win.UltraWinToolbars
         public SharedProps SharedPropsInternal => sharedProps;
         public InstanceProps InstanceProps { get; } = new InstanceProps();
         public UltraToolbarsManager ToolbarsManager { get; internal set; }
-        public bool CanSetWidth => true;
+        public bool CanSetWidth { get; set; } = true;
         public object Tag { get; set; }
         public bool EnabledResolved => SharedProps.Enabled;
         public bool VisibleResolved => SharedProps.Visible && InstanceProps.Visible;

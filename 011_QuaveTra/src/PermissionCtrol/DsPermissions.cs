@@ -1,4 +1,3 @@
-using System;
 using System.Data;
 
 namespace QuaveTra.PermissionCtrol
@@ -8,10 +7,8 @@ namespace QuaveTra.PermissionCtrol
     /// dashboard (DashboardTitle, the file name without extension). The table is kept in an
     /// encrypted XML file, not in a database, so there are no table adapters.
     /// </summary>
-    [Serializable]
     public class DsPermissions : DataSet
     {
-        [Serializable]
         public class DASHBOARD_PERMISSION_CTROLDataTable : DataTable
         {
             public DASHBOARD_PERMISSION_CTROLDataTable() : base("DASHBOARD_PERMISSION_CTROL")
