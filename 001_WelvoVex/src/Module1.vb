@@ -1838,6 +1838,55 @@ Module Module1
         Return String.Join(delimiter, listOfStrings.Select(Function(x) $"'{x}'"))
     End Function
 
+    ' Splits a comma separated site list (quoted or bare values) into its individual site ids.
+    Public Function SplitSiteList(csv As String) As List(Of String)
+        ' Inside quotes, a doubled quote is one quote and commas are kept. Outside quotes,
+        ' whitespace is dropped, even within a bare value. For example, "'A', 'B''C' , D" gives A,
+        ' B'C and D.
+        Dim result As New List(Of String)
+        ' A null or empty list gives no sites.
+        If String.IsNullOrEmpty(csv) Then Return result
+        Dim current As New System.Text.StringBuilder
+        Dim inQuotes As Boolean = False
+        Dim hasToken As Boolean = False
+        Dim i As Integer = 0
+        While i < csv.Length
+            Dim c As Char = csv(i)
+            If inQuotes Then
+                If c = "'"c Then
+                    ' A doubled quote inside a quoted value is one literal quote, and both
+                    ' characters are consumed.
+                    If i + 1 < csv.Length AndAlso csv(i + 1) = "'"c Then
+                        current.Append("'"c)
+                        i += 1
+                    Else
+                        inQuotes = False
+                    End If
+                Else
+                    current.Append(c)
+                End If
+            ElseIf c = "'"c Then
+                inQuotes = True
+                hasToken = True
+            ElseIf c = ","c Then
+                ' A comma always ends a value, so ",A" or "A,,B" give empty entries.
+                result.Add(current.ToString())
+                current.Clear()
+                hasToken = False
+            ElseIf Not Char.IsWhiteSpace(c) Then
+                current.Append(c)
+                hasToken = True
+            End If
+            i += 1
+        End While
+        ' hasToken keeps a final '' as an empty entry. A trailing comma adds nothing, because it
+        ' clears both the buffer and the flag.
+        If hasToken OrElse current.Length > 0 Then
+            result.Add(current.ToString())
+        End If
+        Return result
+    End Function
+
     Public Function GetCleanFileNameWithPath(ByVal oDirtyFileNameWithPath As String) As String
 
         Dim invalid As Char() = IO.Path.GetInvalidFileNameChars()

@@ -2,6 +2,8 @@ Imports System.Data.SqlClient
 Imports System.IO
 Imports BMScommon
 
+<Assembly: Runtime.CompilerServices.InternalsVisibleTo("ZenneTec.Tests")>
+
 ''' <summary>
 ''' Start of the eBoard program: folders and config database, the encrypted settings, the login,
 ''' the licence activation that enables the modules, then the main window. Also holds the globals

@@ -879,7 +879,7 @@ Public Class FPrincipal
                             MsgBox("This area is only available for SYSADM or an user with Administrator rights.", MsgBoxStyle.Information, "TELVENEX")
                             Exit Sub
                         End If
-                        Dim oSettingsForm = New FSettings2
+                        Dim oSettingsForm = My.Forms.FSettings2
                         oSettingsForm.ShowDialog()
                     Case "Permissions"
                         ' Checked in order: Oracle, then the setting, then admin rights.

@@ -28,8 +28,9 @@ Public Class F_07_Quotes
         oSplit.Panel2.Controls.Add(ReportViewer1)
         Dim oTop As New Panel With {.Dock = DockStyle.Top, .Height = 40}
         oTop.Controls.AddRange({New Label With {.Text = "Quote Id:", .Location = New Point(10, 12), .AutoSize = True}, TB_DOC_ID, Btn_Refresh_Document_List, BtnCreateAndCopyPDF})
-        Me.Controls.Add(oSplit)
         Me.Controls.Add(oTop)
+        Me.Controls.Add(oSplit)
+        oSplit.BringToFront()
         DGV_QUOTE.DataSource = Ds.QUOTE
     End Sub
 

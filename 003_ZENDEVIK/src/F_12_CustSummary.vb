@@ -25,8 +25,9 @@ Public Class F_12_CustSummary
         oSplit.Panel2.Controls.Add(ReportViewer1)
         Dim oTop As New Panel With {.Dock = DockStyle.Top, .Height = 40}
         oTop.Controls.AddRange({New Label With {.Text = "Customer Id:", .Location = New Point(10, 12), .AutoSize = True}, TB_CUSTOMER_ID, Btn_Refresh_Document_List})
-        Me.Controls.Add(oSplit)
         Me.Controls.Add(oTop)
+        Me.Controls.Add(oSplit)
+        oSplit.BringToFront()
         DGV_CUSTOMER_SUMMARY.DataSource = Ds.CUSTOMER_SUMMARY
     End Sub
 

@@ -25,8 +25,9 @@ Public Class F_13_RMA
         oSplit.Panel2.Controls.Add(ReportViewer1)
         Dim oTop As New Panel With {.Dock = DockStyle.Top, .Height = 40}
         oTop.Controls.AddRange({New Label With {.Text = "RMA Id:", .Location = New Point(10, 12), .AutoSize = True}, TB_DOC_ID, Btn_Refresh_Document_List})
-        Me.Controls.Add(oSplit)
         Me.Controls.Add(oTop)
+        Me.Controls.Add(oSplit)
+        oSplit.BringToFront()
         DGV_RMA.DataSource = Ds.RMA
     End Sub
 

@@ -28,8 +28,9 @@ Public Class F_15_PickLists
         oSplit.Panel2.Controls.Add(ReportViewer1)
         Dim oTop As New Panel With {.Dock = DockStyle.Top, .Height = 40}
         oTop.Controls.AddRange({New Label With {.Text = "CO or Part Id:", .Location = New Point(10, 12), .AutoSize = True}, TbFilterCoOrPartId, Btn_Refresh_Document_List, BtnCreateAndCopyPDF})
-        Me.Controls.Add(oSplit)
         Me.Controls.Add(oTop)
+        Me.Controls.Add(oSplit)
+        oSplit.BringToFront()
         DGV_PICKLISTS.DataSource = Ds.PICKLISTS
     End Sub
 

@@ -47,6 +47,17 @@ namespace Infragistics.Win.UltraWinTabControl
         public UltraTab PreviousActiveTab { get; }
     }
 
+    public class TabClosedEventArgs : EventArgs
+    {
+        public TabClosedEventArgs(UltraTab tab)
+        {
+            Tab = tab;
+        }
+
+        public UltraTab Tab { get; }
+    }
+
+    public delegate void TabClosedEventHandler(object sender, TabClosedEventArgs e);
     public delegate void SelectedTabChangedEventHandler(object sender, SelectedTabChangedEventArgs e);
     public delegate void ActiveTabChangedEventHandler(object sender, ActiveTabChangedEventArgs e);
 
@@ -253,6 +264,23 @@ namespace Infragistics.Win.UltraWinTabControl
 
         public event SelectedTabChangedEventHandler SelectedTabChanged;
         public event ActiveTabChangedEventHandler ActiveTabChanged;
+        public event TabClosedEventHandler TabClosed;
+
+        /// <summary>Closes a tab that allows closing (a middle click on it): the tab is hidden and TabClosed raised.</summary>
+        protected override void OnMouseUp(MouseEventArgs e)
+        {
+            base.OnMouseUp(e);
+            if (e.Button != MouseButtons.Middle) return;
+            for (int i = 0; i < TabCount; i++)
+            {
+                if (!GetTabRect(i).Contains(e.Location) || !(TabPages[i] is UltraTabPageControl page) || page.Tab == null) continue;
+                var tab = page.Tab;
+                if (!(AllowTabClosing || tab.AllowClosing == DefaultableBoolean.True)) return;
+                tab.Visible = false;
+                TabClosed?.Invoke(this, new TabClosedEventArgs(tab));
+                return;
+            }
+        }
 
         public new UltraTab SelectedTab
         {

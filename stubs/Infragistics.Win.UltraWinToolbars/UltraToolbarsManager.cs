@@ -487,7 +487,10 @@ namespace Infragistics.Win.UltraWinToolbars
 
         public string Key { get; }
         public string Caption { get; set; }
-        public bool Visible { get; set; } = true;
+        private bool visible = true;
+
+        internal UltraToolbarsManager Manager => Tools.Manager;
+        public bool Visible { get => visible; set { visible = value; Manager?.Rebuild(); } }
         public int MergeOrder { get; set; }
         public RibbonToolSize PreferredToolSize { get; set; }
         public RibbonGroupLayoutAlignment LayoutAlignment { get; set; }
@@ -558,9 +561,21 @@ namespace Infragistics.Win.UltraWinToolbars
             DockedPosition = dockedPosition;
         }
 
+        private DockedPosition dockedPosition;
+
         public UltraToolbarsManager ToolbarsManager { get; set; }
-        public DockedPosition DockedPosition { get; set; }
         public int InitialResizeAreaExtent { get; set; }
+
+        /// <summary>The side of the container the area is docked to.</summary>
+        public DockedPosition DockedPosition
+        {
+            get => dockedPosition;
+            set
+            {
+                dockedPosition = value;
+                Dock = value == DockedPosition.Top ? DockStyle.Top : value == DockedPosition.Bottom ? DockStyle.Bottom : value == DockedPosition.Left ? DockStyle.Left : value == DockedPosition.Right ? DockStyle.Right : DockStyle.None;
+            }
+        }
         public bool UseAppStyling { get; set; }
     }
 }

@@ -178,6 +178,7 @@ namespace Infragistics.Win.UltraWinGrid
         public event EventHandler<SummaryValueChangedEventArgs> SummaryValueChanged;
         public event EventHandler<CancelablePrintPreviewEventArgs> InitializePrintPreview;
         public event CancelEventHandler SelectionDrag;
+        public event CancelEventHandler BeforeEnterEditMode;
         public event EventHandler<Infragistics.Win.PropertyChangedEventArgs> PropertyChanged;
 
         // ---------------- ISupportInitialize ----------------
@@ -214,7 +215,7 @@ namespace Infragistics.Win.UltraWinGrid
                 if (bs == null || !string.IsNullOrEmpty(dataMember))
                 {
                     bs = new BindingSource();
-                    bs.DataSource = dataSource;
+                    bs.DataSource = FlatSource(dataSource);
                     if (!string.IsNullOrEmpty(dataMember)) bs.DataMember = dataMember;
                 }
                 bindingSource = bs;
@@ -246,6 +247,17 @@ namespace Infragistics.Win.UltraWinGrid
             }
             finally { binding = false; }
             RefreshSummaries();
+        }
+
+        /// <summary>
+        /// A single object (not a list) is one row whose list property is its child band; a flat grid shows the
+        /// child rows, so the object's first list property is bound in its place.
+        /// </summary>
+        private object FlatSource(object source)
+        {
+            if (!string.IsNullOrEmpty(dataMember) || source is IEnumerable || source is IListSource) return source;
+            var list = TypeDescriptor.GetProperties(source).Cast<PropertyDescriptor>().FirstOrDefault(p => typeof(IList).IsAssignableFrom(p.PropertyType));
+            return list?.GetValue(source) ?? source;
         }
 
         /// <summary>The DataView under the binding (also through a BindingSource of the form), or null.</summary>
@@ -886,6 +898,12 @@ namespace Infragistics.Win.UltraWinGrid
         private void HookView()
         {
             View.DataError += (s, e) => { e.ThrowException = false; e.Cancel = false; };
+            View.CellBeginEdit += (s, e) =>
+            {
+                var args = new CancelEventArgs();
+                BeforeEnterEditMode?.Invoke(this, args);
+                e.Cancel = args.Cancel;
+            };
             View.CellValueNeeded += (s, e) =>
             {
                 var r = RowAt(e.RowIndex); var c = ColumnOf(e.ColumnIndex);

@@ -94,7 +94,32 @@ namespace Infragistics.Win.UltraWinSchedule
             set { if (string.IsNullOrEmpty(value)) base.Format = DateTimePickerFormat.Short; else { CustomFormat = value; base.Format = DateTimePickerFormat.Custom; } }
         }
         public List<CalendarCombo.DateButton> DateButtons { get; } = new List<CalendarCombo.DateButton>();
-        public new object Value { get { return base.Value; } set { if (value != null && !(value is DBNull)) base.Value = Convert.ToDateTime(value); } }
+        private bool hasValue, clearing;
+
+        /// <summary>The chosen date, or null until a date is set or picked.</summary>
+        public new object Value
+        {
+            get { return hasValue ? (object)base.Value : null; }
+            set
+            {
+                if (value == null || value is DBNull)
+                {
+                    if (!hasValue) return;
+                    hasValue = false;
+                    clearing = true;
+                    try { base.OnValueChanged(EventArgs.Empty); } finally { clearing = false; }
+                    return;
+                }
+                hasValue = true;
+                base.Value = Convert.ToDateTime(value);
+            }
+        }
+
+        protected override void OnValueChanged(EventArgs eventargs)
+        {
+            if (!clearing) hasValue = true;
+            base.OnValueChanged(eventargs);
+        }
     }
 }
 

@@ -59,6 +59,14 @@ namespace Infragistics.Win.Misc
         private UIElementBorderStyle borderStyle;
         public bool UseAppStyling { get; set; } = true;
         public new bool AutoScroll { get { return ClientArea.AutoScroll; } set { ClientArea.AutoScroll = value; } }
+
+        /// <summary>The client area takes the panel's size at once, also while the designer has suspended layout, so
+        /// that the children it anchors later are placed against the real size.</summary>
+        protected override void OnSizeChanged(EventArgs e)
+        {
+            base.OnSizeChanged(e);
+            ClientArea.Bounds = DisplayRectangle;
+        }
     }
 
     public class UltraLabel : Label

@@ -1,0 +1,99 @@
+Imports System.Diagnostics
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports BMScommon
+
+''' <summary>
+''' What Module1.Main sets up before the main window, once per test process: the program's
+''' folders and files, its settings (pointing at the SQL Server stand-in, started here on a free
+''' port as the README's command does), the user SYSADM and the telemetry object.
+''' </summary>
+Public Class ProgramFixture
+    Implements IDisposable
+
+    Private ReadOnly oServer As Process
+    Public ReadOnly Port As Integer
+
+    Public Sub New()
+        Dim oListener As New TcpListener(IPAddress.Loopback, 0)
+        oListener.Start()
+        Port = CType(oListener.LocalEndpoint, IPEndPoint).Port
+        oListener.Stop()
+        Dim oFolder As String = Path.Combine(Path.GetTempPath(), "ZenneTecTests_" & Guid.NewGuid().ToString("N"))
+        oServer = Process.Start(New ProcessStartInfo("dotnet", """" & ServerDll() & """ --port " & Port & " --data """ & oFolder & "_sql""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        oServer.StandardOutput.ReadLine()
+
+        TorsatraSharedData.InitializeFoldersAndConfigDb("eBoard", oFolder)
+        ZenneTec.Module1.SET_FILE_PATHS()
+        ZenneTec.Module1.AppSettings = New BravoBex.Settings_eBoard.AppSettingsCollections(oFolder)
+        ZenneTec.Module1.AppSettings.MainAppSettings.SqlServerName = "127.0.0.1," & Port
+        ZenneTec.Module1.AppSettings.MainAppSettings.SqlDatabaseNamesArray = "EMPTYDB"
+        ZenneTec.Module1.AppSettings.MainAppSettingsNotInGrid.SysadmPassword = "SYSADM"
+        ZenneTec.Module1.USUARIO = "SYSADM"
+        ZenneTec.Module1.oChiv = New Chiv("eBoard", "0", "", "")
+        TorroRo.InfraWinHelper.oChiv = ZenneTec.Module1.oChiv
+    End Sub
+
+    ''' <summary>
+    ''' stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll, found from the test's own folder upwards.
+    ''' </summary>
+    Private Shared Function ServerDll() As String
+        Dim oDir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do While oDir IsNot Nothing
+            Dim oDll As String = Path.Combine(oDir.FullName, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServer.dll")
+            If File.Exists(oDll) Then Return oDll
+            oDir = oDir.Parent
+        Loop
+        Throw New FileNotFoundException("Build stubs/SqlServer first: its SqlServer.dll was not found.")
+    End Function
+
+    Public Function ConnectionString(oDatabase As String) As String
+        Return "Data Source=127.0.0.1," & Port & ";Initial Catalog=" & oDatabase & ";User ID=SYSADM;Password=SYSADM"
+    End Function
+
+    ''' <summary>
+    ''' Runs statements on a database of the stand-in (created empty with the ERP tables on first use).
+    ''' </summary>
+    Public Sub RunSql(oDatabase As String, ParamArray oStatements As String())
+        Using oConnection As New SqlClient.SqlConnection(ConnectionString(oDatabase))
+            oConnection.Open()
+            For Each oStatement In oStatements
+                Using oCommand As New SqlClient.SqlCommand(oStatement, oConnection)
+                    oCommand.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Runs the job while answering each message box it shows (with Cancel/No); returns their texts.
+    ''' </summary>
+    Public Shared Function AnswerMessageBoxes(ByVal oJob As Action) As List(Of String)
+        Dim oTexts As New List(Of String)
+        Using oTimer As New Timer With {.Interval = 100}
+            AddHandler oTimer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                            If f.GetType().Name = "MessageBoxForm" AndAlso f.DialogResult = DialogResult.None Then
+                                                oTexts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                                                f.DialogResult = DialogResult.Cancel
+                                            End If
+                                        Next
+                                    End Sub
+            oTimer.Start()
+            oJob()
+            Application.DoEvents()
+        End Using
+        Return oTexts
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not oServer.HasExited Then oServer.Kill()
+        oServer.WaitForExit(5000)
+    End Sub
+End Class
+
+<CollectionDefinition("program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
+End Class

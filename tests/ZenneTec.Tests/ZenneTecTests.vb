@@ -1,0 +1,85 @@
+Imports ZenneTec
+
+<Collection("program")>
+Public Class ZenneTecTests
+    Private ReadOnly oFixture As ProgramFixture
+
+    Public Sub New(oFixture As ProgramFixture)
+        Me.oFixture = oFixture
+    End Sub
+
+    <Fact>
+    Public Sub HasPermissionToAccessModule_FollowsTheModulesPermissionsFile()
+        Dim ds As New DsPermissionsModules
+        Dim oRow = ds.MODULES_PERMISSION_CTROL.NewMODULES_PERMISSION_CTROLRow
+        oRow._MODULE = "Report Builder"
+        oRow.USER_ID = "JDOE"
+        ds.MODULES_PERMISSION_CTROL.AddMODULES_PERMISSION_CTROLRow(oRow)
+        ds.MODULES_PERMISSION_CTROL.WriteXml(Module1.oMODULES_PERMISSIONS_FILE_WITH_PATH)
+
+        Assert.True(Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Report Builder", "jdoe"))
+        Assert.False(Module1.HAS_PERMISSION_TO_ACCESS_MODULE("General Ledger", "JDOE"))
+        Assert.True(Module1.HAS_PERMISSION_TO_ACCESS_MODULE("General Ledger", "sysadm"))
+    End Sub
+
+    <Fact>
+    Public Sub LicenceCheck_RefusesTheLicenseIdAndEnablesNoModule()
+        Dim oTexts = ProgramFixture.AnswerMessageBoxes(Sub() Module1.Activation_Step_02_GetRentalActivationKeyFromCloud("0000-TEST", True, "S"))
+
+        Assert.StartsWith("License Id / Trial Key is not valid.", oTexts.Single())
+        Assert.False(Module1.MODULE_0_ACTIVE OrElse Module1.MODULE_1_ACTIVE OrElse Module1.MODULE_5_ACTIVE)
+    End Sub
+
+    <Fact>
+    Public Sub ConsolidatorMapping_MapsTheLoadedAccountsAndSavesThem()
+        oFixture.RunSql("MAPDB", "INSERT INTO ACCOUNT (ID, DESCRIPTION, TYPE, SUMMARY_ACCOUNT, ACTIVE_FLAG) VALUES ('1000', 'Cash', 'A', 'N', 'Y'), ('2000', 'Loans', 'L', 'N', 'Y')")
+        Dim oDefinition As New MappingDefiniton With {.MasterDB = "MAPDB", .MappedDB = "MAPDB", .MappedEntityId = "E1", .MappedCurrencyId = "USD", .MappedFriendlyName = "Plant B"}
+        oDefinition.AccountMappings.Add(New AccountMapping With {.MasterAccountId = "1000", .MappedAccountId = "B-1000", .MappedAccountDescription = "Cash B"})
+
+        Using oForm As New Form, oMapper As New UC_AccountMapper With {.oCurrentMappingDefinition = oDefinition}
+            oForm.Controls.Add(oMapper)
+            ProgramFixture.AnswerMessageBoxes(Sub()
+                                                  oForm.Show()
+                                                  oMapper.UpdateUIFromMappingDefiniton()
+                                                  oMapper.UpdateMappingDefinitonFromUI()
+                                              End Sub)
+        End Using
+
+        Assert.True(oDefinition.IsMappingWellDefined)
+        Dim oMapping = oDefinition.AccountMappings.Single()
+        Assert.Equal({"1000", "B-1000", "Cash B"}, {oMapping.MasterAccountId, oMapping.MappedAccountId, oMapping.MappedAccountDescription})
+    End Sub
+
+    <Fact>
+    Public Sub GeneralLedger_SplitsTheReferenceIntoColumns()
+        Using oForm As New FGeneralLedger
+            ProgramFixture.AnswerMessageBoxes(Sub() oForm.Show())
+            Dim oDetail = oForm.DsGL.DETAILS.NewDETAILSRow
+            oDetail.REFERENCE_OR_DOC = "Trx: 7" & vbCrLf & "Desc:  Rent"
+            oForm.DsGL.DETAILS.AddDETAILSRow(oDetail)
+
+            oForm.CHK_SPLIT_REF_INTO_COLUMNS.Checked = False
+            oForm.CHK_SPLIT_REF_INTO_COLUMNS.Checked = True
+
+            Assert.Equal("Trx: 7" & vbCr, oForm.DsGL.DETAILS(0)("REF_1"))
+            Assert.Equal("Desc:  Rent", oForm.DsGL.DETAILS(0)("REF_2"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Screens_WithoutWpfOpen()
+        Dim oScreens As Func(Of Form)() = {Function() New FPrincipal, Function() New FReportBuilder, Function() New FReportsList, Function() New FCellFormat(New BravoBex.FinBoard.ReportLineExtraInfo),
+            Function() New FGeneralLedger, Function() New FDrillDownDetails, Function() New FReportViewer, Function() New FConsolidator, Function() New FCashAnalysis,
+            Function() New FSalesAnalysis, Function() New F_GPMfg, Function() New FReportPermissionCtrl, Function() New FModulesPermissionCtrl, Function() New FWebBoardUserDefaults,
+            Function() New FVoidedInvoices, Function() New FSmartViewsForXamPivotGrid, Function() New FProgress}
+        For Each oNewScreen In oScreens
+            Dim oForm As Form = Nothing
+            ProgramFixture.AnswerMessageBoxes(Sub()
+                                                  oForm = oNewScreen()
+                                                  oForm.Show()
+                                              End Sub)
+            Assert.True(oForm.Visible, oForm.GetType().Name)
+            oForm.Close()
+        Next
+    End Sub
+End Class
