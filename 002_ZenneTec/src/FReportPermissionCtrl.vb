@@ -121,7 +121,7 @@ Public Class FReportPermissionCtrl
             ' and TB rows in any database.
             REPORTS_PERMISSION_CTROLBindingSource.Filter = databasefilter
             ' Reports are offered sorted by title.
-            TorsatraFinancialReportBindingSource.DataSource = oTorsatraFinancialReportList.ReportDefinitions.OrderBy(Function(x) x.Title)
+            TorsatraFinancialReportBindingSource.DataSource = oTorsatraFinancialReportList.ReportDefinitions.OrderBy(Function(x) x.Title).ToList
         Catch ex As Exception
             MsgBox($"Error while changing databases{vbCrLf}{ex.Message}", vbInformation, "TORSATRA365")
         End Try

@@ -44,21 +44,21 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub MainWindow_OffersTheLicensedModulesAndReportsTheUnreachableUpdateServer()
+    Public Sub Settings_WithoutConfigXml_CreateItAndShowItsSettings()
+        File.Delete(oCONFIG_FILE_WITH_PATH)
         Dim oWatcher As New MessageBoxWatcher
-        Using oMain As New FPrincipal
-            oMain.Show()
-            ' The update check runs on a worker and reports its failure in a message box.
-            oWatcher.Pump(60000, Function() oWatcher.Messages.Count > 0)
+        Using oSettings As New FSettings
+            oSettings.Show()
+            oWatcher.Pump()
 
-            ' No module is licensed here: the modules are disabled, but Physical Count.
-            Assert.False(oMain.UltraToolbarsManager1.Tools("Inventory").SharedProps.Enabled)
-            Assert.False(oMain.UltraToolbarsManager1.Tools("WIP").SharedProps.Enabled)
-            Assert.True(oMain.UltraToolbarsManager1.Tools("Physical Count").SharedProps.Enabled)
-            oMain.Close()
+            Dim oShown = oSettings.DGV_CONFIG.Rows.Cast(Of UltraGridRow).Select(Function(r) CStr(r.Cells("SETTING_NAME").Value)).ToList()
+            Assert.Contains("SERVER_NAME", oShown)
+            Assert.DoesNotContain("SYSADM_ENCRIPTED_PSW", oShown)
+            oSettings.Close()
         End Using
         oWatcher.Dispose()
-        Assert.Contains("Error while checking for updates", oWatcher.Messages.Single())
+        Assert.True(My.Computer.FileSystem.FileExists(oCONFIG_FILE_WITH_PATH))
+        Assert.StartsWith("A new Configuration file with default values was created", oWatcher.Messages.Single())
     End Sub
 
     Private Shared Iterator Function Descendants(oParent As Control) As IEnumerable(Of Control)

@@ -33,7 +33,7 @@ Public Class PaymentFilesTests
     ''' </summary>
     Private Shared Function BuildFile(oForm As Form, sMethod As String, sFolder As String, ParamArray args() As Object) As String()
         Dim oMessages = MessagesShownBy(Sub() CallPrivate(oForm, sMethod, args))
-        Assert.Contains(oMessages, Function(m) m.StartsWith("File saved as"))
+        Assert.True(oMessages.Any(Function(m) m.StartsWith("File saved as")), String.Join(" | ", oMessages))
         Dim sFile = Assert.Single(Directory.GetFiles(sFolder, "*--CANCELLED--.txt", SearchOption.AllDirectories))
         Return File.ReadAllLines(sFile)
     End Function
@@ -50,19 +50,22 @@ Public Class PaymentFilesTests
             .UseSequentialNumberForTraceDetails = True
         End With
         Using oForm As New F_06_ACH
+            oForm.DT_SettlementDate.Value = New Date(2026, 3, 9)
             AddPayment(oForm.DsACH.CASH_DISBURSEMENT, 101, 1234.5D, 7, "Acme Supplies", "021000021", "123456789")
             AddPayment(oForm.DsACH.CASH_DISBURSEMENT, 102, 10D, 7, "Beta Parts", "011000015", "987654")
 
             Dim sLines = BuildFile(oForm, "ProcessFlaggedAndCreateACHFile", sFolder, oSettings)
 
             Assert.All(sLines, Sub(l) Assert.Equal(94, l.Length))
-            Assert.Equal("156688", String.Concat(sLines.Select(Function(l) l(0))))
-            Assert.StartsWith("101 071000013", sLines(0))
-            Assert.Equal("62202100002123456789        0000123450Acme Supplies  Acme Supplies           0071000010000001", sLines(2))
-            ' Batch control: 2 entries, hash 02100002 + 01100001, total debit 1244.50.
-            Assert.Equal("8220000002003200003000000124450000000000000" & "1234567890", sLines(4).Substring(0, 54))
-            ' File control: 1 batch, 1 block of 10 records, 2 entries, same hash and total.
-            Assert.Equal("9000001000001000000020003200003000000124450000000000000", sLines(5).Substring(0, 55))
+            Assert.Equal("156689", String.Concat(sLines.Select(Function(l) l(0))))
+            Assert.StartsWith("101 0710000131234567890", sLines(0))
+            Assert.Equal("5220My Company", sLines(1).Substring(0, 14))
+            Assert.Equal("1234567890CCDPAYMENT   260309260309   1071000010000001", sLines(1).Substring(40))
+            Assert.Equal("6" & "22" & "02100002" & "1" & "123456789".PadRight(17) & "0000123450" & "Acme Supplies".PadRight(15) & "Acme Supplies".PadRight(22) & "  " & "0" & "07100001" & "0000001", sLines(2))
+            ' Batch control: 2 entries, hash 02100002 + 01100001, debit total 1,244.50, no credit.
+            Assert.Equal("8" & "220" & "000002" & "0003200003" & "000000124450" & "000000000000" & "1234567890", sLines(4).Substring(0, 54))
+            ' File control: 1 batch, 1 block (6 records), 2 entries, the same hash and totals.
+            Assert.Equal("9" & "000001" & "000001" & "00000002" & "0003200003" & "000000124450" & "000000000000", sLines(5).Substring(0, 55))
             Assert.True(oForm.DsACH.CASH_DISBURSEMENT.All(Function(r) r.IncludedInACHFile))
         End Using
     End Sub

@@ -85,10 +85,15 @@ Friend Module TestApp
             sDll = Path.Combine(oDir.FullName, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServer.dll")
             oDir = oDir.Parent
         End While
-        oServer = Process.Start(New ProcessStartInfo("dotnet", """" & sDll & """ --port " & iPort & " --data """ & Path.Combine(TorsatraSharedData.MainAppFolder, "erp") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        oServer = Process.Start(New ProcessStartInfo("dotnet", """" & sDll & """ --port " & iPort & " --data """ & Path.Combine(TorsatraSharedData.MainAppFolder, "erp") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .RedirectStandardInput = True})
         oServer.StandardOutput.ReadLine()
-        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If Not oServer.HasExited Then oServer.Kill()
+        AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf StopErpDatabase
+        AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf StopErpDatabase
         Return iPort
     End Function
+
+    Private Sub StopErpDatabase(sender As Object, e As EventArgs)
+        If Not oServer.HasExited Then oServer.Kill()
+    End Sub
 
 End Module

@@ -28,7 +28,7 @@ Public Class ProgramFixture
         ZenneTec.Module1.SET_FILE_PATHS()
         ZenneTec.Module1.AppSettings = New BravoBex.Settings_eBoard.AppSettingsCollections(oFolder)
         ZenneTec.Module1.AppSettings.MainAppSettings.SqlServerName = "127.0.0.1," & Port
-        ZenneTec.Module1.AppSettings.MainAppSettings.SqlDatabaseNamesArray = "EMPTYDB"
+        ZenneTec.Module1.AppSettings.MainAppSettings.SqlDatabaseNamesArray = "ERPDB"
         ZenneTec.Module1.AppSettings.MainAppSettingsNotInGrid.SysadmPassword = "SYSADM"
         ZenneTec.Module1.USUARIO = "SYSADM"
         ZenneTec.Module1.oChiv = New Chiv("eBoard", "0", "", "")
@@ -67,25 +67,50 @@ Public Class ProgramFixture
     End Sub
 
     ''' <summary>
-    ''' Runs the job while answering each message box it shows (with Cancel/No); returns their texts.
+    ''' Runs the job; the message boxes it shows are answered (with Cancel/No) and the named dialogs
+    ''' it opens are cancelled. Returns the texts of the message boxes.
     ''' </summary>
-    Public Shared Function AnswerMessageBoxes(ByVal oJob As Action) As List(Of String)
-        Dim oTexts As New List(Of String)
-        Using oTimer As New Timer With {.Interval = 100}
-            AddHandler oTimer.Tick, Sub()
-                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                            If f.GetType().Name = "MessageBoxForm" AndAlso f.DialogResult = DialogResult.None Then
-                                                oTexts.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
-                                                f.DialogResult = DialogResult.Cancel
-                                            End If
-                                        Next
-                                    End Sub
-            oTimer.Start()
+    Public Shared Function AnswerMessageBoxes(ByVal oJob As Action, ParamArray oDialogsToCancel As String()) As List(Of String)
+        Dim oFirst As Integer = oMessages.Count
+        oCancelling = oDialogsToCancel
+        Try
             oJob()
             Application.DoEvents()
-        End Using
-        Return oTexts
+        Finally
+            oCancelling = {}
+        End Try
+        SyncLock oMessages
+            Return oMessages.Skip(oFirst).ToList()
+        End SyncLock
     End Function
+
+    Private Shared ReadOnly oMessages As New List(Of String)
+    Private Shared oCancelling As String() = {}
+
+    ''' <summary>
+    ''' Answers message boxes on any thread (the program's workers show some of their own) for the
+    ''' whole test run: each gets Cancel through its own thread's message queue.
+    ''' </summary>
+    Private Shared ReadOnly oAnswering As New Threading.Timer(Sub()
+                                                                   Dim oForms As Form()
+                                                                   Try
+                                                                       oForms = Application.OpenForms.Cast(Of Form).ToArray()
+                                                                   Catch ex As InvalidOperationException
+                                                                       Exit Sub
+                                                                   End Try
+                                                                   For Each f In oForms
+                                                                       If f.Tag IsNot Nothing OrElse Not f.IsHandleCreated Then Continue For
+                                                                       If f.GetType().Name = "MessageBoxForm" Then
+                                                                           SyncLock oMessages
+                                                                               oMessages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                                                                           End SyncLock
+                                                                       ElseIf Not (f.Modal AndAlso oCancelling.Contains(f.GetType().Name)) Then
+                                                                           Continue For
+                                                                       End If
+                                                                       f.Tag = "answered"
+                                                                       f.BeginInvoke(Sub() f.DialogResult = DialogResult.Cancel)
+                                                                   Next
+                                                               End Sub, Nothing, 200, 200)
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not oServer.HasExited Then oServer.Kill()

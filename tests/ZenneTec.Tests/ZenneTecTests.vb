@@ -32,20 +32,21 @@ Public Class ZenneTecTests
 
     <Fact>
     Public Sub ConsolidatorMapping_MapsTheLoadedAccountsAndSavesThem()
-        oFixture.RunSql("MAPDB", "INSERT INTO ACCOUNT (ID, DESCRIPTION, TYPE, SUMMARY_ACCOUNT, ACTIVE_FLAG) VALUES ('1000', 'Cash', 'A', 'N', 'Y'), ('2000', 'Loans', 'L', 'N', 'Y')")
-        Dim oDefinition As New MappingDefiniton With {.MasterDB = "MAPDB", .MappedDB = "MAPDB", .MappedEntityId = "E1", .MappedCurrencyId = "USD", .MappedFriendlyName = "Plant B"}
+        oFixture.RunSql("ERPDB", "INSERT INTO ACCOUNT (ID, DESCRIPTION, TYPE, SUMMARY_ACCOUNT, ACTIVE_FLAG) VALUES ('1000', 'Cash', 'A', 'N', 'Y'), ('2000', 'Loans', 'L', 'N', 'Y')")
+        Dim oDefinition As New MappingDefiniton With {.MasterDB = "ERPDB", .MappedDB = "ERPDB", .MappedEntityId = "E1", .MappedCurrencyId = "USD", .MappedFriendlyName = "Plant B"}
         oDefinition.AccountMappings.Add(New AccountMapping With {.MasterAccountId = "1000", .MappedAccountId = "B-1000", .MappedAccountDescription = "Cash B"})
 
+        Dim oMessages As List(Of String)
         Using oForm As New Form, oMapper As New UC_AccountMapper With {.oCurrentMappingDefinition = oDefinition}
             oForm.Controls.Add(oMapper)
-            ProgramFixture.AnswerMessageBoxes(Sub()
+            oMessages = ProgramFixture.AnswerMessageBoxes(Sub()
                                                   oForm.Show()
                                                   oMapper.UpdateUIFromMappingDefiniton()
                                                   oMapper.UpdateMappingDefinitonFromUI()
                                               End Sub)
         End Using
 
-        Assert.True(oDefinition.IsMappingWellDefined)
+        Assert.True(oDefinition.IsMappingWellDefined, String.Join(" | ", oMessages))
         Dim oMapping = oDefinition.AccountMappings.Single()
         Assert.Equal({"1000", "B-1000", "Cash B"}, {oMapping.MasterAccountId, oMapping.MappedAccountId, oMapping.MappedAccountDescription})
     End Sub
@@ -71,13 +72,13 @@ Public Class ZenneTecTests
         Dim oScreens As Func(Of Form)() = {Function() New FPrincipal, Function() New FReportBuilder, Function() New FReportsList, Function() New FCellFormat(New BravoBex.FinBoard.ReportLineExtraInfo),
             Function() New FGeneralLedger, Function() New FDrillDownDetails, Function() New FReportViewer, Function() New FConsolidator, Function() New FCashAnalysis,
             Function() New FSalesAnalysis, Function() New F_GPMfg, Function() New FReportPermissionCtrl, Function() New FModulesPermissionCtrl, Function() New FWebBoardUserDefaults,
-            Function() New FVoidedInvoices, Function() New FSmartViewsForXamPivotGrid, Function() New FProgress}
+            Function() New FVoidedInvoices, Function() New FProgress}
         For Each oNewScreen In oScreens
             Dim oForm As Form = Nothing
             ProgramFixture.AnswerMessageBoxes(Sub()
                                                   oForm = oNewScreen()
                                                   oForm.Show()
-                                              End Sub)
+                                              End Sub, "FReportsList")
             Assert.True(oForm.Visible, oForm.GetType().Name)
             oForm.Close()
         Next

@@ -213,7 +213,27 @@ namespace Infragistics.Win.UltraWinGrid
         public ColumnStyle Style { get { return style; } set { style = value; Band?.Grid?.RebuildColumns(); } }
         /// <summary>A ValueList (or another list of values) that maps data values to the shown text.</summary>
         public object ValueList { get { return valueList; } set { valueList = value; Band?.Grid?.RebuildColumns(); } }
-        public object EditorComponent { get; set; }
+        private object editorComponent;
+
+        /// <summary>The editor of the column's cells; a combo editor's items become the column's drop-down list.</summary>
+        public object EditorComponent
+        {
+            get { return editorComponent; }
+            set
+            {
+                editorComponent = value;
+                if (valueList != null || !(value is Infragistics.Win.UltraWinEditors.UltraComboEditor combo)) return;
+                var list = new ValueList();
+                Action copy = () =>
+                {
+                    list.ValueListItems.Clear();
+                    foreach (ValueListItem item in combo.Items) list.ValueListItems.Add(item.DataValue, item.DisplayText);
+                };
+                copy();
+                combo.Items.Changed += (s, e) => copy();
+                ValueList = list;
+            }
+        }
         public object DefaultCellValue { get; set; }
 
         private string formula;
