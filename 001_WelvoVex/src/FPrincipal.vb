@@ -223,10 +223,9 @@ Public Class FPrincipal
                 Return
             End If
 
-            ' The type name is fixed, and the type must have a constructor taking three Booleans.
-            ' If the name does not resolve, GetType returns Nothing and CreateInstance throws,
-            ' which the outer handler reports.
-            Dim dllForm As System.Windows.Forms.Form = Activator.CreateInstance(dllAssembly.GetType("TORSATRAStdModMonthEnd.UI.FMonthEnd"), Module1.HAS_PERMISSION_TO_ACCESS_MODULE("MonthEnd-Admin", Module1.USUARIO), Module1.MODULE_13_ACTIVE, True)
+            ' The type name is fixed; its fields are set below. If the name does not resolve, GetType
+            ' returns Nothing and CreateInstance throws, which the outer handler reports.
+            Dim dllForm As System.Windows.Forms.Form = Activator.CreateInstance(dllAssembly.GetType("BrariTra.UI.FMonthEnd"))
 
             With dllForm
                 .MdiParent = Me

@@ -158,7 +158,7 @@ Module Module1
             AddHandler AppDomain.CurrentDomain.UnhandledException, AddressOf UnhandledExceptionHandler
             AddHandler System.Windows.Forms.Application.ThreadException, AddressOf MyThreadException
 
-            BMScommon.TorsatraSharedData.InitializeFoldersAndConfigDb("BDI", "D:\Ficticious V drive\DotNetApps\TORSATRA-BDI")
+            BMScommon.TorsatraSharedData.InitializeFoldersAndConfigDb("BDI", IO.Path.GetFullPath("D:\Ficticious V drive\DotNetApps\TORSATRA-BDI"))
 
             Dim oDllToDllHelper As New TorroRo.AddOnsManager
             AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf oDllToDllHelper.ResolveMissingAssembly

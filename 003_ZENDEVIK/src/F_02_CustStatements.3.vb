@@ -267,8 +267,8 @@ Partial Public Class F_02_CustStatements
             DateBucket_MED = oCUST_STATEMENT_TIME_BUTCKETS(2)
             DateBucket_HIGH = oCUST_STATEMENT_TIME_BUTCKETS(3)
 
-            ' Any platform other than SqlServerExpress is read from Oracle.
-            If AppSettings.MainAppSettings.DatabasePlatfrormType = DatabasePlatform.SqlServerExpress Then
+            ' Any platform other than SqlServer is read from Oracle.
+            If AppSettings.MainAppSettings.DatabasePlatfrormType = DatabasePlatform.SqlServer Then
                 FILL_DOCS_FROM_SQL(Ds.CUST_STATEMENT, ReportStartDate.Date, DateBucket_MIN, DateBucket_LOW, DateBucket_MED, DateBucket_HIGH)
             Else
                 FILL_DOCS_FROM_ORACLE(Ds.CUST_STATEMENT, ReportStartDate.Date, DateBucket_MIN, DateBucket_LOW, DateBucket_MED, DateBucket_HIGH)

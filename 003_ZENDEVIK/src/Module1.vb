@@ -527,7 +527,7 @@ WHERE     (CUST_CONT_EML_DOC.DOCUMENT_TYPE = :oDOCUMENT_TYPE) AND (CUST_CONT_EML
             For Each oQuery As VelviDex.Settings.ExtendedQuery In AppSettings.ExtendedQueries.Where(Function(x) x.Module = oCallingModule And x.IsActive).OrderBy(Function(s) s.StartingColumnPosition)
                 Dim oInfoToBeAppended As New DataTable
 
-                If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.Torsatra Then
+                If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.SqlServer Then
                     Using connection As New SqlConnection(AppSettings.ConnectionStringSysadmSql)
                         Dim cmd As New SqlClient.SqlCommand(oQuery.Query, connection)
                         cmd.Parameters.Add("@" + oQuery.LookUpColumnName, SqlDbType.VarChar)
@@ -760,7 +760,7 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
         Try
             'Enhanced in v2022
             For Each oPostProcessorScript As VelviDex.Settings.PostProcessorScript In AppSettings.PostProcessorScripts.Where(Function(x) x.Module = oCallingModule And x.IsActive)
-                If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.Torsatra Then
+                If AppSettings.MainAppSettings.DatabasePlatfrormType = VelviDex.Settings.DatabasePlatform.SqlServer Then
                     Select Case oCallingModule
                         Case VelviDex.Settings.AppModule.POAck
                             ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''

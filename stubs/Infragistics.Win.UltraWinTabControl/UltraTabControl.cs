@@ -13,7 +13,7 @@ using Infragistics.Win.UltraWinTabs;
 namespace Infragistics.Win.UltraWinTabs
 {
     public enum TabCloseButtonVisibility { Default, Never, Always, WhenSelected, WhenSelectedOrHotTracked, WhenHotTracked }
-    public enum TabCloseButtonLocation { Default, None, Tab, HeaderArea }
+    public enum TabCloseButtonLocation { Default, None, Tab, HeaderArea, FixedRight }
     public enum TabOrientation { Default, TopLeft, TopRight, BottomLeft, BottomRight, LeftTop, LeftBottom, RightTop, RightBottom }
     public enum TabLayoutStyle { Default, SingleRowAutoSize, SingleRowFixed, SingleRowSizeToFit, SingleRowTabsPerRow, MultiRowAutoSize, MultiRowFixed, MultiRowSizeToFit, MultiRowTabsPerRow }
 }
@@ -244,8 +244,8 @@ namespace Infragistics.Win.UltraWinTabControl
         public UltraTabControlStyle Style { get; set; }
         public TabOrientation TabOrientation { get; set; }
         public TabLayoutStyle TabLayoutStyle { get; set; }
-        public int SpaceBeforeTabs { get; set; }
-        public int SpaceAfterTabs { get; set; }
+        public DefaultableInteger SpaceBeforeTabs { get; set; }
+        public DefaultableInteger SpaceAfterTabs { get; set; }
         public int InterTabSpacing { get; set; }
         public int TabsPerRow { get; set; }
         public new Size TabPadding { get; set; }

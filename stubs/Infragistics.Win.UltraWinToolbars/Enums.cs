@@ -11,7 +11,7 @@ namespace Infragistics.Win.UltraWinToolbars
     public enum FileMenuStyle { Default, None, ApplicationMenu, ApplicationMenu2010 }
     public enum RibbonGroupLayoutAlignment { Default, Near, Center, Far, StartToFill }
     public enum RibbonGroupToolLayoutDirection { Default, Vertical, Horizontal, TopToBottom, LeftToRight }
-    public enum GrabHandleStyle { Default, None, Standard, Office2000, Office2003, VisualStudio2005 }
+    public enum GrabHandleStyle { Default, None, Standard, Office2000, Office2003, VisualStudio2005, Hidden }
     public enum VerticalDisplayStyle { Default, Rotate, Stack, Hide }
     public enum ToolSortingPrecedence { Default, Key, Caption }
     public enum RibbonDisplayMode { Default, Normal, Minimized }

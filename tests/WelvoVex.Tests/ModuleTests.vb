@@ -25,16 +25,19 @@ Public Class ModuleTests
         ds.MODULES_PERMISSION_CTROL.Rows.Add("WIP", "JDOE")
         ds.MODULES_PERMISSION_CTROL.WriteXml(oMODULES_PERMISSIONS_FILE_WITH_PATH)
         oENABLE_PERMMSION_CTROL = True
-        Try
-            Assert.True(HAS_PERMISSION_TO_ACCESS_MODULE("WIP", "jdoe"))
-            Assert.False(HAS_PERMISSION_TO_ACCESS_MODULE("Inventory", "JDOE"))
-            Assert.True(HAS_PERMISSION_TO_ACCESS_MODULE("Inventory", "SYSADM"))
-            File.Delete(oMODULES_PERMISSIONS_FILE_WITH_PATH)
-            Assert.False(HAS_PERMISSION_TO_ACCESS_MODULE("WIP", "JDOE"))
-        Finally
-            oENABLE_PERMMSION_CTROL = False
-        End Try
-        Assert.True(HAS_PERMISSION_TO_ACCESS_MODULE("Inventory", "JDOE"))
+        Using oWatcher As New MessageBoxWatcher
+            Try
+                Assert.True(HAS_PERMISSION_TO_ACCESS_MODULE("WIP", "jdoe"))
+                Assert.False(HAS_PERMISSION_TO_ACCESS_MODULE("Inventory", "JDOE"))
+                Assert.True(HAS_PERMISSION_TO_ACCESS_MODULE("Inventory", "SYSADM"))
+                File.Delete(oMODULES_PERMISSIONS_FILE_WITH_PATH)
+                Assert.False(HAS_PERMISSION_TO_ACCESS_MODULE("WIP", "JDOE"))
+            Finally
+                oENABLE_PERMMSION_CTROL = False
+            End Try
+            Assert.True(HAS_PERMISSION_TO_ACCESS_MODULE("Inventory", "JDOE"))
+            Assert.Empty(oWatcher.Messages)
+        End Using
     End Sub
 
     <Fact>

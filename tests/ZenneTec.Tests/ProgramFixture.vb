@@ -39,7 +39,7 @@ Public Class ProgramFixture
     ''' stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll, found from the test's own folder upwards.
     ''' </summary>
     Private Shared Function ServerDll() As String
-        Dim oDir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Dim oDir As New DirectoryInfo(Path.GetDirectoryName(GetType(ProgramFixture).Assembly.Location))
         Do While oDir IsNot Nothing
             Dim oDll As String = Path.Combine(oDir.FullName, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServer.dll")
             If File.Exists(oDll) Then Return oDll

@@ -107,6 +107,7 @@ namespace Infragistics.Win.UltraWinGrid
         public CancelablePrintPreviewEventArgs(string header) { DefaultLogicalPageLayoutInfo.PageHeader = header; }
         public PrintPreviewSettings PrintPreviewSettings { get; } = new PrintPreviewSettings();
         public LogicalPageLayoutInfo DefaultLogicalPageLayoutInfo { get; } = new LogicalPageLayoutInfo();
+        public System.Drawing.Printing.PrintDocument PrintDocument { get; internal set; } = new System.Drawing.Printing.PrintDocument();
     }
 
     /// <summary>Size, place and zoom of the print preview window.</summary>

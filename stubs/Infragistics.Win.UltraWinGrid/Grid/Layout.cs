@@ -184,6 +184,16 @@ namespace Infragistics.Win.UltraWinGrid
         private readonly UltraGridLayout layout;
         internal BandsCollection(UltraGridLayout layout) { this.layout = layout; }
         internal override string KeyOf(UltraGridBand item) { return item.Key; }
+
+        /// <summary>The band at the index; before the grid is bound, band 0 is an empty band that the binding takes over.</summary>
+        public new UltraGridBand this[int index]
+        {
+            get
+            {
+                if (index == 0 && List.Count == 0) List.Add(new UltraGridBand("", -1) { Layout = layout });
+                return List[index];
+            }
+        }
         internal void Set(IEnumerable<UltraGridBand> bands)
         {
             List.Clear();

@@ -26,6 +26,7 @@ namespace Infragistics.Win.UltraWinGrid
         private object dataSource;
         private string dataMember = "";
         private bool initializing, binding, settingValue;
+        private string baseRowFilter = "", baseSort = "";
         private int updateLevel;
         private UltraGridRow lastActiveRow;
         private SummaryValuesCollection lastSummaries;
@@ -139,11 +140,12 @@ namespace Infragistics.Win.UltraWinGrid
         public void PrintPreview(object printLayout)
         {
             var e = new CancelablePrintPreviewEventArgs(Text);
-            InitializePrintPreview?.Invoke(this, e);
-            if (e.Cancel) return;
             using (var doc = new GridPrintDocument(this, e.DefaultLogicalPageLayoutInfo))
             using (var dlg = new PrintPreviewDialog { Document = doc, UseAntiAlias = true })
             {
+                e.PrintDocument = doc;
+                InitializePrintPreview?.Invoke(this, e);
+                if (e.Cancel) return;
                 var s = e.PrintPreviewSettings;
                 if (s.DialogWidth > 0 && s.DialogHeight > 0) { dlg.StartPosition = FormStartPosition.Manual; dlg.Bounds = new Rectangle(s.DialogLeft, s.DialogTop, s.DialogWidth, s.DialogHeight); }
                 if (s.Zoom > 0) dlg.PrintPreviewControl.Zoom = s.Zoom;
@@ -196,6 +198,14 @@ namespace Infragistics.Win.UltraWinGrid
 
         private void Bind()
         {
+            // A source that the form is still initializing (its BindingSource or DataSet) is bound once it is ready.
+            if (dataSource is ISupportInitializeNotification pending && !pending.IsInitialized)
+            {
+                EventHandler ready = null;
+                ready = (s, e) => { pending.Initialized -= ready; if (ReferenceEquals(dataSource, pending)) Bind(); };
+                pending.Initialized += ready;
+                return;
+            }
             binding = true;
             try
             {
@@ -211,6 +221,10 @@ namespace Infragistics.Win.UltraWinGrid
                     return;
                 }
                 // A BindingSource of the form is used as it is, so that the controls bound to it follow the grid's row.
+                // The view's own filter and sort, read before a BindingSource over it resets them.
+                var ownView = dataSource as DataView ?? DataViewOf(dataSource as BindingSource);
+                baseRowFilter = ownView?.RowFilter ?? "";
+                baseSort = ownView?.Sort ?? "";
                 var bs = dataSource as BindingSource;
                 if (bs == null || !string.IsNullOrEmpty(dataMember))
                 {
@@ -279,7 +293,7 @@ namespace Infragistics.Win.UltraWinGrid
         private UltraGridBand PickBand(string key, int index)
         {
             var bands = DisplayLayout.BandsSerializer;
-            var b = bands.Find(key) ?? (index < DisplayLayout.Bands.Count && string.Equals(DisplayLayout.Bands[index].Key, key, StringComparison.OrdinalIgnoreCase) ? DisplayLayout.Bands[index] : null);
+            var b = bands.Find(key) ?? (index < DisplayLayout.Bands.Count && (string.Equals(DisplayLayout.Bands[index].Key, key, StringComparison.OrdinalIgnoreCase) || DisplayLayout.Bands[index].Key == "") ? DisplayLayout.Bands[index] : null);
             if (b == null && index < bands.Count && bands.Find(key) == null && (index > 0 || bands.Count == 1 || !bands.Any(x => x.Key == key))) b = bands[index];
             if (b == null) { b = new UltraGridBand(key, index == 0 ? -1 : 0); bands.Add(b); }
             return b;
@@ -578,8 +592,11 @@ namespace Infragistics.Win.UltraWinGrid
             {
                 if (DataViewOf(bs) is DataView dv)
                 {
+                    if (sort.Length == 0) sort = baseSort;
                     if ((dv.Sort ?? "") != sort) dv.Sort = sort;
+                    // The view's own filter stays, and the column filters narrow it.
                     string filter = FilterExpression(band);
+                    if (baseRowFilter.Length > 0) filter = filter.Length == 0 ? baseRowFilter : "(" + baseRowFilter + ") AND (" + filter + ")";
                     if ((dv.RowFilter ?? "") != filter) dv.RowFilter = filter;
                 }
                 else if (bs.SupportsSorting && sortCols.Count <= 1)

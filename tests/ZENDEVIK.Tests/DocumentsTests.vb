@@ -1,0 +1,82 @@
+Imports VelviDex.Settings
+Imports Xunit
+
+''' <summary>
+''' The document jobs that run here: the PDF of one invoice from its report template, the
+''' post-processor scripts, the encrypted settings file and the automation requests.
+''' </summary>
+Public Class DocumentsTests
+
+    Public Sub New()
+        Init()
+    End Sub
+
+    <Fact>
+    Public Sub InvoicePdf_IsRenderedFromTheTemplateIntoTheCustomersFolder()
+        Sql("INSERT INTO CUSTOMER (ID, NAME) VALUES ('C100', 'Northwind')")
+        Sql("INSERT INTO CURRENCY (ID, S_CURRENCY) VALUES ('USD', '$')")
+        Sql("INSERT INTO RECEIVABLE (INVOICE_ID, CUSTOMER_ID, TYPE, INVOICE_DATE, TOTAL_AMOUNT, PAID_AMOUNT, CREATE_DATE, CURRENCY_ID, STATUS, ENTITY_ID) VALUES ('INV-1001', 'C100', 'I', '2026-11-05', 250, 0, '2026-11-05', 'USD', 'A', 'E1')")
+        Sql("INSERT INTO SHIPPER (PACKLIST_ID, CUST_ORDER_ID, INVOICE_ID) VALUES ('PL-9', 'CO-9', 'INV-1001')")
+        Sql("INSERT INTO RECEIVABLE_LINE (INVOICE_ID, CUST_ORDER_ID, PACKLIST_ID, REFERENCE, QTY, AMOUNT) VALUES ('INV-1001', 'CO-9', 'PL-9', 'Widgets', 10, 250)")
+        AppSettings.InvoiceSettings.ReportName = "TORSATRA-InvoiceTemplate-SQL2016.rdl"
+        AppSettings.InvoiceSettings.PdfFileFolderPath = Path.Combine(BMScommon.TorsatraSharedData.MainAppFolder, "Invoices")
+
+        Using oForm As New F_01_Invoices
+            Dim oMessages = MessagesShownBy(Sub()
+                                                oForm.Show()
+                                                oForm.TB_INVOICE_ID.Text = "INV-1001"
+                                                oForm.Step_1_RefreshDocumentList()
+                                                CallPrivate(oForm, "Step_6_ExecuteActionsOnSingleDocId_Part_B", "INV-1001", False, False)
+                                            End Sub)
+
+            Assert.Empty(oMessages)
+            Assert.Equal({"PL-9", "CO-9"}, {oForm.Ds.RECEIVABLE.Single().PackLists, oForm.Ds.RECEIVABLE.Single().CustOrders})
+            Dim sPdf = Path.Combine(AppSettings.InvoiceSettings.PdfFileFolderPath, "C100", "2026-11-05", "INV-1001.pdf")
+            Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(File.ReadAllBytes(sPdf), 0, 4))
+            Dim oLines = CType(oForm.ReportViewer1.LocalReport.DataSources(0).Value, DataTable)
+            Assert.Equal({"INV-1001", "Widgets"}, {oLines.Rows(0)("INVOICE_ID"), oLines.Rows(0)("REFERENCE")})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PostProcessorScript_RunsWithTheDocumentIdAndRefusesADelete()
+        Sql("INSERT INTO PURCHASE_ORDER (ID, VENDOR_ID, STATUS) VALUES ('PO-7', 'V1', 'F')")
+        Sql("INSERT INTO PURCHASE_ORDER (ID, VENDOR_ID, STATUS) VALUES ('PO-8', 'V1', 'F')")
+        AppSettings.PostProcessorScripts.Clear()
+        AppSettings.PostProcessorScripts.Add(New PostProcessorScript With {.Module = AppModule.POAck, .IsActive = True, .ScriptName = "Mark sent", .Query = "UPDATE PURCHASE_ORDER SET USER_1 = 'SENT' WHERE (ID = @PO_ID)"})
+
+        RunPostProcessorScripts(AppModule.POAck, "PO-7", Nothing)
+        AppSettings.PostProcessorScripts(0).Query = "UPDATE PURCHASE_ORDER SET USER_1 = 'X' WHERE (ID = @PO_ID); DELETE FROM PURCHASE_ORDER"
+        Dim oMessages = MessagesShownBy(Sub() RunPostProcessorScripts(AppModule.POAck, "PO-8", Nothing))
+
+        Dim oOrders As New DataTable
+        BMScommon.SqlScriptsExecutor.GenericTableFillerSql(oOrders, New SqlClient.SqlCommand("SELECT ID, ISNULL(USER_1, '') AS USER_1 FROM PURCHASE_ORDER WHERE ID IN ('PO-7', 'PO-8') ORDER BY ID"), AppSettings.ConnectionStringSysadmSql, True)
+        Assert.Equal({"SENT", ""}, oOrders.Rows.Cast(Of DataRow).Select(Function(r) r("USER_1").ToString()))
+        Assert.Contains("DELETE", Assert.Single(oMessages))
+    End Sub
+
+    <Fact>
+    Public Sub EncryptXml_WritesCipherTextThatReadsBack()
+        Dim sFile = Path.Combine(BMScommon.TorsatraSharedData.ConfigFilesFolder, Guid.NewGuid().ToString("N") & ".xml")
+        Const sXml As String = "<Settings><Server>127.0.0.1</Server><Note>Grüße</Note></Settings>"
+
+        EncryptXml.WriteFile(sXml, sFile)
+
+        Assert.DoesNotContain("Server", File.ReadAllText(sFile))
+        Assert.Equal(sXml, EncryptXml.ReadFile(sFile))
+    End Sub
+
+    <Fact>
+    Public Sub AutomationRequest_GivesModuleActionsAndDocumentId()
+        Dim oHelper As New AutomationHelper_Main(Nothing)
+
+        Dim oRequest = CType(CallPrivate(oHelper, "ParseParametersFromAutomationFile", "Module=Invoice ~ Actions=View Print  ~ Ran_From=PC7  ~ VisualData=INV,keys,secret,INV-1001,S1,H,VIEW,10.0.0.7" & vbCrLf), AutomationHelper_TypedParametersSet)
+        Dim oTraveller = CType(CallPrivate(oHelper, "ParseParametersFromAutomationFile", "Module=Traveller ~ Actions=Clipboard ~ VisualData=W,k,p,W,4711,0,1,0"), AutomationHelper_TypedParametersSet)
+        Dim oMessages = MessagesShownBy(Sub() Assert.Null(CallPrivate(oHelper, "ParseParametersFromAutomationFile", "Module=Payroll ~ Actions=View ~ VisualData=a,b,c,D,e")))
+
+        Assert.Equal({"INVOICE", "VIEW PRINT", "INV-1001"}, {oRequest.oModule, oRequest.oActions, oRequest.oDocId})
+        Assert.Equal("W~4711~0~1~0", oTraveller.oDocId)
+        Assert.Contains("PAYROLL", Assert.Single(oMessages))
+    End Sub
+
+End Class
