@@ -25,6 +25,19 @@ namespace SqlServer.Tests
         static int Exec(SqlConnection c, string sql, SqlTransaction tx = null) => new SqlCommand(sql, c, tx).ExecuteNonQuery();
 
         [Fact]
+        public void TypedTableAdapterOf001FillsItsTableWithTheActiveEmployees()
+        {
+            using (var c = Open("ADAPTER"))
+                Exec(c, "INSERT INTO EMPLOYEE (ID, FIRST_NAME, LAST_NAME, ACTIVE) VALUES ('E2', 'Bo', 'Lund', 'Y'), ('E1', 'Ann', NULL, 'Y'), ('E3', 'Cy', 'Old', 'N')");
+            var adapter = new WelvoVex.DsLaborTicketsTableAdapters.EMPLOYEETableAdapter { Connection = new SqlConnection(server.ConnectionString("ADAPTER")) };
+            var table = new WelvoVex.DsLaborTickets.EMPLOYEEDataTable();
+
+            Assert.Equal(2, adapter.Fill(table));
+
+            Assert.Equal(new[] { "E1 - Ann ", "E2 - Bo Lund" }, table.Rows.Cast<DataRow>().Select(r => (string)r["EMPL_NAME"]));
+        }
+
+        [Fact]
         public void BatchReturnsRowCountsAndSeveralResultSets()
         {
             using (var c = Open("BATCH"))

@@ -446,7 +446,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=dbserver.example;Initial Catalog=DEMO908SP2;Persist Security Info=True;User "& _ 
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=DEMO908SP2;Persist Security Info=True;User "& _ 
             "ID=SYSADM;Password=<password>")>  _
         Public ReadOnly Property Cstring() As String
             Get
@@ -457,7 +457,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=dbserver.example;Initial Catalog=DEMO908SP2;Persist Security Info=True;User "& _ 
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=DEMO908SP2;Persist Security Info=True;User "& _ 
             "ID=SYSADM;Password=<password>")>  _
         Public ReadOnly Property Cstring2019() As String
             Get
