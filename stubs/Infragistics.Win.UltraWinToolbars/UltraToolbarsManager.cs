@@ -99,7 +99,7 @@ namespace Infragistics.Win.UltraWinToolbars
         public Size ImageSizeLarge { get; set; }
         public Office2007UICompatibility Office2007UICompatibility { get; set; }
         public ToolTipDisplayStyle ToolTipDisplayStyle { get; set; }
-        public object CreationFilter { get; set; }
+        public IUIElementCreationFilter CreationFilter { get; set; }
         public DefaultableBoolean ShowFontNamesInFont { get; set; }
         public string SettingsKey { get; set; }
         public bool UseOsThemes { get; set; }

@@ -118,3 +118,13 @@ namespace Infragistics.Win
         public ChangeInfo ChangeInfo { get; }
     }
 }
+
+namespace Infragistics.Win
+{
+    /// <summary>A filter that a control calls around the creation of its drawn elements.</summary>
+    public interface IUIElementCreationFilter
+    {
+        void AfterCreateChildElements(UIElement parent);
+        bool BeforeCreateChildElements(UIElement parent);
+    }
+}
