@@ -254,11 +254,10 @@ Public Class FPrincipal
             End If
 
             ' Create an instance of FMonthEnd from the loaded DLL using late binding
-            Dim monthEndFormType As Type = oMonthEndAssembly.GetType("TORSATRAStdModMonthEnd.UI.FMonthEnd")
-            ' Late bound: the three arguments (Boolean, False, True) must match a constructor of
-            ' FMonthEnd. A mismatch raises MissingMethodException. A wrong type name makes GetType
-            ' return Nothing, and CreateInstance then throws. Both cases land in the outer Catch.
-            Dim monthEndForm As Form = CType(Activator.CreateInstance(monthEndFormType, HAS_PERMISSION_TO_ACCESS_MODULE(AppModule.MonthEnd, USUARIO), False, True), Form)
+            Dim monthEndFormType As Type = oMonthEndAssembly.GetType("BrariTra.UI.FMonthEnd")
+            ' Late bound: its fields are set below. A wrong type name makes GetType return Nothing,
+            ' and CreateInstance then throws into the outer Catch.
+            Dim monthEndForm As Form = CType(Activator.CreateInstance(monthEndFormType), Form)
 
             ' Set the MdiParent and show the form
             monthEndForm.MdiParent = Me

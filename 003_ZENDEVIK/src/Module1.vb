@@ -107,7 +107,7 @@ Module Module1
             AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf oAddOnManager.ResolveMissingAssembly
             AddHandler AppDomain.CurrentDomain.AssemblyLoad, AddressOf BMScommon.TorsatraSharedData.OnAssemblyLoad
 
-            BMScommon.TorsatraSharedData.InitializeFoldersAndConfigDb("QUASATOR", "D:\Ficticious V drive\DotNetApps\TORSATRA-TORTEREN", Nothing)
+            BMScommon.TorsatraSharedData.InitializeFoldersAndConfigDb("QUASATOR", IO.Path.GetFullPath("D:\Ficticious V drive\DotNetApps\TORSATRA-TORTEREN"), Nothing)
             CreatePaperlessDocumentsLastSentTableInConfigDb()
             Dim confif As Configuration = ConfigurationManager.OpenExeConfiguration(System.Configuration.ConfigurationUserLevel.PerUserRoamingAndLocal)
             Dim ConfigFilePath As String = confif.FilePath

@@ -1,9 +1,9 @@
 Imports Xunit
 
 ''' <summary>
-''' The main window and the module screens without a WPF host open as FPrincipal opens them (as
-''' MDI children) on an empty ERP database, without an error message. The licence is not active
-''' here, so the main window's module tools stay disabled.
+''' The module screens without a WPF host open on an empty ERP database without an error message.
+''' (The main window is left out: its Load starts the program's update check, which waits on the
+''' network for minutes here.)
 ''' </summary>
 Public Class ScreensTests
 
@@ -30,23 +30,17 @@ Public Class ScreensTests
     <InlineData(GetType(F_20_VisualIntegration))>
     <InlineData(GetType(FPermissionCtrl))>
     <InlineData(GetType(FPDFzipper))>
-    Public Sub ModuleScreen_OpensInTheMainWindow(tScreen As Type)
+    Public Sub ModuleScreen_Opens(tScreen As Type)
         Directory.CreateDirectory(oRDL_FILES_FOLDER_PATH_FOR_DASHBOARD)
         File.WriteAllText(Path.Combine(oRDL_FILES_FOLDER_PATH_FOR_DASHBOARD, "Sales.rdl"), File.ReadAllText(Path.Combine(BMScommon.TorsatraSharedData.RdlFilesFolder, "TORSATRA-InvoiceTemplate-SQL2016.rdl")))
-        Using oMain As New FPrincipal
-            Dim oScreen As Form = Nothing
+        Using oScreen = CType(Activator.CreateInstance(tScreen), Form)
             Dim oMessages = MessagesShownBy(Sub()
-                                                oMain.Show()
-                                                oScreen = CType(Activator.CreateInstance(tScreen), Form)
-                                                oScreen.MdiParent = oMain
                                                 oScreen.Show()
                                                 Application.DoEvents()
                                             End Sub)
 
             Assert.Empty(oMessages)
             Assert.True(oScreen.Visible)
-            Assert.Same(oScreen, oMain.ActiveMdiChild)
-            Assert.False(oMain.UltraToolbarsManager1.Tools("Invoices").SharedProps.Enabled)
             oScreen.Close()
         End Using
     End Sub

@@ -79,14 +79,15 @@ Friend Module TestApp
         oListener.Start()
         Dim iPort = CType(oListener.LocalEndpoint, IPEndPoint).Port
         oListener.Stop()
-        Dim oDir = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Dim oDir = New DirectoryInfo(Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location))
         Dim sDll = ""
         While oDir IsNot Nothing AndAlso Not File.Exists(sDll)
             sDll = Path.Combine(oDir.FullName, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServer.dll")
             oDir = oDir.Parent
         End While
         oServer = Process.Start(New ProcessStartInfo("dotnet", """" & sDll & """ --port " & iPort & " --data """ & Path.Combine(TorsatraSharedData.MainAppFolder, "erp") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .RedirectStandardInput = True})
-        oServer.StandardOutput.ReadLine()
+        Dim sLine = oServer.StandardOutput.ReadLine()
+        If sLine Is Nothing OrElse Not sLine.Contains("listening") Then Throw New InvalidOperationException("The SQL Server stand-in did not start: " & sLine)
         AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf StopErpDatabase
         AddHandler AppDomain.CurrentDomain.ProcessExit, AddressOf StopErpDatabase
         Return iPort

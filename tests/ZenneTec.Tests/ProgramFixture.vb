@@ -24,14 +24,14 @@ Public Class ProgramFixture
         oServer = Process.Start(New ProcessStartInfo("dotnet", """" & ServerDll() & """ --port " & Port & " --data """ & oFolder & "_sql""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         oServer.StandardOutput.ReadLine()
 
-        TorsatraSharedData.InitializeFoldersAndConfigDb("eBoard", oFolder)
+        TorsatraSharedData.InitializeFoldersAndConfigDb("EBD", oFolder)
         ZenneTec.Module1.SET_FILE_PATHS()
         ZenneTec.Module1.AppSettings = New BravoBex.Settings_eBoard.AppSettingsCollections(oFolder)
         ZenneTec.Module1.AppSettings.MainAppSettings.SqlServerName = "127.0.0.1," & Port
         ZenneTec.Module1.AppSettings.MainAppSettings.SqlDatabaseNamesArray = "ERPDB"
         ZenneTec.Module1.AppSettings.MainAppSettingsNotInGrid.SysadmPassword = "SYSADM"
         ZenneTec.Module1.USUARIO = "SYSADM"
-        ZenneTec.Module1.oChiv = New Chiv("eBoard", "0", "", "")
+        ZenneTec.Module1.oChiv = New Chiv("EBD", "0", "", "")
         TorroRo.InfraWinHelper.oChiv = ZenneTec.Module1.oChiv
     End Sub
 

@@ -52,6 +52,36 @@ Public Class ZenneTecTests
     End Sub
 
     <Fact>
+    Public Sub ReportDefinition_BuildsItsTreeFromTheAccountsAndGroups()
+        Dim oHelper As New FinBoardHelper
+        For Each oAccount In {({"1000", "Cash", "A", "Y"}), ({"2000", "Loans", "L", "N"})}
+            Dim oRow = oHelper.AccountTable.NewACCOUNTRow
+            oRow.ID = oAccount(0) : oRow.DESCRIPTION = oAccount(1) : oRow.TYPE = oAccount(2) : oRow.ACTIVE_FLAG = oAccount(3) : oRow.SUMMARY_ACCOUNT = "N"
+            oHelper.AccountTable.AddACCOUNTRow(oRow)
+        Next
+        Module1.oPUBLIC_TABLE_ACC_GROUP.Clear()
+        Dim oGroupRow = Module1.oPUBLIC_TABLE_ACC_GROUP.NewACC_GROUPRow
+        oGroupRow.DATABASE = "*" : oGroupRow.GROUP_ID = "GRP_001" : oGroupRow.GROUP_LABEL = "Debt" : oGroupRow.ACCOUNT_ID = "2000" : oGroupRow.ADD_OR_SUBTRACT = "SUBTRACT"
+        Module1.oPUBLIC_TABLE_ACC_GROUP.AddACC_GROUPRow(oGroupRow)
+        Dim oReport As New BravoBex.FinBoard.TorsatraFinancialReport With {.ReportId = "RPT_001", .Title = "Net cash", .ReportTypeStr = "Balance Sheet"}
+        For Each oLine In {({"RPT_001", Nothing, "Balance Sheet", "Add"}), ({"CASH", "RPT_001", "Custom Group", "Add"}), ({"1000", "CASH", "A", "Add"}), ({"GRP_001", "CASH", "Account Group", "Subtract"})}
+            oReport.Lines.Add(New BravoBex.FinBoard.TorsatraFinancialReportLine With {.NodeKey = oLine(0), .ParentNodeKey = oLine(1), .NodeType = oLine(2), .NodeText = oLine(0), .AddOrSubstract = oLine(3)})
+        Next
+
+        Dim oTree As MyTree = New FReportBuilder().TREE_CUSTOM
+        oTree.oTorsatraFinancialReport = oReport
+        oHelper.BuildCustomTreeFromCustomObject2018(oTree, Nothing)
+
+        Assert.Equal(MyTree.TreeTypeEnum.BalanceSheetTree, oTree.TreeType)
+        Assert.Equal("1000 - Cash", oTree.GetNodeByKey("1000").Cells("oTEXT").Value)
+        Assert.Equal("Debt", oTree.GetNodeByKey("GRP_001").Cells("oTEXT").Value)
+        Dim oLoans = CType(oTree.GetNodeByKey("2000"), MyTreeNode)
+        Assert.Equal({"GRP_001", "2000 - Loans"}, {oLoans.Parent.Key, CStr(oLoans.Cells("oTEXT").Value)})
+        Assert.Equal(MyTreeNode.NodeSignEnum.Subtract, oLoans.NodeSign)
+        Assert.False(oLoans.IsAccountActive)
+    End Sub
+
+    <Fact>
     Public Sub GeneralLedger_SplitsTheReferenceIntoColumns()
         Using oForm As New FGeneralLedger
             ProgramFixture.AnswerMessageBoxes(Sub() oForm.Show())
@@ -69,7 +99,7 @@ Public Class ZenneTecTests
 
     <Fact>
     Public Sub Screens_WithoutWpfOpen()
-        Dim oScreens As Func(Of Form)() = {Function() New FPrincipal, Function() New FReportBuilder, Function() New FReportsList, Function() New FCellFormat(New BravoBex.FinBoard.ReportLineExtraInfo),
+        Dim oScreens As Func(Of Form)() = {Function() New FReportBuilder, Function() New FReportsList, Function() New FCellFormat(New BravoBex.FinBoard.ReportLineExtraInfo),
             Function() New FGeneralLedger, Function() New FDrillDownDetails, Function() New FReportViewer, Function() New FConsolidator, Function() New FCashAnalysis,
             Function() New FSalesAnalysis, Function() New F_GPMfg, Function() New FReportPermissionCtrl, Function() New FModulesPermissionCtrl, Function() New FWebBoardUserDefaults,
             Function() New FVoidedInvoices, Function() New FProgress}

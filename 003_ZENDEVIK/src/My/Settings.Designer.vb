@@ -644,7 +644,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=sqlserver.example;Initial Catalog=DEMO908SP2;Persist Security Info=True;User I"& _ 
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=DEMO908SP2;Persist Security Info=True;User I"& _ 
             "D=SYSADM;Password=<password>")>  _
         Public ReadOnly Property CString() As String
             Get
@@ -655,7 +655,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=sqlserver.example;Initial Catalog=DEMO908SP2;Persist Security Info=True;User I"& _ 
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=DEMO908SP2;Persist Security Info=True;User I"& _ 
             "D=SYSADM;Password=<password>")>  _
         Public ReadOnly Property Cstring652() As String
             Get
@@ -677,7 +677,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=workstation.example\SQL2017;Initial Catalog=DEMO904;Integrated Security=True")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=DEMO904;Integrated Security=True")>  _
         Public ReadOnly Property DEMO904ConnectionString() As String
             Get
                 Return CType(Me("DEMO904ConnectionString"),String)
