@@ -78,6 +78,7 @@ namespace Infragistics.Win.UltraWinListView
         }
 
         public new UltraListViewItemsCollection Items { get; }
+        public Infragistics.Win.UltraWinScrollBar.ScrollBarLook ScrollBarLook { get; } = new Infragistics.Win.UltraWinScrollBar.ScrollBarLook();
         public ItemSettings ItemSettings { get; } = new ItemSettings();
         public ViewSettings ViewSettingsList { get; } = new ViewSettings();
         public ViewSettings ViewSettingsIcons { get; } = new ViewSettings();

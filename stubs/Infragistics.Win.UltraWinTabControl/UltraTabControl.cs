@@ -12,8 +12,8 @@ using Infragistics.Win.UltraWinTabs;
 
 namespace Infragistics.Win.UltraWinTabs
 {
-    public enum TabCloseButtonVisibility { Default, Never, Always, WhenSelected, WhenSelectedOrHotTracked, WhenHotTracked }
-    public enum TabCloseButtonLocation { Default, None, Tab, HeaderArea, FixedRight }
+    public enum TabCloseButtonVisibility { Default, Never, Always, WhenSelected, WhenSelectedOrHotTracked, WhenHotTracked, AsRequired }
+    public enum TabCloseButtonLocation { Default, None, Tab, HeaderArea, FixedRight, Right }
     public enum TabOrientation { Default, TopLeft, TopRight, BottomLeft, BottomRight, LeftTop, LeftBottom, RightTop, RightBottom }
     public enum TabLayoutStyle { Default, SingleRowAutoSize, SingleRowFixed, SingleRowSizeToFit, SingleRowTabsPerRow, MultiRowAutoSize, MultiRowFixed, MultiRowSizeToFit, MultiRowTabsPerRow }
 }
@@ -21,7 +21,7 @@ namespace Infragistics.Win.UltraWinTabs
 namespace Infragistics.Win.UltraWinTabControl
 {
     public enum ViewStyle { Default, Standard, Office2003, Office2007, Office2010, Office2013, VisualStudio2005, VisualStudio, WindowsVista }
-    public enum UltraTabControlStyle { Default, Wizard, Office2007Ribbon, Flat, StateButtons, PropertyPage, PropertyPage2003, Excel, VisualStudio, Office2003, NotePage, NotePageFlat, Office2010Ribbon }
+    public enum UltraTabControlStyle { Default, Wizard, Office2007Ribbon, Flat, StateButtons, PropertyPage, PropertyPage2003, Excel, VisualStudio, Office2003, NotePage, NotePageFlat, Office2010Ribbon, Office2013Ribbon }
 
     public class SelectedTabChangedEventArgs : EventArgs
     {
@@ -80,6 +80,10 @@ namespace Infragistics.Win.UltraWinTabControl
         private UltraTabPageControl tabPage;
 
         public UltraTab()
+        {
+        }
+
+        public UltraTab(bool designMode)
         {
         }
 
@@ -254,6 +258,11 @@ namespace Infragistics.Win.UltraWinTabControl
         public bool UseOsThemes { get; set; }
         public bool AllowTabMoving { get; set; }
         public bool AllowTabClosing { get; set; }
+        public TabCloseButtonVisibility TabCloseButtonVisibility { get; set; }
+        public Appearance CloseButtonAppearance { get; set; } = new Appearance();
+        public bool ShowButtonSeparators { get; set; }
+        public void BeginUpdate() => SuspendLayout();
+        public void EndUpdate() => ResumeLayout(true);
         public TabCloseButtonLocation CloseButtonLocation { get; set; }
         public TabCloseButtonVisibility CloseButtonVisibility { get; set; }
         public Appearance Appearance { get; set; } = new Appearance();

@@ -4,17 +4,17 @@ namespace Infragistics.Win.UltraWinToolbars
     public enum DockedPosition { Left, Right, Top, Bottom, Floating }
     public enum ToolDisplayStyle { Default, DefaultForToolType, ImageOnlyOnToolbars, ImageAndText, TextOnlyAlways, TextOnlyInMenus }
     public enum RibbonToolSize { Default, ImageOnly, Normal, Large }
-    public enum MenuAnimationStyle { SystemDefault, None, Random, Unfold, Slide, Fade, Roll, GlideDown }
+    public enum MenuAnimationStyle { SystemDefault, None, Random, Unfold, Slide, Fade, Roll, GlideDown, System, ScrollDown }
     public enum RuntimeCustomizationOptions { None = 0, AllowCustomizeDialog = 1, AllowAltClickToolDragging = 2, AllowImageEditing = 4, AllowToolbarCustomization = 8, AllowAll = 15 }
-    public enum ToolbarStyle { Default, Office2000, OfficeXP, Office2003, VisualStudio2005, Office2007, Office2010, Office2013, WindowsVista, ScenicRibbon }
-    public enum MenuMergeType { Default, Add, Replace, MergeItems, Remove }
-    public enum FileMenuStyle { Default, None, ApplicationMenu, ApplicationMenu2010 }
+    public enum ToolbarStyle { Default, Office2000, OfficeXP, Office2003, VisualStudio2005, Office2007, Office2010, Office2013, WindowsVista, ScenicRibbon, RibbonWithStatusBar }
+    public enum MenuMergeType { Default, Add, Replace, MergeItems, Remove, Merge }
+    public enum FileMenuStyle { Default, None, ApplicationMenu, ApplicationMenu2010, Office2007 }
     public enum RibbonGroupLayoutAlignment { Default, Near, Center, Far, StartToFill }
     public enum RibbonGroupToolLayoutDirection { Default, Vertical, Horizontal, TopToBottom, LeftToRight }
     public enum GrabHandleStyle { Default, None, Standard, Office2000, Office2003, VisualStudio2005, Hidden }
-    public enum VerticalDisplayStyle { Default, Rotate, Stack, Hide }
-    public enum ToolSortingPrecedence { Default, Key, Caption }
-    public enum RibbonDisplayMode { Default, Normal, Minimized }
+    public enum VerticalDisplayStyle { Default, Rotate, Stack, Hide, Text }
+    public enum ToolSortingPrecedence { Default, Key, Caption, Position }
+    public enum RibbonDisplayMode { Default, Normal, Minimized, MinimizedOnHover }
     public enum MiniToolbarAutoShow { Default, None, Always }
     public enum Office2007UICompatibility { Default, False, True }
     public enum StateButtonMenuDisplayStyle { Default, DisplayCheckmark, DisplayToolImage }

@@ -160,6 +160,10 @@ namespace Infragistics.Win.UltraWinToolbars
         {
         }
 
+        public StateButtonTool(string key, string customizerCaption) : base(key)
+        {
+        }
+
         public bool Checked
         {
             get => ((StateButtonTool)Root ?? this).isChecked;
@@ -239,7 +243,16 @@ namespace Infragistics.Win.UltraWinToolbars
         }
 
         public ValueListItem SelectedItem => SelectedIndex < 0 ? null : ValueList.ValueListItems[SelectedIndex];
-        public string Text => SelectedItem?.DisplayText ?? Convert.ToString(Value);
+        public string Text
+        {
+            get => SelectedItem?.DisplayText ?? Convert.ToString(Value);
+            set
+            {
+                foreach (ValueListItem item in ValueList.ValueListItems)
+                    if (item.DisplayText == value) { Value = item.DataValue; return; }
+                Value = value;
+            }
+        }
         public bool AutoComplete { get; set; }
         public VerticalDisplayStyle VerticalDisplayStyle { get; set; }
         internal override ToolBase CreateInstance() => CopyTo(new ComboBoxTool(Key));

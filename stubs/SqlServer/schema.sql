@@ -1029,10 +1029,12 @@ CREATE TABLE SHIPMENT_DIST (
 );
 
 CREATE TABLE SHIPPER (
+    ACT_FREIGHT decimal(23,8) NULL,
     CREATE_DATE datetime NULL,
     CUST_ORDER_ID varchar(15) NULL,
     INVOICE_ID varchar(15) NULL,
     PACKLIST_ID nvarchar(15) NULL,
+    SELL_RATE decimal(15,8) NULL,
     SHIPPED_DATE datetime NULL,
     SHIP_VIA nvarchar(40) NULL,
     SITE_ID nvarchar(15) NULL,
@@ -1045,9 +1047,12 @@ CREATE TABLE SHIPPER_LINE (
     CUST_ORDER_LINE_NO smallint NULL,
     GL_REVENUE_ACCT_ID nvarchar(30) NULL,
     LINE_NO smallint NULL,
+    MISC_REFERENCE nvarchar(80) NULL,
     PACKLIST_ID nvarchar(15) NULL,
     SERVICE_CHARGE_ID nvarchar(30) NULL,
     SHIPPED_QTY decimal(23,8) NULL,
+    TRADE_DISC_PERCENT decimal(6,3) NULL,
+    TRANSACTION_ID int NULL,
     UNIT_PRICE decimal(23,8) NULL
 );
 

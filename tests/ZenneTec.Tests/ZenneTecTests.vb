@@ -82,6 +82,27 @@ Public Class ZenneTecTests
     End Sub
 
     <Fact>
+    Public Sub GeneralLedgerProcessor_LoadsBatchesDetailsAndBalances()
+        oFixture.RunSql("GLDB", "INSERT INTO ACCOUNT (ID, DESCRIPTION, TYPE, ACTIVE_FLAG) VALUES ('1000', 'Cash', 'A', 'Y'), ('4000', 'Sales', 'R', 'Y')",
+                        "INSERT INTO ACCOUNT_BALANCE (ENTITY_ID, CURRENCY_ID, ACCT_YEAR, ACCT_PERIOD, ACCOUNT_ID, DEBIT_AMOUNT, CREDIT_AMOUNT) VALUES ('E1', 'USD', 2023, 12, '1000', 500, 0), ('E1', 'USD', 2023, 12, '4000', 0, 900)",
+                        "INSERT INTO JOURNAL (ENTITY_ID, CURRENCY_ID, ACCT_YEAR, ACCT_PERIOD, ACCOUNT_ID, BATCH_ID) VALUES ('E1', 'USD', 2024, 1, '1000', 'B1'), ('E1', 'USD', 2024, 1, '4000', 'B1')",
+                        "INSERT INTO GJ (ID, DESCRIPTION) VALUES ('GJ7', 'Rent')",
+                        "INSERT INTO GJ_DIST (GJ_ID, BATCH_ID, GL_ACCOUNT_ID, CURRENCY_ID, AMOUNT, AMOUNT_TYPE, POSTING_STATUS) VALUES ('GJ7', 'B1', '1000', 'USD', 120, 'DR', 'P'), ('GJ7', 'B1', '4000', 'USD', 120, 'CR', 'P')")
+        Dim oCombos As New DsCombos
+        oCombos.ACCOUNT_PERIOD.Rows.Add(2024, 1, "O", New Date(2024, 1, 1), New Date(2024, 1, 31))
+        Dim oGL As New DsGL
+        Dim oMessages = ProgramFixture.AnswerMessageBoxes(Sub() Call New GeneralLedgerProcessor().Step_0_RefreshAllGeneralLedgerData(oFixture.ConnectionString("GLDB"), oGL, oCombos, New Date(2024, 1, 1), New Date(2024, 1, 31), "", "E1", "USD", "%", New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True}))
+
+        Assert.Empty(oMessages)
+        Assert.Equal(2, oGL.BATCHES.Count)
+        Dim oCash = oGL.DETAILS.Single(Function(d) d.GL_ACCOUNT_ID = "1000")
+        Assert.Equal({"General Journal", "B1", "Cash"}, {oCash.BATCH_TYPE, oCash.BATCH_ID, oCash.ACC_DESCRIPTION})
+        Dim oSummary = oGL.ACCOUNT_SUMMARY.Single(Function(a) a.GL_ACCOUNT_ID = "1000")
+        Assert.Equal({500D, 120D, 0D, 620D}, {oSummary.INITIAL_BALANCE, oSummary.DEBIT, oSummary.CREDIT, oSummary.ENDING_BALANCE})
+        Assert.Equal(0D, oGL.ACCOUNT_SUMMARY.Single(Function(a) a.GL_ACCOUNT_ID = "4000").INITIAL_BALANCE)
+    End Sub
+
+    <Fact>
     Public Sub GeneralLedger_SplitsTheReferenceIntoColumns()
         Using oForm As New FGeneralLedger
             ProgramFixture.AnswerMessageBoxes(Sub() oForm.Show())

@@ -593,7 +593,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=dbhost.example\SQL1;Initial Catalog=DEMO700;Persist Security Info=True;User ID=sysadm;Password=YOUR_PASSWORD")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=DEMO700;Persist Security Info=True;User ID=sysadm;Password=YOUR_PASSWORD")>  _
         Public ReadOnly Property Cstring() As String
             Get
                 Return CType(Me("Cstring"),String)
@@ -603,7 +603,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=dbhost.example;Initial Catalog=TORSATRA_DW;Persist Security Info=True;User ID=SYSADM;Password=YOUR_PASSWORD")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=TORSATRA_DW;Persist Security Info=True;User ID=SYSADM;Password=YOUR_PASSWORD")>  _
         Public ReadOnly Property TORSATRA_DW_EBOARD_PRIVATEConnectionString() As String
             Get
                 Return CType(Me("TORSATRA_DW_EBOARD_PRIVATEConnectionString"),String)
@@ -613,7 +613,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=dbhost.example;Initial Catalog=TORSATRA_DW;Persist Security Info=True;User ID=SYSADM;Password=YOUR_PASSWORD")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=TORSATRA_DW;Persist Security Info=True;User ID=SYSADM;Password=YOUR_PASSWORD")>  _
         Public ReadOnly Property TORSATRA_DW_Cstring() As String
             Get
                 Return CType(Me("TORSATRA_DW_Cstring"),String)
@@ -623,7 +623,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=dbhost.example\SQL1;Initial Catalog=VBX712;Persist Security Info=True;User ID=SYSADM;Password=YOUR_PASSWORD")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=VBX712;Persist Security Info=True;User ID=SYSADM;Password=YOUR_PASSWORD")>  _
         Public ReadOnly Property CString712() As String
             Get
                 Return CType(Me("CString712"),String)
@@ -633,7 +633,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=dbhost.example\SQL2017;Initial Catalog=DEMO904;Integrated Security=True")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,14333;Initial Catalog=DEMO904;Integrated Security=True")>  _
         Public ReadOnly Property DEMO904ConnectionString() As String
             Get
                 Return CType(Me("DEMO904ConnectionString"),String)

@@ -22,7 +22,8 @@ namespace Infragistics.Win.UltraWinGrid
     public enum MergedCellContentArea { Default, VisibleRect }
     public enum MergedCellEvaluationType { Default, MergeSameText }
     public enum MergedCellStyle { Default, Always, Never }
-    public enum PerformAutoSizeType { Default, None }
+    public enum AutoResizeColumnWidthOptions { All, IncludeHeader, IncludeCells }
+    public enum PerformAutoSizeType { Default, None, VisibleRows }
     public enum RefreshRow { Default, ReloadData }
     public enum RowConnectorStyle { Default, Solid }
     public enum RowLayoutColumnInfoContext { Default, Band }

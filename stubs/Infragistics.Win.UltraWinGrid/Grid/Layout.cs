@@ -66,6 +66,7 @@ namespace Infragistics.Win.UltraWinGrid
 
         public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType autoSizeType) { Grid?.AutoResizeColumns(); }
         public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType autoSizeType, bool includeHeader) { Grid?.AutoResizeColumns(); }
+        public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType autoSizeType, AutoResizeColumnWidthOptions options) { Grid?.AutoResizeColumns(); }
 
         // ---- saving and loading: for each band, each column's key, caption, hidden, width, position and sort ----
 

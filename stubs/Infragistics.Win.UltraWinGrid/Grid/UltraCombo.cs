@@ -23,6 +23,7 @@ namespace Infragistics.Win.UltraWinGrid
             DisplayMemberChanged += (s, e) => BindLayout();
             SelectedIndexChanged += (s, e) => RaiseValueChanged();
             TextChanged += (s, e) => RaiseValueChanged();
+            DropDown += (s, e) => BeforeDropDown?.Invoke(this, new CancelEventArgs());
         }
 
         public UltraGridLayout DisplayLayout { get; }
@@ -91,6 +92,7 @@ namespace Infragistics.Win.UltraWinGrid
 
         public event EventHandler ValueChanged;
         public event EventHandler<RowSelectedEventArgs> RowSelected;
+        public event CancelEventHandler BeforeDropDown;
 
         public void BeginInit() { }
         public void EndInit() { }

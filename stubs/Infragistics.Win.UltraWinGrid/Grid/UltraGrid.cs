@@ -230,7 +230,7 @@ namespace Infragistics.Win.UltraWinGrid
                 {
                     bs = new BindingSource();
                     bs.DataSource = FlatSource(dataSource);
-                    if (!string.IsNullOrEmpty(dataMember)) bs.DataMember = dataMember;
+                    if (!string.IsNullOrEmpty(dataMember) && ListBindingHelper.GetListItemProperties(dataSource).Find(dataMember, true) != null) bs.DataMember = dataMember;
                 }
                 bindingSource = bs;
 

@@ -171,6 +171,7 @@ namespace Infragistics.Win
         public DefaultableInteger(int value) { Value = value; IsDefault = false; }
         public int Value { get; }
         public bool IsDefault { get; }
+        public static implicit operator int(DefaultableInteger value) { return value.Value; }
     }
 }
 

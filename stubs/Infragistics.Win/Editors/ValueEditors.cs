@@ -153,3 +153,15 @@ namespace Infragistics.Win.UltraWinProgressBar
         public bool UseAppStyling { get; set; } = true;
     }
 }
+
+namespace Infragistics.Win.UltraColorPalette
+{
+    public enum ColorPickerEditorStyle { Default, ColorTextAndSelect, ColorAndSelect }
+}
+
+namespace Infragistics.Win.UltraWinScrollBar
+{
+    public enum ScrollBarViewStyle { Default, Standard, Office2007, Office2010, Office2013 }
+    /// <summary>The look of a control's scroll bars.</summary>
+    public class ScrollBarLook { public ScrollBarViewStyle ViewStyle { get; set; } }
+}
