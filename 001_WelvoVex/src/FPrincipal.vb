@@ -264,73 +264,15 @@ Public Class FPrincipal
                 Select Case e.Tool.Key
                     Case "Inventory"
 
-                        If HAS_PERMISSION_TO_ACCESS_MODULE("Inventory", USUARIO) = True Then
-
-                            ' Matching is by the child's Name property. A module form whose Name
-                            ' differs from this literal would open a second instance on each
-                            ' click.
-                            For Each o_ChildForm In Me.MdiChildren
-                                If o_ChildForm.Name = "FInventoryBackdated" Then
-                                    o_ChildForm.Focus()
-                                    o_ChildForm.WindowState = FormWindowState.Maximized
-                                    Exit Sub
-                                End If
-                            Next
-
-                            Dim fInvent As New FInventoryBackdated
-                            fInvent.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
-                            ' The first database is the default. An empty oDATABASE_NAMES_ARRAY
-                            ' throws here, and the outer handler reports it as a menu error.
-                            fInvent.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
-                            fInvent.MdiParent = Me
-                            fInvent.Show()
-                        Else
-                            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information)
-                        End If
+                        OpenFInventoryBackdated()
 
                     Case "Audit"
-                        If HAS_PERMISSION_TO_ACCESS_MODULE("Audit", USUARIO) = True Then
-
-                            For Each o_ChildForm In Me.MdiChildren
-                                If o_ChildForm.Name = "FAuditPlus" Then
-                                    o_ChildForm.Focus()
-                                    o_ChildForm.WindowState = FormWindowState.Maximized
-                                    Exit Sub
-                                End If
-                            Next
-
-                            Dim newAuditfrm As New FAuditPlus
-                            newAuditfrm.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
-                            newAuditfrm.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
-                            newAuditfrm.WindowState = FormWindowState.Maximized
-                            newAuditfrm.MdiParent = Me
-                            newAuditfrm.Show()
-                        Else
-                            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information)
-                        End If
+                        OpenFAuditPlus()
 
 
                     Case "WIP"
 
-                        If HAS_PERMISSION_TO_ACCESS_MODULE("WIP", USUARIO) = True Then
-
-                            For Each o_ChildForm In Me.MdiChildren
-                                If o_ChildForm.Name = "FWIP" Then
-                                    o_ChildForm.Focus()
-                                    o_ChildForm.WindowState = FormWindowState.Maximized
-                                    Exit Sub
-                                End If
-                            Next
-
-                            Dim newwipfrm As New FWIP
-                            newwipfrm.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
-                            newwipfrm.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
-                            newwipfrm.MdiParent = Me
-                            newwipfrm.Show()
-
-                        Else
-                            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information)
-                        End If
+                        OpenFWIP()
 
                     Case "Physical Count"
 
@@ -472,25 +414,7 @@ Public Class FPrincipal
                         End If
 
                     Case "Logic Extender"
-                        If HAS_PERMISSION_TO_ACCESS_MODULE("Logic Extender", USUARIO) = True Then
-
-
-                            For Each o_ChildForm In Me.MdiChildren
-                                If o_ChildForm.Name = "FLogicExtender" Then
-                                    o_ChildForm.Focus()
-                                    o_ChildForm.WindowState = FormWindowState.Maximized
-                                    Exit Sub
-                                End If
-                            Next
-                            ' The form is not given an MdiParent, so it never appears in
-                            ' MdiChildren.
-                            Dim oLExtender As New FLogicExtender()
-                            ' ShowDialog blocks the main window until this form closes.
-                            oLExtender.ShowDialog()
-
-                        Else
-                            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information)
-                        End If
+                        OpenFLogicExtender()
 
                     Case "Modules Permissions"
                         ' Comparison uses ToUpper, so any casing of the SYSADM name passes. This
@@ -624,6 +548,98 @@ Public Class FPrincipal
             ' not rethrown.
             MsgBox("Error while opening menu item" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
         End Try
+    End Sub
+
+    Private Sub OpenFInventoryBackdated()
+        If HAS_PERMISSION_TO_ACCESS_MODULE("Inventory", USUARIO) = True Then
+
+            ' Matching is by the child's Name property. A module form whose Name
+            ' differs from this literal would open a second instance on each
+            ' click.
+            For Each o_ChildForm In Me.MdiChildren
+                If o_ChildForm.Name = "FInventoryBackdated" Then
+                    o_ChildForm.Focus()
+                    o_ChildForm.WindowState = FormWindowState.Maximized
+                    Exit Sub
+                End If
+            Next
+
+            Dim fInvent As New FInventoryBackdated
+            fInvent.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
+            ' The first database is the default. An empty oDATABASE_NAMES_ARRAY
+            ' throws here, and the outer handler reports it as a menu error.
+            fInvent.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
+            fInvent.MdiParent = Me
+            fInvent.Show()
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information)
+        End If
+    End Sub
+
+    Private Sub OpenFAuditPlus()
+        If HAS_PERMISSION_TO_ACCESS_MODULE("Audit", USUARIO) = True Then
+
+            For Each o_ChildForm In Me.MdiChildren
+                If o_ChildForm.Name = "FAuditPlus" Then
+                    o_ChildForm.Focus()
+                    o_ChildForm.WindowState = FormWindowState.Maximized
+                    Exit Sub
+                End If
+            Next
+
+            Dim newAuditfrm As New FAuditPlus
+            newAuditfrm.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
+            newAuditfrm.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
+            newAuditfrm.WindowState = FormWindowState.Maximized
+            newAuditfrm.MdiParent = Me
+            newAuditfrm.Show()
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information)
+        End If
+    End Sub
+
+    Private Sub OpenFWIP()
+        If HAS_PERMISSION_TO_ACCESS_MODULE("WIP", USUARIO) = True Then
+
+            For Each o_ChildForm In Me.MdiChildren
+                If o_ChildForm.Name = "FWIP" Then
+                    o_ChildForm.Focus()
+                    o_ChildForm.WindowState = FormWindowState.Maximized
+                    Exit Sub
+                End If
+            Next
+
+            Dim newwipfrm As New FWIP
+            newwipfrm.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
+            newwipfrm.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
+            newwipfrm.MdiParent = Me
+            newwipfrm.Show()
+
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information)
+        End If
+    End Sub
+
+    Private Sub OpenFLogicExtender()
+        If HAS_PERMISSION_TO_ACCESS_MODULE("Logic Extender", USUARIO) = True Then
+
+
+            For Each o_ChildForm In Me.MdiChildren
+                If o_ChildForm.Name = "FLogicExtender" Then
+                    o_ChildForm.Focus()
+                    o_ChildForm.WindowState = FormWindowState.Maximized
+                    Exit Sub
+                End If
+            Next
+            ' The form is not given an MdiParent, so it never appears in
+            ' MdiChildren.
+            Dim oLExtender As New FLogicExtender()
+            ' ShowDialog blocks the main window until this form closes.
+            oLExtender.ShowDialog()
+
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information)
+        End If
     End Sub
 
 

@@ -675,173 +675,19 @@ Public Class FPrincipal
                         MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
                     End If
                 Case "PO Accrual"
-                    zenneTec.Module1.oChiv.TE("Open PO Accrual")
-
-                    If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("PO Accrual", zenneTec.Module1.USUARIO) Then
-                        Me.AuditsTab_LastActivatedFormName = "FPOAccrual2"
-                        Dim oChildForm As Form
-                        For Each oChildForm In Me.MdiChildren
-
-                            If oChildForm.Name = "FPOAccrual2" Then
-                                oChildForm.Focus()
-
-                                oChildForm.WindowState = FormWindowState.Maximized
-                                Exit Sub
-                            End If
-                        Next
-
-                        Dim oPoAccrualForm As New ElmeLia.FPOAccrual2
-                        ' The Step Definitions tab stays visible only when the special functions
-                        ' code matches exactly and module 19 is active. If either check fails, it
-                        ' is hidden.
-                        If (AppSettings.MainAppSettings.SpecialFunctionsCode <> "TORSATRA PO Accrual") OrElse MODULE_19_ACTIVE = False Then
-
-                            'disable Step Definitions tab
-                            oPoAccrualForm.MainTabControl.Tabs("StepDefinitions_TORSATRA_ONLY").Visible = False
-
-                        End If
-
-                        oPoAccrualForm.MdiParent = Me
-                        oPoAccrualForm.Show()
-
-                    Else
-                        MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
-                    End If
+                    OpenFPOAccrual2()
 
                 Case "AP Audits"
-                    zenneTec.Module1.oChiv.TE("Open AP Audits")
-
-                    If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("AP Audits", zenneTec.Module1.USUARIO) Then
-                        Me.AuditsTab_LastActivatedFormName = "FAPAudits"
-
-                        Dim oChildForm As Form
-                        For Each oChildForm In Me.MdiChildren
-
-                            If oChildForm.Name = "FAPAudits" Then
-                                oChildForm.Focus()
-                                oChildForm.WindowState = FormWindowState.Maximized
-
-                                ' Each audit module shows its own filter groups: AP shows both, AR
-                                ' shows dates only, and Mfg shows neither. These groups change
-                                ' only on these clicks, on both the reuse and the creation path.
-                                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = True
-                                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = True
-                                Exit Sub
-                            End If
-                        Next
-
-                        Dim oGenericAuditsForm As New ElmeLia.FGenericAudits
-                        ' The three audit modules share one form class. Each gets a distinct Name,
-                        ' so the MdiChildren search by name finds the right instance.
-                        oGenericAuditsForm.Name = "FAPAudits"
-
-                        With oGenericAuditsForm
-                            .oAppSettings = zenneTec.Module1.AppSettings
-                            .oTitle = "Accounts Payable Audits"
-                            'Costing|System|Finance|Manufacturing|Purchasing
-                            .oAuditsFilter = New List(Of String) From {"AP Audits", "AP_Audits", "-", "-", "-"}
-                            .MdiParent = Me
-                            .Show()
-
-                            Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = True
-                            Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = True
-                        End With
-
-                    Else
-                        MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
-                    End If
+                    OpenFAPAudits()
 
                 Case "AR Audits"
-                    zenneTec.Module1.oChiv.TE("Open AR Audits")
-                    If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("AR Audits", zenneTec.Module1.USUARIO) Then
-
-                        Me.AuditsTab_LastActivatedFormName = "FARAudits"
-                        Dim oChildForm As Form
-                        For Each oChildForm In Me.MdiChildren
-
-                            If oChildForm.Name = "FARAudits" Then
-                                oChildForm.Focus()
-                                oChildForm.WindowState = FormWindowState.Maximized
-
-                                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = True
-                                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = False
-                                Exit Sub
-                            End If
-                        Next
-
-                        Dim oGenericAuditsForm As New ElmeLia.FGenericAudits
-                        oGenericAuditsForm.Name = "FARAudits"
-                        With oGenericAuditsForm
-                            .oTitle = "Accounts Receivable Audits"
-                            .oAuditsFilter = New List(Of String) From {"AR Audits", "AR_Audits", "-", "-", "-"}
-
-                            .MdiParent = Me
-                            .Show()
-                            Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = True
-                            Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = False
-                        End With
-                    Else
-                        MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
-                    End If
+                    OpenFARAudits()
 
                 Case "Mfg Audits"
-                    zenneTec.Module1.oChiv.TE("Open Mfg Audits")
-
-                    If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Mfg Audits", zenneTec.Module1.USUARIO) Then
-                        Me.AuditsTab_LastActivatedFormName = "FMfgAudits"
-
-
-                        Dim oChildForm As Form
-                        For Each oChildForm In Me.MdiChildren
-
-                            If oChildForm.Name = "FMfgAudits" Then
-                                oChildForm.Focus()
-                                oChildForm.WindowState = FormWindowState.Maximized
-
-                                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = False
-                                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = False
-                                Exit Sub
-                            End If
-                        Next
-
-                        Dim oGenericAuditsForm As New ElmeLia.FGenericAudits
-                        oGenericAuditsForm.Name = "FMfgAudits"
-                        With oGenericAuditsForm
-                            .oTitle = "Manufacturing Audits"
-                            .oAuditsFilter = New List(Of String) From {"Costing", "System", "Finance", "Manufacturing", "Purchasing"}
-
-                            .MdiParent = Me
-                            .Show()
-                            Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = False
-                            Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = False
-                        End With
-                    Else
-                        MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
-                    End If
+                    OpenFMfgAudits()
 
                 Case "Audits Editor"
-                    zenneTec.Module1.oChiv.TE("Open Audits Editor")
-
-                    If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Audits Editor", zenneTec.Module1.USUARIO) Then
-                        Me.AuditsTab_LastActivatedFormName = "FAuditsEditor"
-
-                        Dim oChildForm As Form
-                        For Each oChildForm In Me.MdiChildren
-
-                            If oChildForm.Name = "FAuditsEditor" Then
-                                oChildForm.Focus()
-
-                                oChildForm.WindowState = FormWindowState.Maximized
-                                Exit Sub
-                            End If
-                        Next
-                        Dim oFAuditsEditor As New ElmeLia.FAuditsEditor()
-                        oFAuditsEditor.Name = "FAuditsEditor"
-                        oFAuditsEditor.MdiParent = Me
-                        oFAuditsEditor.Show()
-                    Else
-                        MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
-                    End If
+                    OpenFAuditsEditor()
 
                 Case "Cash Analysis"
                     zenneTec.Module1.oChiv.TE("Open Cash Analysis")
@@ -899,30 +745,7 @@ Public Class FPrincipal
                         MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
                     End If
                 Case "GP Analysis"
-                    zenneTec.Module1.oChiv.TE("Open GP Analysis")
-
-                    ' Either Gross Profit permission opens the module. Both checks are always
-                    ' evaluated.
-                    If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Gross Profit", zenneTec.Module1.USUARIO) Or zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Gross Profit-DM", zenneTec.Module1.USUARIO) Then
-                        Me.SalesTab_LastActivatedFormName = "F_GP"
-                        Dim oChildForm As Form
-                        For Each oChildForm In Me.MdiChildren
-
-                            If oChildForm.Name = "F_GP" Then
-                                oChildForm.Focus()
-
-                                oChildForm.WindowState = FormWindowState.Maximized
-                                Exit Sub
-                            End If
-                        Next
-                        Dim GP_Report As New F_GP
-                        GP_Report.CMBO_DATABASES.DataSource = AppSettings.MainAppSettings.SqlDatabaseNamesArray.Split(",")
-                        GP_Report.CMBO_DATABASES.Text = AppSettings.MainAppSettings.SqlDatabaseNamesArray.Split(",")(0)
-                        GP_Report.MdiParent = Me
-                        GP_Report.Show()
-                    Else
-                        MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
-                    End If
+                    OpenF_GP()
                 Case "GP Mfg"
                     zenneTec.Module1.oChiv.TE("Open GP Mfg")
 
@@ -973,28 +796,9 @@ Public Class FPrincipal
                     End If
 
                 Case "LogicExtender"
-                    zenneTec.Module1.oChiv.TE("Open Logic Extender")
-
-                    If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Logic Extender", zenneTec.Module1.USUARIO) Then
-                        Dim oForm As New FLogicExtender
-                        ' The Logic Extender opens as a modal dialog, not as an MDI child.
-                        oForm.ShowDialog()
-                    Else
-                        MsgBox("You don’t have permission to access this module." & vbNewLine & "Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
-                    End If
+                    OpenFLogicExtender()
                 Case "Settings"
-                    zenneTec.Module1.oChiv.TE("Open Settings")
-
-
-                    ' Admin areas open for the user named SYSADM (in any letter case) or for
-                    ' anyone with the Administrator permission. The same check guards every admin
-                    ' screen below.
-                    If zenneTec.Module1.USUARIO.ToUpper <> "SYSADM" AndAlso (zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Administrator", zenneTec.Module1.USUARIO) = False) Then
-                        MsgBox("This area is only available for SYSADM.", MsgBoxStyle.Information, "TORSATRA365")
-                        Exit Sub
-                    End If
-                    Dim oFSettings2 As New FSettings2
-                    oFSettings2.ShowDialog()
+                    OpenFSettings2()
                 Case "Reports Permissions"
                     zenneTec.Module1.oChiv.TE("Open Report Permissions")
 
@@ -1154,41 +958,7 @@ Public Class FPrincipal
 
 
                 Case "RevealDashboardExtraInfo"
-                    zenneTec.Module1.oChiv.TE("Open Dashboard Extra Info")
-
-                    If zenneTec.Module1.USUARIO.ToUpper <> "SYSADM" AndAlso (zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Administrator", zenneTec.Module1.USUARIO) = False) Then
-                        MsgBox("This area is only available for SYSADM", MsgBoxStyle.Information, "TORSATRA365")
-                        Exit Sub
-                    End If
-                    Dim oChildForm As Form
-                    For Each oChildForm In Me.MdiChildren
-
-                        If oChildForm.Name = "FRevealDashboardsWithTabs" Then
-                            oChildForm.Focus()
-                            ' Extra Info acts only on the selected dashboard tab. If the
-                            ' dashboards window is open but no tab is selected, the handler ends
-                            ' without a message.
-                            If Not IsNothing(TryCast(oChildForm, QuaveTra.UI.FRevealDashboardsWithTabs).TabControlDashboards.SelectedTab) Then
-                                For Each ctrl As Global.System.Windows.Forms.UserControl In TryCast(oChildForm, QuaveTra.UI.FRevealDashboardsWithTabs).TabControlDashboards.SelectedTab.TabPage.Controls
-                                    ' The type must match exactly, so subclasses of UcRevealViewer
-                                    ' are not picked up.
-                                    If ctrl.GetType Is GetType(QuaveTra.UI.UcRevealViewer) Then
-                                        With New QuaveTra.UI.FRevealDashboardExtraInfo
-                                            .StartPosition = FormStartPosition.CenterScreen
-                                            .UcRevealViewer = TryCast(ctrl, QuaveTra.UI.UcRevealViewer)
-                                            .ShowDialog()
-                                        End With
-                                    End If
-
-                                Next
-                            End If
-
-                            Exit Sub
-
-                        End If
-                    Next
-                    ' This is reached only when no dashboards window is open.
-                    MsgBox("Please select a dashboard and try again.", MsgBoxStyle.Information, "TORSATRA365")
+                    OpenFRevealDashboardExtraInfo()
                 Case "Close All Windows"
                     For Each oChildForm As Form In Me.MdiChildren
                         ' The home window is matched by its Name and is kept open when all other
@@ -1227,6 +997,272 @@ Public Class FPrincipal
         End Try
 
 
+    End Sub
+
+    Private Sub OpenFPOAccrual2()
+        zenneTec.Module1.oChiv.TE("Open PO Accrual")
+
+        If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("PO Accrual", zenneTec.Module1.USUARIO) Then
+            Me.AuditsTab_LastActivatedFormName = "FPOAccrual2"
+            Dim oChildForm As Form
+            For Each oChildForm In Me.MdiChildren
+
+                If oChildForm.Name = "FPOAccrual2" Then
+                    oChildForm.Focus()
+
+                    oChildForm.WindowState = FormWindowState.Maximized
+                    Exit Sub
+                End If
+            Next
+
+            Dim oPoAccrualForm As New ElmeLia.FPOAccrual2
+            ' The Step Definitions tab stays visible only when the special functions
+            ' code matches exactly and module 19 is active. If either check fails, it
+            ' is hidden.
+            If (AppSettings.MainAppSettings.SpecialFunctionsCode <> "TORSATRA PO Accrual") OrElse MODULE_19_ACTIVE = False Then
+
+                'disable Step Definitions tab
+                oPoAccrualForm.MainTabControl.Tabs("StepDefinitions_TORSATRA_ONLY").Visible = False
+
+            End If
+
+            oPoAccrualForm.MdiParent = Me
+            oPoAccrualForm.Show()
+
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
+        End If
+    End Sub
+
+    Private Sub OpenFAPAudits()
+        zenneTec.Module1.oChiv.TE("Open AP Audits")
+
+        If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("AP Audits", zenneTec.Module1.USUARIO) Then
+            Me.AuditsTab_LastActivatedFormName = "FAPAudits"
+
+            Dim oChildForm As Form
+            For Each oChildForm In Me.MdiChildren
+
+                If oChildForm.Name = "FAPAudits" Then
+                    oChildForm.Focus()
+                    oChildForm.WindowState = FormWindowState.Maximized
+
+                    ' Each audit module shows its own filter groups: AP shows both, AR
+                    ' shows dates only, and Mfg shows neither. These groups change
+                    ' only on these clicks, on both the reuse and the creation path.
+                    Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = True
+                    Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = True
+                    Exit Sub
+                End If
+            Next
+
+            Dim oGenericAuditsForm As New ElmeLia.FGenericAudits
+            ' The three audit modules share one form class. Each gets a distinct Name,
+            ' so the MdiChildren search by name finds the right instance.
+            oGenericAuditsForm.Name = "FAPAudits"
+
+            With oGenericAuditsForm
+                .oAppSettings = zenneTec.Module1.AppSettings
+                .oTitle = "Accounts Payable Audits"
+                'Costing|System|Finance|Manufacturing|Purchasing
+                .oAuditsFilter = New List(Of String) From {"AP Audits", "AP_Audits", "-", "-", "-"}
+                .MdiParent = Me
+                .Show()
+
+                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = True
+                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = True
+            End With
+
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
+        End If
+    End Sub
+
+    Private Sub OpenFARAudits()
+        zenneTec.Module1.oChiv.TE("Open AR Audits")
+        If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("AR Audits", zenneTec.Module1.USUARIO) Then
+
+            Me.AuditsTab_LastActivatedFormName = "FARAudits"
+            Dim oChildForm As Form
+            For Each oChildForm In Me.MdiChildren
+
+                If oChildForm.Name = "FARAudits" Then
+                    oChildForm.Focus()
+                    oChildForm.WindowState = FormWindowState.Maximized
+
+                    Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = True
+                    Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = False
+                    Exit Sub
+                End If
+            Next
+
+            Dim oGenericAuditsForm As New ElmeLia.FGenericAudits
+            oGenericAuditsForm.Name = "FARAudits"
+            With oGenericAuditsForm
+                .oTitle = "Accounts Receivable Audits"
+                .oAuditsFilter = New List(Of String) From {"AR Audits", "AR_Audits", "-", "-", "-"}
+
+                .MdiParent = Me
+                .Show()
+                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = True
+                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = False
+            End With
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
+        End If
+    End Sub
+
+    Private Sub OpenFMfgAudits()
+        zenneTec.Module1.oChiv.TE("Open Mfg Audits")
+
+        If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Mfg Audits", zenneTec.Module1.USUARIO) Then
+            Me.AuditsTab_LastActivatedFormName = "FMfgAudits"
+
+
+            Dim oChildForm As Form
+            For Each oChildForm In Me.MdiChildren
+
+                If oChildForm.Name = "FMfgAudits" Then
+                    oChildForm.Focus()
+                    oChildForm.WindowState = FormWindowState.Maximized
+
+                    Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = False
+                    Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = False
+                    Exit Sub
+                End If
+            Next
+
+            Dim oGenericAuditsForm As New ElmeLia.FGenericAudits
+            oGenericAuditsForm.Name = "FMfgAudits"
+            With oGenericAuditsForm
+                .oTitle = "Manufacturing Audits"
+                .oAuditsFilter = New List(Of String) From {"Costing", "System", "Finance", "Manufacturing", "Purchasing"}
+
+                .MdiParent = Me
+                .Show()
+                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupDateFilters").Visible = False
+                Me.ultraToolbarsManager1.Ribbon.Tabs("TabAudits").Groups("GroupVoucherFilter").Visible = False
+            End With
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
+        End If
+    End Sub
+
+    Private Sub OpenFAuditsEditor()
+        zenneTec.Module1.oChiv.TE("Open Audits Editor")
+
+        If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Audits Editor", zenneTec.Module1.USUARIO) Then
+            Me.AuditsTab_LastActivatedFormName = "FAuditsEditor"
+
+            Dim oChildForm As Form
+            For Each oChildForm In Me.MdiChildren
+
+                If oChildForm.Name = "FAuditsEditor" Then
+                    oChildForm.Focus()
+
+                    oChildForm.WindowState = FormWindowState.Maximized
+                    Exit Sub
+                End If
+            Next
+            Dim oFAuditsEditor As New ElmeLia.FAuditsEditor()
+            oFAuditsEditor.Name = "FAuditsEditor"
+            oFAuditsEditor.MdiParent = Me
+            oFAuditsEditor.Show()
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
+        End If
+    End Sub
+
+    Private Sub OpenF_GP()
+        zenneTec.Module1.oChiv.TE("Open GP Analysis")
+
+        ' Either Gross Profit permission opens the module. Both checks are always
+        ' evaluated.
+        If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Gross Profit", zenneTec.Module1.USUARIO) Or zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Gross Profit-DM", zenneTec.Module1.USUARIO) Then
+            Me.SalesTab_LastActivatedFormName = "F_GP"
+            Dim oChildForm As Form
+            For Each oChildForm In Me.MdiChildren
+
+                If oChildForm.Name = "F_GP" Then
+                    oChildForm.Focus()
+
+                    oChildForm.WindowState = FormWindowState.Maximized
+                    Exit Sub
+                End If
+            Next
+            Dim GP_Report As New F_GP
+            GP_Report.CMBO_DATABASES.DataSource = AppSettings.MainAppSettings.SqlDatabaseNamesArray.Split(",")
+            GP_Report.CMBO_DATABASES.Text = AppSettings.MainAppSettings.SqlDatabaseNamesArray.Split(",")(0)
+            GP_Report.MdiParent = Me
+            GP_Report.Show()
+        Else
+            MsgBox("You don’t have permission to access this module. Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
+        End If
+    End Sub
+
+    Private Sub OpenFLogicExtender()
+        zenneTec.Module1.oChiv.TE("Open Logic Extender")
+
+        If zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Logic Extender", zenneTec.Module1.USUARIO) Then
+            Dim oForm As New FLogicExtender
+            ' The Logic Extender opens as a modal dialog, not as an MDI child.
+            oForm.ShowDialog()
+        Else
+            MsgBox("You don’t have permission to access this module." & vbNewLine & "Please check with your system administrator. " & vbNewLine & "Permissions are managed from the Admin Menu.", MsgBoxStyle.Information, "TORSATRA365")
+        End If
+    End Sub
+
+    Private Sub OpenFSettings2()
+        zenneTec.Module1.oChiv.TE("Open Settings")
+
+
+        ' Admin areas open for the user named SYSADM (in any letter case) or for
+        ' anyone with the Administrator permission. The same check guards every admin
+        ' screen below.
+        If zenneTec.Module1.USUARIO.ToUpper <> "SYSADM" AndAlso (zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Administrator", zenneTec.Module1.USUARIO) = False) Then
+            MsgBox("This area is only available for SYSADM.", MsgBoxStyle.Information, "TORSATRA365")
+            Exit Sub
+        End If
+        Dim oFSettings2 As New FSettings2
+        oFSettings2.ShowDialog()
+    End Sub
+
+    Private Sub OpenFRevealDashboardExtraInfo()
+        zenneTec.Module1.oChiv.TE("Open Dashboard Extra Info")
+
+        If zenneTec.Module1.USUARIO.ToUpper <> "SYSADM" AndAlso (zenneTec.Module1.HAS_PERMISSION_TO_ACCESS_MODULE("Administrator", zenneTec.Module1.USUARIO) = False) Then
+            MsgBox("This area is only available for SYSADM", MsgBoxStyle.Information, "TORSATRA365")
+            Exit Sub
+        End If
+        Dim oChildForm As Form
+        For Each oChildForm In Me.MdiChildren
+
+            If oChildForm.Name = "FRevealDashboardsWithTabs" Then
+                oChildForm.Focus()
+                ' Extra Info acts only on the selected dashboard tab. If the
+                ' dashboards window is open but no tab is selected, the handler ends
+                ' without a message.
+                If Not IsNothing(TryCast(oChildForm, QuaveTra.UI.FRevealDashboardsWithTabs).TabControlDashboards.SelectedTab) Then
+                    For Each ctrl As Global.System.Windows.Forms.UserControl In TryCast(oChildForm, QuaveTra.UI.FRevealDashboardsWithTabs).TabControlDashboards.SelectedTab.TabPage.Controls
+                        ' The type must match exactly, so subclasses of UcRevealViewer
+                        ' are not picked up.
+                        If ctrl.GetType Is GetType(QuaveTra.UI.UcRevealViewer) Then
+                            With New QuaveTra.UI.FRevealDashboardExtraInfo
+                                .StartPosition = FormStartPosition.CenterScreen
+                                .UcRevealViewer = TryCast(ctrl, QuaveTra.UI.UcRevealViewer)
+                                .ShowDialog()
+                            End With
+                        End If
+
+                    Next
+                End If
+
+                Exit Sub
+
+            End If
+        Next
+        ' This is reached only when no dashboards window is open.
+        MsgBox("Please select a dashboard and try again.", MsgBoxStyle.Information, "TORSATRA365")
     End Sub
 
     ''' <summary>

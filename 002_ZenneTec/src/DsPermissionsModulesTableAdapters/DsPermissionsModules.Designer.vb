@@ -13,7 +13,7 @@ Namespace DsPermissionsModulesTableAdapters
         Friend Property Connection() As Global.System.Data.SqlClient.SqlConnection
             Get
                 If (Me._connection Is Nothing) Then
-                    Me._connection = New Global.System.Data.SqlClient.SqlConnection(Global.ZenneTec.My.MySettings.Default.Cstring)
+                    Me._connection = New Global.System.Data.SqlClient.SqlConnection(My.MySettings.Default.Cstring)
                 End If
                 Return Me._connection
             End Get
