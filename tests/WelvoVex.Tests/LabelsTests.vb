@@ -1,7 +1,5 @@
 Imports System.Diagnostics
 Imports System.Drawing
-Imports System.Net
-Imports System.Net.Sockets
 Imports BMScommon
 
 ''' <summary>The label generator: a label template's query, one part per grid row, its barcode in the report.</summary>
@@ -10,20 +8,8 @@ Public Class LabelsTests
 
     <Fact>
     Public Sub Label_ForTheSelectedRow_CarriesItsBarcodeImage()
-        ' The SQL Server stand-in on a free port, as the README's start command does.
-        Dim oListener As New TcpListener(IPAddress.Loopback, 0)
-        oListener.Start()
-        Dim iPort = CType(oListener.LocalEndpoint, IPEndPoint).Port
-        oListener.Stop()
-        Dim oDir As New DirectoryInfo(Path.GetDirectoryName(GetType(LabelsTests).Assembly.Location))
-        Do Until File.Exists(Path.Combine(oDir.FullName, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServer.dll"))
-            oDir = oDir.Parent
-        Loop
-        Dim oServer = Process.Start(New ProcessStartInfo("dotnet", """" & Path.Combine(oDir.FullName, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServer.dll") & """ --port " & iPort & " --data """ & TorsatraSharedData.MainAppFolder & "\labels_sql""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim oServer = StartSqlServerStandIn("labels_sql")
         Try
-            oServer.StandardOutput.ReadLine()
-            oSERVER_NAME = "127.0.0.1," & iPort
-            oSYSADM_PSW = "SYSADM"
             Using oConnection As New SqlClient.SqlConnection("Data Source=" & oSERVER_NAME & ";Initial Catalog=DEMO;User ID=SYSADM;Password=SYSADM")
                 oConnection.Open()
                 Call New SqlClient.SqlCommand("INSERT INTO PART (ID, DESCRIPTION) VALUES ('P-1', 'BOLT M8'), ('P-2', 'NUT M8 ZINC')", oConnection).ExecuteNonQuery()
