@@ -82,7 +82,6 @@ namespace Infragistics.Win.UltraWinListView
         public ItemSettings ItemSettings { get; } = new ItemSettings();
         public ViewSettings ViewSettingsList { get; } = new ViewSettings();
         public ViewSettings ViewSettingsIcons { get; } = new ViewSettings();
-        public ViewSettings ViewSettingsDetails { get; } = new ViewSettings();
 
         public new UltraListViewStyle View
         {

@@ -76,6 +76,5 @@ namespace Infragistics.Win.UltraWinStatusBar
         public DefaultableBoolean SizeGripVisible { get => SizingGrip ? DefaultableBoolean.True : DefaultableBoolean.False; set => SizingGrip = value != DefaultableBoolean.False; }
         public ViewStyle ViewStyle { get; set; }
         public bool UseAppStyling { get; set; }
-        public Appearance PanelAppearance { get; set; } = new Appearance();
     }
 }

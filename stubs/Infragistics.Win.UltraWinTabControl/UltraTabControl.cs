@@ -25,26 +25,22 @@ namespace Infragistics.Win.UltraWinTabControl
 
     public class SelectedTabChangedEventArgs : EventArgs
     {
-        public SelectedTabChangedEventArgs(UltraTab tab, UltraTab previousSelectedTab)
+        public SelectedTabChangedEventArgs(UltraTab tab)
         {
             Tab = tab;
-            PreviousSelectedTab = previousSelectedTab;
         }
 
         public UltraTab Tab { get; }
-        public UltraTab PreviousSelectedTab { get; }
     }
 
     public class ActiveTabChangedEventArgs : EventArgs
     {
-        public ActiveTabChangedEventArgs(UltraTab tab, UltraTab previousActiveTab)
+        public ActiveTabChangedEventArgs(UltraTab tab)
         {
             Tab = tab;
-            PreviousActiveTab = previousActiveTab;
         }
 
         public UltraTab Tab { get; }
-        public UltraTab PreviousActiveTab { get; }
     }
 
     public class TabClosedEventArgs : EventArgs
@@ -101,7 +97,6 @@ namespace Infragistics.Win.UltraWinTabControl
         public DefaultableBoolean AllowClosing { get; set; }
         public TabCloseButtonVisibility CloseButtonVisibility { get; set; }
         public Appearance Appearance { get; set; } = new Appearance();
-        public Appearance SelectedAppearance { get; set; } = new Appearance();
         public int Index => Control?.Tabs.IndexOf(this) ?? -1;
         public bool Selected { get => Control != null && Control.SelectedTab == this; set { if (value && Control != null) Control.SelectedTab = this; } }
         public bool Active => Control != null && Control.ActiveTab == this;
@@ -266,10 +261,8 @@ namespace Infragistics.Win.UltraWinTabControl
         public TabCloseButtonLocation CloseButtonLocation { get; set; }
         public TabCloseButtonVisibility CloseButtonVisibility { get; set; }
         public Appearance Appearance { get; set; } = new Appearance();
-        public Appearance ClientAreaAppearance { get; set; } = new Appearance();
         public Appearance TabHeaderAreaAppearance { get; set; } = new Appearance();
         public Appearance HotTrackAppearance { get; set; } = new Appearance();
-        public Appearance SelectedTabAppearance { get; set; } = new Appearance();
 
         public event SelectedTabChangedEventHandler SelectedTabChanged;
         public event ActiveTabChangedEventHandler ActiveTabChanged;
@@ -318,8 +311,8 @@ namespace Infragistics.Win.UltraWinTabControl
             var previous = selected;
             selected = SelectedTab;
             if (previous == selected) return;
-            SelectedTabChanged?.Invoke(this, new SelectedTabChangedEventArgs(selected, previous));
-            ActiveTabChanged?.Invoke(this, new ActiveTabChangedEventArgs(selected, previous));
+            SelectedTabChanged?.Invoke(this, new SelectedTabChangedEventArgs(selected));
+            ActiveTabChanged?.Invoke(this, new ActiveTabChangedEventArgs(selected));
         }
 
         /// <summary>Shows one page per visible tab, in the order of the tabs.</summary>

@@ -62,17 +62,14 @@ namespace Infragistics.Win.UltraWinToolbars
         public string ToolTipTitle { get; set; }
         public object Tag { get; set; }
         public string Category { get; set; }
-        public string CustomizerCaption { get; set; }
         public ToolDisplayStyle DisplayStyle { get; set; }
         public int Width { get; set; }
         public int MergeOrder { get; set; }
         public MenuMergeType MergeType { get; set; }
         public Shortcut Shortcut { get; set; }
-        public bool ShowInCustomizer { get; set; } = true;
         public bool IsFirstInGroup { get; set; }
         public RibbonToolSize PreferredSizeOnRibbon { get; set; }
         public RibbonToolSize MinimumSizeOnRibbon { get; set; }
-        public RibbonToolSize MaximumSizeOnRibbon { get; set; }
         public string NotificationBadgeText { get; set; }
         public AppearancesHolder AppearancesSmall { get; } = new AppearancesHolder();
         public AppearancesHolder AppearancesLarge { get; } = new AppearancesHolder();

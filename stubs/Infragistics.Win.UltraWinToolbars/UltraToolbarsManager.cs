@@ -131,9 +131,6 @@ namespace Infragistics.Win.UltraWinToolbars
         protected virtual void OnToolClick(ToolClickEventArgs e) => ToolClick?.Invoke(this, e);
         internal void OnToolValueChanged(ToolEventArgs e) => ToolValueChanged?.Invoke(this, e);
 
-        /// <summary>Raises ToolClick for the tool with this key, as a click on its menu item does.</summary>
-        public void PerformClick(string key) => OnToolClick(new ToolClickEventArgs(Tools[key]));
-
         public void BeginInit() => initializing = true;
 
         public void EndInit()
@@ -302,8 +299,6 @@ namespace Infragistics.Win.UltraWinToolbars
         public int DockedColumn { get; set; }
         public int DockedRow { get; set; }
         public DockedPosition DockedPosition { get; set; }
-        public bool IsMainMenuBar { get; set; }
-        public bool ShowInToolbarList { get; set; } = true;
         public ToolsCollection NonInheritedTools { get; }
         public ToolsCollection Tools => NonInheritedTools;
         public Size FloatingSize { get; set; }
