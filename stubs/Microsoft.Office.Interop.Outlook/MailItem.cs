@@ -1,5 +1,6 @@
 // Stand-in for Microsoft.Office.Interop.Outlook's mail item and attachments: Display and Send
-// write the message as composed so far to an .eml file (MIME) in the user's temp folder.
+// write the message to an .eml file (MIME) in the user's temp folder; a shown message is
+// rewritten as it changes.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -15,16 +16,22 @@ namespace Microsoft.Office.Interop.Outlook
 
     public class _MailItem
     {
-        public string To { get; set; }
-        public string CC { get; set; }
-        public string BCC { get; set; }
-        public string Subject { get; set; }
-        public string Body { get; set; }
-        public string HTMLBody { get; set; } = "";
-        public string SentOnBehalfOfName { get; set; }
-        public Account SendUsingAccount { get; set; }
+        private string to, cc, bcc, subject, body, htmlBody = "", sentOnBehalfOfName;
+        private Account sendUsingAccount;
+
+        public _MailItem() { Attachments = new Attachments(this); }
+
+        // Once shown, the message stays open like Outlook's window: later changes rewrite its file.
+        public string To { get => to; set { to = value; Refresh(); } }
+        public string CC { get => cc; set { cc = value; Refresh(); } }
+        public string BCC { get => bcc; set { bcc = value; Refresh(); } }
+        public string Subject { get => subject; set { subject = value; Refresh(); } }
+        public string Body { get => body; set { body = value; Refresh(); } }
+        public string HTMLBody { get => htmlBody; set { htmlBody = value; Refresh(); } }
+        public string SentOnBehalfOfName { get => sentOnBehalfOfName; set { sentOnBehalfOfName = value; Refresh(); } }
+        public Account SendUsingAccount { get => sendUsingAccount; set { sendUsingAccount = value; Refresh(); } }
         public OlImportance Importance { get; set; } = OlImportance.olImportanceNormal;
-        public Attachments Attachments { get; } = new Attachments();
+        public Attachments Attachments { get; }
 
         // Where this message is written; the same file is rewritten by each Display or Send.
         internal string FileName { get; private set; }
@@ -32,6 +39,11 @@ namespace Microsoft.Office.Interop.Outlook
         public void Display(object modal = null) => Write();
 
         public void Send() => Write();
+
+        internal void Refresh()
+        {
+            if (FileName != null) Write();
+        }
 
         private void Write()
         {
@@ -80,12 +92,17 @@ namespace Microsoft.Office.Interop.Outlook
 
     public class Attachments : List<Attachment>
     {
+        private readonly _MailItem mail;
+
+        internal Attachments(_MailItem mail) { this.mail = mail; }
+
         public Attachment Add(object source, object type = null, object position = null, object displayName = null)
         {
             var path = Convert.ToString(source, CultureInfo.InvariantCulture);
             // The file is read when attached, as a copy of it goes into the message.
             var attachment = new Attachment { PathName = path, DisplayName = displayName as string ?? Path.GetFileName(path), Content = File.ReadAllBytes(path) };
             base.Add(attachment);
+            mail.Refresh();
             return attachment;
         }
     }

@@ -1,5 +1,6 @@
 // Stand-in for Syncfusion.Pdf.PdfDocument and PdfDocumentBase: merges PDF files page by page and
 // saves the result, through PDFsharp.
+using System.IO;
 using PdfSharp.Pdf.IO;
 
 namespace Syncfusion.Pdf
@@ -18,7 +19,12 @@ namespace Syncfusion.Pdf
             return merged;
         }
 
-        public void Save(string fileName) => Document.Save(fileName);
+        // The callers save into folders they have not created (003's merged attachments).
+        public void Save(string fileName)
+        {
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(fileName)));
+            Document.Save(fileName);
+        }
 
         public void Close(bool completely) => Document.Close();
     }

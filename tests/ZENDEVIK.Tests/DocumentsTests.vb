@@ -39,6 +39,71 @@ Public Class DocumentsTests
     End Sub
 
     <Fact>
+    Public Sub InvoiceEmails_OneOutlookMessagePerCustomerWithTheMergedPdf()
+        Sql("INSERT INTO CUSTOMER (ID, NAME, CONTACT_EMAIL) VALUES ('C200', 'Contoso', 'ap@contoso.example')")
+        Sql("INSERT INTO CUST_CONT_EML_DOC (CUSTOMER_ID, CONTACT_NO, CUSTOMER_INVOICE) VALUES ('C200', 0, 'Y')")
+        Sql("INSERT INTO CURRENCY (ID, S_CURRENCY) VALUES ('EUR', '€')")
+        For Each sId In {"INV-2001", "INV-2002"}
+            Sql("INSERT INTO RECEIVABLE (INVOICE_ID, CUSTOMER_ID, TYPE, INVOICE_DATE, TOTAL_AMOUNT, PAID_AMOUNT, CREATE_DATE, CURRENCY_ID, STATUS, ENTITY_ID) VALUES ('" & sId & "', 'C200', 'I', '2026-11-06', 100, 0, '2026-11-06', 'EUR', 'A', 'E1')")
+        Next
+        With AppSettings.InvoiceSettings
+            .ReportName = "TORSATRA-InvoiceTemplate-SQL2016.rdl"
+            .PdfFileFolderPath = Path.Combine(BMScommon.TorsatraSharedData.MainAppFolder, "Invoices")
+            .EmailAccount = "billing@example.com"
+            .EmailSubject = "Your invoices"
+            .AttachPdfFile = True
+            .KeepEmailsOpen = True
+        End With
+        ' The program asks for a running Outlook; here a process of that name stands for it.
+        Dim sOutlook = Path.Combine(BMScommon.TorsatraSharedData.MainAppFolder, "Outlook")
+        File.Copy("/bin/sleep", sOutlook, True)
+        Using oOutlook = Process.Start(sOutlook, "60"), oForm As New F_01_Invoices
+            Dim dStart = Date.Now
+            Dim oMessages = MessagesShownBy(Sub()
+                                                oForm.Show()
+                                                oForm.TB_INVOICE_ID.Text = "INV-200"
+                                                oForm.Step_1_RefreshDocumentList()
+                                                For Each oRow In oForm.Ds.RECEIVABLE
+                                                    oRow.Flag = True
+                                                Next
+                                                oForm.CHK_GENERATE_EMAIL_WITH_ATTACHMENT.Checked = True
+                                                oForm.CHK_CONSOLIDATE_EMAILS_BY_CUSTOMER.Checked = True
+                                                oForm.CHK_MERGE_PDF_FILES.Checked = True
+                                                CallPrivate(oForm, "Step_3_ProcessAllFlaggedDocuments")
+                                            End Sub)
+            oOutlook.Kill()
+
+            Assert.Contains("flagged as processed", Assert.Single(oMessages))
+            Dim sMail = File.ReadAllText(Directory.GetFiles(Path.GetTempPath(), "mail-*.eml").Where(Function(f) File.GetLastWriteTime(f) >= dStart).Single())
+            Assert.Contains("To: ap@contoso.example", sMail)
+            Assert.Contains("Subject: Your invoices", sMail)
+            Dim sPdf = Text.RegularExpressions.Regex.Match(sMail, "filename=""Multiple Invoices.pdf""\r\nContent-Transfer-Encoding: base64\r\n\r\n([A-Za-z0-9+/=\r\n]+)").Groups(1).Value
+            Using oMerged = PdfSharp.Pdf.IO.PdfReader.Open(New MemoryStream(Convert.FromBase64String(sPdf)), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+                Assert.Equal(2, oMerged.PageCount)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub InvoiceList_OnOracleReportsTheClientError()
+        AppSettings.MainAppSettings.DatabasePlatfrormType = DatabasePlatform.oracle
+        AppSettings.MainAppSettings.OracleServerNameOrIp = "127.0.0.1"
+        Try
+            Using oForm As New F_01_Invoices
+                Dim oMessages = MessagesShownBy(Sub()
+                                                    oForm.Show()
+                                                    oForm.Step_1_RefreshDocumentList()
+                                                End Sub)
+
+                Assert.Contains("ORA-12541", Assert.Single(oMessages))
+                Assert.Empty(oForm.Ds.RECEIVABLE)
+            End Using
+        Finally
+            AppSettings.MainAppSettings.DatabasePlatfrormType = DatabasePlatform.SqlServer
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PostProcessorScript_RunsWithTheDocumentIdAndRefusesADelete()
         Sql("INSERT INTO PURCHASE_ORDER (ID, VENDOR_ID, STATUS) VALUES ('PO-7', 'V1', 'F')")
         Sql("INSERT INTO PURCHASE_ORDER (ID, VENDOR_ID, STATUS) VALUES ('PO-8', 'V1', 'F')")
