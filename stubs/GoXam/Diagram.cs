@@ -70,11 +70,6 @@ namespace Northwoods.GoXam
     {
         protected override System.Windows.Media.Geometry DefiningGeometry => System.Windows.Media.Geometry.Empty;
     }
-
-    public class DiagramEventArgs : RoutedEventArgs
-    {
-        public Part Part { get; set; }
-    }
 }
 
 namespace Northwoods.GoXam.Layout

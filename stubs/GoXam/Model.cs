@@ -32,7 +32,6 @@ namespace Northwoods.GoXam.Model
         public string Text { get; set; }
         public string Category { get; set; }
         public Point Location { get; set; }
-        public TKey ParentKey { get; set; }
         public IList<TKey> ChildKeys { get; set; } = new ObservableCollection<TKey>();
     }
 
@@ -71,6 +70,5 @@ namespace Northwoods.GoXam.Model
         public void StartTransaction(string name) { }
         public void CommitTransaction(string name) { }
         public System.Collections.IEnumerable NodesSource { get; set; }
-        public void AddNode(TNodeData nodeData) { }
     }
 }

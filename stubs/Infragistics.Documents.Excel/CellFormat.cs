@@ -64,12 +64,10 @@ namespace Infragistics.Documents.Excel
     public interface IWorkbookFont
     {
         ExcelDefaultableBoolean Bold { get; set; }
-        ExcelDefaultableBoolean Italic { get; set; }
         FontUnderlineStyle UnderlineStyle { get; set; }
         // In twentieths of a point.
         int Height { get; set; }
         string Name { get; set; }
-        Color Color { get; set; }
     }
 
     public interface IWorksheetCellFormat
@@ -78,8 +76,6 @@ namespace Infragistics.Documents.Excel
         HorizontalCellAlignment Alignment { get; set; }
         int Indent { get; set; }
         string FormatString { get; set; }
-        FillPatternStyle FillPattern { get; set; }
-        Color FillPatternForegroundColor { get; set; }
         CellBorderLineStyle TopBorderStyle { get; set; }
         CellBorderLineStyle BottomBorderStyle { get; set; }
         CellBorderLineStyle LeftBorderStyle { get; set; }
@@ -125,22 +121,6 @@ namespace Infragistics.Documents.Excel
             set => _style().NumberFormat.Format = value ?? "";
         }
 
-        public FillPatternStyle FillPattern
-        {
-            get
-            {
-                var value = _style().Fill.PatternType;
-                return value == XLFillPatternValues.None ? FillPatternStyle.None : value == XLFillPatternValues.Solid ? FillPatternStyle.Solid : FillPatternStyle.Default;
-            }
-            set => _style().Fill.PatternType = value == FillPatternStyle.Solid ? XLFillPatternValues.Solid : XLFillPatternValues.None;
-        }
-
-        public Color FillPatternForegroundColor
-        {
-            get => ToColor(_style().Fill.BackgroundColor);
-            set => _style().Fill.BackgroundColor = XLColor.FromColor(value);
-        }
-
         public CellBorderLineStyle TopBorderStyle
         {
             get => FromBorder(_style().Border.TopBorder);
@@ -169,8 +149,6 @@ namespace Infragistics.Documents.Excel
 
         private static XLBorderStyleValues ToBorder(CellBorderLineStyle value) =>
             value == CellBorderLineStyle.Default ? XLBorderStyleValues.None : (XLBorderStyleValues)Enum.Parse(typeof(XLBorderStyleValues), value.ToString());
-
-        internal static Color ToColor(XLColor color) => color.ColorType == XLColorType.Color ? color.Color : Color.Empty;
     }
 
     internal class WorkbookFont : IWorkbookFont
@@ -186,12 +164,6 @@ namespace Infragistics.Documents.Excel
         {
             get => _style().Font.Bold ? ExcelDefaultableBoolean.True : ExcelDefaultableBoolean.False;
             set => _style().Font.Bold = value == ExcelDefaultableBoolean.True;
-        }
-
-        public ExcelDefaultableBoolean Italic
-        {
-            get => _style().Font.Italic ? ExcelDefaultableBoolean.True : ExcelDefaultableBoolean.False;
-            set => _style().Font.Italic = value == ExcelDefaultableBoolean.True;
         }
 
         public FontUnderlineStyle UnderlineStyle
@@ -211,12 +183,6 @@ namespace Infragistics.Documents.Excel
         {
             get => _style().Font.FontName;
             set => _style().Font.FontName = value;
-        }
-
-        public Color Color
-        {
-            get => WorksheetCellFormat.ToColor(_style().Font.FontColor);
-            set => _style().Font.FontColor = XLColor.FromColor(value);
         }
     }
 }

@@ -74,7 +74,5 @@ namespace Infragistics.Win.UltraWinStatusBar
 
         public UltraStatusPanelsCollection Panels { get; }
         public DefaultableBoolean SizeGripVisible { get => SizingGrip ? DefaultableBoolean.True : DefaultableBoolean.False; set => SizingGrip = value != DefaultableBoolean.False; }
-        public ViewStyle ViewStyle { get; set; }
-        public bool UseAppStyling { get; set; }
     }
 }

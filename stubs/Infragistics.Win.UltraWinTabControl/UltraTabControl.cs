@@ -97,7 +97,6 @@ namespace Infragistics.Win.UltraWinTabControl
         public DefaultableBoolean AllowClosing { get; set; }
         public TabCloseButtonVisibility CloseButtonVisibility { get; set; }
         public Appearance Appearance { get; set; } = new Appearance();
-        public int Index => Control?.Tabs.IndexOf(this) ?? -1;
         public bool Selected { get => Control != null && Control.SelectedTab == this; set { if (value && Control != null) Control.SelectedTab = this; } }
         public bool Active => Control != null && Control.ActiveTab == this;
 
@@ -193,12 +192,6 @@ namespace Infragistics.Win.UltraWinTabControl
             owner.SyncPages();
         }
 
-        public void Clear()
-        {
-            list.Clear();
-            owner.SyncPages();
-        }
-
         private void Adopt(UltraTab tab)
         {
             tab.Control = owner;
@@ -249,7 +242,6 @@ namespace Infragistics.Win.UltraWinTabControl
         public int TabsPerRow { get; set; }
         public new Size TabPadding { get; set; }
         public bool UseHotTracking { get; set; }
-        public bool UseAppStyling { get; set; }
         public bool UseOsThemes { get; set; }
         public bool AllowTabMoving { get; set; }
         public bool AllowTabClosing { get; set; }
@@ -259,7 +251,6 @@ namespace Infragistics.Win.UltraWinTabControl
         public void BeginUpdate() => SuspendLayout();
         public void EndUpdate() => ResumeLayout(true);
         public TabCloseButtonLocation CloseButtonLocation { get; set; }
-        public TabCloseButtonVisibility CloseButtonVisibility { get; set; }
         public Appearance Appearance { get; set; } = new Appearance();
         public Appearance TabHeaderAreaAppearance { get; set; } = new Appearance();
         public Appearance HotTrackAppearance { get; set; } = new Appearance();

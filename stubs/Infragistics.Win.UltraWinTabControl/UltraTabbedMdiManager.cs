@@ -24,9 +24,6 @@ namespace Infragistics.Win.UltraWinTabbedMdi
             container?.Add(this);
         }
 
-        public ViewStyle ViewStyle { get; set; }
-        public bool UseAppStyling { get; set; }
-
         public Form MdiParent
         {
             get => mdiParent;

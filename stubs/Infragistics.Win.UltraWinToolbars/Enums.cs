@@ -17,8 +17,5 @@ namespace Infragistics.Win.UltraWinToolbars
     public enum RibbonDisplayMode { Default, Normal, Minimized, MinimizedOnHover }
     public enum MiniToolbarAutoShow { Default, None, Always }
     public enum Office2007UICompatibility { Default, False, True }
-    public enum StateButtonMenuDisplayStyle { Default, DisplayCheckmark, DisplayToolImage }
-    public enum PopupMenuStyle { Default, Menu, Toolbar, Gallery }
-    public enum DropDownArrowStyle { Default, None, Standard, Segmented }
     public enum ToolTipDisplayStyle { Default, Standard, Formatted }
 }

@@ -59,14 +59,12 @@ namespace Infragistics.Win.UltraWinToolbars
         public bool Visible { get => visible; set { visible = value; OnChanged(); } }
         public string ToolTipText { get => toolTipText; set { toolTipText = value; OnChanged(); } }
         public string ToolTipTextFormatted { get; set; }
-        public string ToolTipTitle { get; set; }
         public object Tag { get; set; }
         public string Category { get; set; }
         public ToolDisplayStyle DisplayStyle { get; set; }
         public int Width { get; set; }
         public int MergeOrder { get; set; }
         public MenuMergeType MergeType { get; set; }
-        public Shortcut Shortcut { get; set; }
         public bool IsFirstInGroup { get; set; }
         public RibbonToolSize PreferredSizeOnRibbon { get; set; }
         public RibbonToolSize MinimumSizeOnRibbon { get; set; }
@@ -101,7 +99,6 @@ namespace Infragistics.Win.UltraWinToolbars
         public UltraToolbarsManager ToolbarsManager { get; internal set; }
         public bool CanSetWidth { get; set; } = true;
         public object Tag { get; set; }
-        public bool EnabledResolved => SharedProps.Enabled;
         public bool VisibleResolved => SharedProps.Visible && InstanceProps.Visible;
         public string CaptionResolved => InstanceProps.Caption ?? SharedProps.Caption ?? Key;
 
@@ -170,19 +167,7 @@ namespace Infragistics.Win.UltraWinToolbars
                 ToolbarsManager?.RefreshItems(Key);
             }
         }
-
-        public StateButtonMenuDisplayStyle MenuDisplayStyle { get; set; }
         internal override ToolBase CreateInstance() => CopyTo(new StateButtonTool(Key));
-    }
-
-    public class LabelTool : ToolBase
-    {
-        public LabelTool(string key) : base(key)
-        {
-        }
-
-        internal override ToolBase CreateInstance() => CopyTo(new LabelTool(Key));
-        internal override ToolStripItem CreateItem(bool inMenu) => new ToolStripLabel();
     }
 
     public class PopupMenuTool : ToolBase
@@ -195,13 +180,11 @@ namespace Infragistics.Win.UltraWinToolbars
         private readonly ToolsCollection ownTools;
         public ToolsCollection Tools => ((PopupMenuTool)Root ?? this).ownTools;
         public PopupMenuSettings Settings { get; } = new PopupMenuSettings();
-        public DropDownArrowStyle DropDownArrowStyle { get; set; }
         internal override ToolBase CreateInstance() => CopyTo(new PopupMenuTool(Key));
     }
 
     public class PopupMenuSettings
     {
-        public PopupMenuStyle PopupStyle { get; set; }
         public Appearance Appearance { get; set; } = new Appearance();
     }
 
@@ -250,7 +233,6 @@ namespace Infragistics.Win.UltraWinToolbars
                 Value = value;
             }
         }
-        public bool AutoComplete { get; set; }
         public VerticalDisplayStyle VerticalDisplayStyle { get; set; }
         internal override ToolBase CreateInstance() => CopyTo(new ComboBoxTool(Key));
 
@@ -337,12 +319,6 @@ namespace Infragistics.Win.UltraWinToolbars
         public void Remove(ToolBase tool)
         {
             list.Remove(tool);
-            Changed();
-        }
-
-        public void Clear()
-        {
-            list.Clear();
             Changed();
         }
 

@@ -89,16 +89,10 @@ namespace Infragistics.Win.UltraWinToolbars
         public int ShowFullMenusDelay { get; set; }
         public ToolbarStyle Style { get; set; }
         public bool ShowQuickCustomizeButton { get; set; }
-        public bool ShowFullMenus { get; set; }
         public bool LockToolbars { get; set; }
         public bool UseAppStyling { get; set; }
-        public bool MdiMergeable { get; set; }
-        public ImageList ImageListSmall { get; set; }
-        public ImageList ImageListLarge { get; set; }
-        public Size ImageSizeSmall { get; set; }
         public Size ImageSizeLarge { get; set; }
         public Office2007UICompatibility Office2007UICompatibility { get; set; }
-        public ToolTipDisplayStyle ToolTipDisplayStyle { get; set; }
         public IUIElementCreationFilter CreationFilter { get; set; }
         public DefaultableBoolean ShowFontNamesInFont { get; set; }
         public string SettingsKey { get; set; }
@@ -298,7 +292,6 @@ namespace Infragistics.Win.UltraWinToolbars
         public bool Visible { get; set; } = true;
         public int DockedColumn { get; set; }
         public int DockedRow { get; set; }
-        public DockedPosition DockedPosition { get; set; }
         public ToolsCollection NonInheritedTools { get; }
         public ToolsCollection Tools => NonInheritedTools;
         public Size FloatingSize { get; set; }
@@ -311,14 +304,7 @@ namespace Infragistics.Win.UltraWinToolbars
         public DefaultableBoolean AllowCustomize { get; set; }
         public DefaultableBoolean AllowFloating { get; set; }
         public DefaultableBoolean AllowHiding { get; set; }
-        public DefaultableBoolean AllowDockBottom { get; set; }
-        public DefaultableBoolean AllowDockLeft { get; set; }
-        public DefaultableBoolean AllowDockRight { get; set; }
-        public DefaultableBoolean AllowDockTop { get; set; }
-        public DefaultableBoolean FillEntireRow { get; set; }
-        public DefaultableBoolean ShowToolTips { get; set; }
         public GrabHandleStyle GrabHandleStyle { get; set; }
-        public ToolDisplayStyle ToolDisplayStyle { get; set; }
         public Appearance Appearance { get; set; } = new Appearance();
     }
 
@@ -335,7 +321,6 @@ namespace Infragistics.Win.UltraWinToolbars
         public int Count => list.Count;
         public UltraToolbar this[int index] => list[index];
         public UltraToolbar this[string key] => list.First(t => string.Equals(t.Key, key, StringComparison.OrdinalIgnoreCase));
-        public bool Exists(string key) => list.Any(t => string.Equals(t.Key, key, StringComparison.OrdinalIgnoreCase));
 
         public void AddRange(UltraToolbar[] toolbars)
         {
@@ -377,7 +362,6 @@ namespace Infragistics.Win.UltraWinToolbars
         public bool Visible { get => visible; set { visible = value; manager.Rebuild(); } }
         public string Caption { get; set; }
         public RibbonDisplayMode DisplayMode { get; set; }
-        public bool ShowMinimizeButton { get; set; }
         public FileMenuStyle FileMenuStyle { get; set; }
         public RibbonTab SelectedTab { get; set; }
         public RibbonGroupSettings GroupSettings { get; } = new RibbonGroupSettings();
@@ -427,11 +411,6 @@ namespace Infragistics.Win.UltraWinToolbars
             Groups = new RibbonGroupCollection(this);
         }
 
-        public RibbonTab(string key, string caption) : this(key)
-        {
-            Caption = caption;
-        }
-
         internal UltraToolbarsManager Manager { get; set; }
         public string Key { get; }
         public string Caption { get; set; }
@@ -455,7 +434,6 @@ namespace Infragistics.Win.UltraWinToolbars
         public int Count => list.Count;
         public RibbonGroup this[int index] => list[index];
         public RibbonGroup this[string key] => list.FirstOrDefault(g => string.Equals(g.Key, key, StringComparison.OrdinalIgnoreCase)) ?? throw new KeyNotFoundException("Key not found: " + key);
-        public bool Exists(string key) => list.Any(g => string.Equals(g.Key, key, StringComparison.OrdinalIgnoreCase));
 
         public void AddRange(RibbonGroup[] groups)
         {
@@ -473,11 +451,6 @@ namespace Infragistics.Win.UltraWinToolbars
         {
             Key = key;
             Tools = new ToolsCollection(this);
-        }
-
-        public RibbonGroup(string key, string caption) : this(key)
-        {
-            Caption = caption;
         }
 
         public string Key { get; }
@@ -550,12 +523,6 @@ namespace Infragistics.Win.UltraWinToolbars
         {
         }
 
-        public UltraToolbarsDockArea(UltraToolbarsManager toolbarsManager, DockedPosition dockedPosition)
-        {
-            ToolbarsManager = toolbarsManager;
-            DockedPosition = dockedPosition;
-        }
-
         private DockedPosition dockedPosition;
 
         public UltraToolbarsManager ToolbarsManager { get; set; }
@@ -586,6 +553,5 @@ namespace Infragistics.Win.UltraWinToolbars
     /// <summary>The drawn area of a toolbar, as a creation filter sees it.</summary>
     public class ToolbarUIElement : UIElement
     {
-        public System.Collections.Generic.List<UIElement> ChildElements { get; } = new System.Collections.Generic.List<UIElement>();
     }
 }

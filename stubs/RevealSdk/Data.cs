@@ -10,23 +10,18 @@ namespace Reveal.Sdk.Data
 {
     public interface IRVAuthenticationProvider
     {
-        Task<IRVDataSourceCredential> ResolveCredentialsAsync(RVDashboardDataSource dataSource);
     }
 
     public interface IRVDataSourceProvider
     {
-        Task<RVDataSourceItem> ChangeDataSourceItemAsync(RVDataSourceItem dataSourceItem);
     }
 
     public interface IRVDataProvider
     {
-        Task<IRVInMemoryData> GetData(RVInMemoryDataSourceItem dataSourceItem);
     }
 
     public interface IRVInMemoryData
     {
-        IEnumerable<IEnumerable<object>> GetData();
-        IEnumerable<RVSchemaColumn> GetSchema();
     }
 
     public abstract class RVInMemoryData : IRVInMemoryData

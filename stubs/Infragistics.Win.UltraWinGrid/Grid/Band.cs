@@ -29,7 +29,6 @@ namespace Infragistics.Win.UltraWinGrid
         }
         internal T Find(string key) { return List.FirstOrDefault(i => string.Equals(KeyOf(i), key, StringComparison.OrdinalIgnoreCase)); }
         public bool Exists(string key) { return Find(key) != null; }
-        public int IndexOf(T item) { return List.IndexOf(item); }
         public bool Contains(T item) { return List.Contains(item); }
         public IEnumerator<T> GetEnumerator() { return List.GetEnumerator(); }
         IEnumerator IEnumerable.GetEnumerator() { return List.GetEnumerator(); }
@@ -56,7 +55,6 @@ namespace Infragistics.Win.UltraWinGrid
         internal PropertyDescriptorCollection ItemProperties { get; set; }
 
         public string Key { get; set; }
-        public int Index { get { return Layout == null ? 0 : Layout.Bands.IndexOf(this); } }
         public UltraGridBand ParentBand { get; internal set; }
         public ColumnsCollection Columns { get; }
         public SummarySettingsCollection Summaries { get; }
@@ -74,7 +72,6 @@ namespace Infragistics.Win.UltraWinGrid
         public string AddButtonToolTipText { get; set; }
         public RowLayoutStyle RowLayoutStyle { get; set; }
         public RowLayoutsCollection RowLayouts { get; } = new RowLayoutsCollection();
-        public bool CardView { get; set; }
         public bool HeaderVisible { get; set; }
 
         /// <summary>Adds a new row to the band's list and makes it the active row.</summary>
@@ -122,7 +119,6 @@ namespace Infragistics.Win.UltraWinGrid
         public void AddRange(object[] columns) { foreach (UltraGridColumn c in columns) Insert(c); }
         public new ColumnEnumerator GetEnumerator() { return new ColumnEnumerator(List.ToList()); }
         public void Remove(string key) { var c = Find(key); if (c != null) { List.Remove(c); band.Grid?.RebuildColumns(); } }
-        public void ClearUnbound() { List.RemoveAll(c => !c.IsBound); band.Grid?.RebuildColumns(); }
         internal void Insert(UltraGridColumn c) { c.Band = band; List.Add(c); }
     }
 
@@ -157,7 +153,6 @@ namespace Infragistics.Win.UltraWinGrid
         public int VisiblePosition { get { return visiblePosition; } set { visiblePosition = value; column?.Band?.Grid?.ApplyColumnOrder(); } }
         public Appearance Appearance { get; set; } = new Appearance();
         public string ToolTipText { get; set; }
-        public bool Fixed { get; set; }
         public object Editor { get; set; }
         public UltraGridColumn Column { get { return column; } }
         internal bool CaptionSet { get { return caption != null; } }
@@ -192,7 +187,6 @@ namespace Infragistics.Win.UltraWinGrid
 
         public string Key { get; set; }
         public UltraGridBand Band { get; internal set; }
-        public int Index { get { return Band == null ? -1 : Band.Columns.IndexOf(this); } }
         public ColumnHeader Header { get; }
         public Type DataType { get { return dataType ?? (Property != null ? Nullable.GetUnderlyingType(Property.PropertyType) ?? Property.PropertyType : typeof(string)); } set { dataType = value; } }
         private Type dataType;
@@ -204,7 +198,6 @@ namespace Infragistics.Win.UltraWinGrid
         public string Format { get { return format; } set { format = value; Sync(); } }
         public IFormatProvider FormatInfo { get; set; }
         public string NullText { get; set; }
-        public string MaskInput { get; set; }
         public Activation CellActivation { get { return cellActivation; } set { cellActivation = value; Sync(); } }
         public Appearance CellAppearance { get { return cellAppearance.Value; } set { cellAppearance.Value = value; } }
         public Appearance CellButtonAppearance { get; set; } = new Appearance();
@@ -283,7 +276,6 @@ namespace Infragistics.Win.UltraWinGrid
         public bool VertScrollBar { get; set; }
         public void ResetFormat() { Format = null; }
         public void PerformAutoResize() { ViewColumn?.DataGridView?.AutoResizeColumn(ViewColumn.Index); }
-        public void PerformAutoResize(PerformAutoSizeType type) { PerformAutoResize(); }
 
         /// <summary>The value as shown: through the value list and the format.</summary>
         internal string GetText(object value)
@@ -382,14 +374,6 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGridColumn Column { get { return Band.Columns.Find(Key); } }
         public FilterConditionsCollection FilterConditions { get; }
         public FilterLogicalOperator LogicalOperator { get; set; }
-        public void ClearFilterConditions() { FilterConditions.Clear(); }
-
-        /// <summary>Whether the value passes the filter (no conditions: all pass).</summary>
-        internal bool Passes(object value)
-        {
-            if (FilterConditions.Count == 0) return true;
-            return LogicalOperator == FilterLogicalOperator.Or ? FilterConditions.Any(c => c.Meets(value)) : FilterConditions.All(c => c.Meets(value));
-        }
     }
 
     public class FilterConditionsCollection : IEnumerable<FilterCondition>
@@ -418,46 +402,6 @@ namespace Infragistics.Win.UltraWinGrid
         public FilterCondition(FilterComparisionOperator comparisionOperator, object compareValue) { ComparisionOperator = comparisionOperator; CompareValue = compareValue; }
         public FilterComparisionOperator ComparisionOperator { get; set; }
         public object CompareValue { get; set; }
-
-        internal bool Meets(object value)
-        {
-            var op = ComparisionOperator;
-            string sv = value == null || value is DBNull ? "" : Convert.ToString(value, CultureInfo.CurrentCulture);
-            string sc = Convert.ToString(CompareValue, CultureInfo.CurrentCulture) ?? "";
-            var ic = StringComparison.CurrentCultureIgnoreCase;
-            switch (op)
-            {
-                case FilterComparisionOperator.Contains: return sv.IndexOf(sc, ic) >= 0;
-                case FilterComparisionOperator.DoesNotContain: return sv.IndexOf(sc, ic) < 0;
-                case FilterComparisionOperator.StartsWith: return sv.StartsWith(sc, ic);
-                case FilterComparisionOperator.DoesNotStartWith: return !sv.StartsWith(sc, ic);
-                case FilterComparisionOperator.EndsWith: return sv.EndsWith(sc, ic);
-                case FilterComparisionOperator.DoesNotEndWith: return !sv.EndsWith(sc, ic);
-                case FilterComparisionOperator.Like: return Like(sv, sc);
-                case FilterComparisionOperator.NotLike: return !Like(sv, sc);
-                case FilterComparisionOperator.Match: return System.Text.RegularExpressions.Regex.IsMatch(sv, sc);
-                case FilterComparisionOperator.DoesNotMatch: return !System.Text.RegularExpressions.Regex.IsMatch(sv, sc);
-            }
-            if ((value == null || value is DBNull) && (CompareValue == null || CompareValue is DBNull))
-                return op == FilterComparisionOperator.Equals || op == FilterComparisionOperator.LessThanOrEqualTo || op == FilterComparisionOperator.GreaterThanOrEqualTo;
-            int c = OperatorCondition.Compare(value, CompareValue, ic);
-            switch (op)
-            {
-                case FilterComparisionOperator.Equals: return c == 0;
-                case FilterComparisionOperator.NotEquals: return c != 0;
-                case FilterComparisionOperator.LessThan: return c < 0;
-                case FilterComparisionOperator.LessThanOrEqualTo: return c <= 0;
-                case FilterComparisionOperator.GreaterThan: return c > 0;
-                case FilterComparisionOperator.GreaterThanOrEqualTo: return c >= 0;
-            }
-            return true;
-        }
-
-        private static bool Like(string s, string pattern)
-        {
-            var rx = "^" + System.Text.RegularExpressions.Regex.Escape(pattern).Replace(@"\*", ".*").Replace(@"\?", ".") + "$";
-            return System.Text.RegularExpressions.Regex.IsMatch(s, rx, System.Text.RegularExpressions.RegexOptions.IgnoreCase);
-        }
     }
 
     public class GroupsCollection : KeyedCollectionBase<UltraGridGroup>
@@ -469,7 +413,6 @@ namespace Infragistics.Win.UltraWinGrid
         public UltraGridGroup Add(string key, string caption) { var g = Add(key); g.Header.Caption = caption; return g; }
         public void Add(UltraGridGroup group) { group.Band = band; List.Add(group); }
         public void AddRange(UltraGridGroup[] groups) { foreach (var g in groups) Add(g); }
-        public void Clear() { List.Clear(); }
         public void Remove(UltraGridGroup group) { List.Remove(group); }
         public void Remove(string key) { List.RemoveAll(g => string.Equals(g.Key, key, StringComparison.OrdinalIgnoreCase)); }
     }
@@ -503,11 +446,6 @@ namespace Infragistics.Win.UltraWinGrid
     public class RowLayoutGroupInfo
     {
         public LabelSpan LabelSpan { get; set; }
-        public UltraGridGroup ParentGroup { get; set; }
-        public int OriginX { get; set; }
-        public int OriginY { get; set; }
-        public int SpanX { get; set; }
-        public int SpanY { get; set; }
     }
 
     public enum LabelSpan { Default, One, Two }
@@ -522,10 +460,6 @@ namespace Infragistics.Win.UltraWinGrid
         public int OriginY { get; set; }
         public int SpanX { get; set; }
         public int SpanY { get; set; }
-        public Size PreferredCellSize { get; set; }
-        public Size PreferredLabelSize { get; set; }
-        public UltraGridGroup ParentGroup { get; set; }
-        public LabelPosition LabelPosition { get; set; }
     }
 
     public enum LabelPosition { Default, None, Top, Bottom, Left, Right, LabelOnly }

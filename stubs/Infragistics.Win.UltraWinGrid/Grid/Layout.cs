@@ -51,9 +51,6 @@ namespace Infragistics.Win.UltraWinGrid
         public RowConnectorStyle RowConnectorStyle { get; set; }
         public Color DefaultSelectedBackColor { get; set; }
         public Color DefaultSelectedForeColor { get; set; }
-        public bool ColumnChooserEnabled { get; set; }
-        public bool LoadStyle { get; set; }
-        public string EmptyRowSettings { get; set; }
 
         public UltraGridRow ActiveRow { get { return Grid?.ActiveRow; } set { if (Grid != null) Grid.ActiveRow = value; } }
         public RowsCollection Rows { get { return Grid?.Rows; } }
@@ -65,40 +62,14 @@ namespace Infragistics.Win.UltraWinGrid
         }
 
         public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType autoSizeType) { Grid?.AutoResizeColumns(); }
-        public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType autoSizeType, bool includeHeader) { Grid?.AutoResizeColumns(); }
         public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType autoSizeType, AutoResizeColumnWidthOptions options) { Grid?.AutoResizeColumns(); }
 
         // ---- saving and loading: for each band, each column's key, caption, hidden, width, position and sort ----
 
         public void SaveAsXml(string fileName) { ToXml().Save(fileName); }
-        public void SaveAsXml(Stream stream) { ToXml().Save(stream); }
         public void SaveAsXml(string fileName, PropertyCategories categories) { SaveAsXml(fileName); }
-        public void SaveAsXml(Stream stream, PropertyCategories categories) { SaveAsXml(stream); }
         public void LoadFromXml(string fileName) { FromXml(XDocument.Load(fileName)); }
-        public void LoadFromXml(Stream stream) { FromXml(XDocument.Load(stream)); }
         public void LoadFromXml(string fileName, PropertyCategories categories) { LoadFromXml(fileName); }
-        public void LoadFromXml(Stream stream, PropertyCategories categories) { LoadFromXml(stream); }
-
-        /// <summary>The binary form is the XML layout in UTF-8, behind a length.</summary>
-        public void SaveAsBinary(Stream stream)
-        {
-            var ms = new MemoryStream();
-            ToXml().Save(ms);
-            var w = new BinaryWriter(stream);
-            w.Write((int)ms.Length);
-            w.Write(ms.ToArray());
-            w.Flush();
-        }
-        public void SaveAsBinary(string fileName) { using (var s = File.Create(fileName)) SaveAsBinary(s); }
-        public void SaveAsBinary(Stream stream, PropertyCategories categories) { SaveAsBinary(stream); }
-        public void LoadFromBinary(Stream stream)
-        {
-            var r = new BinaryReader(stream);
-            int n = r.ReadInt32();
-            FromXml(XDocument.Load(new MemoryStream(r.ReadBytes(n))));
-        }
-        public void LoadFromBinary(string fileName) { using (var s = File.OpenRead(fileName)) LoadFromBinary(s); }
-        public void LoadFromBinary(Stream stream, PropertyCategories categories) { LoadFromBinary(stream); }
 
         private XDocument ToXml()
         {
@@ -224,7 +195,6 @@ namespace Infragistics.Win.UltraWinGrid
         public Appearance PromptAppearance { get; set; } = new Appearance();
         public UIElementBorderStyle BorderStyle { get; set; }
         public bool Hidden { get; set; }
-        public string Prompt { get; set; }
     }
 
     public class ValueListsCollection : IEnumerable<ValueList>
@@ -235,8 +205,6 @@ namespace Infragistics.Win.UltraWinGrid
         public ValueList this[string key] { get { return list.First(v => string.Equals(v.Key, key, StringComparison.OrdinalIgnoreCase)); } }
         public ValueList Add(string key) { var v = new ValueList { Key = key }; list.Add(v); return v; }
         public void Add(ValueList valueList) { list.Add(valueList); }
-        public void AddRange(ValueList[] valueLists) { list.AddRange(valueLists); }
-        public bool Exists(string key) { return list.Any(v => string.Equals(v.Key, key, StringComparison.OrdinalIgnoreCase)); }
         public void Clear() { list.Clear(); }
         public void Remove(string key) { list.RemoveAll(v => string.Equals(v.Key, key, StringComparison.OrdinalIgnoreCase)); }
         public IEnumerator<ValueList> GetEnumerator() { return list.GetEnumerator(); }
@@ -261,14 +229,10 @@ namespace Infragistics.Win.UltraWinGrid
         public CellClickAction CellClickAction { get { return cellClickAction; } set { cellClickAction = value; changed?.Invoke(); } }
         public DefaultableBoolean AllowRowFiltering { get; set; }
         public AllowRowSummaries AllowRowSummaries { get; set; }
-        public DefaultableBoolean AllowColMoving { get; set; }
-        public DefaultableBoolean AllowColSizing { get; set; }
-        public DefaultableBoolean AllowGroupBy { get; set; }
         public AllowMultiCellOperation AllowMultiCellOperations { get; set; }
         public HeaderClickAction HeaderClickAction { get; set; }
         public SelectType SelectTypeRow { get; set; }
         public SelectType SelectTypeCell { get; set; }
-        public SelectType SelectTypeCol { get; set; }
         public UIElementButtonStyle ButtonStyle { get; set; }
         public UIElementBorderStyle BorderStyleCell { get; set; }
         public UIElementBorderStyle BorderStyleRow { get; set; }
@@ -276,18 +240,13 @@ namespace Infragistics.Win.UltraWinGrid
         public RowSelectorHeaderStyle RowSelectorHeaderStyle { get; set; }
         public RowSelectorNumberStyle RowSelectorNumberStyle { get; set; }
         public RowSizing RowSizing { get; set; }
-        public MergedCellStyle MergedCellStyle { get; set; }
         public SummaryDisplayAreas SummaryDisplayArea { get; set; }
         public SortComparisonType SortComparisonType { get; set; }
         public object FilterUIProvider { get; set; }
         public int MinRowHeight { get; set; }
-        public int DefaultRowHeight { get; set; }
-        public DefaultableBoolean WrapHeaderText { get; set; }
         public GroupBySummaryDisplayStyle GroupBySummaryDisplayStyle { get; set; }
-        public string GroupByRowDescriptionMask { get; set; }
         public HeaderPlacement HeaderPlacement { get; set; }
         public TipStyle TipStyleCell { get; set; }
-        public TipStyle TipStyleScroll { get; set; }
         public RowLayoutSizing AllowRowLayoutCellSizing { get; set; }
         public RowLayoutSizing AllowRowLayoutLabelSizing { get; set; }
         public UIElementBorderStyle BorderStyleHeader { get; set; }

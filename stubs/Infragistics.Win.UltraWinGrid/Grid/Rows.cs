@@ -29,12 +29,8 @@ namespace Infragistics.Win.UltraWinGrid
 
         public UltraGridBand Band { get; }
         public object ListObject { get; internal set; }
-        public int ListIndex { get { return Grid?.ListIndexOf(this) ?? -1; } }
         public virtual int Index { get { return ParentCollection?.IndexOf(this) ?? -1; } }
         public virtual bool IsGroupByRow { get { return false; } }
-        public bool IsDataRow { get { return !IsGroupByRow; } }
-        public bool IsAddRow { get { return ListObject is DataRowView drv && drv.IsNew; } }
-        public bool IsFilteredOut { get { return false; } }
         public UltraGridRow ParentRow { get; internal set; }
         public bool Expanded { get; set; } = true;
         public object Tag { get; set; }
@@ -47,19 +43,13 @@ namespace Infragistics.Win.UltraWinGrid
         public bool Activated { get { return Grid != null && Grid.ActiveRow == this; } set { if (value) Activate(); } }
 
         public ChildBandsCollection ChildBands { get { return new ChildBandsCollection(this); } }
-        public bool HasChild() { return ChildBands.Any(b => b.Rows.Count > 0); }
 
         public bool Activate() { Grid?.ActivateRow(this); return true; }
         public bool Delete() { return Delete(true); }
         public bool Delete(bool displayPrompt) { return Grid != null ? Grid.DeleteRows(new[] { this }, displayPrompt) : DeleteItem(); }
-        public bool Update() { Grid?.UpdateData(); return true; }
         public void Refresh() { Grid?.InvalidateRow(this); }
         public void Refresh(RefreshRow action) { Grid?.InvalidateRow(this); }
         public void PerformAutoSize() { Grid?.AutoResizeRow(this); }
-        public void ExpandAll() { Expanded = true; }
-        public void CollapseAll() { Expanded = false; }
-        public object GetCellValue(UltraGridColumn column) { return GetValue(column); }
-        public string GetCellText(UltraGridColumn column) { return column.GetText(GetValue(column)); }
 
         internal UltraGridCell GetCell(UltraGridColumn column)
         {
@@ -227,8 +217,6 @@ namespace Infragistics.Win.UltraWinGrid
         /// <summary>The data rows (not group-by rows) that pass the filters and are not hidden.</summary>
         public UltraGridRow[] GetFilteredInNonGroupByRows() { return dataRows.Where(r => !r.Hidden).ToArray(); }
         public int FilteredInNonGroupByRowCount { get { return dataRows.Count(r => !r.Hidden); } }
-        public int FilteredInRowCount { get { return Items.Count(r => !r.Hidden); } }
-        public int VisibleRowCount { get { return FilteredInRowCount; } }
 
         public SummaryValuesCollection SummaryValues
         {
@@ -298,7 +286,6 @@ namespace Infragistics.Win.UltraWinGrid
 
         public UltraGridRow Row { get; }
         public UltraGridColumn Column { get; }
-        public UltraGridBand Band { get { return Row.Band; } }
         public object Tag { get; set; }
         public string ToolTipText { get; set; }
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
@@ -306,7 +293,6 @@ namespace Infragistics.Win.UltraWinGrid
         public Activation Activation { get { return activation ?? Column.CellActivation; } set { activation = value; Row.Grid?.InvalidateRow(Row); } }
         internal bool ActivationSet { get { return activation.HasValue; } }
         public object ValueList { get; set; }
-        public ColumnStyle Style { get; set; }
         public bool Hidden { get; set; }
         public bool IgnoreRowColActivation { get; set; }
         /// <summary>An editor whose owner's format the cell is shown with.</summary>
@@ -336,12 +322,8 @@ namespace Infragistics.Win.UltraWinGrid
             }
             set { SetValue(value, false); }
         }
-        public object OriginalValue { get { return Row.ListObject is DataRowView drv && Column.Property != null && drv.Row.HasVersion(DataRowVersion.Original) ? drv.Row[Column.Property.Name, DataRowVersion.Original] : Row.GetValue(Column); } }
-        public bool DataChanged { get { return Row.ListObject is DataRowView drv && drv.Row.RowState == DataRowState.Modified; } }
         public string Text { get { return Row.Grid != null && Row.Grid.IsEditing(this) ? Convert.ToString(Row.Grid.EditingValue(this)) : Column.GetText(Row.GetValue(Column)); } }
         public bool IsInEditMode { get { return Row.Grid != null && Row.Grid.IsEditing(this); } }
-        public bool Selected { get { return Row.Grid != null && Row.Grid.IsCellSelected(this); } set { Row.Grid?.SelectCell(this, value); } }
-        public bool Activated { get { return Row.Grid?.ActiveCell == this; } }
 
         public bool SetValue(object value, bool storeInUndoStatck)
         {
@@ -352,10 +334,7 @@ namespace Infragistics.Win.UltraWinGrid
 
         public bool Activate() { Row.Grid?.ActivateCell(this); return true; }
         public void Refresh() { Row.Grid?.InvalidateRow(Row); }
-        public string GetText(MaskMode maskMode) { return Text; }
     }
-
-    public enum MaskMode { Raw, IncludeLiterals, IncludePromptChars, IncludeBoth }
 
     public class SelectedRowsCollection : IEnumerable<UltraGridRow>
     {
@@ -369,33 +348,11 @@ namespace Infragistics.Win.UltraWinGrid
         IEnumerator IEnumerable.GetEnumerator() { return list.GetEnumerator(); }
     }
 
-    public class SelectedCellsCollection : IEnumerable<UltraGridCell>
-    {
-        private readonly List<UltraGridCell> list;
-        internal SelectedCellsCollection(List<UltraGridCell> list) { this.list = list; }
-        public int Count { get { return list.Count; } }
-        public UltraGridCell this[int index] { get { return list[index]; } }
-        public IEnumerator<UltraGridCell> GetEnumerator() { return list.GetEnumerator(); }
-        IEnumerator IEnumerable.GetEnumerator() { return list.GetEnumerator(); }
-    }
-
-    public class SelectedColsCollection : IEnumerable<UltraGridColumn>
-    {
-        private readonly List<UltraGridColumn> list;
-        internal SelectedColsCollection(List<UltraGridColumn> list) { this.list = list; }
-        public int Count { get { return list.Count; } }
-        public UltraGridColumn this[int index] { get { return list[index]; } }
-        public IEnumerator<UltraGridColumn> GetEnumerator() { return list.GetEnumerator(); }
-        IEnumerator IEnumerable.GetEnumerator() { return list.GetEnumerator(); }
-    }
-
     /// <summary>The selected rows, cells and columns of a grid.</summary>
     public class Selected
     {
         private readonly UltraGrid grid;
         internal Selected(UltraGrid grid) { this.grid = grid; }
         public SelectedRowsCollection Rows { get { return new SelectedRowsCollection(grid.SelectedRowList()); } }
-        public SelectedCellsCollection Cells { get { return new SelectedCellsCollection(grid.SelectedCellList()); } }
-        public SelectedColsCollection Columns { get { return new SelectedColsCollection(new List<UltraGridColumn>()); } }
     }
 }

@@ -76,9 +76,6 @@ namespace Infragistics.Win.UltraWinGrid
             get { return dataMember; }
             set { dataMember = value ?? ""; if (!initializing && dataSource != null) Bind(); }
         }
-
-        public void SetDataBinding(object dataSource, string dataMember) { this.dataSource = dataSource; this.dataMember = dataMember ?? ""; Bind(); }
-        public void SetDataBinding(object dataSource, string dataMember, bool hideNewColumns) { SetDataBinding(dataSource, dataMember); }
         public void DataBind() { Bind(); }
 
         public RowsCollection Rows { get { return rows ?? (rows = new RowsCollection(Band0, dataRows, this, 0, null)); } }
@@ -736,30 +733,12 @@ namespace Infragistics.Win.UltraWinGrid
             if (i >= 0 && i < View.Rows.Count) View.Rows[i].Selected = value;
         }
 
-        internal bool IsCellSelected(UltraGridCell cell)
-        {
-            int i = ListIndexOf(cell.Row);
-            return i >= 0 && i < View.Rows.Count && cell.Column.ViewColumn != null && View.Rows[i].Cells[cell.Column.ViewColumn.Index].Selected;
-        }
-
-        internal void SelectCell(UltraGridCell cell, bool value)
-        {
-            int i = ListIndexOf(cell.Row);
-            if (i >= 0 && i < View.Rows.Count && cell.Column.ViewColumn != null) View.Rows[i].Cells[cell.Column.ViewColumn.Index].Selected = value;
-        }
-
         /// <summary>Selected rows: whole rows selected, else the rows of the selected cells.</summary>
         internal List<UltraGridRow> SelectedRowList()
         {
             var idx = View.SelectedRows.Cast<DataGridViewRow>().Select(r => r.Index).ToList();
             if (idx.Count == 0 && View.SelectionMode == DataGridViewSelectionMode.FullRowSelect) idx = View.SelectedCells.Cast<DataGridViewCell>().Select(c => c.RowIndex).Distinct().ToList();
             return idx.OrderBy(i => i).Select(RowAt).Where(r => r != null).ToList();
-        }
-
-        internal List<UltraGridCell> SelectedCellList()
-        {
-            return View.SelectedCells.Cast<DataGridViewCell>().OrderBy(c => c.RowIndex).ThenBy(c => c.ColumnIndex)
-                .Select(c => new { r = RowAt(c.RowIndex), col = ColumnOf(c.ColumnIndex) }).Where(x => x.r != null && x.col != null).Select(x => x.r.GetCell(x.col)).ToList();
         }
 
         /// <summary>Deletes the rows after BeforeRowsDeleted (which may cancel or keep the prompt).</summary>

@@ -55,11 +55,6 @@ namespace Infragistics.Win.AppStyling.Runtime
         public ApplyAppStyling ApplyAppStyling { get; set; }
         public bool LoadStyleFromAppStylist { get; set; }
         public void SetStyleSettings(Control control, InboxControlStyleSettings value) { settings[control] = value; }
-        public InboxControlStyleSettings GetStyleSettings(Control control)
-        {
-            InboxControlStyleSettings s;
-            return settings.TryGetValue(control, out s) ? s : new InboxControlStyleSettings();
-        }
     }
 
     /// <summary>Lets the user choose a theme file (.isl) at run time and loads it.</summary>

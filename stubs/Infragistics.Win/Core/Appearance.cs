@@ -118,13 +118,10 @@ namespace Infragistics.Win
         public DefaultableBoolean Bold { get { return bold; } set { bold = value; Changed(); } }
         public DefaultableBoolean Italic { get { return italic; } set { italic = value; Changed(); } }
         public DefaultableBoolean Underline { get { return underline; } set { underline = value; Changed(); } }
-        public DefaultableBoolean Strikeout { get { return strikeout; } set { strikeout = value; Changed(); } }
         public string Name { get { return name; } set { name = value; Changed(); } }
         public float SizeInPoints { get { return sizeInPoints; } set { sizeInPoints = value; Changed(); } }
         public string BoldAsString { get { return Bold.ToString(); } set { Bold = ParseBool(value); } }
-        public string ItalicAsString { get { return Italic.ToString(); } set { Italic = ParseBool(value); } }
         public string UnderlineAsString { get { return Underline.ToString(); } set { Underline = ParseBool(value); } }
-        public string StrikeoutAsString { get { return Strikeout.ToString(); } set { Strikeout = ParseBool(value); } }
 
         public void Reset() { bold = italic = underline = strikeout = DefaultableBoolean.Default; name = null; sizeInPoints = 0; Changed(); }
 

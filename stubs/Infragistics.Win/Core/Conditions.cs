@@ -13,7 +13,6 @@ namespace Infragistics.Win
 
     public class OperatorCondition : ICondition
     {
-        public OperatorCondition(ConditionOperator conditionOperator, object compareValue) : this(conditionOperator, compareValue, false, typeof(object)) { }
         public OperatorCondition(ConditionOperator conditionOperator, object compareValue, bool caseSensitive, Type valueType)
         {
             Operator = conditionOperator; CompareValue = compareValue; CaseSensitive = caseSensitive; ValueType = valueType ?? typeof(object);

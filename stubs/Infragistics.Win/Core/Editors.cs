@@ -28,9 +28,6 @@ namespace Infragistics.Win
     public class DefaultEditorOwnerSettings
     {
         public string Format { get; set; }
-        public IFormatProvider FormatProvider { get; set; }
         public Type DataType { get; set; }
-        public string MaskInput { get; set; }
-        public ValueList ValueList { get; set; }
     }
 }

@@ -83,7 +83,6 @@ namespace Infragistics.Win.Misc
     public class UltraDesktopAlert : Component
     {
         public UltraDesktopAlert() { }
-        public UltraDesktopAlert(IContainer container) { container?.Add(this); }
         public DefaultableBoolean AutoClose { get; set; }
         public int AutoCloseDelay { get; set; } = 5000;
         public Appearance Appearance { get; set; } = new Appearance();

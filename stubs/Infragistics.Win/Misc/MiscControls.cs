@@ -17,13 +17,11 @@ namespace Infragistics.Win.Misc
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
         public Appearance HotTrackAppearance { get; set; } = new Appearance();
         public Appearance PressedAppearance { get; set; } = new Appearance();
-        public UIElementButtonStyle ButtonStyle { get; set; }
         public DefaultableBoolean UseFlatMode { get; set; }
         public bool ShowFocusRect { get; set; } = true;
         public bool ShowOutline { get; set; } = true;
         public bool UseAppStyling { get; set; } = true;
         public DefaultableBoolean UseOsThemes { get; set; }
-        public bool UseHotTracking { get; set; }
         public bool WrapText { get; set; } = true;
         public Size ImageSize { get; set; } = new Size(16, 16);
 
@@ -58,7 +56,6 @@ namespace Infragistics.Win.Misc
         }
         private UIElementBorderStyle borderStyle;
         public bool UseAppStyling { get; set; } = true;
-        public new bool AutoScroll { get { return ClientArea.AutoScroll; } set { ClientArea.AutoScroll = value; } }
 
         /// <summary>The client area takes the panel's size at once, also while the designer has suspended layout, so
         /// that the children it anchors later are placed against the real size.</summary>
@@ -75,7 +72,6 @@ namespace Infragistics.Win.Misc
         public UltraLabel() { appearance = new AppearanceSlot(ApplyAppearance); }
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
         public UIElementBorderStyle BorderStyleInner { get; set; }
-        public UIElementBorderStyle BorderStyleOuter { get; set; }
         public bool UseAppStyling { get; set; } = true;
         public bool WrapText { get; set; } = true;
 
@@ -110,7 +106,6 @@ namespace Infragistics.Win.Misc
         public bool RestoreExtent { get; set; }
         public Appearance ButtonAppearance { get; set; } = new Appearance();
         public Color DragIndicatorColor { get; set; }
-        public bool CollapseUIType { get; set; }
     }
 
     /// <summary>Lays its tiles out in a grid of NormalModeDimensions cells, each at its PositionInNormalMode.</summary>
@@ -147,13 +142,11 @@ namespace Infragistics.Win.Misc
         private readonly UltraTilePanel owner;
         internal TileCollection(UltraTilePanel owner) { this.owner = owner; }
         public void Add(UltraTile tile) { owner.Controls.Add(tile); }
-        public void AddRange(UltraTile[] tiles) { owner.Controls.AddRange(tiles); }
     }
 
     public class UltraTile : Panel
     {
         public UltraTile() { Caption = ""; }
-        public UltraTile(string caption) { Caption = caption; }
         public string Caption { get { return Text; } set { Text = value; } }
         private Point position;
         internal bool PositionSet { get; private set; }

@@ -93,7 +93,6 @@ namespace Infragistics.Win.FormattedLinkLabel
         public UltraFormattedTextEditor() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); Multiline = true; }
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
         public bool UseAppStyling { get; set; } = true;
-        public bool ShowOverflowIndicator { get; set; }
         public TreatValueAs TreatValueAs { get; set; }
         public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
         public new UIElementBorderStyle BorderStyle { get; set; }

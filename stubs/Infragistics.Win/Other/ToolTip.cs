@@ -46,12 +46,5 @@ namespace Infragistics.Win.UltraWinToolTip
             infos[control] = info;
             SetToolTip(control, info == null || info.Enabled == DefaultableBoolean.False ? null : info.ToolTipText);
         }
-
-        public UltraToolTipInfo GetUltraToolTip(Control control)
-        {
-            UltraToolTipInfo info;
-            if (!infos.TryGetValue(control, out info)) { info = new UltraToolTipInfo(); infos[control] = info; }
-            return info;
-        }
     }
 }

@@ -13,7 +13,6 @@ namespace Infragistics.Controls.Charts
         public IEnumerable ItemsSource { get; set; }
         public ObservableCollection<ConnectionDefinition> ConnectionDefinitions { get; } = new ObservableCollection<ConnectionDefinition>();
         public TreeDiagramLayout Layout { get; set; }
-        public void ScaleToFit() { }
         public void RefreshLayout() { }
     }
 
@@ -22,18 +21,9 @@ namespace Infragistics.Controls.Charts
         public Style ConnectionStyle { get; set; }
     }
 
-    public class DiagramConnection : Control
-    {
-        public string StartNodeConnectionPointName { get; set; }
-        public string EndNodeConnectionPointName { get; set; }
-    }
-
     public enum TreeDiagramLayoutNodeFlowDirection { TopToBottom, BottomToTop, LeftToRight, RightToLeft }
 
     public class TreeDiagramLayout
     {
-        public double HorizontalBuffer { get; set; }
-        public double VerticalBuffer { get; set; }
-        public TreeDiagramLayoutNodeFlowDirection NodeFlowDirection { get; set; }
     }
 }
