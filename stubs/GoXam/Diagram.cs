@@ -58,7 +58,7 @@ namespace Northwoods.GoXam
         public LinkRouting Routing { get; set; }
     }
 
-    public enum LinkRouting { Normal, Orthogonal, AvoidsNodes }
+    public enum LinkRouting { Normal, Orthogonal }
 
     public class LinkPanel : Panel
     {

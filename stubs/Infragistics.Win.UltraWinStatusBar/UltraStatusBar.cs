@@ -7,7 +7,7 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinStatusBar
 {
-    public enum PanelSizingMode { Default, Fixed, Automatic, Spring, Adjustable }
+    public enum PanelSizingMode { Default, Fixed, Automatic, Spring }
     public enum ViewStyle { Default, Standard, Office2003, Office2007, VisualStudio2005 }
 
     public class UltraStatusPanel

@@ -14,13 +14,13 @@ namespace Infragistics.Win.UltraWinTabs
 {
     public enum TabCloseButtonVisibility { Default, Never, Always, WhenSelected, WhenSelectedOrHotTracked, WhenHotTracked, AsRequired }
     public enum TabCloseButtonLocation { Default, None, Tab, HeaderArea, FixedRight, Right }
-    public enum TabOrientation { Default, TopLeft, TopRight, BottomLeft, BottomRight, LeftTop, LeftBottom, RightTop, RightBottom }
-    public enum TabLayoutStyle { Default, SingleRowAutoSize, SingleRowFixed, SingleRowSizeToFit, SingleRowTabsPerRow, MultiRowAutoSize, MultiRowFixed, MultiRowSizeToFit, MultiRowTabsPerRow }
+    public enum TabOrientation { Default, TopLeft }
+    public enum TabLayoutStyle { Default, SingleRowAutoSize, SingleRowFixed, SingleRowSizeToFit }
 }
 
 namespace Infragistics.Win.UltraWinTabControl
 {
-    public enum ViewStyle { Default, Standard, Office2003, Office2007, Office2010, Office2013, VisualStudio2005, VisualStudio, WindowsVista }
+    public enum ViewStyle { Default, Standard, Office2003, Office2007, Office2010, Office2013, VisualStudio2005 }
     public enum UltraTabControlStyle { Default, Wizard, Office2007Ribbon, Flat, StateButtons, PropertyPage, PropertyPage2003, Excel, VisualStudio, Office2003, NotePage, NotePageFlat, Office2010Ribbon, Office2013Ribbon }
 
     public class SelectedTabChangedEventArgs : EventArgs

@@ -448,7 +448,7 @@ namespace Infragistics.Win.UltraWinGrid
         public LabelSpan LabelSpan { get; set; }
     }
 
-    public enum LabelSpan { Default, One, Two }
+    public enum LabelSpan { Default }
 
     /// <summary>Where a column sits in a row layout (kept; the stand-in shows the columns side by side).</summary>
     public class RowLayoutColumnInfo
@@ -462,7 +462,7 @@ namespace Infragistics.Win.UltraWinGrid
         public int SpanY { get; set; }
     }
 
-    public enum LabelPosition { Default, None, Top, Bottom, Left, Right, LabelOnly }
+    public enum LabelPosition { Default, None, Top, Bottom, Left, Right }
 
     public class RowLayout
     {

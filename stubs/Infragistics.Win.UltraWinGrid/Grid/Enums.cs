@@ -4,7 +4,7 @@ using System;
 namespace Infragistics.Win.UltraWinGrid
 {
     public enum Activation { AllowEdit, ActivateOnly, NoEdit, Disabled }
-    public enum AllowAddNew { Default, No, Yes, FixedAddRowOnTop, FixedAddRowOnBottom, TemplateOnTop, TemplateOnBottom, TemplateOnTopWithTabRepeat, TemplateOnBottomWithTabRepeat }
+    public enum AllowAddNew { Default, No, Yes, FixedAddRowOnTop, FixedAddRowOnBottom, TemplateOnTop, TemplateOnBottom }
     public enum AllowMultiCellOperation { Default, All, Copy, CopyWithHeaders, None }
     public enum AllowRowSummaries { Default, BasedOnDataType, ExtendFromRowsProximity, OnBottom, SingleSummary, SingleSummaryBasedOnDataType, True }
     public enum AutoFitStyle { Default, AllRowsInBand, ExtendLastColumn, None, ResizeAllColumns }
@@ -22,7 +22,7 @@ namespace Infragistics.Win.UltraWinGrid
     public enum MergedCellContentArea { Default, VisibleRect }
     public enum MergedCellEvaluationType { Default, MergeSameText }
     public enum MergedCellStyle { Default, Always, Never }
-    public enum AutoResizeColumnWidthOptions { All, IncludeHeader, IncludeCells }
+    public enum AutoResizeColumnWidthOptions { All }
     public enum PerformAutoSizeType { Default, None, VisibleRows }
     public enum RefreshRow { Default, ReloadData }
     public enum RowConnectorStyle { Default, Solid }
@@ -31,13 +31,13 @@ namespace Infragistics.Win.UltraWinGrid
     public enum RowLayoutStyle { Default, ColumnLayout, GroupLayout }
     public enum RowSelectorHeaderStyle { Default, ColumnChooserButton, ExtendFirstColumn, SeparateElement }
     public enum RowSelectorNumberStyle { Default, None, RowIndex, RowNumbers, VisibleIndex }
-    public enum RowSizing { Default, AutoFree, Free, Fixed }
+    public enum RowSizing { Default, AutoFree, Free }
     public enum ScrollBounds { Default, ScrollToFill, ScrollToLastItem }
     public enum ScrollStyle { Default, Immediate }
     public enum SelectType { Default, Single, SingleAutoDrag }
     public enum SortComparisonType { Default, CaseInsensitive }
     public enum SortIndicator { Default, None, Ascending, Descending, Disabled }
-    [Flags] public enum SummaryDisplayAreas { None = 0, Top = 1, TopFixed = 2, Bottom = 4, BottomFixed = 8, InGroupByRows = 16, GroupByRowsFooter = 32, HideDataRowFooters = 64, RootRowsFootersOnly = 128, BottomScrollingRegion = 256, BottomFixedRight = 512, Default = 1024 }
+    [Flags] public enum SummaryDisplayAreas { None = 0, Top = 1, Bottom = 4, BottomFixed = 8, InGroupByRows = 16, GroupByRowsFooter = 32, HideDataRowFooters = 64, RootRowsFootersOnly = 128, BottomScrollingRegion = 256, BottomFixedRight = 512, Default = 1024 }
     public enum SummaryPosition { Default, Right, UseSummaryPositionColumn }
     public enum SummaryType { Sum, Count, Average, Minimum, Maximum, Formula, Custom }
     public enum TipStyle { Default, Hide }

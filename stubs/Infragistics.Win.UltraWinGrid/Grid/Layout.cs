@@ -149,7 +149,7 @@ namespace Infragistics.Win.UltraWinGrid
     }
 
     [Flags]
-    public enum PropertyCategories { None = 0, AppearanceCollection = 1, Bands = 2, ColScrollRegions = 4, General = 8, Groups = 16, RowScrollRegions = 32, SortedColumns = 64, Summaries = 128, ValueLists = 256, ColumnFilters = 512, UnboundColumns = 1024, All = 2047 }
+    public enum PropertyCategories { None = 0, Bands = 2, General = 8, ColumnFilters = 512, All = 2047 }
 
     public class BandsCollection : KeyedCollectionBase<UltraGridBand>
     {

@@ -50,7 +50,7 @@ namespace Infragistics.Win.UltraWinEditors
         public DateTime DateTime { get { return base.Value; } set { base.Value = value; } }
     }
 
-    public enum ColorPickerStyle { Default, ColorPickerAndTextEditor, ColorPickerOnly }
+    public enum ColorPickerStyle { Default }
 
     /// <summary>A button that shows its colour and lets the user choose another.</summary>
     public class UltraColorPicker : Button, System.ComponentModel.ISupportInitialize
@@ -136,7 +136,7 @@ namespace Infragistics.Win.UltraWinSchedule.CalendarCombo
 
 namespace Infragistics.Win.UltraWinProgressBar
 {
-    public enum ProgressBarStyle { Default, Continuous, Segmented, SegmentedPartial }
+    public enum ProgressBarStyle { Default, Continuous }
 
     public class UltraProgressBar : System.Windows.Forms.ProgressBar
     {
@@ -156,7 +156,7 @@ namespace Infragistics.Win.UltraWinProgressBar
 
 namespace Infragistics.Win.UltraColorPalette
 {
-    public enum ColorPickerEditorStyle { Default, ColorTextAndSelect, ColorAndSelect }
+    public enum ColorPickerEditorStyle { Default, ColorTextAndSelect }
 }
 
 namespace Infragistics.Win.UltraWinScrollBar

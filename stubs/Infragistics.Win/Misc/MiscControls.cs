@@ -6,8 +6,8 @@ using System.Windows.Forms;
 
 namespace Infragistics.Win.Misc
 {
-    public enum GroupBoxBorderStyle { Default, None, Rectangular, RectangularSolid, RectangularDoubleSolid, Rounded, HeaderSolid, Office2003Ribbon, Office2007Ribbon }
-    public enum SplitButtonDisplayStyle { Default, DropDownButtonOnly, DropDown, SplitButton }
+    public enum GroupBoxBorderStyle { Default, None, Rectangular, RectangularSolid, RectangularDoubleSolid, Rounded, HeaderSolid, Office2003Ribbon }
+    public enum SplitButtonDisplayStyle { Default, DropDownButtonOnly, DropDown }
 
     public class UltraButton : Button
     {

@@ -12,7 +12,7 @@ namespace Infragistics.Windows.Controls
     {
     }
 
-    public enum ComparisonOperator { Equals, NotEquals, Like, NotLike, Contains, DoesNotContain, StartsWith, DoesNotStartWith, EndsWith, DoesNotEndWith }
+    public enum ComparisonOperator { Equals, NotEquals, Like, NotLike, Contains, DoesNotContain, StartsWith, DoesNotStartWith }
 
     public enum LogicalOperator { And, Or }
 

@@ -21,7 +21,7 @@ namespace Infragistics.Controls.Charts
         public Style ConnectionStyle { get; set; }
     }
 
-    public enum TreeDiagramLayoutNodeFlowDirection { TopToBottom, BottomToTop, LeftToRight, RightToLeft }
+    public enum TreeDiagramLayoutNodeFlowDirection { TopToBottom, BottomToTop, LeftToRight }
 
     public class TreeDiagramLayout
     {
