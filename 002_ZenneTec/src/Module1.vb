@@ -97,7 +97,7 @@ Module Module1
             Application.EnableVisualStyles()
             Application.SetCompatibleTextRenderingDefault(False)
 
-            BMScommon.TorsatraSharedData.InitializeFoldersAndConfigDb("EBD", "D:\Ficticious V drive\DotNetApps\TORSATRA-EBOARD")
+            BMScommon.TorsatraSharedData.InitializeFoldersAndConfigDb("EBD", IO.Path.GetFullPath("D:\Ficticious V drive\DotNetApps\TORSATRA-EBOARD"))
 
             Dim oAddOnManager As New TorroRo.AddOnsManager
             AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf oAddOnManager.ResolveMissingAssembly
