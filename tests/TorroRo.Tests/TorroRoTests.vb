@@ -112,6 +112,30 @@ Public Class TorroRoTests
 	End Sub
 
 	<Fact>
+	Public Sub GridReport_IsMailedAsPdfThroughOutlook()
+		Dim oGrid As UltraGrid = NewGrid()
+		Directory.CreateDirectory(TorsatraSharedData.GridSsrsForGridsFolder)
+		File.WriteAllText(Path.Combine(TorsatraSharedData.GridSsrsForGridsFolder, "DGV_TEST.rdl"), "<Report><DataSets><DataSet Name=""Rows"" /></DataSets></Report>")
+		' The form asks for a running Outlook; here a process of that name stands for it.
+		Dim sOutlook As String = Path.Combine(TorsatraSharedData.MainAppFolder, "Outlook")
+		File.Copy("/bin/sleep", sOutlook, True)
+		Dim dStart As Date = Date.Now
+		Using oOutlook As Process = Process.Start(sOutlook, "60")
+			InfraWinHelper.CreateSsrsReportFromUltraGrid(oGrid)
+			Dim oViewer As Form = Application.OpenForms.OfType(Of FSsrsReportViewerForGrids)().Single()
+			Dim texts As List(Of String) = AnswerMessageBoxes(Sub() oViewer.GetType().GetMethod("SendReportAsPDFEmail", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oViewer, Nothing), DialogResult.OK)
+			oOutlook.Kill()
+			oViewer.Dispose()
+
+			Assert.Empty(texts)
+		End Using
+		Dim sMail As String = File.ReadAllText(Directory.GetFiles(Path.GetTempPath(), "mail-*.eml").Single(Function(f) File.GetLastWriteTime(f) >= dStart))
+		Assert.Contains("Subject: PDF from TORSATRA - DGV_TEST.pdf", sMail)
+		Assert.Contains("filename=""DGV_TEST.pdf""" & vbCrLf & "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf & "JVBERi", sMail)
+		oGrid.FindForm().Dispose()
+	End Sub
+
+	<Fact>
 	Public Sub FormatDgvAndSummaries_FormatsColumnsOnBindingAndSummariesInTheirColumnsFormat()
 		Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
 		Dim counts As Integer = 0
