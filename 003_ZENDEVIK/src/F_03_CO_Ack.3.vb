@@ -51,7 +51,7 @@ Partial Public Class F_03_CO_Ack
                                                                                       D.ORDER_DATE,
                                                                                       D.emailAddress,
                                                                                       D.RdlSubfolder,
-                                                                                      D.Printer,
+                                                                                      .Printer = If(D.IsPrinterNull, "", D.Printer),
                                                                                       .SortKey = D(oSortColumnKey)}).OrderBy(Function(b) b.SortKey).ThenBy(Function(b) b.CO_ID).ToList
 
             ' The list is rebuilt with a descending sort when the grid's sort indicator reads
@@ -63,7 +63,7 @@ Partial Public Class F_03_CO_Ack
                                                                                     D.ORDER_DATE,
                                                                                     D.emailAddress,
                                                                                     D.RdlSubfolder,
-                                                                                    D.Printer,
+                                                                                    .Printer = If(D.IsPrinterNull, "", D.Printer),
                                                                                     .SortKey = D(oSortColumnKey)}).OrderByDescending(Function(b) b.SortKey).ThenBy(Function(b) b.CO_ID).ToList
 
             End If

@@ -21,6 +21,7 @@ Friend Module TestApp
     Public Sub Init()
         If oReady Then Return
         TorsatraSharedData.InitializeFoldersAndConfigDb("QUASATOR", Path.Combine(Path.GetTempPath(), "ZendevikTests_" & Guid.NewGuid().ToString("N")))
+        GetType(FPrincipal).Assembly.GetType("ZENDEVIK.Module1").GetMethod("CreatePaperlessDocumentsLastSentTableInConfigDb", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
         Dim iPort = StartErpDatabase()
 
         AppSettings = New VelviDex.Settings.AppSettingsCollections(TorsatraSharedData.MainAppFolder)
@@ -49,16 +50,17 @@ Friend Module TestApp
     End Sub
 
     ''' <summary>
-    ''' Runs the action, answering each message box it shows with its Cancel (or only) button, and
-    ''' returns the messages. Mono's message box form keeps its text in the field msgbox_text.
+    ''' Runs the action, answering each message box it shows with its Cancel (or only) button, or
+    ''' with the answer given, and returns the messages. Mono's message box form keeps its text in
+    ''' the field msgbox_text.
     ''' </summary>
-    Public Function MessagesShownBy(action As Action) As List(Of String)
+    Public Function MessagesShownBy(action As Action, Optional answer As DialogResult = DialogResult.None) As List(Of String)
         Dim oMessages As New List(Of String)
         Using oTimer As New Timer With {.Interval = 100}
             AddHandler oTimer.Tick, Sub()
                                         For Each oForm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
                                             oMessages.Add(CStr(oForm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oForm)))
-                                            oForm.Close()
+                                            If answer = DialogResult.None Then oForm.Close() Else oForm.DialogResult = answer
                                         Next
                                     End Sub
             oTimer.Start()

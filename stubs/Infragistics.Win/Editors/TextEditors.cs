@@ -57,7 +57,7 @@ namespace Infragistics.Win.UltraWinEditors
         void System.ComponentModel.ISupportInitialize.EndInit() { }
 
         private readonly AppearanceSlot appearance;
-        private int checkedIndex = -1;
+        private int checkedIndex = -1, pendingIndex = -1;
         private bool building;
         private UIElementBorderStyle borderStyle;
 
@@ -85,6 +85,8 @@ namespace Infragistics.Win.UltraWinEditors
             get { return checkedIndex; }
             set
             {
+                // The designer sets the index before it adds the items: it is kept until they are there.
+                if (Items.Count == 0 && value >= 0) { pendingIndex = value; return; }
                 if (value < -1 || value >= Items.Count) value = -1;
                 if (checkedIndex == value) return;
                 checkedIndex = value;
@@ -115,6 +117,7 @@ namespace Infragistics.Win.UltraWinEditors
         private void BuildButtons()
         {
             building = true;
+            if (pendingIndex >= 0 && pendingIndex < Items.Count) { checkedIndex = pendingIndex; pendingIndex = -1; }
             Controls.Clear();
             int x = ItemOrigin.X, y = ItemOrigin.Y;
             bool vertical = Height >= 2 * (Font.Height + 6) || Width < 120;

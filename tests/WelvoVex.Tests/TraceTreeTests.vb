@@ -1,0 +1,94 @@
+Imports Infragistics.Win.UltraWinGrid
+
+''' <summary>
+''' The forward trace tree: a received lot, issued into a work order whose output was received
+''' under another trace; and the trace fix screen running one integrity test.
+''' </summary>
+<Collection("App")>
+Public Class TraceTreeTests
+
+    <Fact>
+    Public Sub BuildTree_FollowsTheLotThroughTheWorkOrderIntoItsProducedTrace()
+        Dim oServer = StartSqlServerStandIn("trace_tree_sql")
+        Dim oDate = Today.AddDays(-3)
+        Try
+            Using oConnection As New SqlClient.SqlConnection("Data Source=" & oSERVER_NAME & ";Initial Catalog=DEMO;User ID=SYSADM;Password=SYSADM")
+                oConnection.Open()
+                Dim oInsert As New SqlClient.SqlCommand("INSERT INTO PART (ID, DESCRIPTION) VALUES ('RM-1', 'STEEL BAR'), ('FG-1', 'SHAFT');" &
+                    "INSERT INTO TRACE (ID, PART_ID, IN_QTY, OUT_QTY) VALUES ('LOT-A', 'RM-1', 10, 4), ('LOT-B', 'FG-1', 2, 0);" &
+                    "INSERT INTO WORK_ORDER (TYPE, BASE_ID, LOT_ID, SPLIT_ID, SUB_ID, PART_ID, STATUS, DESIRED_QTY, RECEIVED_QTY) VALUES ('W', 'WO-1', '1', '0', '0', 'FG-1', 'R', 2, 2);" &
+                    "INSERT INTO INVENTORY_TRANS (TRANSACTION_ID, PART_ID, TYPE, CLASS, QTY, TRANSACTION_DATE, PURC_ORDER_ID, PURC_ORDER_LINE_NO, WORKORDER_TYPE, WORKORDER_BASE_ID, WORKORDER_LOT_ID, WORKORDER_SPLIT_ID, WORKORDER_SUB_ID, OPERATION_SEQ_NO, REQ_PIECE_NO) VALUES " &
+                    "(1, 'RM-1', 'I', 'R', 10, @oDate, 'PO-1', 1, NULL, NULL, NULL, NULL, NULL, 0, 0), (2, 'RM-1', 'O', 'I', 4, @oDate, NULL, NULL, 'W', 'WO-1', '1', '0', '0', 10, 20), (3, 'FG-1', 'I', 'R', 2, @oDate, NULL, NULL, 'W', 'WO-1', '1', '0', '0', 0, 0);" &
+                    "INSERT INTO TRACE_INV_TRANS (PART_ID, TRACE_ID, TRANSACTION_ID, QTY) VALUES ('RM-1', 'LOT-A', 1, 10), ('RM-1', 'LOT-A', 2, -4), ('FG-1', 'LOT-B', 3, 2)", oConnection)
+                ' Receipts carry seq/piece 0: the tree's query reads ISNULL(OPERATION_SEQ_NO, '-') into a smallint column.
+                oInsert.Parameters.AddWithValue("@oDate", oDate)
+                oInsert.ExecuteNonQuery()
+            End Using
+
+            Using oWatcher As New MessageBoxWatcher, oForm As New FTraceTree
+                oForm.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
+                oForm.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
+                oForm.Show()
+                oWatcher.Pump()
+                oForm.TB_PART.Text = "RM-1"
+                oForm.Btn_Build_Tree.PerformClick()
+                oWatcher.Pump(300)
+
+                ' The build leaves every node expanded, so the walk in display order meets them all.
+                Dim oShown As New List(Of String)
+                Dim oNode = oForm.TREE_FORWARD.Nodes(0).NextVisibleNode
+                Do Until oNode Is Nothing
+                    oShown.Add(oNode.Level & " " & oNode.Text)
+                    oNode = oNode.NextVisibleNode
+                Loop
+                Assert.Equal({
+                    "1 Part: RM-1   Trace: LOT-A   Qty on Hand: 6.00000000",
+                    "2 Received from PO: PO-1/1   Qty: 10.0000   Trace Qty= 10.00   Trx Date: " & oDate & "   Trx Id: 1",
+                    "2 Issued to WO: WO-1/1-0 Seq# 10 Pc# 20    Trace Qty= 4.00   Trx Date: " & oDate & "   Trx Id: 2",
+                    "3 WO: WO-1/1.0 Produced part: FG-1 Trace: LOT-B - Trace Qty= 2.00 | Date: " & oDate & " | Trx: 3",
+                    "4 Part: FG-1   Trace: LOT-B   Qty on Hand: 2.00000000",
+                    "5 Received from WO: WO-1/1-0   Trace Qty= 2.00   Trx Date: " & oDate & "   Trx Id: 3"}, oShown)
+                Assert.Equal({"Tree completed"}, oWatcher.Messages)
+                oForm.Close()
+            End Using
+        Finally
+            oServer.Kill()
+            oServer.WaitForExit(5000)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TraceFix_RunTest_ShowsThePartWhoseQtyDiffersFromItsLocations()
+        Dim oServer = StartSqlServerStandIn("trace_fix_sql")
+        Try
+            Using oConnection As New SqlClient.SqlConnection("Data Source=" & oSERVER_NAME & ";Initial Catalog=DEMO;User ID=SYSADM;Password=SYSADM")
+                oConnection.Open()
+                Call New SqlClient.SqlCommand("INSERT INTO PART (ID, DESCRIPTION, STOCK_UM, QTY_ON_HAND) VALUES ('P-1', 'BOLT', 'EA', 5), ('P-2', 'NUT', 'EA', 2);" &
+                    "INSERT INTO PART_LOCATION (PART_ID, WAREHOUSE_ID, LOCATION_ID, QTY) VALUES ('P-1', 'MAIN', 'A1', 3), ('P-1', 'MAIN', 'A2', 1), ('P-2', 'MAIN', 'A1', 2)", oConnection).ExecuteNonQuery()
+            End Using
+
+            Using oWatcher As New MessageBoxWatcher, oForm As New FTraceFix
+                oForm.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
+                oForm.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
+                oForm.Show()
+                oWatcher.Pump()
+                Dim oSummary = oForm.DGV_TRACE_FIX_SUMMARY
+                oSummary.ActiveRow = oSummary.Rows.Cast(Of UltraGridRow).Single(Function(r) CShort(r.Cells("TestNumber").Value) = 10)
+                ' The grid raises ClickCellButton with the row's Run cell when its button is clicked.
+                GetType(FTraceFix).GetMethod("DGV_SUMMARY_ClickCellButton", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oForm, {oSummary, New CellEventArgs(oSummary.ActiveRow.Cells("btnRunQuery"))})
+
+                Dim oDetails = oForm.DGV_TRACEFIX_DETAILS
+                Assert.Equal("Qty MisMatch Between Part and Part Location (1)", oDetails.Text)
+                Dim oRow = oDetails.Rows.Cast(Of UltraGridRow).Single()
+                Assert.Equal("P-1", oRow.Cells("Part").Value)
+                Assert.Equal(5D, CDec(oRow.Cells("Qty On Hand").Value))
+                Assert.Equal(4D, CDec(oRow.Cells("Tot Qty From Loc").Value))
+                oForm.Close()
+                Assert.Empty(oWatcher.Messages)
+            End Using
+        Finally
+            oServer.Kill()
+            oServer.WaitForExit(5000)
+        End Try
+    End Sub
+End Class
