@@ -29,7 +29,7 @@ Partial Public Class FReportBuilder
             ' Rows of type "G" never appear in this tree, and children are ordered by account ID.
             For Each row In oFinBoardHelper.AccountTable _
                 .Select(Function(r) New With {r.ID, r.PARENT_ACCT_ID, r.TYPE}) _
-                .Where(Function(a) (a.PARENT_ACCT_ID = oFATHER_ID Or a.ID = oFATHER_ID) And a.TYPE <> "G") _
+                .Where(Function(a) a.PARENT_ACCT_ID = oFATHER_ID And a.TYPE <> "G") _
                 .OrderBy(Function(a) a.ID)
 
                 Dim oNEW_NODE As New MyTreeNode

@@ -8,21 +8,6 @@ Public Class AnalysisTests
         Me.oFixture = oFixture
     End Sub
 
-    ''' <summary>
-    ''' Clicks the ribbon tool of the form as the user does, then runs the message loop until
-    ''' the condition holds (the form's refresh runs on workers).
-    ''' </summary>
-    Private Shared Function ClickTool(oForm As Form, sKey As String, oDone As Func(Of Boolean)) As List(Of String)
-        Return ProgramFixture.AnswerMessageBoxes(Sub()
-                                                     oForm.Controls.Find("Ribbon", True).Cast(Of MenuStrip).Single().Items.Cast(Of ToolStripMenuItem).SelectMany(Function(t) t.DropDownItems.Cast(Of ToolStripItem)).First(Function(i) i.Name = sKey).PerformClick()
-                                                     Dim oUntil = Now.AddSeconds(20)
-                                                     Do Until oDone() OrElse Now > oUntil
-                                                         Application.DoEvents()
-                                                         Threading.Thread.Sleep(20)
-                                                     Loop
-                                                 End Sub)
-    End Function
-
     <Fact>
     Public Sub CashAnalysis_ShowsTheBankAccountsPaymentsAndReceipts_ByPostingOrClearingDate()
         oFixture.RunSql("ERPDB", "INSERT INTO BANK_ACCOUNT (ID, DESCRIPTION) VALUES ('BK1', 'Main bank'), ('BK2', 'Other bank')",
@@ -41,7 +26,7 @@ Public Class AnalysisTests
                 oForm.CHK_INCLUDE_UNCLEARED_CHEQUES.Checked = True
                 oForm.CAL_START.Value = New Date(2024, 1, 1)
                 oForm.CAL_END.Value = New Date(2024, 1, 31)
-                Dim oMessages = ClickTool(oForm, "Refresh", Function() oReceipts.Text = "Cash Receipts (2)")
+                Dim oMessages = ProgramFixture.ClickTool(oForm, "Refresh", Function() oReceipts.Text = "Cash Receipts (2)")
 
                 Assert.True(oMessages.Count = 0, String.Join(" | ", oMessages))
                 Assert.Equal({"Acme", "Beta"}, oForm.DGV_CASH_DISBURSEMENTS.Rows.Select(Function(r) CStr(r.Cells("VendorName").Value)).OrderBy(Function(s) s))
@@ -54,7 +39,7 @@ Public Class AnalysisTests
                 oForm.CHK_INCLUDE_UNCLEARED_CHEQUES.Checked = False
                 oForm.CAL_START.Value = New Date(2024, 2, 1)
                 oForm.CAL_END.Value = New Date(2024, 2, 28)
-                ClickTool(oForm, "Refresh", Function() oReceipts.Text = "Cash Receipts (1)")
+                ProgramFixture.ClickTool(oForm, "Refresh", Function() oReceipts.Text = "Cash Receipts (1)")
 
                 Assert.Equal("Acme", oForm.DGV_CASH_DISBURSEMENTS.Rows.Single().Cells("VendorName").Value)
                 Assert.Equal("$250.00", oForm.DGV_CASH_RECEIPTS.Rows.SummaryValues("SumCheckAmount").SummaryText)
@@ -77,7 +62,7 @@ Public Class AnalysisTests
                                                                   oForm.Show()
                                                                   oForm.CMBO_DATABASES.Text = "ERPDB"
                                                               End Sub)
-            oMessages.AddRange(ClickTool(oForm, "Refresh", Function() oForm.DGV_BACKLOG.Rows.Count > 0))
+            oMessages.AddRange(ProgramFixture.ClickTool(oForm, "Refresh", Function() oForm.DGV_BACKLOG.Rows.Count > 0))
 
             Assert.True(oMessages.Count = 0, String.Join(" | ", oMessages))
             Dim oRows = oForm.DGV_BACKLOG.Rows.OrderBy(Function(r) CStr(r.Cells("CUST_ORDER_ID").Value)).ToList()

@@ -84,12 +84,40 @@ Public Class ProgramFixture
         End SyncLock
     End Function
 
+    ''' <summary>
+    ''' Clicks the ribbon tool of the form as the user does, then runs the message loop until
+    ''' the condition holds (the form's refresh runs on workers).
+    ''' </summary>
+    Public Shared Function ClickTool(oForm As Form, sKey As String, oDone As Func(Of Boolean)) As List(Of String)
+        Return AnswerMessageBoxes(Sub()
+                                      oForm.Controls.Find("Ribbon", True).Cast(Of MenuStrip).Single().Items.Cast(Of ToolStripMenuItem).SelectMany(Function(t) t.DropDownItems.Cast(Of ToolStripItem)).First(Function(i) i.Name = sKey).PerformClick()
+                                      Dim oUntil = Now.AddSeconds(20)
+                                      Do Until oDone() OrElse Now > oUntil
+                                          Application.DoEvents()
+                                          Threading.Thread.Sleep(20)
+                                      Loop
+                                  End Sub)
+    End Function
+
+    ''' <summary>
+    ''' The same, answering the message boxes with the given button (e.g. Yes) instead of Cancel.
+    ''' </summary>
+    Public Shared Function AnswerMessageBoxes(ByVal oButton As DialogResult, ByVal oJob As Action) As List(Of String)
+        oAnswer = oButton
+        Try
+            Return AnswerMessageBoxes(oJob)
+        Finally
+            oAnswer = DialogResult.Cancel
+        End Try
+    End Function
+
     Private Shared ReadOnly oMessages As New List(Of String)
     Private Shared oCancelling As String() = {}
+    Private Shared oAnswer As DialogResult = DialogResult.Cancel
 
     ''' <summary>
     ''' Answers message boxes on any thread (the program's workers show some of their own) for the
-    ''' whole test run: each gets Cancel through its own thread's message queue.
+    ''' whole test run: each gets Cancel (or the answer asked for) through its own thread's message queue.
     ''' </summary>
     Private Shared ReadOnly oAnswering As New Threading.Timer(Sub()
                                                                    Dim oForms As Form()
@@ -108,7 +136,7 @@ Public Class ProgramFixture
                                                                            Continue For
                                                                        End If
                                                                        f.Tag = "answered"
-                                                                       f.BeginInvoke(Sub() f.DialogResult = DialogResult.Cancel)
+                                                                       f.BeginInvoke(Sub() f.DialogResult = If(f.GetType().Name = "MessageBoxForm", oAnswer, DialogResult.Cancel))
                                                                    Next
                                                                End Sub, Nothing, 200, 200)
 

@@ -392,6 +392,7 @@ namespace Infragistics.Win.UltraWinGrid
             if (a.Cancel) return null;
             var item = bindingSource.AddNew();
             var row = dataRows.FirstOrDefault(r => ReferenceEquals(r.ListObject, item) || Equals(UltraGridRow.ItemKey(r.ListObject), UltraGridRow.ItemKey(item)));
+            if (row != null) foreach (var c in Band0.Columns.List.Where(c => c.DefaultCellValue != null && c.Property != null)) row.SetValue(c, c.DefaultCellValue);
             if (row != null) { ActivateRow(row); AfterRowInsert?.Invoke(this, new RowEventArgs(row)); }
             return row;
         }
@@ -1031,7 +1032,7 @@ namespace Infragistics.Win.UltraWinGrid
             View.DragOver += (s, e) => OnDragOver(e);
             View.DragDrop += (s, e) => OnDragDrop(e);
             View.DragLeave += (s, e) => OnDragLeave(e);
-            View.Leave += (s, e) => { if (ExitEditModeOnLeave && View.IsCurrentCellInEditMode) View.EndEdit(); };
+            View.Leave += (s, e) => { if (ExitEditModeOnLeave && View.IsCurrentCellInEditMode) View.EndEdit(); try { bindingSource?.EndEdit(); } catch (Exception) { } };
         }
 
         private Point dragStart;
