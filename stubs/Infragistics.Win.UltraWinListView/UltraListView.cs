@@ -54,7 +54,7 @@ namespace Infragistics.Win.UltraWinListView
         public void Clear()
         {
             list.Clear();
-            owner.Items.Clear();
+            ((ListView)owner).Items.Clear();
             owner.SmallImageList?.Images.Clear();
         }
 

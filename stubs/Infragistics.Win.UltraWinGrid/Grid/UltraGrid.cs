@@ -383,6 +383,13 @@ namespace Infragistics.Win.UltraWinGrid
             return dataRows.Select(r => r.GetValue(column));
         }
 
+        /// <summary>A closed grid stops following its list, which may outlive the form (the program's settings lists).</summary>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing && bindingSource != null) { binding = true; bindingSource.ListChanged -= OnListChanged; View.DataSource = null; bindingSource = null; }
+            base.Dispose(disposing);
+        }
+
         /// <summary>Adds a new item to the bound list and activates its row.</summary>
         internal UltraGridRow AddNewRow()
         {
