@@ -1,0 +1,124 @@
+using System;
+using System.Collections.Generic;
+using System.ComponentModel;
+using System.Linq;
+using System.Reflection;
+using System.Threading.Tasks;
+using System.Windows.Forms;
+using BMScommon.Models.MonthEnd;
+using BrariTra.Services;
+using BrariTra.UI;
+using Xunit;
+
+// The classes share one static TorsatraSharedData; its set-once initialization must not run in two classes at once.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+namespace BrariTra.Tests
+{
+    /// <summary>The month-end jobs of the module's own screens: the team, the master list and the copy to another site.</summary>
+    public class JobsTests : IClassFixture<ConfigDbFixture>
+    {
+        private const BindingFlags Private = BindingFlags.NonPublic | BindingFlags.Instance;
+
+        private static object Call(object form, string method, params object[] args) => form.GetType().GetMethod(method, Private).Invoke(form, args);
+
+        private static T Field<T>(object form, string name) => (T)form.GetType().GetField(name, Private).GetValue(form);
+
+        /// <summary>FMonthEnd as its selectors leave it: a database, site and period, and that period's tasks loaded.</summary>
+        private static FMonthEnd MonthEndOn(string database, string site, int year, int month, List<MonthEndTask> tasks)
+        {
+            var form = new FMonthEnd();
+            foreach (var (name, value) in new (string, object)[] { ("currentDatabase", database), ("currentSiteId", site), ("currentYear", year), ("currentMonth", month), ("myCurrentMonthTasks", new BindingList<MonthEndTask>(tasks)) })
+                typeof(FMonthEnd).GetField(name, Private).SetValue(form, value);
+            return form;
+        }
+
+        /// <summary>Runs the action, closing each message box it shows, and returns their texts.</summary>
+        private static List<string> MessagesShownBy(Action action)
+        {
+            var messages = new List<string>();
+            using (var timer = new Timer { Interval = 100 })
+            {
+                timer.Tick += (s, e) =>
+                {
+                    foreach (var box in Application.OpenForms.Cast<Form>().Where(f => f.GetType().Name == "MessageBoxForm").ToList())
+                    {
+                        messages.Add((string)box.GetType().GetField("msgbox_text", Private).GetValue(box));
+                        box.Close();
+                    }
+                };
+                timer.Start();
+                action();
+            }
+            return messages;
+        }
+
+        [Fact]
+        public void Team_PickedFromTheErpUsersIsSavedForTheDatabaseAndSite()
+        {
+            var db = Guid.NewGuid().ToString("N");
+            SqliteDataAccess.SaveTeam(db, "S1", new Team { new TeamMember { Name = "ANN" } });
+            using (var form = new FTeam { currentDatabase = db, currentSiteId = "S1", myTeam = SqliteDataAccess.GetTeam(db, "S1"), VisualUsers = new List<string> { "CAT", "ANN", "BOB" } })
+            {
+                form.Show();
+                var users = Field<ListBox>(form, "LstUsers");
+                Assert.Equal(new[] { "BOB", "CAT" }, users.Items.Cast<string>());
+                users.ClearSelected();
+                users.SetSelected(1, true);
+                Call(form, "btnAdd_Click", null, EventArgs.Empty);
+                Call(form, "btnSave_Click", null, EventArgs.Empty);
+            }
+
+            Assert.Equal(new[] { "ANN", "CAT" }, SqliteDataAccess.GetTeam(db, "S1").Select(m => m.Name).OrderBy(n => n));
+            Assert.Empty(SqliteDataAccess.GetTeam(db, "S2"));
+        }
+
+        [Fact]
+        public async Task MasterTasks_AreEditedInPlaceAndAllAddedToTheCurrentPeriodAfterItsLastSequence()
+        {
+            SqliteDataAccess.SaveMasterTask(new MonthEndMasterTask { Sequence = 2, Area = "GL", Name = "J10 Close GL", Summary = "Post" });
+            SqliteDataAccess.SaveMasterTask(new MonthEndMasterTask { Sequence = 1, Name = "J10 Count stock" });
+            var db = Guid.NewGuid().ToString("N");
+            using (var form = MonthEndOn(db, "S1", 2024, 5, new List<MonthEndTask> { new MonthEndTask { Database = db, SiteId = "S1", Year = 2024, Month = 5, Sequence = 40, Name = "Own task" } }))
+            {
+                await (Task)Call(form, "Step_01_GetMasterListAsync");
+                var master = Field<BindingList<MonthEndMasterTask>>(form, "myMonthEndMasterTasks").Where(m => m.Name.StartsWith("J10")).ToList();
+                Assert.Equal(new[] { "J10 Count stock", "J10 Close GL" }, master.Select(m => m.Name));
+                master[1].Summary = "Post and lock";
+
+                Call(form, "btnAddAllMasterTasksToCurrentPeriod_Click", null, EventArgs.Empty);
+
+                var added = Field<BindingList<MonthEndTask>>(form, "myCurrentMonthTasks").Where(t => t.Name.StartsWith("J10")).ToList();
+                Assert.Equal(new[] { ("J10 Count stock", 50, ""), ("J10 Close GL", 60, "GL") }, added.Select(t => (t.Name, t.Sequence, t.Area)));
+                Assert.All(added, t => Assert.Equal((db, "S1", 2024, 5, "Not Started"), (t.Database, t.SiteId, t.Year, t.Month, t.TaskProgress)));
+            }
+            Assert.Equal("Post and lock", (await SqliteDataAccess.GetDefinitionFromMasterTasksAsync()).Single(m => m.Name == "J10 Close GL").Summary);
+        }
+
+        [Fact]
+        public async Task CopyToAnotherSite_SavesThePeriodsTasksUnderTheTargetSiteNotStarted()
+        {
+            var db = Guid.NewGuid().ToString("N");
+            SqliteDataAccess.SaveMonthEndTasksChanges(new List<MonthEndTask>
+            {
+                new MonthEndTask { Database = db, SiteId = "S1", Year = 2024, Month = 6, Sequence = 10, Name = "Reconcile", TaskProgress = "Done", Assignee = "ANN", ScheduledStartDate = new DateTime(2024, 6, 3) },
+                new MonthEndTask { Database = db, SiteId = "S1", Year = 2024, Month = 6, Sequence = 20, Name = "Accrue", TaskProgress = "In Progress" },
+            });
+            var tasks = await SqliteDataAccess.GetMonthEndTasks(db, "S1", 2024, 6);
+            List<string> messages;
+            using (var form = MonthEndOn(db, "S1", 2024, 6, tasks))
+            {
+                Field<Control>(form, "CMBO_SITE").Text = "S1";
+                Field<Control>(form, "ComboCopyToSite").Text = "S2";
+
+                messages = MessagesShownBy(() => Call(form, "btnCopyToSiteConfirmation_Click", null, EventArgs.Empty));
+            }
+
+            Assert.Contains("Tasks copied to Site S2", messages);
+            var copies = await SqliteDataAccess.GetMonthEndTasks(db, "S2", 2024, 6);
+            Assert.Equal(new[] { ("Reconcile", "Not Started", (DateTime?)new DateTime(2024, 6, 3)), ("Accrue", "Not Started", null) }, copies.Select(t => (t.Name, t.TaskProgress, t.ScheduledStartDate)));
+            Assert.Equal("ANN", copies[0].Assignee);
+            Assert.Equal(new[] { "Done", "In Progress" }, (await SqliteDataAccess.GetMonthEndTasks(db, "S1", 2024, 6)).Select(t => t.TaskProgress));
+        }
+    }
+}
