@@ -1,10 +1,5 @@
-using System;
 using System.Data.SqlClient;
-using System.Diagnostics;
-using System.IO;
 using System.Linq;
-using System.Net;
-using System.Net.Sockets;
 using Graphs.BusinessLayer.Common;
 using Graphs.BusinessLayer.Enums;
 using Graphs.BusinessLayer.ViewModels;
@@ -14,63 +9,45 @@ namespace Graphs.Tests
 {
     /// <summary>
     /// The work-order tree FWIP opens in FDiagram, built by the diagram's view model from the ERP
-    /// database stand-in (stubs/SqlServer) on a free port.
+    /// database stand-in (stubs/SqlServer).
     /// </summary>
-    public class WoTreeBuilderTests
+    public class WoTreeBuilderTests : IClassFixture<SqlServer.Tests.ServerFixture>
     {
+        private readonly string cstring;
+
+        public WoTreeBuilderTests(SqlServer.Tests.ServerFixture server) => cstring = server.ConnectionString("ERP");
+
         [Fact]
         public void BuildWoTree_HangsOperationUnderHeaderAndRequirementUnderOperation()
         {
-            var l = new TcpListener(IPAddress.Loopback, 0);
-            l.Start();
-            int port = ((IPEndPoint)l.LocalEndpoint).Port;
-            l.Stop();
-            string dll = "";
-            for (var d = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory); !File.Exists(dll); d = d.Parent)
-                dll = Path.Combine(d.FullName, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServer.dll");
-            string data = Path.Combine(Path.GetTempPath(), "GraphsTests_" + Guid.NewGuid().ToString("N"));
-            using (var server = Process.Start(new ProcessStartInfo("dotnet", $"\"{dll}\" --port {port} --data \"{data}\"") { UseShellExecute = false, RedirectStandardOutput = true }))
+            using (var c = new SqlConnection(cstring))
             {
-                try
-                {
-                    Assert.Contains("listening", server.StandardOutput.ReadLine());
-                    string cstring = $"Data Source=127.0.0.1,{port};Initial Catalog=ERP;User ID=SYSADM;Password=SYSADM";
-                    using (var c = new SqlConnection(cstring))
-                    {
-                        c.Open();
-                        new SqlCommand(@"INSERT INTO WORK_ORDER (TYPE, BASE_ID, LOT_ID, SPLIT_ID, SUB_ID) VALUES ('W', '02006', '1', '0', '0');
+                c.Open();
+                new SqlCommand(@"INSERT INTO WORK_ORDER (TYPE, BASE_ID, LOT_ID, SPLIT_ID, SUB_ID) VALUES ('W', '02006', '1', '0', '0');
 INSERT INTO OPERATION (WORKORDER_TYPE, WORKORDER_BASE_ID, WORKORDER_LOT_ID, WORKORDER_SPLIT_ID, WORKORDER_SUB_ID, SEQUENCE_NO, RESOURCE_ID) VALUES ('W', '02006', '1', '0', '0', 10, 'LATHE');
 INSERT INTO REQUIREMENT (WORKORDER_TYPE, WORKORDER_BASE_ID, WORKORDER_LOT_ID, WORKORDER_SPLIT_ID, WORKORDER_SUB_ID, OPERATION_SEQ_NO, PIECE_NO, PART_ID) VALUES ('W', '02006', '1', '0', '0', 10, 1, 'BOLT');
 INSERT INTO LABOR_TICKET (WORKORDER_TYPE, WORKORDER_BASE_ID, WORKORDER_LOT_ID, WORKORDER_SPLIT_ID, WORKORDER_SUB_ID, OPERATION_SEQ_NO) VALUES ('W', '02006', '1', '0', '0', 10)", c).ExecuteNonQuery();
-                    }
-
-                    // As FWIP's diagram button sets up the root for the selected work order.
-                    var root = new TorsatraTreeModelNodeData { NodeType = NodeType.WorkOrderHeader };
-                    root.Info.BaseId = "02006";
-                    root.Info.LotId = "1";
-                    root.Info.SpliId = "0";
-                    root.Info.SubId = "0";
-                    root.FixText();
-                    var vm = new GoXamDiagramViewModel { ConnectionStringSysadmSql = cstring };
-                    vm.BuildWoTree(ref root);
-
-                    var nodes = vm.AllNodesForGoXam.ToList();
-                    Assert.Equal(new[] { NodeType.WorkOrderHeader, NodeType.WorkOrderHeader, NodeType.Operation, NodeType.Requirement }, nodes.Select(n => n.NodeType).ToArray());
-                    Assert.Equal(new[] { "1" }, root.ChildKeys);
-                    Assert.Equal(new[] { "2" }, nodes[1].ChildKeys);
-                    Assert.Equal(new[] { "3" }, nodes[2].ChildKeys);
-                    Assert.Equal("WO: 02006/1\r\nOperation: 10 - LATHE", nodes[2].Text);
-                    Assert.True(nodes[2].Info.HasLabor);
-                    Assert.Equal("WO: 02006/1\r\nPiece: 1\r\nPart Id: BOLT", nodes[3].Text);
-                    Assert.Equal(3, vm.TotalNodesAnalyzed);
-                }
-                finally
-                {
-                    server.Kill();
-                    server.WaitForExit();
-                    Directory.Delete(data, true);
-                }
             }
+
+            // As FWIP's diagram button sets up the root for the selected work order.
+            var root = new TorsatraTreeModelNodeData { NodeType = NodeType.WorkOrderHeader };
+            root.Info.BaseId = "02006";
+            root.Info.LotId = "1";
+            root.Info.SpliId = "0";
+            root.Info.SubId = "0";
+            root.FixText();
+            var vm = new GoXamDiagramViewModel { ConnectionStringSysadmSql = cstring };
+            vm.BuildWoTree(ref root);
+
+            var nodes = vm.AllNodesForGoXam.ToList();
+            Assert.Equal(new[] { NodeType.WorkOrderHeader, NodeType.WorkOrderHeader, NodeType.Operation, NodeType.Requirement }, nodes.Select(n => n.NodeType).ToArray());
+            Assert.Equal(new[] { "1" }, root.ChildKeys);
+            Assert.Equal(new[] { "2" }, nodes[1].ChildKeys);
+            Assert.Equal(new[] { "3" }, nodes[2].ChildKeys);
+            Assert.Equal("WO: 02006/1\r\nOperation: 10 - LATHE", nodes[2].Text);
+            Assert.True(nodes[2].Info.HasLabor);
+            Assert.Equal("WO: 02006/1\r\nPiece: 1\r\nPart Id: BOLT", nodes[3].Text);
+            Assert.Equal(3, vm.TotalNodesAnalyzed);
         }
     }
 }

@@ -54,10 +54,7 @@ Public Class DocumentsTests
             .AttachPdfFile = True
             .KeepEmailsOpen = True
         End With
-        ' The program asks for a running Outlook; here a process of that name stands for it.
-        Dim sOutlook = Path.Combine(BMScommon.TorsatraSharedData.MainAppFolder, "Outlook")
-        File.Copy("/bin/sleep", sOutlook, True)
-        Using oOutlook = Process.Start(sOutlook, "60"), oForm As New F_01_Invoices
+        Using oOutlook = StartOutlook(), oForm As New F_01_Invoices
             Dim dStart = Date.Now
             Dim oMessages = MessagesShownBy(Sub()
                                                 oForm.Show()

@@ -31,11 +31,8 @@ Public Class NotificationsTests
         ' Vendor contacts for documents are read from a database of version 653 on.
         Dim iDbVersion = AppSettings.MainAppSettingsNotInGrid.DbVersion
         AppSettings.MainAppSettingsNotInGrid.DbVersion = 800
-        ' The program asks for a running Outlook; here a process of that name stands for it.
-        Dim sOutlook = Path.Combine(BMScommon.TorsatraSharedData.MainAppFolder, "Outlook")
-        File.Copy("/bin/sleep", sOutlook, True)
         Try
-            Using oOutlook = Process.Start(sOutlook, "60"), oForm As New F_05_PaymentNotifications
+            Using oOutlook = StartOutlook(), oForm As New F_05_PaymentNotifications
                 Dim bSettings = {oForm.CHK_GENERATE_EMAIL_WITH_ATTACHMENT.Checked, oForm.CHK_FilterValidFileNamesOnly.Checked} ' user settings, put back below
                 Dim dStart = Date.Now
                 Dim oMessages = MessagesShownBy(Sub()

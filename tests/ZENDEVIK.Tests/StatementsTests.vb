@@ -75,10 +75,7 @@ Public Class StatementsTests
             .AttachPdfFile = True
             .KeepEmailsOpen = True
         End With
-        ' The program asks for a running Outlook; here a process of that name stands for it.
-        Dim sOutlook = Path.Combine(BMScommon.TorsatraSharedData.MainAppFolder, "Outlook")
-        File.Copy("/bin/sleep", sOutlook, True)
-        Using oOutlook = Process.Start(sOutlook, "60"), oForm As New F_14_DunningLetters
+        Using oOutlook = StartOutlook(), oForm As New F_14_DunningLetters
             Dim oMessages = MessagesShownBy(Sub()
                                                 oForm.Show()
                                                 oForm.CHK_ALL_CUSTOMERS.Checked = True

@@ -70,6 +70,15 @@ Friend Module TestApp
     End Function
 
     ''' <summary>
+    ''' The program asks for a running Outlook before it mails; a process of that name stands for it.
+    ''' </summary>
+    Public Function StartOutlook() As Process
+        Dim sOutlook = Path.Combine(TorsatraSharedData.MainAppFolder, "Outlook")
+        File.Copy("/bin/sleep", sOutlook, True)
+        Return Process.Start(sOutlook, "60")
+    End Function
+
+    ''' <summary>
     ''' Calls a private member of a form, as its buttons do.
     ''' </summary>
     Public Function CallPrivate(oTarget As Object, sName As String, ParamArray args() As Object) As Object
