@@ -432,7 +432,15 @@ namespace SqlServerStandIn
             string sql;
             switch (name)
             {
-                case "ISNULL": sql = "ifnull(" + Expr(p[0], sc, out t) + ", " + Expr(p[1], sc, out var t1) + ")"; t ??= t1; break;
+                case "ISNULL":
+                    {
+                        // The result has the first argument's type: the second is converted to it (as CAST does).
+                        var a = Expr(p[0], sc, out t);
+                        var b = Expr(p[1], sc, out var t1);
+                        sql = "ifnull(" + a + ", " + (t == null || p[1] is NullLiteral ? b : To(t, b, t1, "0")) + ")";
+                        t ??= t1;
+                        break;
+                    }
                 case "GETDATE": t = TType.DateTime; sql = "tsql_getdate()"; break;
                 case "DATEADD": t = TType.DateTime; sql = "tsql_dateadd(" + Part(p[0]) + ", " + Arg(f, 1, sc) + ", " + Arg(f, 2, sc) + ")"; break;
                 case "DATEDIFF": t = TType.Int; sql = "tsql_datediff(" + Part(p[0]) + ", " + Arg(f, 1, sc) + ", " + Arg(f, 2, sc) + ")"; break;
@@ -496,8 +504,14 @@ namespace SqlServerStandIn
         string Convert(DataTypeReference dt, ScalarExpression arg, ScalarExpression style, Scope sc, out TType t)
         {
             t = Type(dt);
+            if (t.IsString && !(dt is ParameterizedDataTypeReference pd && pd.Parameters.Count > 0)) t = t with { Len = 30 };
             var x = Expr(arg, sc, out var src);
-            var st = style == null ? "0" : Expr(style, sc, out _);
+            return To(t, x, src, style == null ? "0" : Expr(style, sc, out _));
+        }
+
+        // x, of type src, converted to t with the style st.
+        static string To(TType t, string x, TType src, string st)
+        {
             switch (t.Name)
             {
                 case "int": case "bigint": case "smallint": case "tinyint": return "CAST(" + x + " AS INTEGER)";
@@ -510,7 +524,6 @@ namespace SqlServerStandIn
                 case "varbinary": return "CAST(" + x + " AS BLOB)";
                 default:
                     {
-                        if (!(dt is ParameterizedDataTypeReference pd && pd.Parameters.Count > 0)) t = t with { Len = 30 };
                         int len = Math.Max(t.Len, 0);
                         var srcName = src == null ? "" : src.Name == "decimal" ? $"decimal({src.Prec},{src.Scale})" : src.Name;
                         return "tsql_tostr(" + x + ", '" + srcName + "', " + len + ", " + st + ")";

@@ -841,6 +841,32 @@ CREATE TABLE PURC_ORDER_LINE (
     USER_9 nvarchar(80) NULL
 );
 
+CREATE TABLE QUOTE (
+    CONTACT_PHONE nvarchar(20) NULL,
+    CREATE_DATE datetime NULL,
+    CURRENCY_ID nvarchar(15) NULL,
+    CUSTOMER_ID varchar(15) NULL,
+    EXPECTED_WIN_DATE datetime NULL,
+    EXPIRATION_DATE datetime NULL,
+    FOLLOWUP_DATE datetime NULL,
+    ID nvarchar(15) NULL,
+    NAME nvarchar(50) NULL,
+    QUOTE_DATE datetime NULL,
+    SITE_ID nvarchar(15) NULL,
+    STATUS nvarchar(1) NULL,
+    USER_1 nvarchar(80) NULL,
+    USER_10 nvarchar(80) NULL,
+    USER_2 nvarchar(80) NULL,
+    USER_3 nvarchar(80) NULL,
+    USER_4 nvarchar(80) NULL,
+    USER_5 nvarchar(80) NULL,
+    USER_6 nvarchar(80) NULL,
+    USER_7 nvarchar(80) NULL,
+    USER_8 nvarchar(80) NULL,
+    USER_9 nvarchar(80) NULL,
+    USER_ID nvarchar(20) NULL
+);
+
 CREATE TABLE RECEIVABLE (
     CREATE_DATE datetime NULL,
     CURRENCY_ID nvarchar(30) NULL,
@@ -975,6 +1001,26 @@ CREATE TABLE REVENUE_DIST (
     POSTING_STATUS nchar(1) NULL,
     PROJECT_ID nvarchar(30) NULL,
     SITE_ID nvarchar(15) NULL
+);
+
+CREATE TABLE RMA (
+    CREATE_DATE datetime NULL,
+    CUSTOMER_ID varchar(15) NULL,
+    CUSTOMER_PO_REF nvarchar(40) NULL,
+    ID nvarchar(15) NULL,
+    IS_WARRANTY nvarchar(1) NULL,
+    LAST_RECEIVED_DATE datetime NULL,
+    LAST_SHIPPED_DATE datetime NULL,
+    NEW_CUST_ORDER_ID nvarchar(15) NULL,
+    ORG_CUST_ORDER_ID nvarchar(15) NULL,
+    PACKLIST_ID nvarchar(15) NULL,
+    RETURN_REASON_CODE nvarchar(15) NULL,
+    RETURN_TO_ORIG nvarchar(1) NULL,
+    SHIP_FROM_ORIG nvarchar(1) NULL,
+    SHIP_IMMEDIATE nvarchar(1) NULL,
+    SITE_ID nvarchar(15) NULL,
+    STATUS nvarchar(1) NULL,
+    TYPE nvarchar(1) NULL
 );
 
 CREATE TABLE sec_user (

@@ -139,6 +139,20 @@ namespace SqlServer.Tests
             }
         }
 
+        // ISNULL has the type of its first argument: on a NULL smallint column, '-' is converted to smallint (0).
+        [Fact]
+        public void IsNullTakesTheTypeOfItsFirstArgument()
+        {
+            using (var c = Open("ISNULL"))
+            {
+                Exec(c, "INSERT INTO INVENTORY_TRANS (TRANSACTION_ID, PART_ID, TYPE, QTY, OPERATION_SEQ_NO) VALUES (1, 'A', 'I', 1, NULL)");
+                var t = new DataTable();
+                new SqlDataAdapter("SELECT ISNULL(OPERATION_SEQ_NO, '-') AS OPERATION_SEQ_NO FROM INVENTORY_TRANS", c).Fill(t);
+                Assert.Equal(typeof(short), t.Columns[0].DataType);
+                Assert.Equal((short)0, Assert.Single(t.Rows.Cast<DataRow>())[0]);
+            }
+        }
+
         // 001's inventory valuation (FInventoryBackdated), its query as the program holds it: an 'I' row adds its
         // QTY and costs, any other subtracts its QTY and the costs INV_TRANS_DIST gives it; rows after the date are left out.
         [Fact]

@@ -20,7 +20,6 @@ Public Class TraceTreeTests
                     "INSERT INTO INVENTORY_TRANS (TRANSACTION_ID, PART_ID, TYPE, CLASS, QTY, TRANSACTION_DATE, PURC_ORDER_ID, PURC_ORDER_LINE_NO, WORKORDER_TYPE, WORKORDER_BASE_ID, WORKORDER_LOT_ID, WORKORDER_SPLIT_ID, WORKORDER_SUB_ID, OPERATION_SEQ_NO, REQ_PIECE_NO) VALUES " &
                     "(1, 'RM-1', 'I', 'R', 10, @oDate, 'PO-1', 1, NULL, NULL, NULL, NULL, NULL, 0, 0), (2, 'RM-1', 'O', 'I', 4, @oDate, NULL, NULL, 'W', 'WO-1', '1', '0', '0', 10, 20), (3, 'FG-1', 'I', 'R', 2, @oDate, NULL, NULL, 'W', 'WO-1', '1', '0', '0', 0, 0);" &
                     "INSERT INTO TRACE_INV_TRANS (PART_ID, TRACE_ID, TRANSACTION_ID, QTY) VALUES ('RM-1', 'LOT-A', 1, 10), ('RM-1', 'LOT-A', 2, -4), ('FG-1', 'LOT-B', 3, 2)", oConnection)
-                ' Receipts carry seq/piece 0: the tree's query reads ISNULL(OPERATION_SEQ_NO, '-') into a smallint column.
                 oInsert.Parameters.AddWithValue("@oDate", oDate)
                 oInsert.ExecuteNonQuery()
             End Using
