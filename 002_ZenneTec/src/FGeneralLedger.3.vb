@@ -281,6 +281,7 @@ Partial Public Class FGeneralLedger
                             oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
                         Case "Purchasing"
                             RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\PO Details.rdl"
+                            oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
                         Case "General Journal"
                             RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\GJ Details.rdl"
                             oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")

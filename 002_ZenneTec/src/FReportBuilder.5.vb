@@ -21,9 +21,9 @@ Partial Public Class FReportBuilder
             'Load the grid with Distinct Account Groups On the right grid
             Dim ThisDatabase As String
 
-            ' With sharing across databases on, groups are listed under the "*" key instead of the
+            ' With sharing across databases on, groups are listed under the "All" key instead of the
             ' selected database.
-            If AppSettings.FinBoardSettings.FinBoardShareReporstAndAccGroupsAcrossDb Then ThisDatabase = "*" Else ThisDatabase = CMBO_DATABASES.Value
+            If AppSettings.FinBoardSettings.FinBoardShareReporstAndAccGroupsAcrossDb Then ThisDatabase = "All" Else ThisDatabase = CMBO_DATABASES.Value
 
             ' This gives one row per group, and Count is the number of account rows in it. For
             ' example, a group saved with 3 accounts has 3 table rows, so it shows Count = 3.

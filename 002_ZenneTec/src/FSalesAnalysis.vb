@@ -135,8 +135,12 @@ WHERE        (NOT (CUSTOMER_ORDER.STATUS LIKE 'X')) AND (NOT (CUSTOMER_ORDER.STA
                 End Try
 
             Case "BtnLoadView"
+                Dim oFSmartView As New FSmartViewsCommon() With {.oLOAD_or_SAVE = "Load", .oDGV = DGV_BACKLOG}
+                oFSmartView.ShowDialog()
 
             Case "BtnSaveView"
+                Dim oFSmartView As New FSmartViewsCommon() With {.oLOAD_or_SAVE = "Save", .oDGV = DGV_BACKLOG}
+                oFSmartView.ShowDialog()
 
             Case "BtnResetGPDetailsGridLayout"
                 ' The flag is set before Close so it is already in place while the window shuts

@@ -98,6 +98,9 @@ Module Module1
             Application.SetCompatibleTextRenderingDefault(False)
 
             BMScommon.TorsatraSharedData.InitializeFoldersAndConfigDb("EBD", IO.Path.GetFullPath("D:\Ficticious V drive\DotNetApps\TORSATRA-EBOARD"))
+            Using oThemeStream = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(oThemeStreamResourceName)
+                Infragistics.Win.AppStyling.StyleManager.Load(oThemeStream)
+            End Using
 
             Dim oAddOnManager As New TorroRo.AddOnsManager
             AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf oAddOnManager.ResolveMissingAssembly
@@ -164,7 +167,8 @@ Module Module1
     End Sub
 
     ''' <summary>
-    ''' The files of the FinBoard modules, all inside the folders of TorsatraSharedData.
+    ''' The files of the FinBoard modules, all inside the folders of TorsatraSharedData. The GL
+    ''' document reports are written into RdlFilesFolder where missing.
     ''' </summary>
     Public Sub SET_FILE_PATHS()
         oREPORT_PERMISSIONS_FILE_WITH_PATH = TorsatraSharedData.ObfuscatedFolder & "\RepPermission.frc"
@@ -176,6 +180,13 @@ Module Module1
         oFORMULA_FILE_WITH_PATH = TorsatraSharedData.ConfigFilesFolder & "\FinancialFormulas.xml"
         oTreeLayoutCompletePathToFile = TorsatraSharedData.ConfigFilesFolder & "\FinBoardTreeLayout.xml"
         oCONSOLIDATION_EXCEL_FILES = TorsatraSharedData.MainAppFolder & "\Consolidation Excel Files"
+        For Each sReport In {"API Details.rdl", "PO Details.rdl", "GJ Details.rdl", "ARI Details.rdl"}
+            If Not File.Exists(TorsatraSharedData.RdlFilesFolder & "\" & sReport) Then
+                Using oReport = Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream("ZenneTec." & sReport), oFile = File.Create(TorsatraSharedData.RdlFilesFolder & "\" & sReport)
+                    oReport.CopyTo(oFile)
+                End Using
+            End If
+        Next
     End Sub
 
     ''' <summary>

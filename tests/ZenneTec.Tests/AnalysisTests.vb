@@ -78,8 +78,6 @@ Public Class AnalysisTests
     Public Sub ReportViewer_RunsTheDefinitionsQueryForTheDocumentAndExportsPdf()
         oFixture.RunSql("RPTDB", "INSERT INTO GJ_DIST (GJ_ID, GL_ACCOUNT_ID, AMOUNT_TYPE, AMOUNT) VALUES ('GJ7', '1000', 'DR', 120), ('GJ7', '4000', 'CR', 120), ('GJ8', '1000', 'DR', 5)")
         Dim sRdl As String = BMScommon.TorsatraSharedData.RdlFilesFolder & "\GJ Details.rdl"
-        File.WriteAllText(sRdl, "<Report><DataSets><DataSet Name=""DSet1""><Query><CommandText>SELECT GL_ACCOUNT_ID, AMOUNT_TYPE, AMOUNT FROM GJ_DIST WHERE GJ_ID = @oPARAMETER1 AND GL_ACCOUNT_ID LIKE @oPARAMETER2 ORDER BY GL_ACCOUNT_ID</CommandText></Query></DataSet></DataSets>" &
-                          "<ReportParameters><ReportParameter Name=""oPARAMETER1""><DataType>String</DataType><Prompt>Journal</Prompt></ReportParameter><ReportParameter Name=""oPARAMETER2""><DataType>String</DataType></ReportParameter></ReportParameters></Report>")
         Dim sPdf As String = Path.Combine(Path.GetTempPath(), "GJ7_" & Guid.NewGuid().ToString("N") & ".pdf")
 
         Using oForm As New FReportViewer
