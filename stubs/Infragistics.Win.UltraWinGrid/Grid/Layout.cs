@@ -64,14 +64,14 @@ namespace Infragistics.Win.UltraWinGrid
         public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType autoSizeType) { Grid?.AutoResizeColumns(); }
         public void PerformAutoResizeColumns(bool sizeHiddenColumns, PerformAutoSizeType autoSizeType, AutoResizeColumnWidthOptions options) { Grid?.AutoResizeColumns(); }
 
-        // ---- saving and loading: for each band, each column's key, caption, hidden, width, position and sort ----
+        // ---- saving and loading: for each band, each column's key, caption, hidden, width, position and sort, and the column filters when the categories ask for them ----
 
         public void SaveAsXml(string fileName) { ToXml().Save(fileName); }
-        public void SaveAsXml(string fileName, PropertyCategories categories) { SaveAsXml(fileName); }
+        public void SaveAsXml(string fileName, PropertyCategories categories) { ToXml(categories).Save(fileName); }
         public void LoadFromXml(string fileName) { FromXml(XDocument.Load(fileName)); }
-        public void LoadFromXml(string fileName, PropertyCategories categories) { LoadFromXml(fileName); }
+        public void LoadFromXml(string fileName, PropertyCategories categories) { FromXml(XDocument.Load(fileName), categories); }
 
-        private XDocument ToXml()
+        private XDocument ToXml(PropertyCategories categories = PropertyCategories.None)
         {
             Grid?.ReadColumnOrder();
             var root = new XElement("GridLayout");
@@ -92,6 +92,11 @@ namespace Infragistics.Win.UltraWinGrid
                 foreach (var s in b.Summaries)
                     be.Add(new XElement("Summary", new XAttribute("key", s.Key ?? ""), new XAttribute("type", s.SummaryType),
                         new XAttribute("column", s.SourceColumnKey ?? ""), new XAttribute("format", s.DisplayFormat ?? "")));
+                if ((categories & PropertyCategories.ColumnFilters) != 0)
+                    foreach (var f in b.ColumnFilters.Where(f => f.FilterConditions.Count > 0))
+                        be.Add(new XElement("Filter", new XAttribute("column", f.Key), new XAttribute("operator", f.LogicalOperator),
+                            f.FilterConditions.Select(c => new XElement("Condition", new XAttribute("operator", c.ComparisionOperator), c.CompareValue == null || c.CompareValue is DBNull ? null
+                                : new[] { new XAttribute("type", c.CompareValue.GetType().FullName), new XAttribute("value", Convert.ToString(c.CompareValue, CultureInfo.InvariantCulture)) }))));
                 root.Add(be);
             }
             return new XDocument(root);
@@ -99,7 +104,7 @@ namespace Infragistics.Win.UltraWinGrid
 
         private IEnumerable<UltraGridBand> AllBands() { return Bands.Count > 0 ? (IEnumerable<UltraGridBand>)Bands : BandsSerializer; }
 
-        private void FromXml(XDocument doc)
+        private void FromXml(XDocument doc, PropertyCategories categories = PropertyCategories.None)
         {
             var bands = AllBands().ToList();
             int bi = 0;
@@ -141,6 +146,16 @@ namespace Infragistics.Win.UltraWinGrid
                     var s = new SummarySettings(sk, (SummaryType)Enum.Parse(typeof(SummaryType), (string)se.Attribute("type")), null, (string)se.Attribute("column"), -1, true, band.Key, 0, SummaryPosition.UseSummaryPositionColumn, null, -1, false);
                     s.DisplayFormat = (string)se.Attribute("format");
                     if (!band.Summaries.List.Any(x => x.SourceColumnKey == s.SourceColumnKey && x.SummaryType == s.SummaryType)) band.Summaries.Insert(s);
+                }
+                if ((categories & PropertyCategories.ColumnFilters) == 0) continue;
+                foreach (var f in band.ColumnFilters) f.FilterConditions.ClearSilently();
+                foreach (var fe in be.Elements("Filter"))
+                {
+                    var f = band.ColumnFilters[(string)fe.Attribute("column")];
+                    f.LogicalOperator = (FilterLogicalOperator)Enum.Parse(typeof(FilterLogicalOperator), (string)fe.Attribute("operator"));
+                    foreach (var ce in fe.Elements("Condition"))
+                        f.FilterConditions.AddSilently(new FilterCondition((FilterComparisionOperator)Enum.Parse(typeof(FilterComparisionOperator), (string)ce.Attribute("operator")),
+                            ce.Attribute("type") == null ? null : Convert.ChangeType((string)ce.Attribute("value"), Type.GetType((string)ce.Attribute("type")), CultureInfo.InvariantCulture)));
                 }
             }
             Grid?.RebuildColumns();

@@ -28,7 +28,7 @@ namespace Infragistics.Win.UltraWinGrid
         private bool initializing, binding, settingValue;
         private string baseRowFilter = "", baseSort = "";
         private int updateLevel;
-        private UltraGridRow lastActiveRow;
+        private UltraGridRow lastActiveRow, codeAddedRow;
         private SummaryValuesCollection lastSummaries;
 
         public UltraGrid()
@@ -78,7 +78,16 @@ namespace Infragistics.Win.UltraWinGrid
         }
         public void DataBind() { Bind(); }
 
-        public RowsCollection Rows { get { return rows ?? (rows = new RowsCollection(Band0, dataRows, this, 0, null)); } }
+        public RowsCollection Rows { get { return rows ?? (rows = new RowsCollection(Band0, ListedRows(), this, 0, null)); } }
+
+        /// <summary>The data rows: the pending item that the view's add row made is none until it is committed (a row added by code is).</summary>
+        private List<UltraGridRow> ListedRows() { return dataRows.Where(r => r == codeAddedRow || !(r.ListObject is DataRowView drv && drv.IsNew)).ToList(); }
+
+        /// <summary>Whether that add row holds nothing typed (its values are still a new row's): updating or leaving the grid commits no such row.</summary>
+        private bool UntouchedAddRow()
+        {
+            return dataRows.Except(ListedRows()).Any(r => r.ListObject is DataRowView drv && drv.Row.Table.Columns.Cast<DataColumn>().All(c => c.AutoIncrement || c.Expression.Length > 0 || Equals(drv.Row[c], c.DefaultValue)));
+        }
 
         public UltraGridRow ActiveRow
         {
@@ -111,7 +120,7 @@ namespace Infragistics.Win.UltraWinGrid
         public void UpdateData()
         {
             if (View.IsCurrentCellInEditMode) View.EndEdit();
-            try { bindingSource?.EndEdit(); } catch (Exception) { }
+            if (!UntouchedAddRow()) try { bindingSource?.EndEdit(); } catch (Exception) { }
         }
 
         public bool PerformAction(UltraGridAction action) { return PerformAction(action, false, false); }
@@ -370,7 +379,7 @@ namespace Infragistics.Win.UltraWinGrid
 
         internal void RefreshRows()
         {
-            foreach (var r in dataRows) InitializeRow?.Invoke(this, new InitializeRowEventArgs(r, true));
+            foreach (var r in ListedRows()) InitializeRow?.Invoke(this, new InitializeRowEventArgs(r, true));
             View.Invalidate();
             RefreshSummaries();
         }
@@ -400,6 +409,7 @@ namespace Infragistics.Win.UltraWinGrid
             var item = bindingSource.AddNew();
             var row = dataRows.FirstOrDefault(r => ReferenceEquals(r.ListObject, item) || Equals(UltraGridRow.ItemKey(r.ListObject), UltraGridRow.ItemKey(item)));
             if (row != null) foreach (var c in Band0.Columns.List.Where(c => c.DefaultCellValue != null && c.Property != null)) row.SetValue(c, c.DefaultCellValue);
+            codeAddedRow = row; rows = null;
             if (row != null) { ActivateRow(row); AfterRowInsert?.Invoke(this, new RowEventArgs(row)); }
             return row;
         }
@@ -813,7 +823,7 @@ namespace Infragistics.Win.UltraWinGrid
             if (binding || View == null) return;
             var band = Band0;
             var settings = band == null ? new List<SummarySettings>() : band.Summaries.Where(s => !s.Hidden && s.SummaryDisplayArea != SummaryDisplayAreas.None).ToList();
-            var visibleRows = dataRows.Where(r => !r.Hidden).ToList();
+            var visibleRows = ListedRows().Where(r => !r.Hidden).ToList();
             var values = new SummaryValuesCollection(settings, visibleRows);
             if (rows != null) rows = null;
             var old = lastSummaries;
@@ -1039,7 +1049,7 @@ namespace Infragistics.Win.UltraWinGrid
             View.DragOver += (s, e) => OnDragOver(e);
             View.DragDrop += (s, e) => OnDragDrop(e);
             View.DragLeave += (s, e) => OnDragLeave(e);
-            View.Leave += (s, e) => { if (ExitEditModeOnLeave && View.IsCurrentCellInEditMode) View.EndEdit(); try { bindingSource?.EndEdit(); } catch (Exception) { } };
+            View.Leave += (s, e) => { if (ExitEditModeOnLeave && View.IsCurrentCellInEditMode) View.EndEdit(); if (!UntouchedAddRow()) try { bindingSource?.EndEdit(); } catch (Exception) { } };
         }
 
         private Point dragStart;
