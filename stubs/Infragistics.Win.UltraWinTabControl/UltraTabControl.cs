@@ -224,6 +224,7 @@ namespace Infragistics.Win.UltraWinTabControl
     {
         private UltraTab selected;
         private bool syncing;
+        private bool initializing;
 
         public UltraTabControl()
         {
@@ -290,15 +291,22 @@ namespace Infragistics.Win.UltraWinTabControl
             set => SelectedTab = value;
         }
 
-        public void BeginInit() { }
-        public void EndInit() => SyncPages();
+        /// <summary>No selection events while the designer sets the control up: the first comes with the first change after EndInit.</summary>
+        public void BeginInit() => initializing = true;
+
+        public void EndInit()
+        {
+            SyncPages();
+            initializing = false;
+            selected = SelectedTab;
+        }
 
         protected override Control.ControlCollection CreateControlsInstance() => new UltraTabControlCollection(this);
 
         protected override void OnSelectedIndexChanged(EventArgs e)
         {
             base.OnSelectedIndexChanged(e);
-            if (syncing) return;
+            if (syncing || initializing) return;
             var previous = selected;
             selected = SelectedTab;
             if (previous == selected) return;

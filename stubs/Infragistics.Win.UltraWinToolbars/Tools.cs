@@ -5,6 +5,8 @@ using System;
 using System.Collections;
 using System.Collections.Generic;
 using System.Drawing;
+using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 
 namespace Infragistics.Win.UltraWinToolbars
@@ -253,7 +255,22 @@ namespace Infragistics.Win.UltraWinToolbars
         }
 
         public string ControlName { get; set; }
-        public Control Control { get => ((ControlContainerTool)Root ?? this).control; set { ((ControlContainerTool)Root ?? this).control = value; ToolbarsManager?.Rebuild(); } }
+
+        /// <summary>The hosted control: the one set, or else the one called ControlName on the form that owns the manager
+        /// (the designer keeps a field for each control it names, also for one on a hidden page).</summary>
+        public Control Control
+        {
+            get
+            {
+                var tool = (ControlContainerTool)Root ?? this;
+                var form = ToolbarsManager?.DockWithinContainer;
+                if (tool.control == null && form != null && !string.IsNullOrEmpty(ControlName))
+                    tool.control = form.GetType().GetFields(BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic)
+                        .Select(f => f.GetValue(form) as Control).FirstOrDefault(c => c != null && c.Name == ControlName);
+                return tool.control;
+            }
+            set { ((ControlContainerTool)Root ?? this).control = value; ToolbarsManager?.Rebuild(); }
+        }
         internal override ToolBase CreateInstance() => CopyTo(new ControlContainerTool(Key));
 
         internal override ToolStripItem CreateItem(bool inMenu)
@@ -261,6 +278,8 @@ namespace Infragistics.Win.UltraWinToolbars
             var hosted = Control;
             if (hosted == null) return new ToolStripLabel();
             hosted.Parent?.Controls.Remove(hosted);
+            // A menu parents the control only while it is open: it keeps the bindings of the form meanwhile.
+            hosted.BindingContext = ToolbarsManager?.DockWithinContainer?.BindingContext;
             return new ToolStripControlHost(hosted);
         }
     }

@@ -1,5 +1,6 @@
 // Stands in for Infragistics.Win.UltraWinGrid.UltraCombo on ComboBox: a drop-down bound to a list (DisplayMember shown, ValueMember as value) whose rows and columns the code reads through DisplayLayout and Rows.
 using System;
+using System.Collections;
 using System.Collections.Generic;
 using System.ComponentModel;
 using System.Linq;
@@ -14,6 +15,7 @@ namespace Infragistics.Win.UltraWinGrid
         private AutoCompleteMode autoCompleteMode;
         private RowsCollection rows;
         private object lastValue;
+        private bool refilling;
 
         public UltraCombo()
         {
@@ -97,8 +99,25 @@ namespace Infragistics.Win.UltraWinGrid
         public void BeginInit() { }
         public void EndInit() { }
 
+        /// <summary>The selection is the combo's own: the list's position (shared by the combos on one binding source) chooses no row.</summary>
+        protected override bool AllowSelection => false;
+
+        /// <summary>A refilled list keeps the row whose value was chosen, as the real combo does.</summary>
+        protected override void SetItemsCore(IList value)
+        {
+            refilling = true;
+            try
+            {
+                base.SetItemsCore(value);
+                BindLayout();
+                if (lastValue != null && !string.IsNullOrEmpty(ValueMember)) SelectedValue = lastValue;
+            }
+            finally { refilling = false; }
+        }
+
         private void RaiseValueChanged()
         {
+            if (refilling) return;
             var v = Value;
             if (Equals(v, lastValue)) return;
             lastValue = v;
