@@ -172,7 +172,7 @@ namespace Infragistics.Win.UltraWinTree
             foreach (var node in tree.AllNodes())
             {
                 if (mode == ColumnAutoSizeMode.VisibleNodes && !node.IsShownInView()) continue;
-                width = Math.Max(width, System.Windows.Forms.TextRenderer.MeasureText(node.Cells.TextOf(column), tree.Font).Width);
+                width = Math.Max(width, System.Windows.Forms.TextRenderer.MeasureText(UltraTree.Shown(node.Cells.TextOf(column), column.EditorComponent), tree.Font).Width);
             }
             LayoutInfo.PreferredLabelSize = new Size(width + 8, LayoutInfo.PreferredLabelSize.Height);
             LayoutInfo.PreferredCellSize = new Size(width + 8, LayoutInfo.PreferredCellSize.Height);

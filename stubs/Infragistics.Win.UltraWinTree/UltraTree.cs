@@ -1,6 +1,7 @@
 // Stand-in for Infragistics.Win.UltraWinTree.UltraTree (with its Override settings, UIElement and events): a
 // TreeView that shows UltraTreeNodes with their text, image, check box and expanded state, or, when the view
-// style is not Standard, the values of the visible columns side by side; it raises the tree's events
+// style is not Standard, the values of the visible columns side by side (through a formatted-text editor without
+// the markup, bold parts in bold); it raises the tree's events
 // (BeforeExpand, AfterActivate, AfterCheck, AfterCellActivate, cell edit, DataError, SelectionDragStart),
 // edits a cell in a text box, and saves/loads its nodes as XML.
 using System;
@@ -9,9 +10,12 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Globalization;
 using System.Linq;
+using System.Net;
 using System.Text;
+using System.Text.RegularExpressions;
 using System.Windows.Forms;
 using System.Xml.Linq;
+using Infragistics.Win.FormattedLinkLabel;
 
 namespace Infragistics.Win.UltraWinTree
 {
@@ -102,6 +106,7 @@ namespace Infragistics.Win.UltraWinTree
         private readonly Dictionary<string, UltraTreeNode> keys = new Dictionary<string, UltraTreeNode>(StringComparer.OrdinalIgnoreCase);
         private readonly ImageList slots = new ImageList(); // one blank image: each node gets the room its image is drawn in
         private readonly Dictionary<object, Image> resolvedImages = new Dictionary<object, Image>();
+        private readonly Dictionary<Font, Font> boldFonts = new Dictionary<Font, Font>();
         private readonly HashSet<UltraTreeNode> dirty = new HashSet<UltraTreeNode>();
         private bool allDirty, flushQueued;
         private Override treeOverride;
@@ -556,15 +561,43 @@ namespace Infragistics.Win.UltraWinTree
         /// <summary>The TreeNode's text: the node's text, or its cells padded to about the columns' widths (so the row is as wide as its cells).</summary>
         private string ShownText(UltraTreeNode node, int charWidth)
         {
-            if (!ShowsColumns) return node.Text ?? "";
+            if (!ShowsColumns) return Shown(node.Text, NodeEditor(node));
             var sb = new StringBuilder();
             foreach (var col in ShownColumns)
             {
-                var t = node.Cells.TextOf(col);
+                var t = Shown(node.Cells.TextOf(col), col.EditorComponent);
                 sb.Append(t.PadRight(Math.Max(t.Length + 1, col.ShownWidth / charWidth)));
             }
             return sb.ToString().TrimEnd();
         }
+
+        private object NodeEditor(UltraTreeNode node) => node.OwnOverride?.EditorComponent ?? Override.EditorComponent;
+
+        /// <summary>The text as its editor shows it: through a formatted-text editor, its runs without the markup, each bold or not.</summary>
+        internal static List<KeyValuePair<string, bool>> Runs(string text, object editor)
+        {
+            text = text ?? "";
+            if (!(editor is UltraFormattedLinkLabel)) return new List<KeyValuePair<string, bool>> { new KeyValuePair<string, bool>(text, false) };
+            var runs = new List<KeyValuePair<string, bool>>();
+            var bold = new Stack<bool>(new[] { false });
+            int pos = 0;
+            // The tag added at the end closes the last run.
+            foreach (Match m in Regex.Matches(text + "<end/>", @"<(/?)(\w+)([^>]*)>"))
+            {
+                if (m.Index > pos) runs.Add(new KeyValuePair<string, bool>(WebUtility.HtmlDecode(text.Substring(pos, m.Index - pos)), bold.Peek()));
+                pos = m.Index + m.Length;
+                if (m.Groups[1].Value == "/") { if (bold.Count > 1) bold.Pop(); }
+                else if (!m.Groups[3].Value.EndsWith("/") && !m.Groups[2].Value.Equals("br", StringComparison.OrdinalIgnoreCase))
+                    bold.Push(bold.Peek() || Regex.IsMatch(m.Value, @"^<(b|strong)\b|font-weight\s*:\s*bold", RegexOptions.IgnoreCase));
+            }
+            return runs;
+        }
+
+        internal static string Shown(string text, object editor) => string.Concat(Runs(text, editor).Select(r => r.Key));
+
+        private List<KeyValuePair<string, Font>> Pieces(string text, Font font, object editor) =>
+            Runs(text, editor).Select(r => new KeyValuePair<string, Font>(r.Key, !r.Value ? font
+                : boldFonts.TryGetValue(font, out var b) ? b : boldFonts[font] = new Font(font, FontStyle.Bold))).ToList();
 
         internal Image ResolveImage(object image)
         {
@@ -608,10 +641,9 @@ namespace Infragistics.Win.UltraWinTree
             int x = bounds.X;
             if (!ShowsColumns)
             {
-                var font = FontOf(active, nodeApp, treeApp);
-                var text = node.Text ?? "";
-                var r = new Rectangle(x, bounds.Y, TextRenderer.MeasureText(g, text, font).Width + 2, bounds.Height);
-                Paint(g, r, text, font, Back(highlight, active, nodeApp, treeApp), Fore(highlightText, active, nodeApp, treeApp), HAlign.Left, null);
+                var pieces = Pieces(node.Text, FontOf(active, nodeApp, treeApp), NodeEditor(node));
+                var r = new Rectangle(x, bounds.Y, pieces.Sum(p => TextRenderer.MeasureText(g, p.Key, p.Value).Width) + 2, bounds.Height);
+                Paint(g, r, pieces, Back(highlight, active, nodeApp, treeApp), Fore(highlightText, active, nodeApp, treeApp), HAlign.Left, null);
                 x = r.Right;
             }
             else
@@ -624,7 +656,7 @@ namespace Infragistics.Win.UltraWinTree
                     var cellApp = cell != null && cell.HasAppearance ? cell.Appearance : null;
                     var apps = new[] { active, cellApp, col.CellAppearance, set.CellAppearance, nodeApp, treeApp };
                     var align = apps.Where(a => a != null && a.TextHAlign != HAlign.Default).Select(a => a.TextHAlign).DefaultIfEmpty(col.IsNumeric ? HAlign.Right : HAlign.Left).First();
-                    Paint(g, c.Value, cell?.Text ?? col.Display(null), FontOf(apps), Back(highlight, apps), Fore(highlightText, apps), align, cellApp?.GetImage());
+                    Paint(g, c.Value, Pieces(cell?.Text ?? col.Display(null), FontOf(apps), col.EditorComponent), Back(highlight, apps), Fore(highlightText, apps), align, cellApp?.GetImage());
                     if (set.BorderStyleCell != UIElementBorderStyle.None && set.BorderStyleCell != UIElementBorderStyle.Default)
                         using (var pen = new Pen(set.CellAppearance.BorderColor.IsEmpty ? Color.LightGray : set.CellAppearance.BorderColor))
                             g.DrawRectangle(pen, c.Value.X, c.Value.Y, c.Value.Width - 1, c.Value.Height - 1);
@@ -641,7 +673,7 @@ namespace Infragistics.Win.UltraWinTree
             }
         }
 
-        private void Paint(Graphics g, Rectangle r, string text, Font font, Color back, Color fore, HAlign align, Image image)
+        private void Paint(Graphics g, Rectangle r, List<KeyValuePair<string, Font>> pieces, Color back, Color fore, HAlign align, Image image)
         {
             if (!back.IsEmpty && back.A > 0)
                 using (var b = new SolidBrush(back)) g.FillRectangle(b, r);
@@ -654,7 +686,12 @@ namespace Infragistics.Win.UltraWinTree
             }
             var flags = TextFormatFlags.VerticalCenter | TextFormatFlags.SingleLine | TextFormatFlags.NoPrefix | TextFormatFlags.EndEllipsis
                 | (align == HAlign.Right ? TextFormatFlags.Right : align == HAlign.Center ? TextFormatFlags.HorizontalCenter : TextFormatFlags.Left);
-            TextRenderer.DrawText(g, text, font, textRect, fore.IsEmpty ? ForeColor : fore, flags);
+            foreach (var p in pieces)
+            {
+                TextRenderer.DrawText(g, p.Key, p.Value, textRect, fore.IsEmpty ? ForeColor : fore, flags);
+                int w = pieces.Count == 1 ? 0 : TextRenderer.MeasureText(g, p.Key, p.Value, textRect.Size, flags).Width;
+                textRect = new Rectangle(textRect.X + w, textRect.Y, Math.Max(0, textRect.Width - w), textRect.Height);
+            }
         }
 
         private static Color Back(Color first, params Appearance[] apps) =>

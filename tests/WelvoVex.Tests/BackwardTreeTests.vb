@@ -42,11 +42,12 @@ Public Class BackwardTreeTests
                 oForm.Btn_Build_Tree.PerformClick()
                 oWatcher.Pump(10000, Function() oForm.UC_BackwardTree.LBL_Now_Doing.Text.StartsWith("Backward tree process completed"))
 
-                ' The tree's root stands for the order; node texts carry bold markup, left out here.
+                ' The tree's root stands for the order; the node texts are shown without their bold markup.
+                oWatcher.Pump(300)
                 Dim oShown As New List(Of String)
-                Dim oNode = oForm.UC_BackwardTree.TREE.Nodes(0)
+                Dim oNode = DirectCast(oForm.UC_BackwardTree.TREE, TreeView).Nodes(0)
                 Do Until oNode Is Nothing
-                    oShown.Add(oNode.Level & " " & Text.RegularExpressions.Regex.Replace(oNode.Text, "<[^>]+>", ""))
+                    oShown.Add(oNode.Level & " " & oNode.Text)
                     oNode = oNode.NextVisibleNode
                 Loop
                 Assert.Equal({
