@@ -1,6 +1,7 @@
 // Stand-in for Microsoft.Reporting.WinForms.LocalReport and its data sources and parameters:
 // reads the parameters and data set names from the report definition (.rdl/.rdlc XML) and
-// renders PDF (report name, parameters, rows of each data source) through PDFsharp.
+// renders the report name, parameters and rows of each data source to PDF through PDFsharp, to
+// Excel (.xlsx) through ClosedXML and to Word (.docx) through DocumentFormat.OpenXml.
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -89,14 +90,26 @@ namespace Microsoft.Reporting.WinForms
         public byte[] Render(string format, string deviceInfo, out string mimeType, out string encoding,
             out string fileNameExtension, out string[] streams, out Warning[] warnings)
         {
-            if (!string.Equals(format, "PDF", StringComparison.OrdinalIgnoreCase))
-                throw new NotSupportedException("Rendering to '" + format + "' is not available here; only PDF is.");
-            mimeType = "application/pdf";
             encoding = null;
-            fileNameExtension = "pdf";
             streams = new string[0];
             warnings = new Warning[0];
-            return ReportPdfWriter.Write(Content());
+            switch ((format ?? "").ToUpperInvariant())
+            {
+                case "PDF":
+                    mimeType = "application/pdf";
+                    fileNameExtension = "pdf";
+                    return ReportPdfWriter.Write(Content());
+                case "EXCEL":
+                    mimeType = "application/vnd.openxmlformats-officedocument.spreadsheetml.sheet";
+                    fileNameExtension = "xlsx";
+                    return ReportExcelWriter.Write(Content());
+                case "WORD":
+                    mimeType = "application/vnd.openxmlformats-officedocument.wordprocessingml.document";
+                    fileNameExtension = "docx";
+                    return ReportWordWriter.Write(Content());
+                default:
+                    throw new NotSupportedException("Rendering to '" + format + "' is not available here; only PDF, Excel and Word are.");
+            }
         }
 
         // The report's name, its parameters with their values, and the rows of each data source.

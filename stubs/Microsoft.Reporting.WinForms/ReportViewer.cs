@@ -1,5 +1,5 @@
 // Stand-in for Microsoft.Reporting.WinForms.ReportViewer: a control that shows the local report's
-// name and parameters above one grid per data source, prints that content, and exports it as PDF.
+// name and parameters above one grid per data source, prints that content, and exports it as PDF, Excel or Word.
 using System;
 using System.Drawing;
 using System.Drawing.Printing;
