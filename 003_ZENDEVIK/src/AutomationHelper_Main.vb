@@ -16,9 +16,9 @@ Public Class AutomationHelper_Main
 
                 If String.IsNullOrWhiteSpace(AppSettings.MainAppSettings.VisualIntegrationFolder) Then
                     '-- Define the path to the folder.
-                    Me.oCompletePathToFolderForVisualIntegrationUnprocessed = My.Computer.FileSystem.SpecialDirectories.MyDocuments + "\TorsatraAppsAutomation"
+                    Me.oCompletePathToFolderForVisualIntegrationUnprocessed = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "TorsatraAppsAutomation")
                 Else
-                    Me.oCompletePathToFolderForVisualIntegrationUnprocessed = AppSettings.MainAppSettings.VisualIntegrationFolder & "\TorsatraAppsAutomation"
+                    Me.oCompletePathToFolderForVisualIntegrationUnprocessed = IO.Path.Combine(AppSettings.MainAppSettings.VisualIntegrationFolder, "TorsatraAppsAutomation")
                 End If
 
                 Me.oCompletePathToFolderForVisualIntegrationProcessed = Me.oCompletePathToFolderForVisualIntegrationUnprocessed & "\" & "Processed"

@@ -213,6 +213,9 @@ WHERE        (CUSTOMER_ORDER.ID LIKE @oDOC_ID)
 
                 ' Report subfolders are set per row before the email addresses are filled in.
                 VelviDex.CommonRoutines.VisualInfo_PaperlessApp.UpdateRdlSubFolder(.Ds.CUSTOMER_ORDERS, VelviDex.Settings.AppModule.COAck, AppSettings.ConnectionStringSysadmSql)
+                For Each oRow In .Ds.CUSTOMER_ORDERS.Where(Function(r) r.IsRdlSubfolderNull)
+                    oRow.RdlSubfolder = ""
+                Next
 
                 ' Three email sources exist. CustomerOrderHeader copies each order's own contact email,
                 ' which the query already turns from NULL into an empty string. Otherwise the

@@ -69,7 +69,7 @@ namespace VelviDex.Settings
             InvoiceSettings = new InvoiceSpecificSettings();
             InvoiceSettings.ModuleName = AppModule.Invoices;
             InvoiceSettings.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Invoices";
-            InvoiceSettings.ReportName = "BMS-InvoiceTemplate-SQL2016.rdl";
+            InvoiceSettings.ReportName = "TORSATRA-InvoiceTemplate-SQL2016.rdl";
             InvoiceSettings.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByCustomerIdThenByDate;
             InvoiceSettings.CreateDocumentRefToARInvoiceInVisual = false;
 
@@ -78,7 +78,7 @@ namespace VelviDex.Settings
             CustomerStatementSettings = new CustStatementSpecificSettings();
             CustomerStatementSettings.ModuleName = AppModule.CustomerStatement;
             CustomerStatementSettings.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Customer Statements";
-            CustomerStatementSettings.ReportName = "BMS-CustStmtTemplate-SQL2016.rdl";
+            CustomerStatementSettings.ReportName = "TORSATRA-CustStmtTemplate-SQL2016.rdl";
             CustomerStatementSettings.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByCustomerIdThenByDate;
             CustomerStatementSettings.CustStatementAgingPeriodsDays = "30,60,90,120";
             CustomerStatementSettings.CustStatementAgingPeriodsDescription = "Current-30,Over 30,Over 60,Over 90,Over 120";
@@ -87,7 +87,7 @@ namespace VelviDex.Settings
             CoAckSettings = new CoAckSpecificSettings();
             CoAckSettings.ModuleName = AppModule.COAck;
             CoAckSettings.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Customer Orders";
-            CoAckSettings.ReportName = "BMS-CustOrderTemplate-SQL2016.rdl";
+            CoAckSettings.ReportName = "TORSATRA-CustOrderTemplate-SQL2016.rdl";
             CoAckSettings.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByCustomerIdThenByDate;
             CoAckSettings.EmailSource = EmailSourceForCustomersEnum.CustomerOrderHeader;
             CoAckSettings.CreateDocumentRefToCustomerOrderInVisual = false;
@@ -98,7 +98,7 @@ namespace VelviDex.Settings
             PoAckSettings = new PoAckSpecificSettings();
             PoAckSettings.ModuleName = AppModule.POAck;
             PoAckSettings.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Purchase Orders";
-            PoAckSettings.ReportName = "BMS-POTemplate-SQL2016.rdl";
+            PoAckSettings.ReportName = "TORSATRA-POTemplate-SQL2016.rdl";
             PoAckSettings.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByVendorIdThenByDate;
             PoAckSettings.AttachAssociatedDocsToEmail = false;
             PoAckSettings.CreateDocumentRefToPurchaseOrderInVisual = false;
@@ -109,35 +109,35 @@ namespace VelviDex.Settings
             VendorSummarySettings = new GenericModuleSettings();
             VendorSummarySettings.ModuleName = AppModule.VendorSummary;
             VendorSummarySettings.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Vendor Summaries";
-            VendorSummarySettings.ReportName = "BMS-VendorSummaryTemplate-SQL2016.rdl";
+            VendorSummarySettings.ReportName = "TORSATRA-VendorSummaryTemplate-SQL2016.rdl";
             VendorSummarySettings.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByVendorIdThenByDate;
 
             //set basic attributes from customer summary module
             CustomerSummarySettings = new GenericModuleSettings();
             CustomerSummarySettings.ModuleName = AppModule.CustomerSummary;
             CustomerSummarySettings.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Customer Summaries";
-            CustomerSummarySettings.ReportName = "BMS-CustomerSummaryTemplate-SQL.rdl";
+            CustomerSummarySettings.ReportName = "TORSATRA-CustomerSummaryTemplate-SQL.rdl";
             CustomerSummarySettings.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByCustomerIdThenByDate;
 
             //set basic attributes from dunning letters module
             DunningLettersSettings = new DunningLettersSpecificSettings();
             DunningLettersSettings.ModuleName = AppModule.DunningLetters;
             DunningLettersSettings.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Dunning Letters";
-            DunningLettersSettings.ReportName = "BMS-DunningLetterTemplate-SQL.rdl";
+            DunningLettersSettings.ReportName = "TORSATRA-DunningLetterTemplate-SQL.rdl";
             DunningLettersSettings.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByCustomerIdThenByDate;
 
             //set basic attributes from rma module
             RmaSettings = new GenericModuleSettings();
             RmaSettings.ModuleName = AppModule.RMA;
             RmaSettings.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "RMA";
-            RmaSettings.ReportName = "BMS-RMATemplate-SQL.rdl";
+            RmaSettings.ReportName = "TORSATRA-RMATemplate-SQL.rdl";
             RmaSettings.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByCustomerIdThenByDate;
 
             //set basic attributes from payment notifications module
             PaymentNofificationsSettings = new GenericModuleSettings();
             PaymentNofificationsSettings.ModuleName = AppModule.PaymentNotications;
             PaymentNofificationsSettings.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Payment Nofifications";
-            PaymentNofificationsSettings.ReportName = "BMS-PaymentTemplate-SQL2016.rdl";
+            PaymentNofificationsSettings.ReportName = "TORSATRA-PaymentTemplate-SQL2016.rdl";
             PaymentNofificationsSettings.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByVendorIdThenByDate;
 
             //set basic attributes from ach module
@@ -189,14 +189,14 @@ namespace VelviDex.Settings
             QuoteSettinqs = new GenericModuleSettings();
             QuoteSettinqs.ModuleName = AppModule.Quotes;
             QuoteSettinqs.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Customer Quotes";
-            QuoteSettinqs.ReportName = "BMS-QuoteTemplate-SQL2016.rdl";
+            QuoteSettinqs.ReportName = "TORSATRA-QuoteTemplate-SQL2016.rdl";
             QuoteSettinqs.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByCustomerIdThenByDate;
 
             //set basic attributes from picklist module
             PickListSettinqs = new PickListSpecificSettings();
             PickListSettinqs.ModuleName = AppModule.PickLists;
             PickListSettinqs.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Picklists";
-            PickListSettinqs.ReportName = "BMS-PickListTemplate.rdl";
+            PickListSettinqs.ReportName = "TORSATRA-PickListTemplate.rdl";
             PickListSettinqs.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByDateThenByCustomerId;
             PickListSettinqs.UpdatePrintedDateAfterProcessing = false;
 
@@ -204,7 +204,7 @@ namespace VelviDex.Settings
             PackListSettinqs = new PacklistSpecificSettings();
             PackListSettinqs.ModuleName = AppModule.PackLists;
             PackListSettinqs.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Packlists";
-            PackListSettinqs.ReportName = "BMS-PackListTemplate-SQL2016.rdl";
+            PackListSettinqs.ReportName = "TORSATRA-PackListTemplate-SQL2016.rdl";
             PackListSettinqs.PdfFolderStructure = FolderStructure.FolderStructureOptions.FirstByCustomerIdThenByDate;
             PackListSettinqs.EmailSource = EmailSourceForPackListEnumConverter.CustomerMaintenance;
 
@@ -212,7 +212,7 @@ namespace VelviDex.Settings
             TravellerSettinqs = new GenericModuleSettings();
             TravellerSettinqs.ModuleName = AppModule.Travellers;
             TravellerSettinqs.PdfFileFolderPath = MainAppSettingsNotInGrid.SuggestedPdfFolderPath + "\\" + "Travellers";
-            TravellerSettinqs.ReportName = "BMS-TravellerTemplate-SQL2016.rdl";
+            TravellerSettinqs.ReportName = "TORSATRA-TravellerTemplate-SQL2016.rdl";
             TravellerSettinqs.PdfFolderStructure = FolderStructure.FolderStructureOptions.WOorMaster;
 
             //set basic attributes from Dashboard module
