@@ -12,15 +12,36 @@ namespace Infragistics.Win.UltraWinEditors
         void System.ComponentModel.ISupportInitialize.EndInit() { }
 
         private readonly AppearanceSlot appearance;
+        private bool pushing;
         public UltraTextEditor()
         {
             appearance = new AppearanceSlot(() => Appearance.ApplyTo(this));
             TextChanged += (s, e) => ValueChanged?.Invoke(this, EventArgs.Empty);
             MouseEnter += (s, e) => MouseEnterElement?.Invoke(this, new UIElementEventArgs(null));
+            // A binding formats its value just before it sets it here: that set is not written back.
+            DataBindings.CollectionChanged += (s, e) => { var b = e.Element as Binding; if (e.Action == CollectionChangeAction.Add && IsValueBinding(b)) b.Format += (o, f) => pushing = true; };
         }
 
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
-        public object Value { get { return Text; } set { Text = value == null || value is DBNull ? "" : Convert.ToString(value); } }
+        /// <summary>The text; null for an empty box when Nullable.</summary>
+        public object Value { get { return Nullable && TextLength == 0 ? null : Text; } set { Text = value == null || value is DBNull ? "" : Convert.ToString(value); } }
+        public bool Nullable { get; set; } = true;
+
+        /// <summary>A text set from code reaches the bindings that update on validation, as the end of an edit pulls it on Windows.</summary>
+        public override string Text
+        {
+            get { return base.Text; }
+            set
+            {
+                bool fromBinding = pushing, changed = base.Text != (value ?? "");
+                pushing = false;
+                base.Text = value;
+                if (changed && !fromBinding)
+                    foreach (Binding b in DataBindings)
+                        if (IsValueBinding(b) && b.DataSourceUpdateMode == DataSourceUpdateMode.OnValidation) b.WriteValue();
+            }
+        }
+        private static bool IsValueBinding(Binding b) { return b != null && (b.PropertyName == "Value" || b.PropertyName == "Text"); }
         public bool ShowOverflowIndicator { get; set; }
         public bool UseAppStyling { get; set; } = true;
         public EmbeddableElementDisplayStyle DisplayStyle { get; set; }

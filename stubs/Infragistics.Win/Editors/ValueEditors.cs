@@ -42,12 +42,42 @@ namespace Infragistics.Win.UltraWinEditors
         void System.ComponentModel.ISupportInitialize.EndInit() { }
 
         private readonly AppearanceSlot appearance;
-        public UltraDateTimeEditor() { appearance = new AppearanceSlot(() => Appearance.ApplyTo(this)); }
+        private bool empty;
+        public UltraDateTimeEditor()
+        {
+            appearance = new AppearanceSlot(() => Appearance.ApplyTo(this));
+            CustomFormat = " ";
+            KeyDown += (s, e) => { if (e.KeyCode == Keys.Delete) Value = null; };
+        }
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
         public bool UseAppStyling { get; set; } = true;
         public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
-        public new object Value { get { return base.Value; } set { if (value != null && !(value is DBNull)) base.Value = Convert.ToDateTime(value); } }
-        public DateTime DateTime { get { return base.Value; } set { base.Value = value; } }
+        public bool Nullable { get; set; } = true;
+
+        /// <summary>The date; null when the box is empty (set so, or cleared with Delete) and Nullable. An empty box shows blank.</summary>
+        public new object Value
+        {
+            get { return empty ? null : (object)base.Value; }
+            set
+            {
+                if (value == null || value is DBNull)
+                {
+                    if (!Nullable || empty) return;
+                    empty = true;
+                    Format = DateTimePickerFormat.Custom;
+                    base.OnValueChanged(EventArgs.Empty);
+                }
+                else if (empty && base.Value == Convert.ToDateTime(value)) OnValueChanged(EventArgs.Empty);
+                else base.Value = Convert.ToDateTime(value);
+            }
+        }
+        public DateTime DateTime { get { return base.Value; } set { Value = value; } }
+
+        protected override void OnValueChanged(EventArgs eventargs)
+        {
+            if (empty) { empty = false; Format = DateTimePickerFormat.Long; }
+            base.OnValueChanged(eventargs);
+        }
     }
 
     public enum ColorPickerStyle { Default }
