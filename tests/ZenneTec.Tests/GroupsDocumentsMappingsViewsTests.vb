@@ -90,8 +90,7 @@ Public Class GroupsDocumentsMappingsViewsTests
             oMessages.AddRange(ProgramFixture.ClickTool(oForm, "Save", Function() True))
         End Using
 
-        ' Adding also shows the master-accounts loader's errors: the database list is bound before the mapper has loaded.
-        Assert.True(oMessages.Last() = "Excel Mapping Budget saved.", String.Join(" | ", oMessages))
+        Assert.Equal({"Excel Mapping Budget saved."}, oMessages)
         Dim oSheet = Infragistics.Documents.Excel.Workbook.Load(Module1.oCONSOLIDATION_EXCEL_FILES & "\Budget.xlsx").Worksheets(0)
         Assert.Equal({"Account Id", "Excel Account", "Period 1", "Period 12"}, {0, 2, 3, 14}.Select(Function(c) CStr(oSheet.Rows(0).Cells(c).Value)))
     End Sub

@@ -23,6 +23,7 @@ namespace Infragistics.Win.UltraWinEditors
         private DropDownStyle dropDownStyle;
         private AutoCompleteMode autoCompleteMode;
         private object lastValue;
+        private bool binding;
         private readonly HashSet<ValueListItem> checkedItems = new HashSet<ValueListItem>();
 
         public UltraComboEditor()
@@ -130,8 +131,24 @@ namespace Infragistics.Win.UltraWinEditors
 
         private void BeginInvokeSafe(Action a) { if (IsHandleCreated) BeginInvoke(a); else a(); }
 
+        /// <summary>The value is the editor's own: binding a list selects no item but the one of the value it had.</summary>
+        protected override bool AllowSelection => false;
+
+        protected override void SetItemsCore(System.Collections.IList value) { Rebind(() => base.SetItemsCore(value)); }
+        protected override void OnDataSourceChanged(EventArgs e) { Rebind(() => base.OnDataSourceChanged(e)); }
+
+        private void Rebind(Action bind)
+        {
+            bool outer = !binding;
+            binding = true;
+            try { bind(); Value = lastValue; }
+            finally { binding = !outer; }
+            if (outer) RaiseValueChanged();
+        }
+
         private void RaiseValueChanged()
         {
+            if (binding) return;
             var v = Value;
             if (v is System.Collections.IList || !Equals(v, lastValue)) { lastValue = v; ValueChanged?.Invoke(this, EventArgs.Empty); }
         }
