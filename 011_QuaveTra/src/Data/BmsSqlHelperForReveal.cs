@@ -33,14 +33,14 @@ FROM
            'View' AS type
     FROM sys.views AS v
          INNER JOIN sys.sql_modules AS m ON m.object_id = v.object_id
-    WHERE(v.name LIKE N'Bms%')
+    WHERE(v.name LIKE N'TorsatraStd%')
     UNION ALL
     SELECT SPECIFIC_NAME AS name,
            ROUTINE_DEFINITION definition,
            'Stored Proc' AS type
     FROM INFORMATION_SCHEMA.ROUTINES
     WHERE(ROUTINE_TYPE = 'PROCEDURE')
-         AND (SPECIFIC_NAME LIKE N'Bms%')
+         AND (SPECIFIC_NAME LIKE N'TorsatraStd%')
 ) AS ViewAndStoredProc
 ORDER BY type,
          name;";
