@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
+using System.Data;
 using System.Linq;
 using System.Reflection;
 using System.Threading.Tasks;
@@ -8,6 +9,9 @@ using System.Windows.Forms;
 using BMScommon.Models.MonthEnd;
 using BrariTra.Services;
 using BrariTra.UI;
+using Infragistics.Win.UltraWinToolbars;
+using Microsoft.Reporting.WinForms;
+using TorroRo;
 using Xunit;
 
 // The classes share one static TorsatraSharedData; its set-once initialization must not run in two classes at once.
@@ -15,7 +19,7 @@ using Xunit;
 
 namespace BrariTra.Tests
 {
-    /// <summary>The month-end jobs of the module's own screens: the team, the master list and the copy to another site.</summary>
+    /// <summary>The month-end jobs of the module's own screens: the team, the master list, the copy to another site and the tasks' report.</summary>
     public class JobsTests : IClassFixture<ConfigDbFixture>
     {
         private const BindingFlags Private = BindingFlags.NonPublic | BindingFlags.Instance;
@@ -119,6 +123,35 @@ namespace BrariTra.Tests
             Assert.Equal(new[] { ("Reconcile", "Not Started", (DateTime?)new DateTime(2024, 6, 3)), ("Accrue", "Not Started", null) }, copies.Select(t => (t.Name, t.TaskProgress, t.ScheduledStartDate)));
             Assert.Equal("ANN", copies[0].Assignee);
             Assert.Equal(new[] { "Done", "In Progress" }, (await SqliteDataAccess.GetMonthEndTasks(db, "S1", 2024, 6)).Select(t => t.TaskProgress));
+        }
+
+        [Fact]
+        public void EmailTasks_OpensTheGridReportThatRendersThePeriodsTasksAsPdf()
+        {
+            var db = Guid.NewGuid().ToString("N");
+            SqliteDataAccess.SaveMonthEndTasksChanges(new List<MonthEndTask>
+            {
+                new MonthEndTask { Database = db, SiteId = "S1", Year = 2024, Month = 8, Sequence = 10, Name = "Reconcile bank", TaskProgress = "Done" },
+                new MonthEndTask { Database = db, SiteId = "S1", Year = 2024, Month = 8, Sequence = 20, Name = "Accrue payroll", TaskProgress = "Not Started" },
+            });
+            using (var form = MonthEndOn(db, "S1", 2024, 8, new List<MonthEndTask>()))
+            {
+                var tools = Field<UltraToolbarsManager>(form, "ultraToolbarsManagerMonthEnd");
+                void Click(string key) => Call(form, "ultraToolbarsManagerMonthEnd_ToolClick", null, new ToolClickEventArgs(tools.Tools[key]));
+                // The form's Load ends by writing the module's grid reports to the grid reports folder.
+                Assert.Empty(MessagesShownBy(() => Call(form, "SaveDefaultSsrsReportsForMonthEndFromLocalResourcesToParentAppConfigFolder")));
+                Click("Refresh");
+                for (var wait = DateTime.Now.AddSeconds(10); Field<BindingList<MonthEndTask>>(form, "myCurrentMonthTasks").Count < 2 && DateTime.Now < wait;) Application.DoEvents();
+
+                Assert.Empty(MessagesShownBy(() => Click("Email Tasks")));
+
+                using (var viewer = Application.OpenForms.OfType<FSsrsReportViewerForGrids>().Single())
+                {
+                    var report = viewer.Controls.Find("ReportViewer1", true).OfType<ReportViewer>().Single().LocalReport;
+                    Assert.Equal(new[] { "Reconcile bank", "Accrue payroll" }, ((DataTable)report.DataSources.Single().Value).Rows.Cast<DataRow>().Select(r => r["Name"]));
+                    Assert.Equal("%PDF", System.Text.Encoding.ASCII.GetString(report.Render("PDF", null, out _, out _, out _, out _, out _), 0, 4));
+                }
+            }
         }
     }
 }
