@@ -202,9 +202,9 @@ namespace SynoNo
 
         private void btnDeploymentDetails_Click(object sender, System.EventArgs e)
         {
-            Close();
             var myForm = new FDeploymentDetails();
             myForm.ShowDialog();
+            Close();
         }
 
         private void comboAutoScale_ValueChanged(object sender, System.EventArgs e)

@@ -37,9 +37,9 @@ namespace SynoNo.Tests
 
         /// <summary>
         /// Clicks the button, and returns the form of type T that it opens as a dialog, after
-        /// closing it.
+        /// closing it (running whileOpen first).
         /// </summary>
-        private static T DialogOpenedBy<T>(object form, string handler) where T : Form
+        private static T DialogOpenedBy<T>(object form, string handler, Action whileOpen = null) where T : Form
         {
             T opened = null;
             using (var timer = new System.Windows.Forms.Timer { Interval = 100 })
@@ -47,6 +47,7 @@ namespace SynoNo.Tests
                 timer.Tick += (s, e) =>
                 {
                     opened = Application.OpenForms.OfType<T>().FirstOrDefault(f => f != form);
+                    if (opened != null) whileOpen?.Invoke();
                     opened?.Close();
                 };
                 timer.Start();
@@ -157,13 +158,16 @@ namespace SynoNo.Tests
         }
 
         [Fact]
-        public void DeploymentDetailsButton_ClosesTheScanAndShowsTheDetails()
+        public void DeploymentDetailsButton_ShowsTheDetailsThenClosesTheScan()
         {
             var form = new FControls();
             form.Show();
+            var scanOpenMeanwhile = false;
 
-            var details = DialogOpenedBy<FDeploymentDetails>(form, "btnDeploymentDetails_Click");
+            var details = DialogOpenedBy<FDeploymentDetails>(form, "btnDeploymentDetails_Click", () => scanOpenMeanwhile = !form.IsDisposed);
 
+            // Under Mono a dialog shown after the main window has closed never opens.
+            Assert.True(scanOpenMeanwhile);
             Assert.True(form.IsDisposed);
             var rows = ((BindingSource)Field<UltraGrid>(details, "DGV_DeploymentDetails").DataSource).Cast<TorsatraAppDeploymentDetail>();
             Assert.Contains(rows, r => r.SettingId == "CompanyName");
