@@ -359,6 +359,8 @@ namespace Infragistics.Win.UltraWinGrid
         private void OnListChanged(object sender, ListChangedEventArgs e)
         {
             if (binding) return;
+            // Mono's view adds a row for every item added, also when the list commits its pending new item: the extra row goes.
+            if (e.ListChangedType == ListChangedType.ItemAdded && View.Rows.Count - (View.AllowUserToAddRows ? 1 : 0) > bindingSource.Count) View.Rows.RemoveAt(bindingSource.Count);
             if (e.ListChangedType == ListChangedType.ItemChanged && e.NewIndex >= 0 && e.NewIndex < dataRows.Count && e.PropertyDescriptor != null)
             {
                 var r = dataRows[e.NewIndex];
@@ -729,7 +731,8 @@ namespace Infragistics.Win.UltraWinGrid
             int i = ListIndexOf(row);
             if (i < 0 || i >= View.Rows.Count) return;
             int col = View.CurrentCell?.ColumnIndex ?? -1;
-            if (col < 0 || !View.Columns[col].Visible) col = View.Columns.GetFirstColumn(DataGridViewElementStates.Visible)?.Index ?? -1;
+            // The first visible column (Mono's Columns.GetFirstColumn finds none).
+            if (col < 0 || !View.Columns[col].Visible) col = View.Columns.Cast<DataGridViewColumn>().Where(c => c.Visible).OrderBy(c => c.DisplayIndex).FirstOrDefault()?.Index ?? -1;
             if (col >= 0 && View.Rows[i].Visible) View.CurrentCell = View.Rows[i].Cells[col];
         }
 
@@ -1145,6 +1148,26 @@ namespace Infragistics.Win.UltraWinGrid
         {
             internal GridView(UltraGrid owner) { DoubleBuffered = true; Owner = owner; }
             internal UltraGrid Owner { get; }
+            private int moves, target;
+
+            /// <summary>Keeps the row that the outermost move of the current cell goes to (Mono moves it again from within).</summary>
+            protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
+            {
+                if (moves++ == 0) target = rowIndex;
+                try { return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick); }
+                finally { moves--; }
+            }
+
+            /// <summary>
+            /// Mono adds a new item whenever its add row becomes current: also while its rows still stand for the list before a reset,
+            /// on the way out of the add row to another row, and after a cell of the pending item is committed. The item is added only
+            /// when the user moves into the add row of rows in step with the list and no item is pending.
+            /// </summary>
+            protected override void OnUserAddedRow(DataGridViewRowEventArgs e)
+            {
+                var bs = Owner.bindingSource;
+                if (bs == null || target == e.Row.Index && Rows.Count - 1 == bs.Count && Owner.dataRows.Count == Owner.ListedRows().Count) base.OnUserAddedRow(e);
+            }
         }
     }
 
