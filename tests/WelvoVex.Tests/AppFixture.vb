@@ -22,6 +22,12 @@ Public Class AppFixture
         oDATABASE_NAMES_ARRAY = {"DEMO"}
         oMAIN_DATABASE_NAME = "DEMO"
         oChiv = New Chiv(New MainAppInfo With {.AppName = "BDI", .AppVersion = "0.0.0.0", .VisualInfoAllApps = New VisualInfoAllApps})
+        ' The WebView2 stand-in registered as the README's start steps do: Mono keeps HKEY_LOCAL_MACHINE in files under
+        ' $MONO_REGISTRY_PATH/LocalMachine and reads the variable at the process's first registry access.
+        Dim oKey = Path.Combine(TorsatraSharedData.MainAppFolder, "registry/LocalMachine/software/wow6432node/microsoft/edgeupdate/clients/{f3017226-fe2a-4295-8bdf-00c3a9a7e4c5}")
+        Directory.CreateDirectory(oKey)
+        File.WriteAllText(Path.Combine(oKey, "values.xml"), "<values><value name=""pv"" type=""string"">1.0.2903.40</value></values>")
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(TorsatraSharedData.MainAppFolder, "registry"))
     End Sub
 End Class
 

@@ -7,15 +7,9 @@ Public Class HomePageTests
 
     <Fact>
     Public Sub ShowHomeWindow_AfterInstallWebview2_ShowsTheHomePageWithTitleVersionHelpAndFooter()
-        ' Mono keeps HKEY_LOCAL_MACHINE in files under $MONO_REGISTRY_PATH/LocalMachine, reading the
-        ' variable once, at the process's first registry access (only FPrincipal's code reads it here).
-        Dim oRegistry = Path.Combine(Path.GetTempPath(), "WelvoVexHomePage_" & Guid.NewGuid().ToString("N"), "registry")
-        Dim oKey = Path.Combine(oRegistry, "LocalMachine/software/wow6432node/microsoft/edgeupdate/clients/{f3017226-fe2a-4295-8bdf-00c3a9a7e4c5}")
-        Dim oRegistryPath = Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH"), oFolder = Environment.CurrentDirectory
+        ' The WebView2 stand-in is registered by AppFixture.
+        Dim oFolder = Environment.CurrentDirectory
         Try
-            Directory.CreateDirectory(oKey)
-            File.WriteAllText(Path.Combine(oKey, "values.xml"), "<values><value name=""pv"" type=""string"">1.0.2903.40</value></values>")
-            Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", oRegistry)
             ' The program is started from its output folder, where the build puts Webview2\.
             Environment.CurrentDirectory = Path.GetDirectoryName(GetType(HomePageTests).Assembly.Location)
 
@@ -36,8 +30,6 @@ Public Class HomePageTests
         Finally
             IsWebview2AvaibleForThisApp = False
             Environment.CurrentDirectory = oFolder
-            Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", oRegistryPath)
-            Directory.Delete(Path.GetDirectoryName(oRegistry), True)
         End Try
     End Sub
 
