@@ -18,8 +18,7 @@ namespace Microsoft.Reporting.WinForms
             {
                 body.Append(Paragraph(t.Name + " (" + t.Rows.Count + " rows)", true));
                 if (t.Columns.Length == 0) continue;
-                var table = new Table(new TableProperties(new TableBorders(Border<TopBorder>(), Border<LeftBorder>(), Border<BottomBorder>(),
-                    Border<RightBorder>(), Border<InsideHorizontalBorder>(), Border<InsideVerticalBorder>())), new TableGrid(t.Columns.Select(c => new GridColumn())));
+                var table = new Table(new TableGrid(t.Columns.Select(c => new GridColumn())));
                 table.Append(new TableRow(t.Columns.Select(c => new TableCell(Paragraph(c, true)))));
                 foreach (var r in t.Rows) table.Append(new TableRow(r.Select(c => new TableCell(Paragraph(c, false)))));
                 body.Append(table, new Paragraph());
@@ -38,7 +37,5 @@ namespace Microsoft.Reporting.WinForms
             if (bold) run.PrependChild(new RunProperties(new Bold()));
             return new Paragraph(run);
         }
-
-        private static T Border<T>() where T : BorderType, new() => new T { Val = BorderValues.Single, Size = 4 };
     }
 }

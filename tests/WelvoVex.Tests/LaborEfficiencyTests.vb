@@ -3,11 +3,17 @@
 Public Class LaborEfficiencyTests
 
     <Fact>
-    Public Sub EfficiencyTab_ReportsEachLoadedTicket()
+    Public Sub LoadedTickets_AreTheGridsRowsAndTheEfficiencyTabs()
         Dim oServer = StartServerWithTwoTickets("labor_efficiency_sql")
         Try
             Using oWatcher As New MessageBoxWatcher, oForm As New FLaborTickets
                 ShowAndRefresh(oForm, oWatcher)
+                oWatcher.Pump(300)
+                ' The grid shows the two tickets, then its add row.
+                Dim oView = oForm.DGV_LABOR_ANALYSIS.Controls.OfType(Of DataGridView)().First()
+                Dim iHours = oView.Columns("LT_TOT_HOURS_WORKED").Index
+                Assert.Equal({"1.00", "2.50"}, oView.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(iHours).FormattedValue)).OrderBy(Function(s) s))
+                Assert.True(oView.Rows(2).IsNewRow)
                 ' The user looks at the tickets' grid, then clicks the efficiency tab.
                 oForm.TAB_CONTROL.SelectedTab = oForm.TAB_CONTROL.Tabs("Labor Analysis")
                 oForm.ActiveControl = oForm.DGV_LABOR_ANALYSIS
@@ -18,27 +24,6 @@ Public Class LaborEfficiencyTests
 
                 Assert.Equal("Total rows: 2", oForm.Lbl_Tot_rows_DGV_LABOR_ANALYSIS.Text)
                 Assert.Equal(2, oForm.DsLaborTickets.EFF_BY_DPT_BY_EMPL.Rows.Count)
-                oForm.Close()
-                Assert.Empty(oWatcher.Messages)
-            End Using
-        Finally
-            oServer.Kill()
-            oServer.WaitForExit(5000)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub LaborGrid_ShowsTheLoadedTicketsAndItsAddRow()
-        Dim oServer = StartServerWithTwoTickets("labor_grid_rows_sql")
-        Try
-            Using oWatcher As New MessageBoxWatcher, oForm As New FLaborTickets
-                ShowAndRefresh(oForm, oWatcher)
-                oWatcher.Pump(300)
-
-                Dim oView = oForm.DGV_LABOR_ANALYSIS.Controls.OfType(Of DataGridView)().First()
-                Dim iHours = oView.Columns("LT_TOT_HOURS_WORKED").Index
-                Assert.Equal({"1.00", "2.50"}, oView.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(iHours).FormattedValue)).OrderBy(Function(s) s))
-                Assert.True(oView.Rows(2).IsNewRow)
                 oForm.Close()
                 Assert.Empty(oWatcher.Messages)
             End Using

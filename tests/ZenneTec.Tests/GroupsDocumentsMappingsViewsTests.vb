@@ -28,8 +28,6 @@ Public Class GroupsDocumentsMappingsViewsTests
     Public Sub ReportBuilder_ListsTheAccountGroupItSaved()
         oFixture.RunSql("AGDB", "INSERT INTO ACCOUNT (ID, DESCRIPTION, TYPE, SUMMARY_ACCOUNT, PARENT_ACCT_ID, ACTIVE_FLAG) VALUES ('1000', 'Current assets', 'A', 'Y', NULL, 'Y'), ('1100', 'Petty cash', 'A', 'N', '1000', 'Y')")
         Using oForm As New FReportBuilder
-            ' The stand-in's ribbon hosts the database combo in a menu, outside the form's bindings.
-            oForm.CMBO_DATABASES.BindingContext = oForm.BindingContext
             oForm.CMBO_DATABASES.DataSource = {"AGDB"}
             oForm.CMBO_DATABASES.Text = "AGDB"
             Dim oMessages = ProgramFixture.AnswerMessageBoxes(Sub() oForm.Show(), "FReportsList")

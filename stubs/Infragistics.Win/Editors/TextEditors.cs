@@ -23,9 +23,8 @@ namespace Infragistics.Win.UltraWinEditors
         }
 
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
-        /// <summary>The text; null for an empty box when Nullable.</summary>
-        public object Value { get { return Nullable && TextLength == 0 ? null : Text; } set { Text = value == null || value is DBNull ? "" : Convert.ToString(value); } }
-        public bool Nullable { get; set; } = true;
+        /// <summary>The text; null for an empty box (the editor is nullable).</summary>
+        public object Value { get { return TextLength == 0 ? null : Text; } set { Text = value == null || value is DBNull ? "" : Convert.ToString(value); } }
 
         /// <summary>A text set from code reaches the bindings that update on validation, as the end of an edit pulls it on Windows.</summary>
         public override string Text

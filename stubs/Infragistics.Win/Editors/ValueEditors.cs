@@ -52,9 +52,7 @@ namespace Infragistics.Win.UltraWinEditors
         public Appearance Appearance { get { return appearance.Value; } set { appearance.Value = value; } }
         public bool UseAppStyling { get; set; } = true;
         public EmbeddableElementDisplayStyle DisplayStyle { get; set; }
-        public bool Nullable { get; set; } = true;
-
-        /// <summary>The date; null when the box is empty (set so, or cleared with Delete) and Nullable. An empty box shows blank.</summary>
+        /// <summary>The date; null when the box is empty (set so, or cleared with Delete: the editor is nullable). An empty box shows blank.</summary>
         public new object Value
         {
             get { return empty ? null : (object)base.Value; }
@@ -62,7 +60,7 @@ namespace Infragistics.Win.UltraWinEditors
             {
                 if (value == null || value is DBNull)
                 {
-                    if (!Nullable || empty) return;
+                    if (empty) return;
                     empty = true;
                     Format = DateTimePickerFormat.Custom;
                     base.OnValueChanged(EventArgs.Empty);
