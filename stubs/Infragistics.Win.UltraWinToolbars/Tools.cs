@@ -280,7 +280,14 @@ namespace Infragistics.Win.UltraWinToolbars
             hosted.Parent?.Controls.Remove(hosted);
             // A menu parents the control only while it is open: it keeps the bindings of the form meanwhile.
             hosted.BindingContext = ToolbarsManager?.DockWithinContainer?.BindingContext;
-            return new ToolStripControlHost(hosted);
+            return new ControlHost(hosted);
+        }
+
+        /// <summary>Shows the control at its own size. A rebuild drops the host, whose finalizer would dispose the form's live control: it has none.</summary>
+        private class ControlHost : ToolStripControlHost
+        {
+            public ControlHost(Control control) : base(control) => GC.SuppressFinalize(this);
+            public override Size GetPreferredSize(Size constrainingSize) => Control.Size;
         }
     }
 
