@@ -44,7 +44,8 @@ namespace Microsoft.Reporting.WinForms
             table.Columns = props.Select(p => p.DisplayName).ToArray();
             if (ListBindingHelper.GetList(source.Value) is IEnumerable items)
                 foreach (var item in items)
-                    table.Rows.Add(props.Select(p => Text(p.GetValue(item))).ToArray());
+                    if (!(item is System.Data.DataRowView row && row.IsNew))
+                        table.Rows.Add(props.Select(p => Text(p.GetValue(item))).ToArray());
             return table;
         }
 
