@@ -18,6 +18,12 @@ Public Class LaborEfficiencyTests
                 oForm.TAB_CONTROL.SelectedTab = oForm.TAB_CONTROL.Tabs("Labor Analysis")
                 oForm.ActiveControl = oForm.DGV_LABOR_ANALYSIS
                 oWatcher.Pump(300)
+                ' A double-click on the add row's Base Id makes it the grid's add row being edited (the first click
+                ' scrolls that column to the left, so the second lands on another cell of the row).
+                DoubleClick(oView, 2, oView.Columns("WO_BASE_ID").Index)
+                oWatcher.Pump(300)
+                Assert.Equal(2, oView.CurrentCellAddress.Y)
+                Assert.True(CType(oForm.DGV_LABOR_ANALYSIS.ActiveRow.ListObject, DataRowView).IsNew)
                 oForm.ActiveControl = oForm.TAB_CONTROL
                 oForm.TAB_CONTROL.SelectedTab = oForm.TAB_CONTROL.Tabs("Efficiency Analysis")
                 oWatcher.Pump(300)
@@ -87,6 +93,16 @@ Public Class LaborEfficiencyTests
         oForm.Show()
         oWatcher.Pump()
         oForm.Btn_Refresh.PerformClick()
+    End Sub
+
+    ''' <summary>A double-click of the left mouse button in the middle of the view's cell, as the view's window gets it.</summary>
+    Private Shared Sub DoubleClick(oView As DataGridView, iRow As Integer, iColumn As Integer)
+        Dim oCell = oView.GetCellDisplayRectangle(iColumn, iRow, False)
+        Dim oAt As New Drawing.Point(oCell.X + oCell.Width \ 2, oCell.Y + oCell.Height \ 2)
+        Cursor.Position = oView.PointToScreen(oAt)
+        For Each iMessage In {&H201, &H202, &H203, &H202}
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oView, {Message.Create(oView.Handle, iMessage, New IntPtr(1), New IntPtr(oAt.Y << 16 Or oAt.X))})
+        Next
     End Sub
 
     ''' <summary>A click of the left mouse button in the middle of the view's cell.</summary>

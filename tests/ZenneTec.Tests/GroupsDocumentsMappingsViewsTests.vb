@@ -25,24 +25,28 @@ Public Class GroupsDocumentsMappingsViewsTests
     End Sub
 
     <Fact>
-    Public Sub ReportBuilder_ListsTheAccountGroupItSaved()
+    Public Sub ReportBuilder_ListsTheAccountGroupsItSaved()
         oFixture.RunSql("AGDB", "INSERT INTO ACCOUNT (ID, DESCRIPTION, TYPE, SUMMARY_ACCOUNT, PARENT_ACCT_ID, ACTIVE_FLAG) VALUES ('1000', 'Current assets', 'A', 'Y', NULL, 'Y'), ('1100', 'Petty cash', 'A', 'N', '1000', 'Y')")
         Using oForm As New FReportBuilder
             oForm.CMBO_DATABASES.DataSource = {"AGDB"}
             oForm.CMBO_DATABASES.Text = "AGDB"
             Dim oMessages = ProgramFixture.AnswerMessageBoxes(Sub() oForm.Show(), "FReportsList")
-            oMessages.AddRange(ProgramFixture.AnswerMessageBoxes(Sub()
-                                                                     oForm.Btn_New_Acc_Group.PerformClick()
-                                                                     oForm.TREE_CUSTOM.Nodes(0).Cells("oTEXT").Value = "Cash accounts"
-                                                                     oForm.TREE_CUSTOM.ActiveNode = oForm.TREE_CUSTOM.Nodes(0)
-                                                                     oForm.TREE_COA.ActiveNode = oForm.TREE_COA.GetNodeByKey("1100")
-                                                                     oForm.Btn_Copy_Selected_Acc_To_CustomTree.PerformClick()
-                                                                 End Sub))
-            oMessages.AddRange(ProgramFixture.ClickTool(oForm, "Save", Function() True))
+            ' Two groups, one after the other: the list is bound again to more rows.
+            For Each sLabel In {"Cash accounts", "Petty cash"}
+                oMessages.AddRange(ProgramFixture.AnswerMessageBoxes(Sub()
+                                                                         oForm.Btn_ClearCustomTree.PerformClick()
+                                                                         oForm.Btn_New_Acc_Group.PerformClick()
+                                                                         oForm.TREE_CUSTOM.Nodes(0).Cells("oTEXT").Value = sLabel
+                                                                         oForm.TREE_CUSTOM.ActiveNode = oForm.TREE_CUSTOM.Nodes(0)
+                                                                         oForm.TREE_COA.ActiveNode = oForm.TREE_COA.GetNodeByKey("1100")
+                                                                         oForm.Btn_Copy_Selected_Acc_To_CustomTree.PerformClick()
+                                                                     End Sub))
+                oMessages.AddRange(ProgramFixture.ClickTool(oForm, "Save", Function() True))
+            Next
 
-            Assert.True(oMessages.SequenceEqual({"Account Groups saved..."}), String.Join(" | ", oMessages))
-            Dim oListed = oForm.DGV_ACC_GROUPS.Rows.Single(Function(r) CStr(r.Cells("GROUP_LABEL").Value) = "Cash accounts")
-            Assert.Equal(1, CInt(oListed.Cells("Count").Value))
+            Assert.True(oMessages.SequenceEqual({"Account Groups saved...", "Account Groups saved..."}), String.Join(" | ", oMessages))
+            Assert.Equal({"Cash accounts", "Petty cash"}, oForm.DGV_ACC_GROUPS.Rows.Select(Function(r) CStr(r.Cells("GROUP_LABEL").Value)))
+            Assert.All(oForm.DGV_ACC_GROUPS.Rows, Sub(r) Assert.Equal(1, CInt(r.Cells("Count").Value)))
         End Using
     End Sub
 

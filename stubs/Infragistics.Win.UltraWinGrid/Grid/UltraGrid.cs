@@ -1150,11 +1150,22 @@ namespace Infragistics.Win.UltraWinGrid
             internal UltraGrid Owner { get; }
             private int moves, target;
 
-            /// <summary>Keeps the row that the outermost move of the current cell goes to (Mono moves it again from within).</summary>
+            /// <summary>
+            /// Keeps the row that the outermost move of the current cell goes to (Mono moves it again from within). Mono stays on a cell
+            /// whose edit it can't commit, also when its item has left the list (a reset, a new binding): the move to no cell drops that edit.
+            /// Moving within the add row, Mono drops and adds again its pending item, then enters a cell of the row it dropped: the row is
+            /// left first, then entered.
+            /// </summary>
             protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
             {
                 if (moves++ == 0) target = rowIndex;
-                try { return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick); }
+                try
+                {
+                    if (rowIndex < 0 && IsCurrentCellInEditMode && !EndEdit()) CancelEdit();
+                    if (rowIndex >= 0 && rowIndex == CurrentCellAddress.Y && rowIndex == NewRowIndex && columnIndex != CurrentCellAddress.X && !IsCurrentCellInEditMode)
+                        base.SetCurrentCellAddressCore(-1, -1, setAnchorCellAddress, validateCurrentCell, false);
+                    return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
+                }
                 finally { moves--; }
             }
 
