@@ -1,6 +1,7 @@
 Imports ClosedXML.Excel
 
-''' <summary>The Reports screen: a report run on the ERP rows and exported as "xls" gives a workbook with those rows.</summary>
+''' <summary>Exports: the Reports screen's report run on the ERP rows and exported as "xls" gives a workbook with those rows; the labour
+''' analysis' indirect-labour tab exported to Excel holds the tab's rows and no row for its grid's add row.</summary>
 <Collection("App")>
 Public Class ReportExportTests
 
@@ -18,16 +19,8 @@ Public Class ReportExportTests
             File.WriteAllText(oReport, "<Report><DataSets><DataSet Name=""PartList""><Query><CommandText>SELECT ID, DESCRIPTION FROM PART WHERE ID LIKE @PartMask ORDER BY ID</CommandText></Query></DataSet></DataSets>" &
                 "<ReportParameters><ReportParameter Name=""PartMask""><DataType>String</DataType><Prompt>Part mask</Prompt><DefaultValue><Values><Value>XP-%</Value></Values></DefaultValue></ReportParameter></ReportParameters></Report>")
 
-            Using oWatcher As New MessageBoxWatcher, oSave As New Timer With {.Interval = 200},
+            Using oWatcher As New MessageBoxWatcher, oSave = SaveAs("Parts.xls", oFile),
                   oForm As New F_Dashboard With {.oServerName = oSERVER_NAME, .oSysadmPws = oSYSADM_PSW, .DatabaseList = oDATABASE_NAMES_ARRAY.ToList, .ReportFilesList = GetListOfReportsThatCurrentUserCanRun()}
-                ' The user types the file's full path in the save dialog's "File name:" and saves.
-                AddHandler oSave.Tick, Sub()
-                                           For Each oDialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Controls.OfType(Of Button).Any(Function(b) b.Text = "Save")).ToList()
-                                               oDialog.Controls.OfType(Of ComboBox).Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "Parts.xls").Text = oFile
-                                               oDialog.Controls.OfType(Of Button).Single(Function(b) b.Text = "Save").PerformClick()
-                                           Next
-                                       End Sub
-                oSave.Start()
                 oForm.Show()
                 oWatcher.Pump()
                 ' The user picks Parts in the report list, runs it, and exports it as "xls".
@@ -50,4 +43,57 @@ Public Class ReportExportTests
             oServer.WaitForExit(5000)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub IndirectLaborTab_ExportedToExcel_HoldsJustTheTabsRows()
+        Dim oServer = StartSqlServerStandIn("indirect_export_sql")
+        Dim oFile = Path.Combine(Path.GetTempPath(), "Indirect_" & Guid.NewGuid().ToString("N") & ".xls")
+        Try
+            Using oConnection As New SqlClient.SqlConnection("Data Source=" & oSERVER_NAME & ";Initial Catalog=DEMO;User ID=SYSADM;Password=SYSADM")
+                oConnection.Open()
+                Dim oInsert As New SqlClient.SqlCommand("INSERT INTO APPLICATION_GLOBAL (DBVERSION) VALUES ('7.0.8');" &
+                    "INSERT INTO EMPLOYEE (ID, FIRST_NAME, LAST_NAME) VALUES ('E1', 'ANN', 'LEE');" &
+                    "INSERT INTO INDIRECT (ID, DESCRIPTION) VALUES ('CL', 'CLEANING'), ('TR', 'TRAINING');" &
+                    "INSERT INTO LABOR_TICKET (TRANSACTION_ID, TYPE, HOURS_WORKED, TRANSACTION_DATE, DEPARTMENT_ID, EMPLOYEE_ID, INDIRECT_ID) VALUES " &
+                    "(1, 'I', 1.5, @oDate, 'D1', 'E1', 'CL'), (2, 'I', 2.0, @oDate, 'D1', 'E1', 'TR'), (3, 'R', 4.0, @oDate, 'D1', 'E1', NULL)", oConnection)
+                oInsert.Parameters.AddWithValue("@oDate", Today.AddDays(-1))
+                oInsert.ExecuteNonQuery()
+            End Using
+
+            Using oWatcher As New MessageBoxWatcher, oSave = SaveAs("Indirect Labor Analysis by Department", oFile), oForm As New FLaborTickets
+                oForm.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
+                oForm.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
+                oForm.Show()
+                oWatcher.Pump()
+                ' The user loads the tickets, opens the indirect-labour tab and exports it to Excel.
+                oForm.Btn_Refresh.PerformClick()
+                oForm.TAB_CONTROL.SelectedTab = oForm.TAB_CONTROL.Tabs("Indirect Labor by Category")
+                oWatcher.Pump(300)
+                oForm.Btn_Excel2.PerformClick()
+                oForm.Close()
+            End Using
+
+            Using oStream = File.OpenRead(oFile), oBook As New XLWorkbook(oStream)
+                Assert.Equal({"DataSet1 (2 rows)", "Department|IndirectDesc|Employee|TotHoursWorked", "D1|CLEANING|E1 - ANN - LEE|1.50000000", "D1|TRAINING|E1 - ANN - LEE|2.00000000"},
+                             oBook.Worksheet(1).RowsUsed().Skip(2).Select(Function(r) String.Join("|", r.CellsUsed().Select(Function(c) c.GetString()))))
+            End Using
+        Finally
+            File.Delete(oFile)
+            oServer.Kill()
+            oServer.WaitForExit(5000)
+        End Try
+    End Sub
+
+    ''' <summary>The user types the file's full path as "File name:" in the save dialog that shows the given name, and saves.</summary>
+    Private Shared Function SaveAs(sShownName As String, oFile As String) As Timer
+        Dim oSave As New Timer With {.Interval = 200}
+        AddHandler oSave.Tick, Sub()
+                                   For Each oDialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Controls.OfType(Of Button).Any(Function(b) b.Text = "Save")).ToList()
+                                       oDialog.Controls.OfType(Of ComboBox).Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = sShownName).Text = oFile
+                                       oDialog.Controls.OfType(Of Button).Single(Function(b) b.Text = "Save").PerformClick()
+                                   Next
+                               End Sub
+        oSave.Start()
+        Return oSave
+    End Function
 End Class
