@@ -66,17 +66,19 @@ namespace Microsoft.Reporting.WinForms
             header.Text = string.Join(Environment.NewLine,
                 new[] { content.Title }.Concat(content.Parameters.Select(p => p.Key + ": " + p.Value)));
             header.Height = (content.Parameters.Count + 1) * (Font.Height + 2) + 8;
-            foreach (var source in LocalReport.DataSources)
+            foreach (var table in content.Tables)
             {
-                var page = new TabPage(source.Name ?? "");
-                page.Controls.Add(new DataGridView
+                var page = new TabPage(table.Name ?? "");
+                var grid = new DataGridView
                 {
                     Dock = DockStyle.Fill,
                     ReadOnly = true,
                     AllowUserToAddRows = false,
-                    AllowUserToDeleteRows = false,
-                    DataSource = source.Value
-                });
+                    AllowUserToDeleteRows = false
+                };
+                foreach (var column in table.Columns) grid.Columns.Add(column, column);
+                foreach (var row in table.Rows) grid.Rows.Add(row);
+                page.Controls.Add(grid);
                 tabs.TabPages.Add(page);
             }
         }

@@ -1,4 +1,4 @@
-''' <summary>Labor analysis: the loaded tickets are the labour grid's rows and the efficiency tab's, the grid's pending add row is no ticket, and a row the user enters in it is added once.</summary>
+''' <summary>Labor analysis: the loaded tickets are the labour grid's rows and the efficiency tab's, the grid's pending add row is no ticket and is dropped when left unedited, and a row the user enters in it is added once.</summary>
 <Collection("App")>
 Public Class LaborEfficiencyTests
 
@@ -24,6 +24,11 @@ Public Class LaborEfficiencyTests
                 oWatcher.Pump(300)
                 Assert.Equal(2, oView.CurrentCellAddress.Y)
                 Assert.True(CType(oForm.DGV_LABOR_ANALYSIS.ActiveRow.ListObject, DataRowView).IsNew)
+                ' A click back on a ticket, with nothing typed, drops that new row.
+                Click(oView, 0, oView.Columns("LT_TOT_HOURS_WORKED").Index)
+                oWatcher.Pump(300)
+                Assert.Equal(3, oView.Rows.Count)
+                Assert.Equal(2, oForm.DsLaborTickets.LABOR_ANALYSIS.Rows.Count)
                 oForm.ActiveControl = oForm.TAB_CONTROL
                 oForm.TAB_CONTROL.SelectedTab = oForm.TAB_CONTROL.Tabs("Efficiency Analysis")
                 oWatcher.Pump(300)

@@ -1,7 +1,7 @@
 Imports ClosedXML.Excel
 
 ''' <summary>Exports: the Reports screen's report run on the ERP rows and exported as "xls" gives a workbook with those rows; the labour
-''' analysis' indirect-labour tab exported to Excel holds the tab's rows and no row for its grid's add row.</summary>
+''' analysis' indirect-labour tab shows, and exports to Excel, the tab's rows and no row for its grid's add row.</summary>
 <Collection("App")>
 Public Class ReportExportTests
 
@@ -69,6 +69,10 @@ Public Class ReportExportTests
                 oForm.Btn_Refresh.PerformClick()
                 oForm.TAB_CONTROL.SelectedTab = oForm.TAB_CONTROL.Tabs("Indirect Labor by Category")
                 oWatcher.Pump(300)
+                ' Its report shows the two rows on screen, as in the file.
+                Dim oShown = CType(oForm.Controls.Find("ReportViewer2", True)(0), Microsoft.Reporting.WinForms.ReportViewer).Controls.OfType(Of TabControl).Single().TabPages(0).Controls.OfType(Of DataGridView).Single()
+                Assert.Equal({"D1|CLEANING|E1 - ANN - LEE|1.50000000", "D1|TRAINING|E1 - ANN - LEE|2.00000000"},
+                             oShown.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))))
                 oForm.Btn_Excel2.PerformClick()
                 oForm.Close()
             End Using

@@ -1154,7 +1154,7 @@ namespace Infragistics.Win.UltraWinGrid
             /// Keeps the row that the outermost move of the current cell goes to (Mono moves it again from within). Mono stays on a cell
             /// whose edit it can't commit, also when its item has left the list (a reset, a new binding): the move to no cell drops that edit.
             /// Moving within the add row, Mono drops and adds again its pending item, then enters a cell of the row it dropped: the row is
-            /// left first, then entered.
+            /// left first, then entered. Leaving for another row a pending new item that has no edit drops it, as Mono would commit it.
             /// </summary>
             protected override bool SetCurrentCellAddressCore(int columnIndex, int rowIndex, bool setAnchorCellAddress, bool validateCurrentCell, bool throughMouseClick)
             {
@@ -1164,6 +1164,9 @@ namespace Infragistics.Win.UltraWinGrid
                     if (rowIndex < 0 && IsCurrentCellInEditMode && !EndEdit()) CancelEdit();
                     if (rowIndex >= 0 && rowIndex == CurrentCellAddress.Y && rowIndex == NewRowIndex && columnIndex != CurrentCellAddress.X && !IsCurrentCellInEditMode)
                         base.SetCurrentCellAddressCore(-1, -1, setAnchorCellAddress, validateCurrentCell, false);
+                    if (moves == 1 && rowIndex >= 0 && rowIndex != CurrentCellAddress.Y && CurrentCellAddress.Y == NewRowIndex && NewRowIndex >= 0 && Rows[NewRowIndex].DataBoundItem is DataRowView drv && drv.IsNew
+                        && !IsCurrentCellDirty && Owner.UntouchedAddRow())
+                        CancelEdit();
                     return base.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick);
                 }
                 finally { moves--; }
