@@ -1,3 +1,6 @@
+using System;
+using System.Data;
+using System.Data.SqlClient;
 using BMScommon;
 using SqlServer.Tests;
 using Xunit;
@@ -22,6 +25,21 @@ namespace JallaTro.Tests
 
             Assert.Equal(2, System.Text.RegularExpressions.Regex.Matches(output, "and 1 records affected").Count);
             Assert.EndsWith("Total records fetched:2\n\n", output);
+        }
+
+        [Fact]
+        public void CreateFromDataTableSql_MakesColumnsThatKeepFractionsAndTimes()
+        {
+            var table = new DataTable();
+            table.Columns.Add("Amount", typeof(decimal));
+            table.Columns.Add("At", typeof(DateTime));
+            var cstring = server.ConnectionString("CREATETESTS");
+
+            SqlScriptsExecutor.RunSqlScripts(SqlScriptsExecutor.GetCreateFromDataTableSQL("AMOUNTS", table) + "INSERT INTO AMOUNTS VALUES (1.25, '2024-05-06 13:45:00')", cstring);
+
+            var dt = new DataTable();
+            SqlScriptsExecutor.GenericTableFillerSql(ref dt, new SqlCommand { CommandText = "SELECT Amount, At FROM AMOUNTS" }, cstring, true);
+            Assert.Equal((1.25m, new DateTime(2024, 5, 6, 13, 45, 0)), ((decimal)dt.Rows[0][0], (DateTime)dt.Rows[0][1]));
         }
     }
 }

@@ -440,7 +440,7 @@ namespace BMScommon
                     result +=
                         "[" + dc.ColumnName + "]," + Environment.NewLine;
                 }
-                result = result.TrimEnd(',');
+                result = result.TrimEnd(',', '\r', '\n');
                 result += ")" + Environment.NewLine;
             }
 
@@ -451,7 +451,7 @@ namespace BMScommon
         }
 
         /// <summary>
-        /// Precision 10 and scale 2 are fixed, so every System.Decimal column maps to "decimal".
+        /// Precision 10 and scale 2 are fixed, so every System.Decimal column maps to "decimal(10,2)".
         /// </summary>
         public static string SQLGetType(DataColumn column)
         {
@@ -477,7 +477,7 @@ namespace BMScommon
                     // precision is over 10, otherwise int. For example, precision 18 and scale 0
                     // gives bigint.
                     if (numericScale > 0)
-                        return "decimal";
+                        return "decimal(" + numericPrecision + "," + numericScale + ")";
                     else if (numericPrecision > 10)
                         return "bigint";
                     else
@@ -498,7 +498,7 @@ namespace BMScommon
                     return "bigint";
 
                 case "System.DateTime":
-                    return "date";
+                    return "datetime2";
 
                 case "System.Boolean":
                     return "bit";
