@@ -1,6 +1,7 @@
 using System;
 using System.Data;
 using System.Data.SqlClient;
+using System.Reflection;
 using BMScommon;
 using SqlServer.Tests;
 using Xunit;
@@ -40,6 +41,25 @@ namespace JallaTro.Tests
             var dt = new DataTable();
             SqlScriptsExecutor.GenericTableFillerSql(ref dt, new SqlCommand { CommandText = "SELECT Amount, At FROM AMOUNTS" }, cstring, true);
             Assert.Equal((1.25m, new DateTime(2024, 5, 6, 13, 45, 0)), ((decimal)dt.Rows[0][0], (DateTime)dt.Rows[0][1]));
+        }
+
+        [Fact]
+        public void TableCreatorScript_CreatesATableOnceAndNamesItsKey()
+        {
+            var statement = typeof(SqlTableCreator).GetMethod("CreateSqlTableFromDataTableStatement", BindingFlags.NonPublic | BindingFlags.Static);
+            var items = new DataTable();
+            items.Columns.Add("Qty", typeof(int));
+            var keyed = new DataTable();
+            keyed.PrimaryKey = new[] { keyed.Columns.Add("Id", typeof(int)) };
+
+            using (var connection = new SqlConnection(server.ConnectionString("CREATORTESTS")))
+            {
+                connection.Open();
+                foreach (var script in new[] { statement.Invoke(null, new object[] { "dbo.ITEMS", items }), statement.Invoke(null, new object[] { "dbo.ITEMS", items }), statement.Invoke(null, new object[] { "dbo.KEYED", keyed }) })
+                    new SqlCommand((string)script, connection).ExecuteNonQuery();
+                Assert.Equal(0, new SqlCommand("SELECT COUNT(*) FROM dbo.ITEMS", connection).ExecuteScalar());
+                Assert.Equal(0, new SqlCommand("SELECT COUNT(*) FROM dbo.KEYED", connection).ExecuteScalar());
+            }
         }
     }
 }

@@ -203,7 +203,7 @@ namespace BMScommon
         private static string CreateSqlTableFromDataTableStatement(string tableName, DataTable table)
         {
             // Single quotes are doubled so the name can sit inside the string literal.
-            var returnSql = @"if not exists (select * from sysobjects where name='" + tableName.Replace("'", "''") + @"' and xtype='U')" + '\n' +
+            var returnSql = @"if object_id(N'" + tableName.Replace("'", "''") + @"', N'U') is null" + '\n' +
                             @"    create table " + tableName + "(";
 
             foreach (DataColumn dataColumn in table.Columns)
@@ -215,7 +215,7 @@ namespace BMScommon
 
             if (table.PrimaryKey.Length != 0)
             {
-                returnSql = returnSql + @" ALTER TABLE " + tableName + @" ADD CONSTRAINT PK_" + tableName + @"  PRIMARY KEY (";
+                returnSql = returnSql + @" ALTER TABLE " + tableName + @" ADD CONSTRAINT [PK_" + EscapeIdentifier(tableName) + @"]  PRIMARY KEY (";
 
                 foreach (DataColumn key in table.PrimaryKey)
                 {
@@ -225,7 +225,7 @@ namespace BMScommon
                 returnSql = returnSql.TrimEnd(',') + @") ;";
             }
 
-            if ((table.PrimaryKey.Length == 0) && !returnSql.EndsWith(")"))
+            if ((table.PrimaryKey.Length == 0) && !returnSql.TrimEnd('\n').EndsWith(");"))
                 returnSql += ")";
 
             return returnSql;
