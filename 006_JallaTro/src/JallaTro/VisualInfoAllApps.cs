@@ -82,7 +82,7 @@ namespace BMScommon
                 // the SQL Server string.
                 if (DatabasePlatfrormType == Enums.DatabasePlatform.Oracle)
                 {
-                    var cSql = "SELECT [site_] FROM Site";
+                    var cSql = "SELECT site_ FROM Site";
                     var oCmd = new OracleCommand { CommandText = cSql, CommandType = CommandType.Text };
                     
                     OracleScriptsExecutor.GenericTableFillerOracle(ref oDt, oCmd, ConnectionStringSysadmOracle, true);
