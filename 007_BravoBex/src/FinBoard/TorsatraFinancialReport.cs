@@ -257,6 +257,7 @@ namespace BravoBex.FinBoard
 
         public bool IsFontBold = false;
 
+        [XmlIgnore]
         public Image RowIcon { get; set; }
 
         [XmlIgnore]
