@@ -22,8 +22,8 @@ namespace BravoBex.RevealDashboards
         };
 
         /// <summary>
-        /// Deletes and recreates the view; DROP VIEW here has no IF EXISTS, so the first run on a
-        /// database without the view fails at that batch. The GO separators mean the script must be
+        /// Deletes and recreates the view; DROP VIEW here uses IF EXISTS, so the first run on a
+        /// database without the view also succeeds. The GO separators mean the script must be
         /// run batch by batch, not as one command.
         /// </summary>
         private readonly TorsatraSqlView view_01 = new TorsatraSqlView()
@@ -36,7 +36,7 @@ namespace BravoBex.RevealDashboards
 
 /****** Object:  View [dbo].[TorsatraStd_DeliveryDatesOverLastXMonths]    Script Date: 9/15/2020 12:20:32 PM ******/
 
-DROP VIEW [dbo].[TorsatraStd_DeliveryDatesOverLastXMonths];
+DROP VIEW IF EXISTS [dbo].[TorsatraStd_DeliveryDatesOverLastXMonths];
 GO
 
 /****** Object:  View [dbo].[TorsatraStd_DeliveryDatesOverLastXMonths]    Script Date: 9/15/2020 12:20:32 PM ******/
