@@ -377,7 +377,7 @@ WHERE(PART.ID = @PART_ID)
 
         WoOrMastersAlreadyExploded = new Dictionary<string, int>();
         DictionaryOutTransactions = new Dictionary<int?, int>();
-        ConnectionStringSysadmSql = "Data Source=dbserver.example;Initial Catalog=DEMO908SP2;Persist Security Info=True;User ID=SYSADM;Password=<password>";
+        ConnectionStringSysadmSql = string.Empty;
     }
 
     public string ConnectionStringSysadmSql { get; set; }
@@ -551,6 +551,8 @@ WHERE(PART.ID = @PART_ID)
                 case NodeType.AdjustIn:
                 case NodeType.AdjustOut:
                 case NodeType.TransferBetweenLoc:
+                case NodeType.WoOrMasterAlreadyExploded:
+                case NodeType.MissingEngMaster:
                     return;
             }
         }
@@ -635,6 +637,8 @@ WHERE(PART.ID = @PART_ID)
                 case NodeType.AdjustIn:
                 case NodeType.AdjustOut:
                 case NodeType.TransferBetweenLoc:
+                case NodeType.WoOrMasterAlreadyExploded:
+                case NodeType.MissingEngMaster:
                     return;
             }
         }
