@@ -90,10 +90,10 @@ namespace CydaLin.LogicOnly.DiagramBuilders
                     foreach (string parameterName in SqlParametersNames)
                     {
                         // A placeholder is bound only when the node has a public property of the
-                        // same name, minus the "@", with a non-null value; otherwise it is skipped
-                        // and the query may fail for the unbound name.
-                        if (node.GetType().GetProperty(parameterName.Replace("@", ""))?.GetValue(node) != null)
-                            parameters.Add(parameterName, node.GetType().GetProperty(parameterName.Replace("@", ""))?.GetValue(node));
+                        // same name, minus the "@", with a non-null value; otherwise the query is
+                        // not run for this node.
+                        if (node.GetType().GetProperty(parameterName.Replace("@", ""))?.GetValue(node) == null) return;
+                        parameters.Add(parameterName, node.GetType().GetProperty(parameterName.Replace("@", ""))?.GetValue(node));
                     }
                     // With no bound parameters the query is not run, so queries without
                     // placeholders never execute in this path.
@@ -104,10 +104,12 @@ namespace CydaLin.LogicOnly.DiagramBuilders
                     // Get the first value from the extended property
                     var value = result.FirstOrDefault();
 
-                    // This replaces any ExtraField set by an earlier query, so with several
-                    // queries a node keeps only the last query that returned rows.
-                    node.ExtraField = value;
+                    // Values are merged into ExtraField, so with several queries a node keeps the
+                    // fields of every query that returned rows; an existing key is overwritten.
+                    if (node.ExtraField == null) node.ExtraField = new ExpandoObject();
+                    IDictionary<string, object> extraFieldAux = (IDictionary<string, object>)node.ExtraField;
                     IDictionary<string, object> valueAux = value;
+                    foreach (KeyValuePair<string, object> pair in valueAux) extraFieldAux[pair.Key] = pair.Value;
                     var valueAuxKeys = valueAux?.Keys;
 
 
@@ -177,11 +179,10 @@ namespace CydaLin.LogicOnly.DiagramBuilders
                         item.SqlScript, @"\@\w+").Cast<Match>()
                         .Select(m => m.Value).ToList();
                     Step_02_RunLogicExtenderQueryOnNode(child, item.SqlScript, SqlParametersNames);
-                    // The recursion runs inside the query loop, so each descendant is visited once
-                    // per query at every level above it; with two queries a grandchild is
-                    // processed four times.
-                    Step_01_RunAllLogicExtenderQueries(child, logicExtenderQueries);
                 }
+                // The recursion runs after every query has run on this child, so each
+                // descendant is visited once.
+                Step_01_RunAllLogicExtenderQueries(child, logicExtenderQueries);
             }
         }
         private void Step_02_RunLogicExtenderQueryOnNode(TorsatraGenericNode node, string SqlScript, IEnumerable<string> SqlParametersNames)
@@ -191,10 +192,11 @@ namespace CydaLin.LogicOnly.DiagramBuilders
                 SqlCommand cmd = new SqlCommand(SqlScript);
                 foreach (string parameterName in SqlParametersNames)
                 {
-                    // Unlike the first approach, a single null or missing property makes the whole
+                    // As in the first approach, a single null or missing property makes the whole
                     // query skip this node.
                     if (node.GetType().GetProperty(parameterName.Replace("@", ""))?.GetValue(node) == null)
                         return;
+                    if (cmd.Parameters.Contains(parameterName)) continue;
                     cmd.Parameters.AddWithValue(parameterName, node.GetType().GetProperty(parameterName.Replace("@", ""))?.GetValue(node));
                 }
                 // Setting the default makes rows added by the filler carry this node's Key,
@@ -214,10 +216,22 @@ namespace CydaLin.LogicOnly.DiagramBuilders
                 foreach (TorsatraGenericNode child in node.Children)
                 {
                     // The filter is built by concatenation, so Key must format as a number for the
-                    // expression to parse; only the first matching row is used.
-                    var auxDataRow = auxDataTable.Select("Key = " + child.Key).FirstOrDefault();
+                    // expression to parse; later matching rows fill columns left empty by the first.
+                    var auxDataRows = auxDataTable.Select("Key = " + child.Key);
+                    var auxDataRow = auxDataRows.FirstOrDefault();
                     // A node with no row gets a null ExtraField, clearing anything set earlier.
                     child.ExtraField = auxDataRow?.ToExpandoObject();
+                    if (auxDataRow != null)
+                    {
+                        IDictionary<string, object> extraFieldAux = (IDictionary<string, object>)child.ExtraField;
+                        foreach (DataRow row in auxDataRows.Skip(1))
+                            foreach (DataColumn column in auxDataTable.Columns)
+                            {
+                                object existing;
+                                if (row[column] != DBNull.Value && (!extraFieldAux.TryGetValue(column.ColumnName, out existing) || existing == null || existing == DBNull.Value))
+                                    extraFieldAux[column.ColumnName] = row[column];
+                            }
+                    }
                     Step_03_TransferValuesFromAuxDatatableToNodes(child);
                 }
             }
@@ -279,10 +293,10 @@ namespace CydaLin.LogicOnly.DiagramBuilders
                 SqlCommand cmd = new SqlCommand(logicExtenderQuery.SqlScript);
                 foreach (string parameterName in SqlParametersNames)
                 {
-                    // Binding stops at the first null or missing property; placeholders bound
-                    // before it stay, and the query runs if at least one was bound.
+                    // A null or missing property skips the query for this node.
                     if (node.GetType().GetProperty(parameterName.Replace("@", ""))?.GetValue(node) == null)
-                        break;
+                        return;
+                    if (cmd.Parameters.Contains(parameterName)) continue;
                     cmd.Parameters.AddWithValue(parameterName, node.GetType().GetProperty(parameterName.Replace("@", ""))?.GetValue(node));
                 }
                 // The table is not cleared between queries at the same node, so rows from an
