@@ -236,6 +236,7 @@ namespace CydaLin.PresentationLayer.ViewModels
             node.UnitWidth = this.defaultNodeWidht;
             node.Shape = resourceDictionary["Rectangle"];                   // Finding Rectangle among resource dictionary
             node.Annotations = new AnnotationCollection { new AnnotationEditorViewModel { Content = Trx.ToString() } };
+            AddPortsToNode(node);
             
             switch (Direction)
             {
