@@ -9,6 +9,7 @@ using System.Windows.Forms;
 using BMScommon.Models.MonthEnd;
 using BrariTra.Services;
 using BrariTra.UI;
+using Infragistics.Win.UltraWinGrid;
 using Infragistics.Win.UltraWinToolbars;
 using Microsoft.Reporting.WinForms;
 using TorroRo;
@@ -97,6 +98,21 @@ namespace BrariTra.Tests
                 Assert.All(added, t => Assert.Equal((db, "S1", 2024, 5, "Not Started"), (t.Database, t.SiteId, t.Year, t.Month, t.TaskProgress)));
             }
             Assert.Equal("Post and lock", (await SqliteDataAccess.GetDefinitionFromMasterTasksAsync()).Single(m => m.Name == "J10 Close GL").Summary);
+        }
+
+        [Fact]
+        public async Task MasterTaskWithoutSummary_IsAddedToTheCurrentPeriodByItsOwnButton()
+        {
+            SqliteDataAccess.SaveMasterTask(new MonthEndMasterTask { Sequence = 1, Name = "J11 Count stock" });
+            using (var form = MonthEndOn(Guid.NewGuid().ToString("N"), "S1", 2024, 9, new List<MonthEndTask>()))
+            {
+                await (Task)Call(form, "Step_01_GetMasterListAsync");
+                var row = Field<UltraGrid>(form, "DGV_MASTER_TASKS").Rows.Single(r => (string)r.Cells["Name"].Value == "J11 Count stock");
+
+                Assert.Empty(MessagesShownBy(() => Call(form, "DGV_MONTHEND_MASTER_TASKS_ClickCellButton", null, new CellEventArgs(row.Cells["Name"]))));
+
+                Assert.Equal(("J11 Count stock", ""), Field<BindingList<MonthEndTask>>(form, "myCurrentMonthTasks").Select(t => (t.Name, t.Summary)).Single());
+            }
         }
 
         [Fact]

@@ -641,8 +641,8 @@ namespace BrariTra.UI
                     return;
                 }
                 // Empty Area and Category cells are written back as empty strings so that ToString
-                // below does not fail on null. Empty Name or Summary cells are not handled this
-                // way and will throw.
+                // below does not fail on null. Empty Name or Summary cells become empty strings
+                // without being written back.
                 if (e.Cell.Row.Cells["Area"].Value == null) { e.Cell.Row.Cells["Area"].Value = ""; }
                 if (e.Cell.Row.Cells["Category"].Value == null) { e.Cell.Row.Cells["Category"].Value = ""; }
 
@@ -656,8 +656,8 @@ namespace BrariTra.UI
                     Sequence = GetNextSeqNumber(),
                     Area = (e.Cell.Row.Cells["Area"].Value).ToString(),
                     Category = (e.Cell.Row.Cells["Category"].Value).ToString(),
-                    Name = (e.Cell.Row.Cells["Name"].Value).ToString(),
-                    Summary = (e.Cell.Row.Cells["Summary"].Value).ToString(),
+                    Name = (e.Cell.Row.Cells["Name"].Value)?.ToString() ?? string.Empty,
+                    Summary = (e.Cell.Row.Cells["Summary"].Value)?.ToString() ?? string.Empty,
                     EstimatedDuration = 1,
                     TaskProgress = "Not Started"
                 };
