@@ -116,6 +116,24 @@ namespace BrariTra.Tests
         }
 
         [Fact]
+        public async Task Save_WritesTheCellStillBeingEdited()
+        {
+            var db = Guid.NewGuid().ToString("N");
+            SqliteDataAccess.SaveMonthEndTasksChanges(new List<MonthEndTask> { new MonthEndTask { Database = db, SiteId = "S1", Year = 2024, Month = 10, Sequence = 10, Name = "Reconcile", TaskProgress = "Not Started" } });
+            using (var form = MonthEndOn(db, "S1", 2024, 10, await SqliteDataAccess.GetMonthEndTasks(db, "S1", 2024, 10)))
+            {
+                Field<BindingSource>(form, "monthEndTasksBindingSource").DataSource = Field<BindingList<MonthEndTask>>(form, "myCurrentMonthTasks");
+                var grid = Field<UltraGrid>(form, "DGV_CURRENT_MONTHEND");
+                grid.ActiveCell = grid.Rows[0].Cells["Name"];
+                grid.PerformAction(UltraGridAction.EnterEditMode);
+                grid.Controls.OfType<DataGridView>().First().EditingControl.Text = "Reconcile bank";
+
+                MessagesShownBy(() => Call(form, "Step_05_SaveMonthEndTasksChanges"));
+            }
+            Assert.Equal("Reconcile bank", (await SqliteDataAccess.GetMonthEndTasks(db, "S1", 2024, 10)).Single().Name);
+        }
+
+        [Fact]
         public async Task CopyToAnotherSite_SavesThePeriodsTasksUnderTheTargetSiteNotStarted()
         {
             var db = Guid.NewGuid().ToString("N");

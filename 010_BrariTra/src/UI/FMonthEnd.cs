@@ -430,14 +430,13 @@ namespace BrariTra.UI
         }
 
         /// <summary>
-        /// Deletions are written straight to storage, not held until Save. Clearing the dirty flag
-        /// here also hides any other unsaved edits made before the delete.
+        /// Deletions are written straight to storage, not held until Save. The dirty flag is left
+        /// as it was, so other unsaved edits made before the delete are still kept track of.
         /// </summary>
         private void DGV_CURRENT_MONTHEND_AfterRowsDeleted(object sender, EventArgs e)
         {
             Services.SqliteDataAccess.DeleteMonthEndTasks(AuxIdsFlaggedForDeletion);
             AuxIdsFlaggedForDeletion = null;
-            IsDataDirty = false;
             ChangeAppearanceIfIsDirty();
         }
 
@@ -544,7 +543,7 @@ namespace BrariTra.UI
             catch (Exception exc)
             {
                 var msg = $@"Uh-oh, something went wrong loading tasks for {currentPeriodStr}" + Environment.NewLine + exc.Message;
-                throw new Exception(msg);
+                MessageBox.Show(msg, (@"BMS365"), MessageBoxButtons.OK, MessageBoxIcon.Warning);
             }
         }
 
@@ -562,12 +561,13 @@ namespace BrariTra.UI
             try
             {
                 LblPeriod.Focus();
+                DGV_CURRENT_MONTHEND.PerformAction(UltraGridAction.ExitEditMode, false, false);
+                DGV_CURRENT_MONTHEND.UpdateData();
                 // An empty period is not saved, and the dirty flag stays as it was.
                 if (myCurrentMonthTasks.Count == 0) return;
 
-                // EndEdit commits the cell being edited to the bound object before the list is
-                // saved. Moving focus off the grid to LblPeriod first makes the grid give up the
-                // edit.
+                // The grid's pending cell edit is committed to the bound object above, before the
+                // list is saved. EndEdit on the binding source is also called.
                 monthEndTasksBindingSource.EndEdit();
                 Services.SqliteDataAccess.SaveMonthEndTasksChanges(myCurrentMonthTasks.ToList());
                 // The reload replaces the list with rows read back from storage. It is not
