@@ -22,8 +22,8 @@ public class TorsatraStandardViewsCollection : List<TorsatraSqlView>
     };
 
     /// <summary>
-    /// The script drops the view before creating it and has no existence check, so the first run
-    /// fails on the DROP where the view is not there yet. The script uses GO separators, so it must
+    /// The script drops the view, if it exists, before creating it, so the first run also
+    /// succeeds where the view is not there yet. The script uses GO separators, so it must
     /// run through a batch-aware runner, not as a single command. The window is fixed at three
     /// months back from GETDATE(); to change the range, edit the DATEADD in the WHERE clause. A
     /// null promise date is treated as today, so a line with no promise shipped 2 days ago counts
@@ -37,7 +37,7 @@ public class TorsatraStandardViewsCollection : List<TorsatraSqlView>
 
 /****** Object:  View [dbo].[TorsatraStd_DeliveryDatesOverLastXMonths]    Script Date: 9/15/2020 12:20:32 PM ******/
 
-DROP VIEW [dbo].[TorsatraStd_DeliveryDatesOverLastXMonths];
+DROP VIEW IF EXISTS [dbo].[TorsatraStd_DeliveryDatesOverLastXMonths];
 GO
 
 /****** Object:  View [dbo].[TorsatraStd_DeliveryDatesOverLastXMonths]    Script Date: 9/15/2020 12:20:32 PM ******/
