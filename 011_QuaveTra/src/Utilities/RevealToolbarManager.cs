@@ -129,8 +129,12 @@ namespace QuaveTra.Utilities
                 encoder.Frames.Add(System.Windows.Media.Imaging.BitmapFrame.Create(bitmapImage));
                 encoder.Save(outStream);
 
-                Image bmp = Image.FromStream(outStream);
-                return bmp;
+                outStream.Position = 0;
+                using (Image streamImage = Image.FromStream(outStream))
+                {
+                    Image bmp = new Bitmap(streamImage);
+                    return bmp;
+                }
             }
         }
     }
