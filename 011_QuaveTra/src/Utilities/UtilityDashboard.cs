@@ -155,7 +155,7 @@ namespace QuaveTra.Utilities {
                     dashboardExtraInfo.ThumbnailBitmap = img; // WriteableBitmap to BitmapSource ( Easier later to work with the source )
                     // Local time, not UTC.
                     dashboardExtraInfo.LastUpdated = DateTime.Now;
-                    thumb1.Save(Path.ChangeExtension(dashboardExtraInfo.CompletePathToDashboardFileWithExtension, "dei"));
+                    SaveDashboardExtraInfoToFile(dashboardExtraInfo);
                 }
             } catch (Exception ex) {
                 MessageBox.Show("Uh-oh, something went wrong…\n\r" + ex.Message, "BMS365", MessageBoxButton.OK, MessageBoxImage.Error);
