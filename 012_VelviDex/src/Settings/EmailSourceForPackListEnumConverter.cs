@@ -7,7 +7,7 @@ namespace VelviDex.Settings
     /// Where e-mail addresses for pack lists are taken from; the enum type carries the Converter
     /// suffix in its name.
     /// </summary>
-    [TypeConverter(typeof(EmailSourceForPackListEnumConverter))]
+    [TypeConverter(typeof(EnumDescriptionConverter))]
     public enum EmailSourceForPackListEnumConverter
     {
         [Description(@"Customer Maintenance: Contact email")]
