@@ -696,6 +696,7 @@ namespace VelviDex.Settings
         /// Raised by NotifyPropertyChanged for the backing-field properties only. The three
         /// auto-properties never raise it.
         /// </summary>
+        [field: NonSerialized]
         public event PropertyChangedEventHandler PropertyChanged;
 
         /// <summary>
