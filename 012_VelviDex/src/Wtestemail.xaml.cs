@@ -50,11 +50,11 @@ public partial class WTestEmail : Window
             client.Host = EmailTestingSetting.SmtpServerHost;
             client.Port = EmailTestingSetting.SmtpPort;
 
-            // EnableSsl is applied only with explicit credentials. With default credentials it
-            // keeps the SmtpClient default.
+            // EnableSsl is applied with both default and explicit credentials.
             if (EmailTestingSetting.SmtpUsedefaultCredentials)
             {
                 client.UseDefaultCredentials = true;
+                client.EnableSsl = EmailTestingSetting.SmtpServerEnableSsl;
             }
             else
             {
