@@ -316,8 +316,9 @@ namespace Infragistics
 						{
 							over = 0;
 						}
-						prevAnn.adjustedYPosition = (float)Math.Max(prevAnn.adjustedYPosition - half + over, min);
-						over = prevAnn.adjustedYPosition - min;
+						double prevY = prevAnn.adjustedYPosition - half + over;
+						prevAnn.adjustedYPosition = (float)Math.Max(prevY, min);
+						over = prevY - min;
 						if (over < 0)
 						{
 							currAnn.adjustedYPosition += (float)over;
