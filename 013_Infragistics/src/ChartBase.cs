@@ -1326,8 +1326,9 @@ namespace Infragistics
 
 					if (sbt.IsStackSeries())
 					{
-                        // The last stack index follows the to series, so the from lists must
-                        // already hold at least that many entries.
+                        // The last stack index follows the to series, so the from lists are
+                        // first brought to the same length as the to lists.
+                        this.NormalizeDataArrays(sbf, sbt);
                         int lastStackIntIndex = (int)sbt.stackKeys.Count - 1;
 
 						if (sbf.data != null)
