@@ -30,27 +30,27 @@ namespace Infragistics
 				String s = (String)keys[i];
 				TooltipItem item = (TooltipItem)seriesSnapshot.crosshairsPoints[s];
 				points.Add(item);
-				// visibility starts as None, so this block never runs and visibility stays None.
-				// Both the horizontal and vertical passes below therefore always draw.
-				if (CrosshairsVisibility.None != visibility)
+				// Joins the crosshairs each series type supports; a type reporting None is not
+				// restricted. Once it becomes Both, later items cannot change it.
+				if (CrosshairsVisibility.Both != visibility)
 				{
 					CrosshairsVisibility itemVis = ChartsUtility.GetSupportedCrosshairsVisibility(item.seriesType);
 					switch (visibility)
 					{
 						case CrosshairsVisibility.Horizontal:
-							if (CrosshairsVisibility.Vertical == itemVis || CrosshairsVisibility.None == itemVis)
+							if (CrosshairsVisibility.Horizontal != itemVis)
 							{
 								visibility = CrosshairsVisibility.Both;
 							}
 							break;
 						case CrosshairsVisibility.Vertical:
-							if (CrosshairsVisibility.Horizontal == itemVis || CrosshairsVisibility.None == itemVis)
+							if (CrosshairsVisibility.Vertical != itemVis)
 							{
 								visibility = CrosshairsVisibility.Both;
 							}
 							break;
 						case CrosshairsVisibility.None:
-							visibility = itemVis;
+							visibility = CrosshairsVisibility.None == itemVis ? CrosshairsVisibility.Both : itemVis;
 							break;
 						default:
 							//do nothing
@@ -62,7 +62,7 @@ namespace Infragistics
 
 			
 
-			if (CrosshairsVisibility.None == visibility || CrosshairsVisibility.Horizontal == visibility)
+			if (CrosshairsVisibility.Vertical != visibility)
 			{
 				points = NativeSortUtility.SortListNumericDouble(new CPPropertySortConverter("pointY"), points, true);
 
@@ -117,7 +117,7 @@ namespace Infragistics
 				}
 			}
 
-			if (CrosshairsVisibility.None == visibility || CrosshairsVisibility.Vertical == visibility)
+			if (CrosshairsVisibility.Horizontal != visibility)
 			{
 				points = NativeSortUtility.SortListNumericDouble(new CPPropertySortConverter("pointX"), points, true);
 
