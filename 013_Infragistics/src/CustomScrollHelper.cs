@@ -401,11 +401,14 @@ namespace Infragistics
 			_anchorPointX = pt.X;
 			_anchorPointY = pt.Y;
 			// Velocity is in pixels per millisecond, capped at 15 in the positive direction only.
-			// A zero interval makes the division infinite or NaN.
+			// A zero interval keeps the previous velocity.
 			double durationInMilliseconds = (timestamp - _previousTouchMoveTimeStamp) * TO_MILLISECONDS;
 
-			_velocityX = Math.Min(15, (pt.X - _previousTouch.X) / durationInMilliseconds);
-			_velocityY = Math.Min(15, (pt.Y - _previousTouch.Y) / durationInMilliseconds);
+			if (durationInMilliseconds > 0)
+			{
+				_velocityX = Math.Min(15, (pt.X - _previousTouch.X) / durationInMilliseconds);
+				_velocityY = Math.Min(15, (pt.Y - _previousTouch.Y) / durationInMilliseconds);
+			}
 
 
 			_previousTouchMoveTimeStamp = timestamp;
@@ -591,7 +594,7 @@ namespace Infragistics
 						// Horizontal zoom is clamped to [1, maxZoom]. Vertical zoom is not clamped
 						// here; HandleTouchEnd resets a height below 1.
 						sav_fWidth = (float)Math.Max(1, Math.Min(maxZoom, _tempZoomScale * amagSecSec / amagFirFir));
-						var centerPosition = _tempScale.X + 1 / _tempScale.Width * ptMid.X / fCanvasWidth;
+						var centerPosition = ptMid.X / fCanvasWidth;
 						sav_x = Math.Max(0, _tempScale.X + centerPosition * (1 / _tempScale.Width - 1 / sav_fWidth));
 					}
 				}
@@ -599,10 +602,9 @@ namespace Infragistics
 				{
 					if ((!isIn && sav_fHeight > 1) || (isIn && sav_fHeight < maxZoom))
 					{
-						// Uses _tempZoomScale, which holds the Width captured at touch start, for
-						// height as well.
-						sav_fHeight = (float)(_tempZoomScale * (amagSecSec / amagFirFir));
-						var centerPosition = _tempScale.Y + 1 / _tempScale.Height * ptMid.Y / fCanvasHeight;
+						// Scales the Height captured at touch start.
+						sav_fHeight = (float)(_tempScale.Height * (amagSecSec / amagFirFir));
+						var centerPosition = ptMid.Y / fCanvasHeight;
 						sav_y = Math.Max(0, Math.Min(maxZoom, (_tempScale.Y + centerPosition * (1 / _tempScale.Height - 1 / sav_fHeight))));
 					}
 				}
