@@ -144,7 +144,7 @@ namespace Infragistics
 				info.children = new CPList();
 			}
 			CustomMemberInfo dateInfo = new CustomMemberInfo(firstItem, dateKey);
-			if (dateInfo != null)
+			if (!dateInfo.IsEmpty())
 			{
 				info.dates = new DateValueInfo();
 				info.dates.min = Int64.MaxValue;
@@ -282,14 +282,14 @@ namespace Infragistics
 					catch (Exception e)
 					{ }
 				}
-				// When labelInfo exists, the label is read from the member. Otherwise the item is
-				// cast to String, and a failed cast skips the label. A skipped label leaves labels
-				// shorter than count.
+				// When labelInfo has a member, the label is read from it. Otherwise the item itself
+				// is used. A value that is not a String gives a null label, so labels stays in step
+				// with count.
 				if (!labelInfo.IsEmpty() || property1IsNull)
 				{
 					try
 					{
-						String s = labelInfo != null ? (String)labelInfo.GetValue(item): (String)item;
+						String s = !labelInfo.IsEmpty() ? labelInfo.GetValue(item) as String : item as String;
 						if (s != null)
 						{
 							int lblLen = s.Length;
