@@ -74,7 +74,7 @@ namespace Infragistics {
                 PieChartSlice s = (PieChartSlice)this.othersSlice;
                 s.startAngle = startAngle;
                 // The others slice takes up whatever is left, up to one full turn past the offset.
-                s.endAngle = 360 + this.angleOffset;
+                s.endAngle = 360 + ChartsUtility.NormalizeAngle(this.angleOffset);
             }
         }
         #endregion
@@ -439,7 +439,6 @@ namespace Infragistics {
             // resolve label collisions
             if (this.resolvedLabelLocation == PieChartLabelLocation.OutsideCorner) {
                 bool collisionResolved = false;
-                float maxlabelExtent = outerMidLabelExtent;
                 float labelPosX = 0;
                 float labelPosY = 0;
                 NativePoint location = ChartsUtility.SliceOuterMidPoint(slice.startAngle, slice.endAngle, this.canvasFrameX, this.canvasFrameY, this.canvasFrameWidth, this.canvasFrameHeight, this.innerExtent, (float)(outerMidLabelExtent * outerDiskPercentage));
@@ -511,15 +510,10 @@ namespace Infragistics {
                                 resolveCountForRects[idxKey] = 0;
                             }
 
-                            // Unlike the OutsideCenter case, a colliding corner label is pulled
-                            // inward by raising the extent, and only up to its starting value.
+                            // Unlike the OutsideCenter case, a colliding corner label is pushed
+                            // outward by raising the extent.
                             location.Y -= labelRect.Height * increment;
                             outerMidLabelExtent += ((float)(labelRect.Height * increment) / (this.canvasFrameHeight / 2));
-                            // The extent can never grow past the extent the label started with, so
-                            // a colliding label only ever moves back toward the pie.
-                            if (outerMidLabelExtent > maxlabelExtent) {
-                                outerMidLabelExtent = maxlabelExtent;
-                            }
                             labelRect.Y = location.Y;
                             idxCount = (int)resolveCountForRects[idxKey];
                             resolveCountForRects[idxKey] = idxCount + 1;
@@ -528,8 +522,8 @@ namespace Infragistics {
                     }
 
 
-                    // The starting value caps the extent, so this hides the label only when it
-                    // began beyond a factor of 1, which is past half the available size.
+                    // A label pushed beyond a factor of 1, which is past half the available
+                    // size, is hidden.
                     if (outerMidLabelExtent > 1) {
                         collisionResolved = true;
                     }
@@ -642,12 +636,20 @@ namespace Infragistics {
                         if (labelRect.Y < currentMin) {
                             // stack it above the other labels
                             labelRect.Y = currentMin - (labelRect.Height * 1.1f);
+                            collisionResolved = false;
                         }else if (labelRect.Y > currentMax) {
                             // stack it below the other labels
                             labelRect.Y = currentMax + (labelRect.Height * 1.1f);
+                            collisionResolved = false;
                         }
                         else {
                             slice.isLabelVisible = false;
+                        }
+                        if (!collisionResolved) {
+                            location.Y = labelRect.Y;
+                            newOuterMidPoint.Y = location.Y;
+                            labelPosY = newOuterMidPoint.Y;
+                            labelRects.Add(NativeUtility.Utility().ConvertNativeRectToObject(labelRect));
                         }
                     }
                     else {
