@@ -28,6 +28,7 @@ namespace Infragistics
                 int color = seriesInfo.colors[0];
                 float lastX = 0;
                 float lastY = 0;
+                bool hasLast = false;
                 for (int i = 0; i < info.itemCount; i++)
                 {
                     float value = (float)info.ValueForItem(i, seriesIndex, 0);
@@ -59,9 +60,9 @@ namespace Infragistics
                     NativePoint position = info.CalculateXYPosition(value, value2);
                     if (type == CombinedDataItemType.ScatterLine)
                     {
-                        // Connecting lines start from the second item. If item 0 was skipped, the
-                        // first line starts from (0,0).
-                        if (i > 0)
+                        // Connecting lines start from the second drawn item; skipped items are not
+                        // connected.
+                        if (hasLast)
                         {
                             // Line width is the literal 2, equal to LINE_THICKNESS.
                             canvas.DrawLine(ctx, lastX, lastY, position.X, position.Y, color, 2);
@@ -69,6 +70,7 @@ namespace Infragistics
 
                         lastX = position.X;
                         lastY = position.Y;
+                        hasLast = true;
 
                     }
 
