@@ -29,21 +29,21 @@ namespace Infragistics
 
             //first band rendering
             double val = (snapshot.firstBandValue - snapshot.min) / (snapshot.max - snapshot.min);
-            int point = (int)(w * val);
+            int point = (int)(x + w * val);
             // Centres the band on its point: with bandWidth 4 the rectangle starts 2 pixels left
-            // of it. The point is not offset by x, so it lines up only when x is 0.
+            // of it. The point is offset by x so it lines up with the bar.
             canvas.DrawRect(ctx, point - snapshot.bandWidth / 2, y, snapshot.bandWidth, h, snapshot.bandColor, -1, 0);
 
             //second band rendering
             double val2 = (snapshot.secondBandValue - snapshot.min) / (snapshot.max - snapshot.min);
-            point = (int)(w * val2);
+            point = (int)(x + w * val2);
             canvas.DrawRect(ctx, point - snapshot.bandWidth / 2, y, snapshot.bandWidth, h, snapshot.bandColor, -1, 0);
 
             //target indicator symbol rendering
             if (snapshot.targetValue != -1)
             {
                 double val3 = (snapshot.targetValue - snapshot.min) / (snapshot.max - snapshot.min);
-                point = (int)(w * val3);
+                point = (int)(x + w * val3);
                 // The marker is twice the band width, centred on the target point, and starts
                 // padding pixels below the top.
                 DrawTargetIndicator(canvas, ctx, point - snapshot.bandWidth, y + padding, snapshot.bandWidth * 2, h - padding, snapshot.bandColor);
@@ -80,8 +80,7 @@ namespace Infragistics
 
         /// <summary>
         /// Draws a five-point pennant: flat top, two sides down to 75% of h, and a tip at h halfway
-        /// across. The bottom Y values are taken from h alone and y is not added, so they are not
-        /// offset like the top edge.
+        /// across. The bottom Y values are measured from y, so they are offset like the top edge.
         /// </summary>
         private void DrawTargetIndicator(ChartCanvasView canvas, System.CanvasContext ctx, float x, float y, float w, float h, int color)
         {
@@ -92,11 +91,11 @@ namespace Infragistics
             rX[0] = x;                      //topLeft X
             rY[0] = y;                      //topLeft Y
             rX[1] = x;                      //bottomLeft X
-            rY[1] = pointH;                 //bottomLeft Y
+            rY[1] = y + pointH;             //bottomLeft Y
             rX[2] = x + indentH;            //indent X
-            rY[2] = h;                      //indent Y
+            rY[2] = y + h;                  //indent Y
             rX[3] = x + w;                  //bottomRight X
-            rY[3] = pointH;                 //bottomRight Y
+            rY[3] = y + pointH;             //bottomRight Y
             rX[4] = x + w;                  //topRight X
             rY[4] = y;                      //topRight Y
             canvas.DrawCustomShape(ctx, rX, rY, true, color, -1, 0);
