@@ -294,7 +294,7 @@ namespace Infragistics
                         varW = mVarRecalcSize.Width; varH = mVarRecalcSize.Height;
                     }
                     _curPointerY = _curPointerY + valH;
-                    if (!Double.IsNaN(snapshot.variation))
+                    if (!Double.IsNaN(snapshot.value))
                     {
                         //if overflow - to second line
                         if (varX + varW + (maxVariationShapeOffset / 3) + variationShapePadding > w)
@@ -305,7 +305,7 @@ namespace Infragistics
                         }
                         this.PrepareDrawText(
                             this._textInstructionVariation, variationStr, varX, varY, varW, varH,
-                            varFontSize, snapshot.valueColor, font);
+                            varFontSize, Double.IsNaN(snapshot.variation) ? snapshot.textColor : snapshot.valueColor, font);
                         this._hasVariation = true;
                     }
                     //calc shape postion
@@ -338,7 +338,7 @@ namespace Infragistics
                     }
                 }
                 //write no data
-                if (Double.IsNaN(snapshot.value) || Double.IsNaN(snapshot.variation))
+                if (Double.IsNaN(snapshot.value))
                 {
                     string noDataText = snapshot.noDataText;
                     float temp = minFontSize;
