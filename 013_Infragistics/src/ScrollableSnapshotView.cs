@@ -357,8 +357,8 @@ namespace Infragistics
 		{
 			this._active = true;
 			this._scrollCalled = true;
-			double x = 0;
-			double y = 0;
+			double x = this._scrollView.GetContentOffsetX();
+			double y = this._scrollView.GetContentOffsetY();
 			// The canvas is moved to the new scroll position before its scale is updated.
 			this._scrollView.MeasureView(this.canvas, x, y, this._scrollView.CurrentWidth, this._scrollView.CurrentHeight);
 			UpdateCanvasScale(true, false, true);
