@@ -269,9 +269,8 @@ namespace Infragistics
             // close value is the value of the close series at the end of the subset
             double closeValue = ((double[])s.data[3])[end - 1];
             // Start from the infinities so that the first high or low in the bucket always
-            // replaces them. A bucket whose highs and lows are all NaN keeps the infinities,
-            // because Math.Max and Math.Min return NaN and that NaN is then replaced as more
-            // values arrive.
+            // replaces them. NaN values are skipped, and a bucket whose highs or lows are all NaN
+            // gives NaN.
             double min = double.PositiveInfinity;
             double max = double.NegativeInfinity;
             double[] highValues = (double[])s.data[1];
@@ -280,13 +279,13 @@ namespace Infragistics
             {
                 double highValue = highValues[i];
                 double lowValue = lowValues[i];
-                max = System.Math.Max(max, highValue);
-                min = System.Math.Min(min, lowValue);
+                max = double.IsNaN(highValue) ? max : System.Math.Max(max, highValue);
+                min = double.IsNaN(lowValue) ? min : System.Math.Min(min, lowValue);
             }
 
             ((double[])s.maxSubsetData[0])[bucketIndex] = openValue;
-            ((double[])s.maxSubsetData[1])[bucketIndex] = max;
-            ((double[])s.maxSubsetData[2])[bucketIndex] = min;
+            ((double[])s.maxSubsetData[1])[bucketIndex] = double.IsNegativeInfinity(max) ? double.NaN : max;
+            ((double[])s.maxSubsetData[2])[bucketIndex] = double.IsPositiveInfinity(min) ? double.NaN : min;
             ((double[])s.maxSubsetData[3])[bucketIndex] = closeValue;
             // The bucket is labeled at its first item. The caller then overwrites this slot with
             // the index chosen after all series are processed.
@@ -993,9 +992,9 @@ namespace Infragistics
                         if (this.valueInterval > 1)
                         {
                             controlPointsMinY = ChartsUtility.CalculateSplineControlPoints(minYVals);
-                            // Min band tangents use yVals as their base with minYVals control
+                            // Min band tangents use minYVals as their base with minYVals control
                             // points.
-                            minTangents = ChartsUtility.CalculateSplineTangents(yVals, controlPointsMinY);
+                            minTangents = ChartsUtility.CalculateSplineTangents(minYVals, controlPointsMinY);
                             series.splineMinYControlPoints.Add(controlPointsMinY);
                             series.splineMinYTangents.Add(minTangents);
                         }
