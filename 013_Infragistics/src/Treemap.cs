@@ -208,7 +208,10 @@ namespace Infragistics
 			{
 				from.rootData = new TreemapData();
 			}
-			FixData(from.rootData, to.rootData);
+			if (to.rootData != null)
+			{
+				FixData(from.rootData, to.rootData);
+			}
 		}
 
 		/// <summary>
