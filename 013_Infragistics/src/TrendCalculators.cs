@@ -86,17 +86,24 @@ namespace Infragistics
                 double num = double.NaN;
                 double den = double.NaN;
                 double wma = double.NaN;
+                int firstIndex = -1;
                 rollingIndex = 0;
 
                 foreach (double item in sequence)
                 {
                     if (!double.IsNaN(item))
                     {
+                        if (firstIndex < 0)
+                        {
+                            firstIndex = rollingIndex;
+                        }
+                        int position = rollingIndex - firstIndex;
+
                         // The slot of the value leaving the window, reused for the incoming value
                         // once the window is full.
-                        int restrictedRollingIndex = rollingIndex % period;
+                        int restrictedRollingIndex = position % period;
 
-                        if (rollingIndex == 0)
+                        if (position == 0)
                         {
                             den = 1;
                             double value = item;
@@ -104,13 +111,13 @@ namespace Infragistics
                             num = value;
                             wma = value;
                         }
-                        else if (rollingIndex < period)
+                        else if (position < period)
                         {
                             // Weights grow 1, 2, 3... while the window fills, so den becomes
                             // 1+2+...+period. For example, period 3 gives den 6.
-                            den += (rollingIndex + 1);
+                            den += (position + 1);
                             sum = sum + item;
-                            num = num + ((rollingIndex + 1) * item);
+                            num = num + ((position + 1) * item);
                             wma = num / den;
                         }
                         else
