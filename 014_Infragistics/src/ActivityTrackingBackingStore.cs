@@ -318,6 +318,7 @@ namespace Infragistics
 
                                             CPList ids = ResolveChildListIds(key);
 
+                                            bool placed = false;
                                             int idsCount = ids.Count;
                                             for (int i2 = 0; i2 < idsCount; i2++)
                                             {
@@ -325,8 +326,13 @@ namespace Infragistics
                                                 {
                                                     //we found it, insert child before this
                                                     this.InsertChildItemForProperty(key, child, i2, track, null);
+                                                    placed = true;
                                                     break;
                                                 }
+                                            }
+                                            if (placed == false)
+                                            {
+                                                this.InsertChildItemForProperty(key, child, ids.Count, track, null);
                                             }
                                         }
                                         // Once applied, the link is stripped from the child's own
@@ -960,7 +966,7 @@ namespace Infragistics
         {
             ActivityTrackingBackingStore document = this.PartialDocument;
 
-            if (clonePartialDocument)
+            if (clonePartialDocument && document != null)
             {
                 document = CreateNewBackingStoreObject(document.CloneJSON());
             }
