@@ -118,6 +118,7 @@ namespace Infragistics
 		void Save()
 		{
 			if (UserKey != null && _userCache != null) {
+				EnsureGlobal();
 				_globalCache.SetJSONForKey(UserKey, _userCache);
 				var json = _globalCache.ConvertToString();
 				NativeLongTermStorageUtility.SaveItemForKey(GlobalJSonKey, json);
