@@ -287,6 +287,10 @@ namespace Infragistics
 			// -60 to 30.
 			if (startDegrees > endDegrees) {
 				startDegrees -= 360;
+				degree %= 360;
+				if (degree > endDegrees) {
+					degree -= 360;
+				}
 			}
 
 			return startDegrees <= degree && endDegrees >= degree;
