@@ -102,8 +102,7 @@ namespace Infragistics
             double lhsDouble = _converter.GetNumericDoubleValue(_ascending ? lhs : rhs);
             double rhsDouble = _converter.GetNumericDoubleValue(_ascending ? rhs : lhs);
             // Zero is treated as "no value" and placed first: lhs 0 and rhs 5 gives -1. A non-zero
-            // lhs against rhs 0 falls through to a numeric compare, so negative numbers can still
-            // sort before zero.
+            // lhs against rhs 0 gives 1, so zero sorts before negative numbers as well.
             if (lhsDouble == 0)
             {
                 if (rhsDouble == 0)
@@ -112,7 +111,7 @@ namespace Infragistics
                 }
                 return -1;
             }
-            return lhsDouble.CompareTo(rhsDouble);
+            return rhsDouble == 0 ? 1 : lhsDouble.CompareTo(rhsDouble);
         }
     }
 
@@ -139,7 +138,7 @@ namespace Infragistics
                 }
                 return -1;
             }
-            return lhsLong.CompareTo(rhsLong);
+            return rhsLong == 0 ? 1 : lhsLong.CompareTo(rhsLong);
         }
     }
 
@@ -185,7 +184,7 @@ namespace Infragistics
                 // the numeric comparers.
                 return -1;
             }
-            return lhsLong.CompareTo(rhsLong);
+            return rhsLong == 0 ? 1 : lhsLong.CompareTo(rhsLong);
         }
     }
 }
