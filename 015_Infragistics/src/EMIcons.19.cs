@@ -19,10 +19,9 @@ namespace Infragistics
             // The theme is resolved before the cache check, so ThemeManager.Theme runs on every
             // call, even when the cached icon is returned unchanged.
             var theme = ThemeManager.Theme(contextId);
-            // The cache key is the same for every contextId, so the first call builds the icon
-            // from its theme's colours and every later call gets that same instance back, whatever
-            // its own theme is.
-            var iconWorkingArea = CheckForIcon("CustomTabsWorkspaces");
+            // The cache key includes the theme's name, so each theme gets its own cached instance
+            // built from that theme's colours.
+            var iconWorkingArea = CheckForIcon("CustomTabsWorkspaces" + theme.Name);
             // A null result from CheckForIcon means no icon is stored under this key yet, and only
             // then are the parts built.
             if (iconWorkingArea == null)
@@ -81,7 +80,7 @@ namespace Infragistics
                 iconWorkingArea = new PathIcon(0, 382, parts);
                 // Writing through the indexer replaces any earlier entry under this key instead of
                 // throwing on a duplicate.
-                _iconsByKey["CustomTabsWorkspaces"] = iconWorkingArea;
+                _iconsByKey["CustomTabsWorkspaces" + theme.Name] = iconWorkingArea;
             }
             return iconWorkingArea;
         }
