@@ -131,10 +131,10 @@ namespace Infragistics
             if ((Icon == null)) {
                 CPList CPList = new CPList();
                 CPList.Add(new PathIconPart(0, true, "M4.54789002,19.2906094 C3.81413748,19.2906094 3.21680743,18.7157794 3.21680743,18.0094376 L3.21680743,5.99056238 C3.21680743,5.28422055 3.81413748,4.70939057 4.54789002,4.70939057 L10.1599665,4.70939057 L11.6192503,6.42784556 L19.4523669,6.42784556 C20.1863763,6.42784556 20.7831926,7.00242409 20.7831926,7.70901738 L20.7831926,18.0094376 C20.7831926,18.7157794 20.1863763,19.2906094 19.4523669,19.2906094 L4.54789002,19.2906094 Z"));
-                // The plus-sign parts are added with stroke off, unlike the outline above, which
-                // changes how they appear next to CreateFolder, where the same plus is stroked.
-                CPList.Add(new PathIconPart(0, false, "M9,12.5 L15,12.5"));
-                CPList.Add(new PathIconPart(0, false, "M12,15.5 L12,9.5"));
+                // The plus-sign parts are added with stroke on, like the outline above, matching
+                // CreateFolder, where the same plus is stroked.
+                CPList.Add(new PathIconPart(0, true, "M9,12.5 L15,12.5"));
+                CPList.Add(new PathIconPart(0, true, "M12,15.5 L12,9.5"));
                 Icon = new PathIcon(0, 24, CPList);
                 _iconsByKey["AddFolder"] = Icon;
             }
