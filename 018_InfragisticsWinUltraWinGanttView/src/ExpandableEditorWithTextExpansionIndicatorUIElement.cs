@@ -167,9 +167,8 @@ namespace Infragistics.Win.UltraWinGanttView
                 // 
                 Size touchElementSize = TouchUtilities.GetTouchElementSize( this.Control, TouchElementSizes.None );
                 Rectangle rect = this.Rect;
-                // The touch rectangle is centered on the element's top-left corner, not its
-                // center, e.g. a 40x40 touch size at (100,50) gives (80,30,40,40).
-                Rectangle touchRect = new Rectangle( rect.X - touchElementSize.Width / 2, rect.Y - touchElementSize.Height / 2, touchElementSize.Width, touchElementSize.Height );
+                // The touch rectangle is centered on the element's center.
+                Rectangle touchRect = new Rectangle( rect.X + rect.Width / 2 - touchElementSize.Width / 2, rect.Y + rect.Height / 2 - touchElementSize.Height / 2, touchElementSize.Width, touchElementSize.Height );
                 return touchRect.Contains( point );
             }
 
