@@ -607,9 +607,8 @@ namespace Infragistics.Win.UltraWinGanttView
 
 		private static void ResolveTaskAppearanceFinal_TaskBar(Task task, RoleState state, bool enabled, ref AppearanceData defaultAppearance)
 		{
-			// Unlike the other helpers, this one dereferences the task without a null check, so a
-			// TaskBar fallback needs a non-null task.
-			bool isSummary = task.IsSummary;
+			// As in the other helpers, a null task resolves as a plain, non-summary task.
+			bool isSummary = task != null ? task.IsSummary : false;
 			Color backColor = isSummary ? Project2010Colors.SummaryBarBackColorGradientDark : Project2010Colors.TaskBarBackColorGradientDark;
 			Color backColor2 = isSummary ? Project2010Colors.SummaryBarBackColorGradientLight : Project2010Colors.TaskBarBackColorGradientLight;
 			Color borderColor = isSummary ? System.Drawing.Color.Black : Project2010Colors.TaskBarBorderColor;
