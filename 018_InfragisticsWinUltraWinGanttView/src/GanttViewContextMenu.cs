@@ -383,11 +383,11 @@ namespace Infragistics.Win.UltraWinGanttView
                         break;
 
                     // Toggles from the control's current expanded state for the task.
-                    activeTask.Expanded = !this.control.GetTaskExpanded(this.activeTask);
+                    activeTask.Expanded = !this.control.GetTaskExpanded(activeTask);
 
                     break;
                 case GanttViewContextMenuAction.ShowDialog:
-                    this.control.DisplayTaskDialog(this.activeTask);
+                    this.control.DisplayTaskDialog(activeTask);
                     break;
             }
         }
