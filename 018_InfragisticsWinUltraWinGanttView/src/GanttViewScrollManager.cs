@@ -232,7 +232,7 @@ namespace Infragistics.Win.UltraWinGanttView
 
 				bool isSingleLine = true;
 
-				foreach ( UltraGridColumn col in band.columns )
+				foreach ( UltraGridColumn col in band.Columns )
 				{
 					if ( col.CellMultiLine == DefaultableBoolean.True )
 					{
@@ -359,7 +359,7 @@ namespace Infragistics.Win.UltraWinGanttView
 			// Measure downward from the current top row to find the last row that fits completely.
 			// A row that overflows the area does not count, so newTopIndex steps back by one
 			// unless the sum lands exactly on the area height.
-			for ( int i = topIndex, count = rowHeights.Count; i < count - 1; i++ )
+			for ( int i = topIndex, count = rowHeights.Count; i < count; i++ )
 			{
 				int height = rowHeights[ i ];
 				int cumulative = cumul + height;
