@@ -738,8 +738,8 @@ namespace Infragistics.Win.UltraWinGanttView.Grid
         {
             e.DisplayPromptMsg = false;
 
-            // More than one row at a time is refused, but the next statement replaces Cancel with
-            // the result of the deleting event, so the outcome rests on that event alone.
+            // More than one row at a time is refused; the deleting event is only raised when the
+            // deletion has not already been cancelled.
             if (e.Rows.Length != 1)
                 e.Cancel = true;
 
@@ -748,7 +748,8 @@ namespace Infragistics.Win.UltraWinGanttView.Grid
             Task task = e.Rows[0].ListObject is TaskProxy ? ((TaskProxy)e.Rows[0].ListObject).Task : null;
             // When the row is not backed by a TaskProxy, a null task is passed to the deleting
             // event.
-            e.Cancel = ganttView.RaiseTaskDeleting(task);
+            if (!e.Cancel)
+                e.Cancel = ganttView.RaiseTaskDeleting(task);
 
             base.OnBeforeRowsDeleted(e);
         }
