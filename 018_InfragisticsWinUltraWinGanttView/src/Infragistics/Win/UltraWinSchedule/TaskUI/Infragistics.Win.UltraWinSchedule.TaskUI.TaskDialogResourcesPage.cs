@@ -110,16 +110,16 @@ namespace Infragistics.Win.UltraWinSchedule.TaskUI
                 {
                     case Infragistics.Win.UltraWinGrid.Activation.NoEdit:
                     {
-                        // NoEdit and ActivateOnly still allow updates and new rows here; only
-                        // Disabled and disabled task settings lock the grid.
-                        this.gridResources.DisplayLayout.Override.AllowUpdate = DefaultableBoolean.True;
-                        this.gridResources.DisplayLayout.Override.AllowAddNew = AllowAddNew.Yes;
+                        // NoEdit and ActivateOnly block updates and new rows; Disabled and
+                        // disabled task settings lock the whole grid.
+                        this.gridResources.DisplayLayout.Override.AllowUpdate = DefaultableBoolean.False;
+                        this.gridResources.DisplayLayout.Override.AllowAddNew = AllowAddNew.No;
                         break;
                     }
                     case Activation.ActivateOnly:
                     {
-                        this.gridResources.DisplayLayout.Override.AllowUpdate = DefaultableBoolean.True;
-                        this.gridResources.DisplayLayout.Override.AllowAddNew = AllowAddNew.Yes;
+                        this.gridResources.DisplayLayout.Override.AllowUpdate = DefaultableBoolean.False;
+                        this.gridResources.DisplayLayout.Override.AllowAddNew = AllowAddNew.No;
                         this.gridResources.DisplayLayout.Override.SelectTypeCell = SelectType.None;
                         break;
                     }
@@ -151,9 +151,9 @@ namespace Infragistics.Win.UltraWinSchedule.TaskUI
             this.GenerateResourceNameValueList();
             e.Layout.Bands[0].Columns[PropertyIdentity].Style = ColumnStyle.DropDown;
             e.Layout.Bands[0].Columns[PropertyIdentity].ValueList = e.Layout.ValueLists[ValueListId];
-            // Updates start off here and are turned back on only by the activation cases in
+            // Updates start on here and are turned off only by the activation cases in
             // InitializePropertiesOfChildControls.
-            e.Layout.Override.AllowUpdate = DefaultableBoolean.False;
+            e.Layout.Override.AllowUpdate = DefaultableBoolean.True;
         }
 
         private void gridResources_AfterCellActivate(object sender, EventArgs e)
