@@ -68,9 +68,9 @@ namespace Infragistics.Win.UltraWinSchedule.TaskUI
 			existingTask = task;
 
 			UltraCalendarInfo calendarInfo = ganttView.CalendarInfo;
-            // A project is passed to the copy constructor only when there is no existing task.
-            // When an existing task is being edited, the copy gets a null project.
-            Project testProject = null == this.existingTask ? this.ganttViewControl.Project : null;
+            // The copy is created in the existing task's project. When there is no existing
+            // task, the gantt view's project is used.
+            Project testProject = null != this.existingTask ? this.existingTask.Project : this.ganttViewControl.Project;
 
 			// Create a 'copy' task within the passed in project using the calendar info of the gantt view 
             currentTask = null != this.existingTask ? new Task(existingTask, parentTasksCollection, testProject, TimeSpan.Zero) : ganttViewControl.CreateNewTask(parentTasksCollection, -1, ganttViewControl.DefaultTaskDuration, false);
