@@ -256,9 +256,12 @@ namespace Infragistics.Win.UltraWinSchedule.TaskUI
             // grow when touch is on.
             this.PositionChildControls();
 
-            // The early return leaves layout suspended; it is only resumed on the touch path.
+            // The early return resumes layout before leaving, as the touch path does at its end.
             if (!touchenabled)
+            {
+                this.ResumeLayout(true);
                 return;
+            }
 
             this.lblDeadline.Location = new Point(this.lblDeadline.Location.X, this.lblConstrainTask.Location.Y + this.lblConstrainTask.Height + 9);
             this.calendarDeadline.Location = new System.Drawing.Point(this.calendarDeadline.Location.X, this.lblConstrainTask.Location.Y + this.lblConstrainTask.Height + 5);
