@@ -114,7 +114,7 @@ namespace Infragistics.Win.UltraWinSchedule.TaskUI
         {
             this.calendarStartDate.Value = task.StartDateTime;
             this.calendarEndDate.Value = task.EndDateTimeResolved;
-            this.numEditorPercentageComplete.Value = task.PercentComplete;
+            this.numEditorPercentageComplete.Value = (double)task.PercentComplete;
         }
         #endregion // InitDialog
 
@@ -252,7 +252,7 @@ namespace Infragistics.Win.UltraWinSchedule.TaskUI
                 if (existingTask is not null && existingTask.IsSummary)
                 {
                     this.ShowError(Infragistics.Shared.SR.GetString("SummaryTaskException_CannotSetPercentComplete"));
-                    this.numEditorPercentageComplete.Value = existingTask.PercentComplete;
+                    this.numEditorPercentageComplete.Value = (double)existingTask.PercentComplete;
                 }                
 
                 // The editor is set up as a Double, so the unbox goes to double first and is then
