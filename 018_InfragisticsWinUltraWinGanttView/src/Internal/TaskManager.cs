@@ -198,7 +198,7 @@ namespace Infragistics.Win.UltraWinGanttView.Internal
 		{
 			// While the control is disposing, hooking is skipped, but unhooking still runs.
 			bool disposing = this.control.IsDisposedOrDisposing;
-			UltraCalendarInfo calInfo = disposing ? null : this.control.CalendarInfo;
+			UltraCalendarInfo calInfo = this.control.CalendarInfo;
 			RootTasksCollection rootTasks = null != calInfo ? calInfo.Tasks : null;
 
 			if (disposing && hook)
@@ -207,7 +207,19 @@ namespace Infragistics.Win.UltraWinGanttView.Internal
 			if (hook)
 				this.control.CalendarInfoAttached += new EventHandler<UltraScheduleControlBase.CalendarInfoAttachedEventArgs>(this.OnCalendarInfoAttached);
 			else
+			{
 				this.control.CalendarInfoAttached -= new EventHandler<UltraScheduleControlBase.CalendarInfoAttachedEventArgs>(this.OnCalendarInfoAttached);
+
+				if (null != calInfo)
+				{
+					this.HookRootTasksCollectionChanged(calInfo, false);
+
+					if (null != rootTasks)
+						rootTasks.SubObjectPropChanged -= this.TasksCollectionSubObjectPropChangeHandler;
+
+					calInfo.CustomTaskColumns.CollectionChanged -= this.TaskColumnsCollectionChangedHandler;
+				}
+			}
 		}
 
 		/// <summary>
