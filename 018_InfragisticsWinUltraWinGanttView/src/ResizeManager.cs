@@ -171,9 +171,8 @@ namespace Infragistics.Win.UltraWinGanttView
                     break;
 
                 case GanttViewHorizontalResizeMode.Proportional:
-                    // An explicit or previous width is kept. The ratio is used only when the grid
-                    // width came from the control property.
-                    gridWidth = lastResizeOp ? gridWidth : (int)(remainingWidth * this.gridWidthRatio);
+                    // The ratio is always used; every drag or explicit grid width updates it.
+                    gridWidth = (int)(remainingWidth * this.gridWidthRatio);
                     // make sure we don't leave less room than the minimum pane width
                     gridWidth = Math.Min(remainingWidth - minPaneWidth, gridWidth);
                     // ensure that neither goes below the minimum width
