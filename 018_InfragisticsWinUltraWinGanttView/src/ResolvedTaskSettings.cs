@@ -909,7 +909,7 @@ namespace Infragistics.Win.UltraWinGanttView
 			get
 			{
 				// Only the task's own ReadOnly and the view's are consulted, not parent tasks;
-				// when neither is set the task counts as read-only.
+				// when neither is set the task is not read-only.
 				if (Task_TaskSettings != null)
 				{
 					DefaultableBoolean readOnly = Task_TaskSettings.ReadOnly;
@@ -924,8 +924,8 @@ namespace Infragistics.Win.UltraWinGanttView
 						return GetBool(readOnly);
 				}
 
-				// read only by default
-				return true;
+				// not read only by default
+				return false;
 			}
 		}
 
