@@ -324,6 +324,9 @@ namespace Infragistics.Win.UltraWinGanttView
 			}
 			
 			this.TaskDragHelper( TaskDragPhase.Ending, this.lastSlot, 0 );
+
+			if ( this.IsDragging )
+				this.EndDrag(false);
 		}
 
 
@@ -512,7 +515,7 @@ namespace Infragistics.Win.UltraWinGanttView
 
 							TimeSpan unadjustedDuration = dur;
 
-							if (!workingTimeOnly)
+							if (workingTimeOnly)
 							{
 								// One second is taken off because slot ends are inclusive. The end
 								// is then pulled back to the nearest earlier work time before the
@@ -651,9 +654,10 @@ namespace Infragistics.Win.UltraWinGanttView
 			// Get the pixel offset of the cursor from the top left of the start date of the task
 			this.dragPointPixelOffset = this.GetCursorPosPixelOffset(item, cursorPos);
 
-			// Shifts the cursor forward by the grip offset; ProcessDragMove subtracts it again for
-			// StartDateTime drags.
-			cursorPos.X += this.dragPointPixelOffset;
+			// Shifts the cursor back by the grip offset for StartDateTime drags, as ProcessDragMove
+			// does, so the first move at the press point stays in the initial slot.
+			if ( item.DragType == TaskDragType.StartDateTime )
+				cursorPos.X -= this.dragPointPixelOffset;
 
 			this.initialSlot = new TimeSlot(this, element, cursorPos.X);
 			this.lastSlot = this.initialSlot;
@@ -762,6 +766,7 @@ namespace Infragistics.Win.UltraWinGanttView
 			this.lastSlot = TimeSlot.Empty;
 			this.initialSlot = TimeSlot.Empty;
 			this.dragMoved = false;
+			this.isDragging = false;
 			this.item = null;
 			this.dragIncrement = null;
 			this.dragPointPixelOffset = 0;
