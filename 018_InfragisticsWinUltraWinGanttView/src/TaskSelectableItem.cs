@@ -86,7 +86,7 @@ namespace Infragistics.Win.UltraWinGanttView
         internal bool Selected
         {
             get { return this.selected; }
-            set { this.selected = true; }
+            set { this.selected = value; }
         }
 
         #endregion
