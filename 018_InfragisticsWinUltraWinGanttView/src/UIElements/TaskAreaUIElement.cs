@@ -670,6 +670,7 @@ namespace Infragistics.Win.UltraWinGanttView.UIElements
 				for (int depIndex = 0; depIndex < dependents.Count; ++depIndex)
 				{
 					TaskDependency.DependentTaskInfo depInfo = dependents[depIndex];
+					lineSegmentRects.Clear();
 
 					// Skip dependents whose tasks aren't in our list.
 					Task dependentTask = depInfo.Dependent;
