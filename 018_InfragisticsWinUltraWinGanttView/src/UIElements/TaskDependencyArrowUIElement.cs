@@ -173,9 +173,9 @@ namespace Infragistics.Win.UltraWinGanttView.UIElements
 			Color borderColor = drawParams.AppearanceData.BorderColor;
 
 			Graphics gr = drawParams.Graphics;
-			// The name "isStart" is true for finish-based links, and only those draw the
-			// left-opening head with the shaft on the left.
-			bool isStart = (TaskDependencyType.FinishToStart == DependencyType || TaskDependencyType.FinishToFinish == DependencyType);
+			// The name "isStart" is true for links that end at the dependent's start, and only those
+			// draw the left-opening head with the shaft on the left.
+			bool isStart = (TaskDependencyType.FinishToStart == DependencyType || TaskDependencyType.StartToStart == DependencyType);
 
 			Point deadCenter = TaskDrawingUtilities.GetDeadCenter(rect);
 			
