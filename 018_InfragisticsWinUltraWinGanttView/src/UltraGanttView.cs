@@ -3312,7 +3312,7 @@ namespace Infragistics.Win.UltraWinGanttView
             if (task == null)
                 task = this.ActiveTask;
 
-            TaskFieldInfo taskFieldInfo = new TaskFieldInfo(task, taskField, column.Key);
+            TaskFieldInfo taskFieldInfo = new TaskFieldInfo(task, taskField, column != null ? column.Key : null);
             CellActivatingEventArgs args = new CellActivatingEventArgs(taskFieldInfo);
             this.OnCellActivating(args);
 
@@ -5467,7 +5467,7 @@ namespace Infragistics.Win.UltraWinGanttView
         #region SynchTaskColumnSettingsEditors
         internal void SynchTaskColumnSettingsEditor(UltraGridLayout layout)
         {
-            foreach (UltraGridColumn column in layout.Bands[0].columns)
+            foreach (UltraGridColumn column in layout.Bands[0].Columns)
             {
                 this.SynchTaskColumnSettingsEditor(column);
             }
@@ -5475,7 +5475,7 @@ namespace Infragistics.Win.UltraWinGanttView
 
         internal void SynchTaskColumnSettingsEditor(string key)
         {
-            UltraGridColumn column = this.Grid.DisplayLayout.Bands[0].columns[key];
+            UltraGridColumn column = this.Grid.DisplayLayout.Bands[0].Columns[key];
             this.SynchTaskColumnSettingsEditor(column);
         }
 
