@@ -82,7 +82,7 @@ namespace Infragistics.Olap.FlatData.Adapters.OleDb
 				map.Add(OleDbType.UnsignedInt, typeof(UInt32));
 				map.Add(OleDbType.UnsignedSmallInt, typeof(UInt16));
 				map.Add(OleDbType.UnsignedTinyInt, typeof(Byte));
-				map.Add(OleDbType.VarBinary, typeof(Byte));
+				map.Add(OleDbType.VarBinary, typeof(byte[]));
 				map.Add(OleDbType.VarChar, typeof(String));
 				map.Add(OleDbType.Variant, typeof(Object));
 				map.Add(OleDbType.VarNumeric, typeof(Decimal));
