@@ -262,9 +262,9 @@ namespace Infragistics.Olap.FlatData
             string format = null;
             IFormatProvider provider = null;
 
-            // With a null format this call fails, so non-numeric, non-string values fall back to
-            // their text.
-            if (DateTime.TryParseExact(s, format, provider, DateTimeStyles.None, out date))
+            // Non-numeric, non-string values that do not parse as dates fall back to their
+            // text.
+            if (DateTime.TryParse(s, provider, DateTimeStyles.None, out date))
             {
                 value = date.Ticks;
                 return true;
