@@ -63,7 +63,7 @@ namespace Infragistics.Olap.Core
                 }
                 else
                 {
-                    MetadataTreeItem measureItem = GetMeasureMetadataItem(measures, dimension, groups);
+                    MetadataTreeItem measureItem = GetMeasureMetadataItem(measures, dimension, groups, createMeasureGroupFolders);
                     // The measures node always goes to index 0 wherever the measure dimension
                     // appears in the enumeration, so it sits above all dimension nodes.
                     result.Insert(0, measureItem);
@@ -298,7 +298,7 @@ namespace Infragistics.Olap.Core
         /// Groups measures first by measure group, then by their display folder path inside that
         /// group. KPI measures are skipped so they appear only under the KPI node.
         /// </summary>
-        private static MetadataTreeItem GetMeasureMetadataItem(IEnumerable<Measure> measures, Dimension measureDimension, IList<MeasureGroup> mgroups)
+        private static MetadataTreeItem GetMeasureMetadataItem(IEnumerable<Measure> measures, Dimension measureDimension, IList<MeasureGroup> mgroups, bool createMeasureGroupFolders)
         {
             IDictionary<string, Tuple<MetadataTreeItem, IList<MetadataTreeItem>>> displayFolderItems = new Dictionary<string, Tuple<MetadataTreeItem, IList<MetadataTreeItem>>>();
 
@@ -322,7 +322,7 @@ namespace Infragistics.Olap.Core
                 Tuple<MetadataTreeItem, IList<MetadataTreeItem>> parentFolderItem = measureDimensionItem;
 
                 //add measure group folder
-                if (!string.IsNullOrEmpty(measure.MeasureGroupName) && !displayFolderItems.TryGetValue(measure.MeasureGroupName, out parentFolderItem))
+                if (createMeasureGroupFolders && !string.IsNullOrEmpty(measure.MeasureGroupName) && !displayFolderItems.TryGetValue(measure.MeasureGroupName, out parentFolderItem))
                 {
                     // First() throws if no group in mgroups has this name, so every named measure
                     // group must be present in the list.
@@ -338,9 +338,9 @@ namespace Infragistics.Olap.Core
                 // use measure's real display folders path
                 if (!string.IsNullOrEmpty(measure.MeasureDisplayFolder))
                 {
-                    // Starts from the group name so identical folder paths in different measure
-                    // groups stay separate folders, e.g. "Sales\Totals" and "Stock\Totals".
-                    string currentFolderPath = measure.MeasureGroupName;
+                    // With group folders, starts from the group name so identical folder paths in
+                    // different measure groups stay separate folders, e.g. "Sales\Totals" and "Stock\Totals".
+                    string currentFolderPath = createMeasureGroupFolders ? measure.MeasureGroupName : string.Empty;
                     string[] folders = ParseFolderPath(measure.MeasureDisplayFolder);
                     for (int i = 0; i < folders.Length; i++)
                     {
