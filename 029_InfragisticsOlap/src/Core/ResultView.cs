@@ -408,8 +408,9 @@ namespace Infragistics.Olap.Core
 				// result set: visible member and all his descendents
 				var visibleSubResult = GetSubResult(Result, visibleResultRows, visibleResultCols, HasRows, HasColumns);   
 			
-				// In the truncated case both new results come from the same visible sub result.
-				newResult = ExtendResult(visibleSubResult, partialResult, axisName);
+				// In the truncated case the new visible result comes from the visible sub result,
+				// while the new full result still extends the full result.
+				newResult = ExtendResult(Result, partialResult, axisName);
 				newVisibleResult = ExtendResult(visibleSubResult, partialResult, axisName);
 			}
 			else
