@@ -734,6 +734,7 @@ namespace Infragistics.Olap
 			catch(Exception ex)
 			{
 				this.RaiseDataSourceError(DataSourceErrorReason.GetHierarchyMembersFailed, ex, control);
+				return null;
 			}
 			finally
 			{
@@ -929,7 +930,7 @@ namespace Infragistics.Olap
 				this.dataSource.InitializationError -= handleInitError;
 			}
 
-			return task != null ? task.Result : null;
+			return null;
 		}
 
 		/// <summary>
@@ -1057,15 +1058,16 @@ namespace Infragistics.Olap
 
 		private IEnumerable<Cube> GetCubes_Async()
 		{
-			// The provider call is made before the info tuple is read. Cube discovery does not use
+			// The info tuple is read before the provider call. Cube discovery does not use
 			// the internal source's current state.
-			Task<IEnumerable<Cube>> task = dataSource.DataProviderFactory.CreateDataProvider().DiscoverCubesAsync(null, null);
+			Task<IEnumerable<Cube>> task = null;
 			var control = this.getCubesInfo.Item1;
 
 			GetCubesAsyncCompletedEventArgs e;
 
 			try
 			{				
+				task = dataSource.DataProviderFactory.CreateDataProvider().DiscoverCubesAsync(null, null);
 				int startedAt = Environment.TickCount;
 				while (true)
 				{
@@ -1082,7 +1084,7 @@ namespace Infragistics.Olap
 			catch (Exception ex)
 			{
 				this.RaiseDataSourceError(DataSourceErrorReason.GetCubesFailed, ex, control);
-				return task.Result;
+				return null;
 			}
 			finally
 			{
@@ -1148,10 +1150,11 @@ namespace Infragistics.Olap
 			string cubeName = info.Item1;
 			var control = info.Item2;
 
-			var task = this.dataSource.SetCube(cubeName);
+			Task<MetadataTreeItem> task = null;
 			SetCubeAsyncCompletedEventArgs completedArgs;
 			try
 			{
+				task = this.dataSource.SetCube(cubeName);
 				int startedAt = Environment.TickCount;
 				while (true)
 				{
@@ -1168,7 +1171,7 @@ namespace Infragistics.Olap
 			catch (Exception ex)
 			{
 				this.RaiseDataSourceError(DataSourceErrorReason.SetCubeFailed, ex, control);
-				return task.Result;
+				return null;
 			}
 			finally
 			{
@@ -2119,12 +2122,7 @@ namespace Infragistics.Olap
 			int removedIndex = axisElements.IndexOf(hierarchy);
 			// Returns false without raising any event when the hierarchy is not on the chosen
 			// axis.
-			if (removedIndex >= 0)
-			{
-				// remove the hierarchy
-				axisElements.RemoveAt(removedIndex);
-			}
-			else
+			if (removedIndex < 0)
 			{
 				return false;
 			}
@@ -2134,6 +2132,9 @@ namespace Infragistics.Olap
 				// the operation was canceled									
 				return false;
 			}
+
+			// remove the hierarchy
+			axisElements.RemoveAt(removedIndex);
 
 			if (update)
 			{
@@ -2487,6 +2488,7 @@ namespace Infragistics.Olap
 			catch (Exception ex)
 			{
 				this.RaiseDataSourceError(DataSourceErrorReason.RemoveMeasureFailed, ex, control);
+				return this.dataSource.Result;
 			}
 			finally
 			{
@@ -2821,6 +2823,7 @@ namespace Infragistics.Olap
 			catch (Exception ex)
 			{
 				this.RaiseDataSourceError(DataSourceErrorReason.RemoveFilterFailed, ex, control);
+				return this.dataSource.Result;
 			}
 			finally
 			{
