@@ -26,7 +26,11 @@ namespace Infragistics.Olap
                                           {
                                               continuationFunction(t).ContinueWith(t1 =>
                                                                                        {
-                                                                                           if (t1.Exception == null)
+                                                                                           if (t1.IsCanceled)
+                                                                                           {
+                                                                                               tcs.SetCanceled();
+                                                                                           }
+                                                                                           else if (t1.Exception == null)
                                                                                            {
                                                                                                tcs.SetResult(t1.Result);
                                                                                            }
@@ -59,7 +63,7 @@ namespace Infragistics.Olap
         /// <returns></returns>
         public static Task<TResult2> ContinueWithTask<TResult1, TResult2>(this Task<TResult1> task, Func<Task<TResult1>, Task<TResult2>> continuationFunction)
         {
-            return ContinueWithTask(task, t => continuationFunction((Task<TResult1>) t));
+            return ContinueWithTask<TResult2>(task, t => continuationFunction((Task<TResult1>) t));
         }
     }
 }
