@@ -1374,7 +1374,7 @@ namespace Infragistics.Olap.Xmla
             {
                 // The row axis is named "Axis0" in the result only when there is no column axis,
                 // matching the naming used when the query is built.
-                string axisName = this.ColumnAxis == null ? "Axis0" : "Axis1";
+                string axisName = (this.ColumnAxis == null || this.ColumnAxis.Count == 0) ? "Axis0" : "Axis1";
                 int changeStartIndex = Math.Max(e.NewStartingIndex, e.OldStartingIndex);
                 UpdateExpandCollapseCache(axisName, changeStartIndex);
             }
