@@ -271,6 +271,7 @@ namespace Infragistics.Olap.Xmla
             // measure it stays -1.
             bool columnsExist = XmlaDataSource.ColumnAxis.Count > 0;
             bool rowsExist = XmlaDataSource.RowAxis.Count > 0;
+            _measureListIndex = -1;
 
             if (XmlaDataSource.Measures.Count > 1)
             {
@@ -351,6 +352,7 @@ namespace Infragistics.Olap.Xmla
         private void AddElementsToSet(IList<ICoreOlapElement> dataSourceAxis, int startIndex, IMdxSet mdxSet)
         {
             if (dataSourceAxis == null) { return; }
+            _hierarchyLevelsCollection.Clear();
             for (int axisIndex = startIndex; axisIndex < dataSourceAxis.Count; axisIndex++)
             {
                 var element = dataSourceAxis[axisIndex];
@@ -375,8 +377,7 @@ namespace Infragistics.Olap.Xmla
                 {
                     MdxElementCollectionElement levelsCollection;
                     // Levels of one hierarchy are grouped into one collection; the dictionary
-                    // lives as long as the provider, so later calls add levels to a collection
-                    // that was already added to an earlier set.
+                    // is cleared on each call, so every set gets its own collections.
                     if (_hierarchyLevelsCollection.TryGetValue(level.HierarchyUniqueName, out levelsCollection) == false)
                     {
                         levelsCollection = new MdxElementCollectionElement();
