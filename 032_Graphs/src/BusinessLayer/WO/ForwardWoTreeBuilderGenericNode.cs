@@ -75,6 +75,7 @@ namespace Graphs.BusinessLayer.WO
                 // With no matching header nothing is added and the node stays a leaf.
                 if (tableWoHeaders.Rows.Count > 0)
                 {
+                    bool operationsLoaded = false;
                     foreach (DataRow row in tableWoHeaders.Rows)
                     {
                         // Only a SUB_ID of "0" gets its own header node; any other sub order hangs
@@ -98,8 +99,9 @@ namespace Graphs.BusinessLayer.WO
                             GetOperations(ref woNode);
 
                         }
-                        else
+                        else if (!operationsLoaded)
                         {
+                            operationsLoaded = true;
                             GetOperations(ref oNode);
                         }
                     }
