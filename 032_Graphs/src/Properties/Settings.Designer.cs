@@ -18,7 +18,7 @@ namespace Graphs.Properties {
         [global::System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "17.8.0.0")]
         [global::System.Configuration.SpecialSettingAttribute(global::System.Configuration.SpecialSetting.ConnectionString)]
         [global::System.Configuration.DefaultSettingValueAttribute("Data Source=dbserver.example\\SQL2017;Initial Catalog=DEMO700;Persist Security Info=True;User" +
-            " ID=SYSADM;Password=<password>")]
+            " ID=SYSADM")]
         public string cStringDEMO700 {
             get {
                 return ((string)(this["cStringDEMO700"]));
