@@ -24,7 +24,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.Excel
 
         public static bool TryParseTime(string value, string excelFormatString, out TimeSpan dateTime)
         {
-            return TimeSpan.TryParseExact(value, ConvertToPlatformFormat(excelFormatString), CultureInfo.InvariantCulture, out dateTime);
+            return TimeSpan.TryParseExact(value, ConvertToPlatformFormat(excelFormatString).Replace('H', 'h').Replace(":", "\\:"), CultureInfo.InvariantCulture, out dateTime);
         }
 
         public static string ConvertToPlatformFormat(string excelFormatString)
