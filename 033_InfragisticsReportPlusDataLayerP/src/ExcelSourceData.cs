@@ -336,7 +336,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.Excel
 
             if (value is DateTime || value is DateTimeOffset)
             {
-                return (DateTime)value;
+                return value is DateTimeOffset ? ((DateTimeOffset)value).DateTime : (DateTime)value;
             }
 
             // Numeric cells are serial dates; converting them needs the owning workbook, and cells
