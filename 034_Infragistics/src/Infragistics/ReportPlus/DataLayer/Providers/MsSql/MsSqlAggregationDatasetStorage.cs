@@ -129,16 +129,17 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.MsSql {
 
         public void RunLoaderQuery(IDataLayerRequestContext requestContext, string sql, List<DatasetField> fields, IDataLoader loader, IDataRow row, DataLayerSuccessBlock handler, DataLayerErrorBlock errorHandler)
         {
-            // Unlike RunColumnsQuery, failures here are not caught locally and the success handler
-            // is always scheduled, even after errorHandler has been called.
+            // Unlike RunColumnsQuery, failures here are not caught locally; the success handler
+            // is scheduled only when errorHandler has not been called.
             _client.RunWithConnection(_context, requestContext, _ds, _dsItem, connectionObject => {
                 logger.Debug("[SQLServer] running query: {}", sql);
                 var thisSqlClient = (SqlConnection)connectionObject;
                 // The empty success block discards the base completion signal; completion is
                 // reported instead through the ExecutionBlock returned below.
-                base.RunLoaderQuery(thisSqlClient, sql, fields, loader, row, () => { }, errorHandler);
+                bool failed = false;
+                base.RunLoaderQuery(thisSqlClient, sql, fields, loader, row, () => { }, e => { failed = true; errorHandler(e); });
 
-				return new ExecutionBlock(() => handler());
+				return failed ? null : new ExecutionBlock(() => handler());
             }, errorHandler);
         }
 
