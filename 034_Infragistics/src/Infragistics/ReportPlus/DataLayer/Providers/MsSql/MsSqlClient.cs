@@ -711,12 +711,19 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.MsSql
             client.SendTo(datagram, endpoint);  
 
             //listen for replies to particular udp datagram
-            byte[] buffer = new byte[1024];  
+            byte[] buffer = new byte[65535];  
             string data="";  
             try  
             {  
-                client.Receive(buffer);  
-                data+=Encoding.ASCII.GetString(buffer,3,BitConverter.ToInt16(buffer,1));  
+                // keep reading replies until the receive timeout ends the loop
+                while (true)
+                {
+                    int received = client.Receive(buffer);
+                    if (received > 3)
+                    {
+                        data+=Encoding.ASCII.GetString(buffer,3,Math.Min(received - 3, BitConverter.ToUInt16(buffer,1)));
+                    }
+                }
             }
             catch (Exception e)
             {
