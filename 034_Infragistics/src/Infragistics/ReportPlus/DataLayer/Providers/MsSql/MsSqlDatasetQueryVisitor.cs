@@ -51,7 +51,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.MsSql
             for (int i = num - 1; i >= 0; i--)
             {
                 //To avoid an error if one of the parameters is null we cast it to the string like this (null => '' and not null => not null)
-                buffer.Append("CAST(ISNULL(" + nativeParameters[i] + ", '')  AS VARCHAR)");
+                buffer.Append("CAST(ISNULL(" + nativeParameters[i] + ", '')  AS VARCHAR(MAX))");
                 if (i > 0)
                 {
                     buffer.Append(" " + this.GetConcatenateOperator() + " ");
@@ -412,9 +412,12 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.MsSql
 
             // MSSQL "%" is the 'remainder' after division
             string op = "%";
-            // Index 1 is the dividend and index 0 is the divisor. Both are cast to NUMERIC so that
-            // % also accepts operands that are not integers.
-            return "CAST(" + nativeParameters[1] + " AS NUMERIC) " + op + " CAST(" + nativeParameters[0] + " AS NUMERIC)";
+            // Index 1 is the dividend and index 0 is the divisor. Both are cast to FLOAT and the
+            // remainder is computed as dividend - divisor * truncated quotient, giving the same
+            // result as % while also accepting operands that are not integers.
+            string dividend = "CAST(" + nativeParameters[1] + " AS FLOAT)";
+            string divisor = "CAST(" + nativeParameters[0] + " AS FLOAT)";
+            return "(" + dividend + " - " + divisor + " * ROUND(" + dividend + " / " + divisor + ", 0, 1))";
         }
 
         protected override string VisitRand(DatasetQueryFunctionNode node, Stack<object> stack, DataLayerErrorBlock errorHandler)
