@@ -80,8 +80,12 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.MsSql
         /// <returns>A list of instances available on the server.</returns>
         public static CPList ServerInstanceListFromRawMessage(CPList instances, string rawMessageContents)
         {
-            // A null list is returned as null. A null message string throws before this point.
-            if (instances == null || rawMessageContents.Length == 0)
+            // A null list is replaced by a new, empty list. A null message string throws before this point.
+            if (instances == null)
+            {
+                instances = new CPList();
+            }
+            if (rawMessageContents.Length == 0)
             {
                 return instances;
             }
