@@ -250,10 +250,9 @@ namespace Infragistics.ReportPlus.DataLayer.Providers {
                     errorHandler_internal(this.CreateReportPlusErrorWithManagerInfo(error, request.DataSourceItem.Title, request.DataSourceItem.DataSourceId, manager));
                 });
 
-                // The cancel handle for the download is stored on downloadTask, which is never
-                // returned; cancelling the returned task only reaches the metadata request
-                // registered on task.
-                downloadTask.InternalTask = new TaskHandle(() => {
+                // The cancel handle for the download replaces the metadata one on the returned
+                // task, so cancelling it stops the running download.
+                task.InternalTask = new TaskHandle(() => {
                     downloadRequest.Cancel();
                 });
                 // Callbacks run off the main thread, and the download is capped at the size the
