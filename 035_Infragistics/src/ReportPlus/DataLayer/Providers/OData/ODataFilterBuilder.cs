@@ -145,18 +145,17 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.OData
 
                 if (formatedValue != null)
                 {
-                    sb.Append(fieldIdentifier);
-                    sb.Append(" eq ");
-                    sb.Append(formatedValue);
-
-                    // The separator depends on the position in the list, not on whether a value
-                    // was written. If the last value serializes to null, the text can end with a
-                    // trailing " or ".
-                    if (i < count - 1)
+                    // The separator is written only before a value that follows one already
+                    // written, so values that serialize to null never leave a dangling " or ".
+                    if (!NativeDataLayerUtility.IsStringBuilderEmpty(sb))
                     {
                         sb.Append(" or ");
                         needParenthesis = true;
                     }
+
+                    sb.Append(fieldIdentifier);
+                    sb.Append(" eq ");
+                    sb.Append(formatedValue);
                 }
             }
 
