@@ -300,7 +300,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.OData
         {
             get
             {
-                return "odata.count";
+                return "@odata.count";
             }
         }
     }
