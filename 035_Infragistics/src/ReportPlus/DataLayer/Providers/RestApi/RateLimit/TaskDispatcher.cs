@@ -20,6 +20,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.RestApi.RateLimit
 		private TaskQueue _tasksQueue;
 		private CPDictionary _runningTasks;
 		private CPDictionary _runningTasksTimeoutTimers;
+		private CPDictionary _queuedTasks;
 		/// <summary>
 		/// Passed as-is to CPTimer.StartAndFireOnce. The unit depends on that timer.
 		/// </summary>
@@ -32,6 +33,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.RestApi.RateLimit
 			this._tasksQueue = new TaskQueue();
 			this._runningTasks = new CPDictionary();
 			this._runningTasksTimeoutTimers = new CPDictionary();
+			this._queuedTasks = new CPDictionary();
 		}
 
 		public void DispatchTask(Task task)
@@ -60,6 +62,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.RestApi.RateLimit
 			lock (_lock)
 			{
 				this._tasksQueue.Enqueue(task);
+				this._queuedTasks[taskIdentifier] = task;
 			}
 
 			// Called outside the lock so that Execute never runs while the lock is held.
@@ -92,7 +95,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.RestApi.RateLimit
 
 			// Task may be null here if the key was already cleaned up, for example after a
 			// timeout.
-			if (this._retryStrategy.CanRetry(task, error))
+			if (task != null && this._retryStrategy.CanRetry(task, error))
 			{
 				this._retryStrategy.Retry(task);
 				return false;
@@ -124,6 +127,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.RestApi.RateLimit
 					task = this._tasksQueue.Dequeue();
 					if (task != null)
 					{
+						NativeDictionaryUtility.RemoveValue(this._queuedTasks, task.Identifier);
 						this._runningTasks[task.Identifier] = task;
 						// The timer is registered while still under the lock, together with the
 						// running entry.
@@ -184,7 +188,12 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.RestApi.RateLimit
 				}
 				else
 				{
-					this._tasksQueue.Remove(task);
+					Task queued = (Task)this._queuedTasks.Get(key);
+					if (queued != null)
+					{
+						NativeDictionaryUtility.RemoveValue(this._queuedTasks, key);
+						this._tasksQueue.Remove(queued);
+					}
 				}
 			}
 
