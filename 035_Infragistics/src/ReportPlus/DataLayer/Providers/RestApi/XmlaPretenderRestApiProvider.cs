@@ -377,14 +377,15 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.RestApi
         }
 
         /// <summary>
-        /// Adds a default PAST date-rule filter on the date field. This needs dateFieldName to name
-        /// an existing field.
+        /// Adds a default PAST date-rule filter on the date field. When dateFieldName names no
+        /// existing field, no filter is added.
         /// </summary>
         public TaskHandle InitializeDataSpec(IDataLayerContext context, RequestContext requestContext, XmlaDataSpec xmlaSpec,
             DataLayerSuccessBlock handler, DataLayerErrorBlock errorHandler)
         {
             RestApiProviderField dateField = Configuration.Field(dateFieldName);
-            xmlaSpec.DataFilters.Add(DashboardModelUtils.CreateXmlaDateFilter(dateField.ProviderName, dateField.ProviderLabel, DashboardDateRuleType.PAST));
+            if (dateField != null)
+                xmlaSpec.DataFilters.Add(DashboardModelUtils.CreateXmlaDateFilter(dateField.ProviderName, dateField.ProviderLabel, DashboardDateRuleType.PAST));
             handler();
             return new TaskHandle();
         }
