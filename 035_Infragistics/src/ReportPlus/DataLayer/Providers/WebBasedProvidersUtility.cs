@@ -49,7 +49,7 @@ namespace Infragistics.ReportPlus.DataLayer.Providers
 
         public static ReportPlusError CreateReportPlusError(CloudError cloudError, string dsId)
         {
-            return CreateReportPlusError(cloudError, dsId, null);
+            return CreateReportPlusError(cloudError, dsId, (StringForObjectBlock)null);
         }
 
         private static ReportPlusError CreateReportPlusError(CloudError cloudError, string dsId, StringForObjectBlock errorMessageFromCloudError)
@@ -140,6 +140,10 @@ namespace Infragistics.ReportPlus.DataLayer.Providers
                 }
                 AuthenticationToken authenticationToken = (AuthenticationToken)authenticationInfo;
                 TokenState tokenState = ToTokenState(context, requestContext, providerName, authenticationToken, errorHandler);
+                if (tokenState == null)
+                {
+                    return new TaskHandle();
+                }
                 handler(tokenState);
                 return new TaskHandle();
             }, errorHandler);
