@@ -33,7 +33,7 @@ namespace Infragistics.ReportPlus.DashboardModel
 
         /// <summary>
         /// One entry per parameter, with its type taken from the runtime value; a null parameter
-        /// value would throw on GetType.
+        /// value is given the type object.
         /// </summary>
         public static ParameterMetaData[] GetParameterMetaData(CompositeDataSource dataSourceItem)
         {
@@ -50,7 +50,7 @@ namespace Infragistics.ReportPlus.DashboardModel
                 ParameterMetaData metaDataItem = new ParameterMetaData
                 {
                     Name = name,
-                    DataType = value.GetType(),
+                    DataType = value != null ? value.GetType() : typeof(object),
                     Value = value
                 };
 
