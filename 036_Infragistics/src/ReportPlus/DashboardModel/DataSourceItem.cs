@@ -79,7 +79,7 @@ namespace Infragistics.ReportPlus.DashboardModel
         /// <param name="identifier"></param>
         public DataSourceItem(string subTitle, string identifier, string dsId, bool hasTabularData, NativeTypedDictionary properties)
         {
-            // Title and Subtitle both take subTitle. Description, Properties, Settings, Parameters
+            // Title and Subtitle both take subTitle. Description, Settings, Parameters
             // and ResourceItem are not set by this constructor.
             var self = this;
             self.Id = identifier;
@@ -87,6 +87,7 @@ namespace Infragistics.ReportPlus.DashboardModel
             self.HasTabularData = hasTabularData;
             self.Subtitle = subTitle;
             self.Title = subTitle;
+            self.Properties = properties;
         }
         #endregion
     }
