@@ -194,9 +194,9 @@ namespace Infragistics.ReportPlus.DashboardModel
 			base.ClearCache(settings);
 
 
-			// Clearing the cache resets the filter's range to the unrestricted range for these
+			// Clearing the cache recomputes the filter's range from its own rule for these
 			// settings.
-			this.DateRange = CustomDateRangeRestriction.Unrestricted.GetDateRange(settings);
+			this.DateRange = this.Restriction.GetDateRange(settings);
 		}
 
 		#endregion //Methods
