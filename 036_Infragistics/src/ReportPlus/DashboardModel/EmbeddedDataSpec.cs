@@ -104,6 +104,16 @@ namespace Infragistics.ReportPlus.DashboardModel
         /// <param name="other">The object to be cloned.</param>
         public EmbeddedDataSpec(DataSpec other) : base(other)
         {
+            var embedded = other as EmbeddedDataSpec;
+            if (embedded != null)
+            {
+                Data = embedded.Data;
+                WidgetId = embedded.WidgetId;
+                Error = embedded.Error;
+                Visualization = embedded.Visualization;
+                Resource = embedded.Resource;
+                IsResource = embedded.IsResource;
+            }
            
         }
 
@@ -117,6 +127,7 @@ namespace Infragistics.ReportPlus.DashboardModel
             // The Data and Resource keys must be present. The IReadOnlyDictionary indexer throws
             // KeyNotFoundException for a missing key, unlike the LoadString calls beside it.
             Data = NativeDataLayerUtility.GetJsonObject(json["Data"]);
+            WidgetId = JsonUtility.LoadString(json, "WidgetId");
             Error = JsonUtility.LoadString(json, "Error");
             Visualization = JsonUtility.LoadString(json, "Visualization");
             Resource = NativeDataLayerUtility.GetJsonObject(json["Resource"]);
