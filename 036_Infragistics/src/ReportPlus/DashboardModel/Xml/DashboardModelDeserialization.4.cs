@@ -131,6 +131,7 @@ namespace Infragistics.ReportPlus.DashboardModel.Xml {
             item.IsSingleLocationField = NativeXmlUtility.ReadBool(NativeXmlUtility.EvaluateXPath(nav, nsResolver, "IsSingleLocationField"), false);
             item.IsColorByValue = NativeXmlUtility.ReadBool(NativeXmlUtility.EvaluateXPath(nav, nsResolver, "IsColorByValue"), true);
             item.Location = ReadDimensionColumnSpecType(NativeXmlUtility.SelectSingleNode(nav, nsResolver, "Location"), nsResolver);
+            item.Latitude = ReadDimensionColumnSpecType(NativeXmlUtility.SelectSingleNode(nav, nsResolver, "Latitude"), nsResolver);
             item.Longitude = ReadDimensionColumnSpecType(NativeXmlUtility.SelectSingleNode(nav, nsResolver, "Longitude"), nsResolver);
             item.Label = ReadDimensionColumnSpecType(NativeXmlUtility.SelectSingleNode(nav, nsResolver, "Label"), nsResolver);
             item.MapColorCategory = ReadDimensionColumnSpecType(NativeXmlUtility.SelectSingleNode(nav, nsResolver, "MapColorCategory"), nsResolver);
