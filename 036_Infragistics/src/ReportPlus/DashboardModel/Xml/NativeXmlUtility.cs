@@ -96,6 +96,11 @@ namespace Infragistics.ReportPlus.DashboardModel.Xml
                 return null;
             }
 
+            if (value is Single || value is Decimal)
+            {
+                return ((IFormattable)value).ToString(null, CultureInfo.InvariantCulture);
+            }
+
             return value.ToString();
         }
 
