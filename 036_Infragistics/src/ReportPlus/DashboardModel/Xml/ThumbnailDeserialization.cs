@@ -224,7 +224,7 @@ namespace Infragistics.ReportPlus.DashboardModel.Xml
 			List<string> list = new List<string>();
 			if (nav == null)
 				return list;
-			var childNodes = NativeXmlUtility.SelectNodeList(nav, nsResolver, "string");
+			var childNodes = NativeXmlUtility.SelectNodeList(nav, nsResolver, "string", null);
 			foreach (var item in childNodes)
 			{
 				list.Add(NativeXmlUtility.GetParseElementValue(item));
