@@ -128,6 +128,7 @@ namespace Infragistics.ReportPlus.DataLayer
             var firstRow = (SummarizationDateField)spec.Rows[0];
             var dateField = GetField(GetActiveFields(dataSpec), firstRow.FieldName);
             if (dateField == null) return;
+            if (firstRow.DateAggregationType == DashboardDateAggregationType.Quarter || firstRow.DateAggregationType == DashboardDateAggregationType.Semester) return;
 
             var rows = new List<SummarizationDimensionField>();
             rows.Add(firstRow);
@@ -139,12 +140,15 @@ namespace Infragistics.ReportPlus.DataLayer
             // AdHocFields = 5.
             if (type != DashboardDataType.Time)
             {
-                // The first row must be Year, Month or Day. Quarter, Semester, Hour or Minute map
-                // to themselves, so this loop would never end.
-                while (currentAgg != DashboardDateAggregationType.Day)
+                // Only Year and Month step down to Day here. Quarter, Semester, Hour or Minute map
+                // to themselves, so they skip this loop.
+                if (currentAgg == DashboardDateAggregationType.Year || currentAgg == DashboardDateAggregationType.Month)
                 {
-                    currentAgg = GetNextMigrationDateAggregation(type, currentAgg);
-                    rows.Add(GetDateSummarizationRowCopy(firstRow, currentAgg));
+                    while (currentAgg != DashboardDateAggregationType.Day)
+                    {
+                        currentAgg = GetNextMigrationDateAggregation(type, currentAgg);
+                        rows.Add(GetDateSummarizationRowCopy(firstRow, currentAgg));
+                    }
                 }
             }
 
