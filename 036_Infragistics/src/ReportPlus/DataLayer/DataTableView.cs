@@ -84,9 +84,10 @@ namespace Infragistics.ReportPlus.DataLayer {
                 int columnIndexToRemove = (int)columnsToRemove[i];
                 tableColumnList.RemoveAt(columnIndexToRemove);
                 dataColumnList.RemoveAt(columnIndexToRemove);
-                // This assumes every excluded column is a dimension column. Hiding a column after
-                // the leading dimension columns still lowers this count.
-                dimensionColumnCount--;
+                // Only hiding one of the leading dimension columns lowers this count.
+                if (columnIndexToRemove < dataTable.GetDimensionColumnCount()) {
+                    dimensionColumnCount--;
+                }
             }
         }
         public int ColumnCount {
