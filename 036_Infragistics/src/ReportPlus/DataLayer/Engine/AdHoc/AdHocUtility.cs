@@ -407,7 +407,8 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.AdHoc
         }
 
         /// <summary>
-        /// When the types differ, labels are rebuilt from each cell's FormattedValue and values are
+        /// When the types differ, labels are rebuilt from each cell's FormattedValue (or from the
+        /// existing labels or values when there are no cells) and values are
         /// cleared, so later readers of this column see only labels.
         /// </summary>
         internal static DataColumn TransformColumnData(
@@ -435,10 +436,11 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.AdHoc
                 cellsCount = column.labels.Length;
             }
             NativeDataLayerUtility.Assert(cellsCount >= 0, "InputColumn should have at least one of its cells, values or labels fields to be different than null");
+            var previousLabels = column.labels;
             column.labels = new object[cellsCount];
             for (int i = 0; i < cellsCount; i++)
             {
-                column.labels[i] = ((TableCell)column.cells[i]).FormattedValue;
+                column.labels[i] = column.cells != null ? (object)((TableCell)column.cells[i]).FormattedValue : previousLabels != null ? (object)previousLabels[i] : (object)column.values[i];
             }
             column.values = null;
             return column;
@@ -594,11 +596,11 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.AdHoc
     {
         public AggregationChangeResult(bool isSuccessful)
         {
-            this.IsSuccessfull = true;
+            this.IsSuccessfull = isSuccessful;
         }
         public AggregationChangeResult(bool isSuccessful, DashboardDateAggregationType result)
         {
-            this.IsSuccessfull = true;
+            this.IsSuccessfull = isSuccessful;
             this.Result = result;
         }
         public bool IsSuccessfull { get; set; }
