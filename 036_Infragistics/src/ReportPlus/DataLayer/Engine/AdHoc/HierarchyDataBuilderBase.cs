@@ -490,8 +490,8 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.AdHoc
 
             SequentialRowsTracker rowTracker = new SequentialRowsTracker();
             
-            // Descriptor root for the current run; it holds rowIndex, which counts parent rows
-            // only, not the merged position.
+            // Descriptor root for the current run; it holds the merged position of the run's
+            // first row.
             int currentRoot = -1;
             while (row < this.Data.RowCount)
             {
@@ -508,7 +508,7 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.AdHoc
                 {
                     //From all rows choose which will be marked as expanded
                     ((HierarchyCell)((DataColumn)childColumns[0]).cells[row]).IsExpanded = builder != null && !IsDrilling;
-                    currentRoot = rowIndex;
+                    currentRoot = row;
                 }
 
                 if (ShouldTrackMetadata())
