@@ -227,7 +227,7 @@ namespace Infragistics.ReportPlus.DataLayer.Engine
                                 switch (type)
                                 {
                                     case DashboardDataType.Number:
-                                        var value = reader.GetDouble(i);
+                                        var value = reader.GetValue(i);
                                         row.SetNumericValue(i, Convert.ToDouble(value));
                                         break;
                                     case DashboardDataType.Date:
