@@ -61,7 +61,9 @@ namespace Infragistics.ReportPlus.DataLayer.Engine
 
                                  });
                              }
-                         }, errorHandler);
+                         }, delegate (ReportPlusError readError) {
+                             block(false, readError);
+                         });
                      }, successBlock, delegate (object e)
                      {
                          // Failures reach the operation as plain objects; they are cast back to
