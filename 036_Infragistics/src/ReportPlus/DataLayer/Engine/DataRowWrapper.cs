@@ -103,9 +103,8 @@ namespace Infragistics.ReportPlus.DataLayer.Engine
                         _row.SetNullValue(index);
                     } else
                     {
-                        // This cast assumes a non-null value is already a string; any other type
-                        // throws.
-                        _row.SetStringValue(index, (string)value);
+                        // Non-string values are stored as their text.
+                        _row.SetStringValue(index, value.ToString());
                     }
                     break;
                 case DashboardDataType.Number:
@@ -181,8 +180,12 @@ namespace Infragistics.ReportPlus.DataLayer.Engine
                     }
                     else
                     {
-                       // With per-column formats, a column with no DateFormat has a null parser
-                       // here, so a string date in that column throws.
+                       // With per-column formats, a column with no DateFormat gets a default
+                       // parser the first time it needs one.
+                       if (_dateTimeParsers[index] == null)
+                       {
+                           _dateTimeParsers[index] = new NativeDateTimeParser();
+                       }
                        date = _dateTimeParsers[index].ParseDateTime((string)value);
                     }
 
