@@ -146,7 +146,7 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.Db
                             // RunTabularDataQuery uses column 0 only.
                             if (rowCount == 0)
                             {
-                                rowCount = dataCol.Length;
+                                rowCount = dataColObj is DoubleArrayBackedList ? ((DoubleArrayBackedList)dataColObj).GetSize() : dataCol.Length;
                             }
                         } 
                         else 
@@ -170,7 +170,7 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.Db
                             data.Add(new DataColumn(col, dataCol));
                             if (rowCount == 0)
                             {
-                                rowCount = dataCol.Length;
+                                rowCount = dataColObj is ObjectArrayBackedList ? ((ObjectArrayBackedList)dataColObj).GetSize() : dataCol.Length;
                             }
                         }
                     }
