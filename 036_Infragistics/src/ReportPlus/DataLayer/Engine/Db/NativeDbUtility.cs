@@ -835,6 +835,7 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.Db
         /// afterward.
         /// </summary>
         public static void SCloseAllConnections() {
+            lock (locker) {
             if (instances != null) {
                 foreach(NativeDbUtility util in instances.Values) {
                     if (util.connection != null)
@@ -843,6 +844,7 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.Db
                 instances.Clear ();
                 GC.Collect();
                 GC.WaitForPendingFinalizers();
+            }
             }
         }
 
@@ -871,11 +873,16 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.Db
                 // The key is kept out of the log by logging the SQL without the KEY clause.
                 ExecuteNonQuery(sql, loggedSql);
 
-                // If this insert fails, DETACH is skipped and "other" stays attached, making the
-                // next CopyFrom fail on ATTACH.
-                ExecuteNonQuery(String.Format("INSERT INTO {0} SELECT * FROM other.{0}", tableName));
-
-                ExecuteNonQuery("DETACH DATABASE other");
+                // If this insert fails, DETACH still runs, so "other" does not stay attached for
+                // the next CopyFrom.
+                try
+                {
+                    ExecuteNonQuery(String.Format("INSERT INTO {0} SELECT * FROM other.{0}", tableName));
+                }
+                finally
+                {
+                    ExecuteNonQuery("DETACH DATABASE other");
+                }
 
                 return true;
             }
