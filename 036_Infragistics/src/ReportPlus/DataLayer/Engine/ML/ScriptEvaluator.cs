@@ -1,8 +1,11 @@
 using System;
 using System.Diagnostics;
+using System.Globalization;
 using System.IO;
 using System.Linq;
+using System.Net;
 using System.Text.RegularExpressions;
+using System.Threading.Tasks;
 using Infragistics.ReportPlus.DashboardModel;
 using Infragistics.ReportPlus.DataLayer.Api;
 using Infragistics.ReportPlus.DataLayer.Core;
@@ -42,14 +45,15 @@ import pip._internal as pip
 import pkg_resources
 import sys
 import os
+import subprocess
 
 required_pkgs = ['pandas', 'matplotlib']
 installed_pkgs = [d.key for d in pkg_resources.working_set]
 
 for package in required_pkgs:
     if package not in installed_pkgs:
-        if os.system('python -m pip install ' + package) != 0:
-            sys.stderr.write('Error: The required module, ' + package + ' is missing, please install manually using pip.<br />')
+        if subprocess.call([sys.executable, '-m', 'pip', 'install', package]) != 0:
+            sys.stderr.write('Error: The required module, ' + package + ' is missing, please install manually using pip.\n')
             sys.stderr.flush()";
 
         /// <summary>
@@ -95,7 +99,7 @@ for package in required_pkgs:
         /// <summary>
         /// Writes the HTML page that shows either the error text or the plot image. It returns
         /// early when the file already exists, so callers delete stale output first. The error text
-        /// and image path are written as they are, with no HTML escaping.
+        /// is HTML-encoded; the image path is written as it is.
         /// </summary>
         private void SaveOutputFile(string path, string imgPath, string errorOutput, string imgStyle)
         {
@@ -106,7 +110,7 @@ for package in required_pkgs:
                 scriptWriter.WriteLine("<body>");
                 if (errorOutput != null)
                 {
-                    scriptWriter.WriteLine("<pre>" + errorOutput + "</pre>");
+                    scriptWriter.WriteLine("<pre>" + WebUtility.HtmlEncode(errorOutput) + "</pre>");
                 }
                 else
                 {
@@ -230,7 +234,7 @@ for package in required_pkgs:
             {
                 RegistryKey key = Registry.CurrentUser.OpenSubKey(path);
 
-                if (key == null)
+                if (key == null || key.OpenSubKey("Python\\PythonCore") == null)
                 {
                     key = Registry.LocalMachine.OpenSubKey(path);
                 }
@@ -546,7 +550,7 @@ for package in required_pkgs:
                         }
                         // Write out the raw data in this case
                         if (data.GetColumn(col).Type == DashboardDataType.Number)
-                            scriptWriter.Write(data.GetValue(row, col).ToString());
+                            scriptWriter.Write(Convert.ToString(data.GetValue(row, col), CultureInfo.InvariantCulture));
                         else
                             scriptWriter.Write(data.GetFormattedValue(row, col).Replace('\n', ' ').Replace('\r', ' ').Replace(',', ' '));
                     }
@@ -571,8 +575,15 @@ for package in required_pkgs:
                 StartInfo = startInfo,
                 EnableRaisingEvents = true
             };
+            Task<string> errorTextTask = null;
+            object startLock = new object();
             process.Exited += (object sender, EventArgs args) =>
             {
+                StringReader errorReader;
+                lock (startLock)
+                {
+                    errorReader = new StringReader(errorTextTask.Result);
+                }
                 String error = "";
                 bool inError = false;
                 string line;
@@ -580,7 +591,7 @@ for package in required_pkgs:
                 // also keeps the line after it. A line starting with "File " is taken as the start
                 // of a traceback, and the rest of stderr is kept from that line on. All other
                 // lines are dropped.
-                while ((line = process.StandardError.ReadLine()) != null)
+                while ((line = errorReader.ReadLine()) != null)
                 {
                     // Example: the stderr lines "Error in f(x) :" then "  object not found" both
                     // end up in the error, while a warning line on its own is ignored.
@@ -598,7 +609,7 @@ for package in required_pkgs:
                     }
                     else if (line.Trim().StartsWith("File "))
                     {
-                        error = line + Environment.NewLine + process.StandardError.ReadToEnd();
+                        error = line + Environment.NewLine + errorReader.ReadToEnd();
                         break;
                     }
                 }
@@ -613,7 +624,11 @@ for package in required_pkgs:
             process.OutputDataReceived += (object sender, DataReceivedEventArgs args) => Console.Out.WriteLine(args.Data);
             try
             {
-                process.Start();
+                lock (startLock)
+                {
+                    process.Start();
+                    errorTextTask = process.StandardError.ReadToEndAsync();
+                }
             }
             catch (Exception e)
             {
