@@ -189,9 +189,9 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.Pivot
 				}
 				else
 				{
-					// Non-date column dimensions default to Year aggregation for any DateTime
+					// Non-date column dimensions default to Day aggregation for any DateTime
 					// values they contain.
-					colsDateAggregation[i] = DashboardDateAggregationType.Year;
+					colsDateAggregation[i] = DashboardDateAggregationType.Day;
 				}
 
 				Field field = DashboardModelUtils.GetField(fields, sdf.FieldName);
@@ -399,10 +399,10 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.Pivot
 
 		private InMemoryDataTable GetResultTable(IDataLayerContext context, PivotTableDbResults dbResults, DataLayerErrorBlock errorHandler)
 		{
-			// With no row or column fields but at least one value field, the table still has one
+			// With no row fields but at least one value field, the table still has one
 			// data row holding the overall aggregates; otherwise the row count is the number of
 			// leaf nodes on the row axis.
-			int totalRowCount = (rowFieldCount == 0 && colFieldCount == 0 && aggregators.Count > 0) ? 1 : rowsRoot.LeafCount;
+			int totalRowCount = (rowFieldCount == 0 && aggregators.Count > 0) ? 1 : rowsRoot.LeafCount;
 			int totalColCount = columnsRoot.LeafCount;
 
 			int measureCount = this.aggregators.Count;
