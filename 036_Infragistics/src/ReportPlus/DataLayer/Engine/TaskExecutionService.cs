@@ -60,6 +60,9 @@ namespace Infragistics.ReportPlus.DataLayer.Engine {
                     entry = new TaskLockEntry();
                     locks[key] = entry;
                 }    
+                lock (entry.executionLock) {
+                    entry.waitingCount++;
+                }
             }
             
             // Blocks the calling thread until no other job with this key is running.
@@ -78,15 +81,21 @@ namespace Infragistics.ReportPlus.DataLayer.Engine {
                         errorShown++;
                     }
                 }
+                entry.waitingCount--;
                 entry.running = true;
             }
 
             // The entry is removed only when nobody waits on it, so waiters keep waking on the
             // same lock object; locks is taken before the entry lock, matching the order used
             // above.
+            bool ended = false;
             DataLayerBlock endBlock = () => {
                 lock (locks) {
                     lock (entry.executionLock) {
+                        if (ended) {
+                            return;
+                        }
+                        ended = true;
                         entry.running = false;
                         if (entry.waitingCount == 0) {
                             locks.Remove(key);
@@ -97,7 +106,7 @@ namespace Infragistics.ReportPlus.DataLayer.Engine {
                 }
             };
             // endBlock may run more than once, from the block, the error paths and the handle;
-            // each run clears running and wakes waiters again.
+            // only the first run clears running and wakes waiters.
             ExecuteAsync(() => {
                 try {
                     block(endBlock);
