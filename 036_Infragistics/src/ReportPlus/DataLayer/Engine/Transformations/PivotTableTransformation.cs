@@ -47,8 +47,10 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.Transformations
 				IDataLoader dbLoader = context.Dataset.GetNewDataLoader(aggregate: false, optimized: false, userContext: request.RequestContext.UserContext);
 				((IInMemoryDataset) transformDataset.Dataset).CopyToLoader(context, request.RequestContext, dbLoader, success: delegate
 				{
-					dbDataset = (IDbDataset) dbLoader.GetDataset();
+					transformDataset.Dataset = dbLoader.GetDataset();
+					Transform(context, request, transformDataset, handler, errorHandler);
 				}, error: errorHandler);
+				return new TaskHandle();
 			}
 			else
 			{
