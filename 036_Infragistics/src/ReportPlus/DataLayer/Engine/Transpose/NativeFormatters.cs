@@ -174,12 +174,12 @@ namespace Infragistics.ReportPlus.DataLayer.Engine.Transpose
     internal abstract class TransposeFixedFormatterBase : FixedDateAggregationFormatter
     {
          /// <summary>
-         /// Fixed patterns keep transposed headers the same in every culture; "hh" is a 12-hour
-         /// clock with no AM/PM marker.
+         /// Fixed patterns keep transposed headers the same in every culture; "HH" is a 24-hour
+         /// clock, so morning and afternoon times differ.
          /// </summary>
-         string defaultDateTimeFormatTranspose = "dd-MMM-yyyy hh:mm:ss";
+         string defaultDateTimeFormatTranspose = "dd-MMM-yyyy HH:mm:ss";
          string defaultDateHeaderFormatTranspose = "dd-MMM-yyyy";
-         string defaultTimeHeaderFormatTranspose = "hh:mm:ss";
+         string defaultTimeHeaderFormatTranspose = "HH:mm:ss";
 
         public abstract string FormatNumber(double value);
 
