@@ -229,10 +229,18 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.GoogleAnalytics
 
                 MetadataProviderChildrenRequest r = new MetadataProviderChildrenRequest(ds, selItem);
                 r.Context.CopyFromContext(requestContext);
+                DataLayerErrorBlock loadErrorHandler = (ReportPlusError e) =>
+                {
+                    if (completion != null)
+                    {
+                        completion();
+                    }
+                    errorHandler(e);
+                };
                 task.InternalTask = mdProvider.GetChildren(context, r, (List<MetadataItem> items) =>
                 {
-                    // The handler runs only after the store succeeds. A storage error goes to
-                    // errorHandler, even though the columns were loaded.
+                    // The handler runs only after the store succeeds. A storage error releases the
+                    // unique task and goes to errorHandler, even though the columns were loaded.
                     cache.StoreObject(cacheKey, items, () =>
                     {
                         // completion is null on the skip-cache path. On the cached path it
@@ -243,8 +251,8 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.GoogleAnalytics
                             completion();
                         }
                         handler(items);
-                    }, errorHandler);
-                }, errorHandler);
+                    }, loadErrorHandler);
+                }, loadErrorHandler);
             };
 
             context.TaskExecutor.ExecuteAsync(() =>
