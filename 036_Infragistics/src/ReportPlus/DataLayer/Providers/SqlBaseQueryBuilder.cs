@@ -264,8 +264,12 @@ namespace Infragistics.ReportPlus.DataLayer.Providers
 
             var query = BuildQuery(0, shouldProcessOrder);
             queryBuilder.Append(query);
-            // Paged queries need an ORDER BY, so position 1 is used when the built query has none.
-            if (!query.Contains("ORDER BY"))
+            // Paged queries need an ORDER BY, so position 1 is used when the built query has none
+            // at the outer level.
+            bool hasOuterOrderBy = (postOrderByClauses != null && postOrderByClauses.Count > 0) ||
+                  (shouldProcessOrder && postOrderByClauses == null && postWhereClauses == null && orderByClauses.Count > 0 &&
+                  !(useWithForNestedSelects && mainTableName != null && mainTableDefinition != null));
+            if (!hasOuterOrderBy)
             {
                 queryBuilder.Append(" ORDER BY 1 ");
             }
