@@ -84,7 +84,7 @@ namespace Infragistics.Reveal.E2Adapter.XmlaPretender
 
         public bool SupportsSecondaryLoaders()
         {
-            return wrapped.SupportsSecondaryLoaders();
+            return false;
         }
     }
 }
