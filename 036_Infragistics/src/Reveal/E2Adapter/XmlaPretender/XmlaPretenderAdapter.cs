@@ -133,10 +133,9 @@ namespace Infragistics.Reveal.E2Adapter.XmlaPretender
         /// </summary>
         private List<XmlaHierarchyLevel> CreateXmlaHierarchyLevels(Cube cube, string hierarchyUniqueName, BaseDataSourceItem dsItem)
         {
-            // The cast result is used without a null check, unlike in LoadData and
-            // InitializeDataSpec.
+            // The cast result may be null, as in LoadData and InitializeDataSpec.
             DateHandlingProperties dateHandlingProperties = (DateHandlingProperties)dateHandingPropertiesResolver(dsItem);
-            string dateFieldName = dateHandlingProperties.DateFieldName;
+            string dateFieldName = dateHandlingProperties?.DateFieldName;
 
             Dimension dimension = cube.GetDimension(hierarchyUniqueName);
             List<XmlaHierarchyLevel> result = new List<XmlaHierarchyLevel>();
@@ -149,7 +148,10 @@ namespace Infragistics.Reveal.E2Adapter.XmlaPretender
                 res.UniqueName = level.Id;
                 res.HierarchyUniqueName = hierarchyUniqueName;
                 res.DimensionType = level.DimensionType;
-                res.DateAggregationType = XmlaPretenderUtils.DateAggregation(XmlaPretenderUtils.FieldNameToAggregation(dateFieldName), level.Id);
+                if (dateHandlingProperties != null)
+                {
+                    res.DateAggregationType = XmlaPretenderUtils.DateAggregation(XmlaPretenderUtils.FieldNameToAggregation(dateFieldName), level.Id);
+                }
                 res.DimensionUniqueName = ROOT_NAME;
                 // Levels are marked not filterable; date filtering goes through the date field,
                 // which TransformDateFilters rewrites into range columns.
