@@ -112,19 +112,23 @@ namespace Infragistics.Olap.Adomd
             else
                 sb.Append("provider=MSOLAP;");
 
-            // The server value is inserted without quoting, so a semicolon inside it would start a
-            // new key.
-            sb.Append(string.Format("data source={0};", serverURL));
+            // The server value is quoted, with inner double quotes doubled, so it stays a single value.
+            sb.Append(string.Format("data source={0};", QuoteConnectionValue(serverURL)));
 
             // User id and password are quoted and added only when non-empty, so null and empty are
             // treated alike.
             if (!string.IsNullOrEmpty(username))
-                sb.Append(string.Format("user id=\"{0}\";", username));
+                sb.Append(string.Format("user id={0};", QuoteConnectionValue(username)));
 
             if (!string.IsNullOrEmpty(password))
-                sb.Append(string.Format("password=\"{0}\";", password));
+                sb.Append(string.Format("password={0};", QuoteConnectionValue(password)));
 
             return sb.ToString();
+        }
+
+        private static string QuoteConnectionValue(string value)
+        {
+            return "\"" + (value ?? string.Empty).Replace("\"", "\"\"") + "\"";
         }
 
         #endregion //Static Methods
