@@ -24,7 +24,7 @@ namespace Infragistics.Olap.Adomd.Core
 
         public Task<IEnumerable<Catalog>> DiscoverCatalogsAsync(IEnumerable<KeyValueItem> properties, IEnumerable<KeyValueItem> restrictions)
         {
-            AdomdConnection connection = new AdomdConnection(this.ConnectionString);
+            using AdomdConnection connection = new AdomdConnection(this.ConnectionString);
             connection.Open();
 
             IList<Catalog> catalogs = new List<Catalog>();
@@ -40,7 +40,7 @@ namespace Infragistics.Olap.Adomd.Core
 
         public Task<IEnumerable<Cube>> DiscoverCubesAsync(IEnumerable<KeyValueItem> properties, IEnumerable<KeyValueItem> restrictions)
         {
-            AdomdConnection connection = new AdomdConnection(this.ConnectionString);
+            using AdomdConnection connection = new AdomdConnection(this.ConnectionString);
             connection.Open();
 
             IList<Cube> cubes = new List<Cube>();
@@ -82,7 +82,7 @@ namespace Infragistics.Olap.Adomd.Core
             }
             _dimensions = new List<Dimension>();
 
-            AdomdConnection connection = new AdomdConnection(this.ConnectionString);
+            using AdomdConnection connection = new AdomdConnection(this.ConnectionString);
             connection.Open();
 
             // Only the first CUBE_NAME entry is used, and any duplicates are ignored.
@@ -140,7 +140,7 @@ namespace Infragistics.Olap.Adomd.Core
             }
             _hierarchies = new List<Hierarchy>();
 
-            AdomdConnection connection = new AdomdConnection(this.ConnectionString);
+            using AdomdConnection connection = new AdomdConnection(this.ConnectionString);
             connection.Open();
 
             KeyValueItem cubeNameKVP = restrictions.Where(kvp => kvp.Key == "CUBE_NAME").FirstOrDefault();
@@ -172,7 +172,7 @@ namespace Infragistics.Olap.Adomd.Core
                         Caption = hier.Caption,
                         Description = hier.Description,
                         DefaultMember = hier.DefaultMember,
-                        AllMember = hier.DefaultMember,
+                        AllMember = hier.Properties["ALL_MEMBER"].Value as string,
                         DimensionUniqueName = dim.UniqueName,
                         HierarchyOrigin = hierarchyOrigin
                     };
@@ -201,7 +201,7 @@ namespace Infragistics.Olap.Adomd.Core
             }
             _levels = new List<Level>();
 
-            AdomdConnection connection = new AdomdConnection(this.ConnectionString);
+            using AdomdConnection connection = new AdomdConnection(this.ConnectionString);
             connection.Open();
 
             KeyValueItem cubeNameKVP = restrictions.Where(kvp => kvp.Key == "CUBE_NAME").FirstOrDefault();
@@ -261,7 +261,7 @@ namespace Infragistics.Olap.Adomd.Core
             }
             _measures = new List<Measure>();
 
-            AdomdConnection connection = new AdomdConnection(this.ConnectionString);
+            using AdomdConnection connection = new AdomdConnection(this.ConnectionString);
             connection.Open();
 
             KeyValueItem cubeNameKVP = restrictions.Where(kvp => kvp.Key == "CUBE_NAME").FirstOrDefault();
@@ -318,9 +318,9 @@ namespace Infragistics.Olap.Adomd.Core
         public Task<IEnumerable<MeasureGroup>> DiscoverMeasureGroupsAsync(IEnumerable<KeyValueItem> properties, IEnumerable<KeyValueItem> restrictions)
         {
             var tcs = new TaskCompletionSource<IEnumerable<MeasureGroup>>();
-            _measures = new List<Measure>();
+            _measures = null;
 
-            AdomdConnection connection = new AdomdConnection(this.ConnectionString);
+            using AdomdConnection connection = new AdomdConnection(this.ConnectionString);
             connection.Open();
 
             KeyValueItem cubeNameKVP = restrictions.Where(kvp => kvp.Key == "CUBE_NAME").FirstOrDefault();
@@ -382,6 +382,8 @@ namespace Infragistics.Olap.Adomd.Core
 
             AdomdConnection connection = new AdomdConnection(this.ConnectionString);
             connection.Open();
+            try
+            {
 
             KeyValueItem cubeNameKVP = restrictions.Where(kvp => kvp.Key == "CUBE_NAME").FirstOrDefault();
             if (cubeNameKVP == null)
@@ -421,6 +423,11 @@ namespace Infragistics.Olap.Adomd.Core
 
             tcs.SetResult(measureGroupDimension);
             return tcs.Task;
+            }
+            finally
+            {
+                connection.Close();
+            }
         }
 
         #region Helper Methods
@@ -481,12 +488,20 @@ namespace Infragistics.Olap.Adomd.Core
                 restrictionCollection.Add("TREE_OP", treeOp.Value);
             }
 
-            var ds = connection.GetSchemaDataSet("MDSCHEMA_MEMBERS", restrictionCollection);
+            DataSet ds;
+            try
+            {
+                ds = connection.GetSchemaDataSet("MDSCHEMA_MEMBERS", restrictionCollection);
+            }
+            finally
+            {
+                connection.Close();
+            }
 
             List<Member> result = new List<Member>();
             foreach (DataRow row in ds.Tables[0].Rows)
             {
-                string scopeValue = StringOrNull(row["SCOPE"]);
+                string scopeValue = row["SCOPE"] is DBNull ? null : row["SCOPE"].ToString();
                 Member newMember = new Member
                 {
                     CatalogName = StringOrNull(row["CATALOG_NAME"]),
@@ -523,6 +538,8 @@ namespace Infragistics.Olap.Adomd.Core
             AdomdConnection connection = new AdomdConnection(ConnectionString);
             connection.Open();
             AdomdCommand command = new AdomdCommand(statement, connection);
+            try
+            {
             // The whole cell set is read before any conversion starts. Cells are then copied in
             // the order the cell set enumerates them, and each carries its raw and formatted
             // values.
@@ -640,6 +657,12 @@ namespace Infragistics.Olap.Adomd.Core
 
             tcs.SetResult(result);
             return tcs.Task;
+            }
+            finally
+            {
+                command.Dispose();
+                connection.Close();
+            }
         }
         #endregion
 
@@ -649,7 +672,7 @@ namespace Infragistics.Olap.Adomd.Core
             var tcs = new TaskCompletionSource<IEnumerable<Kpi>>();
             IList<Kpi> kpis = new List<Kpi>();
 
-            AdomdConnection connection = new AdomdConnection(this.ConnectionString);
+            using AdomdConnection connection = new AdomdConnection(this.ConnectionString);
             connection.Open();
 
             KeyValueItem cubeNameKVP = restrictions.Where(kvp => kvp.Key == "CUBE_NAME").FirstOrDefault();
