@@ -344,7 +344,7 @@ namespace Infragistics
             // parentheses do not split a stop. Each match runs up to and including the next ',' or
             // ')'.
             Regex matchStops = new Regex("hsl\\([\\s\\S]+?\\)[\\s\\S]*?[,\\)]|rgba?\\([\\s\\S]+?\\)[\\s\\S]*?[,\\)]|[^\\(\\)]*?[,\\)]", RegexOptions.IgnoreCase|RegexOptions.Multiline);
-            Regex matchOffset = new Regex("\\s*\\d*%\\s*$");
+            Regex matchOffset = new Regex("\\s*\\d*\\.?\\d*%\\s*$");
             Regex matchLTrim = new Regex("^\\s\\s*");
             Regex matchRTrim = new Regex("\\s\\s*$");
             Regex matchDelim = new Regex("[,\\)]?$");
@@ -371,7 +371,7 @@ namespace Infragistics
             val = matches[0].Groups[0].Value;
             // The first match counts as the direction if it holds "to" or "deg". Otherwise all
             // matches are stops and the brush keeps its default start and end points.
-            if(val.Contains("to") || val.Contains("deg")) {
+            if(Regex.IsMatch(val, "\\bto\\b") || val.Contains("deg")) {
                 // First match was angle.
                 Point[] angle = CalculatePointsFromAngle( AngleFromString(val) );
                 brush.StartX = angle[0].X;
@@ -516,13 +516,13 @@ namespace Infragistics
             {
                 return 45;
             }
-            else if (to_right.IsMatch(value))
-            {
-                return 90;
-            }
             else if (to_right_bottom.IsMatch(value))
             {
                 return 135;
+            }
+            else if (to_right.IsMatch(value))
+            {
+                return 90;
             }
             else if (to_bottom.IsMatch(value))
             {
@@ -532,13 +532,13 @@ namespace Infragistics
             {
                 return 225;
             }
-            else if (to_left.IsMatch(value))
-            {
-                return 270;
-            }
             else if (to_left_top.IsMatch(value))
             {
                 return 315;
+            }
+            else if (to_left.IsMatch(value))
+            {
+                return 270;
             }
             else
             {
@@ -653,7 +653,7 @@ namespace Infragistics
             {
                 ePoint = new Point(0.5, 0);
             }
-            double angle = MathUtil.Degrees(Math.Atan2(ePoint.Y - sPoint.Y, ePoint.X - sPoint.X) - Math.PI);
+            double angle = MathUtil.Degrees(Math.Atan2(ePoint.Y - sPoint.Y, ePoint.X - sPoint.X) + Math.PI / 2);
             return SimplifyAngle(angle);
         }
 
@@ -704,12 +704,13 @@ namespace Infragistics
                 {
                     sb.Append(", ");
                     sb.Append(ColorToString(stop.Color));
-                    // Offsets are written as plain numbers from 0 to 100 with no '%'. For example,
-                    // 0.25 is written as " 25".
+                    // Offsets are written as percentages from 0 to 100. For example,
+                    // 0.25 is written as " 25%".
                     if (!double.IsNaN(stop.Offset))
                     {
                         sb.Append(" ");
                         sb.Append((stop.Offset * 100).ToString( CultureInfo.InvariantCulture ) );
+                        sb.Append("%");
                     }
                 }
             }
@@ -725,7 +726,7 @@ namespace Infragistics
         public static string ColorToString(Color color)
         {
             // Alpha is written as a fraction of 255. For example, A = 128 gives about 0.502.
-            return "rgba(" + color.R.ToString() + ", " + color.G.ToString() + ", " + color.B.ToString() + ", " + ((double)color.A / 255d).ToString() + ")";
+            return "rgba(" + color.R.ToString() + ", " + color.G.ToString() + ", " + color.B.ToString() + ", " + ((double)color.A / 255d).ToString(CultureInfo.InvariantCulture) + ")";
         }
     }
 }
