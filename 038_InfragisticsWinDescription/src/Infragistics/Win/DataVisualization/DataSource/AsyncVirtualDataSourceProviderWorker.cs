@@ -680,10 +680,10 @@ namespace Infragistics.Win.DataVisualization.DataSource
 			if (this._actualCount < 0)
 				return false;
 
-			// Last page when fewer than a full page of rows remain from its start. For example,
-			// with 250 rows and pages of 100, page 2 is the last since 250-200=50<100. An exact
-			// multiple such as 200 makes page 2 the last (0<100), not page 1.
-			if (this._actualCount - (pageIndex * this._actualPageSize) < this._actualPageSize)
+			// Last page when no more than a full page of rows remain from its start. For example,
+			// with 250 rows and pages of 100, page 2 is the last since 250-200=50<=100. An exact
+			// multiple such as 200 makes page 1 the last (100<=100).
+			if (this._actualCount - (pageIndex * this._actualPageSize) <= this._actualPageSize)
 				return true;
 
 			return false;
