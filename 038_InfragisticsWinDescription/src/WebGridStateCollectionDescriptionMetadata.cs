@@ -4,8 +4,8 @@ namespace Infragistics.Win.Description
     using System.Collections.Generic;
 
     /// <summary>
-    /// Registers the metadata for WebGridStateCollection and the WebGridState type used by its
-    /// State property.
+    /// Registers the metadata for WebGridStateCollection, whose State property holds a
+    /// WebGridStateInfo snapshot.
     /// </summary>
     public class WebGridStateCollectionDescriptionMetadata
     {
@@ -18,12 +18,12 @@ namespace Infragistics.Win.Description
                 _metadata = new Dictionary<string, string>();
                 FillMetadata(_metadata);
             }
-            // This check ends the cycle between WebGridStateInfo, WebGridStateCollection and
-            // WebGridState when one context registers all three.
+            // This check ends the cycle between WebGridStateInfo and WebGridStateCollection, which
+            // register each other.
             if (context.HasMetadata(_metadata)) return;
             context.MarkSeen(_metadata);
             //Dependency registrations
-            WebGridStateDescriptionMetadata.Register(context);
+            WebGridStateInfoDescriptionMetadata.Register(context);
         }
 
         internal static void FillMetadata(Dictionary<string, string> metadata)
@@ -39,7 +39,7 @@ namespace Infragistics.Win.Description
             metadata["Id"] = "String";
             // "Unknown" lets ParentRowID carry whatever type the grid uses for row ids.
             metadata["ParentRowID"] = "Unknown";
-            metadata["State"] = "ExportedType:WebGridState";
+            metadata["State"] = "ExportedType:WebGridStateInfo";
         }
         public static void Register(TypeDescriptionContext context)
         {
