@@ -33,9 +33,10 @@ namespace Infragistics.Win.Description
                 return;
             }
 
-            // Nothing is registered after marking, so no tree item registration comes through this
-            // path.
+            // The tree item metadata is registered after marking, so the NewSelection elements can
+            // be created and serialized.
             context.MarkSeen(_metadata);
+            WebTreeItemDescriptionMetadata.Register(context);
 
         }
 
