@@ -21,9 +21,9 @@ namespace Infragistics.Win.Description
         public void ExecuteMethod(object target, string methodName, object[] argumentValues, TypeDescriptionMetadata[] argumentMetadata, Action<object> onFinished)
         {
             string prop = TypeDescriptionMetadata.ToPascal(methodName);
-            // The lookup uses methodName as given, not the Pascal-cased form. A missing method
+            // The lookup uses the Pascal-cased form of methodName. A missing method
             // throws a NullReferenceException here, and onFinished receives null for void methods.
-            object result = target.GetType().GetMethod(methodName).Invoke(target, argumentValues);
+            object result = target.GetType().GetMethod(prop).Invoke(target, argumentValues);
             onFinished(result);
         }
 
@@ -637,7 +637,7 @@ namespace Infragistics.Win.Description
             Type collType = this.GetPropertyType(target, propertyName);
             Type itemType = collType.GetElementType();
 
-            if (oldCollection is IList)
+            if (oldCollection is IList && !(oldCollection is Array))
             {
                 IList list = (IList)oldCollection;
                 
@@ -721,9 +721,13 @@ namespace Infragistics.Win.Description
         {
             object newRoot = this.CreateObject(type, container, context, null);
             Control control = (Control)container;
-            // The old root is removed without being hidden or disposed here, unlike in
-            // ClearContainer and RemoveRootItem.
+            // The old root is hidden and disposed, as in ClearContainer and RemoveRootItem.
             Control preview = control.Controls.Count > 0 ? control.Controls[0] : null;
+            if (preview != null)
+            {
+                preview.Hide();
+                preview.Dispose();
+            }
             control.Controls.Clear();
             if (newRoot is Control)
             {
@@ -741,7 +745,7 @@ namespace Infragistics.Win.Description
             Type collType = this.GetPropertyType(target, propertyName);
             Type itemType = collType.GetElementType();
 
-            if (oldCollection is IList)
+            if (oldCollection is IList && !(oldCollection is Array))
             {
                 IList list = (IList)oldCollection;
 
