@@ -213,6 +213,7 @@ namespace Infragistics.Controls.Charts
                     // On first show, the surface is drawn before the group becomes visible, so the
                     // window does not appear with a stale shape.
                     this.Container_Invalidated(null);
+                    this.Container.EnsureShown();
                     this.GroupedContainer.EnsureShown();
 
                     // The proxy's resolved colours overwrite the style's colours each time the
@@ -432,6 +433,10 @@ namespace Infragistics.Controls.Charts
                 this.Container = null;                
 			}
 
+            _shown = false;
+            _lastCanvasWidth = 0;
+            _lastCanvasHeight = 0;
+
             if (this.GroupedContainer != null)
             {
                 this.GroupedContainer.EnsureHidden();
@@ -465,6 +470,8 @@ namespace Infragistics.Controls.Charts
             {
                 this.GroupedContainer.EnsureHidden();
             }
+
+            _shown = false;
 
             if (this.Model.Content != null)
             {
