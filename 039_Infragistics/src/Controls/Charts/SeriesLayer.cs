@@ -494,7 +494,14 @@ namespace Infragistics.Controls.Charts
 
             if (this._sourceActiveOverlays.Contains(spo) || this._targetActiveOverlays.Contains(spo))
             {
-                UpdateOverlay(spo, Source, Target);
+                if (spo.IsAlwaysApplied)
+                {
+                    ApplyOverlayTo(spo, spo.IsSourceOverlay ? Source : Target);
+                }
+                else
+                {
+                    UpdateOverlay(spo, Source, Target);
+                }
             }
         }
 
@@ -596,13 +603,18 @@ namespace Infragistics.Controls.Charts
         {
             if (overlay.CurrentValuePropertyName != null)
             {
-                if (_knownCurrentValueOverlays.ContainsKey(overlay.CurrentValuePropertyName))
+                var valueName = overlay.CurrentValuePropertyName;
+                if (!overlay.IsInternalProperty)
                 {
-                    var l = _knownCurrentValueOverlays[overlay.CurrentValuePropertyName];
+                    valueName = Series.ToInternalPropertyName(valueName);
+                }
+                if (_knownCurrentValueOverlays.ContainsKey(valueName))
+                {
+                    var l = _knownCurrentValueOverlays[valueName];
                     l.Remove(overlay);
                     if (l.Count == 0)
                     {
-                        _knownCurrentValueOverlays.Remove(overlay.CurrentValuePropertyName);
+                        _knownCurrentValueOverlays.Remove(valueName);
                     }
                 }
             }
