@@ -352,6 +352,8 @@ namespace Infragistics.Controls.Charts
             var tempVBarStroke = vBarStroke == null ? DefaultVBarStroke : vBarStroke;
             var tempHBarStrokeThickness = double.IsNaN(hBarStrokeThickness) ? DefaultHBarStrokeThickness : hBarStrokeThickness;
             var tempVBarStrokeThickness = double.IsNaN(vBarStrokeThickness) ? DefaultVBarStrokeThickness : vBarStrokeThickness;
+            var tempHBarMaxOpacity = double.IsNaN(hBarMaxOpacity) ? DefaultHBarMaxOpacity : hBarMaxOpacity;
+            var tempVBarMaxOpacity = double.IsNaN(vBarMaxOpacity) ? DefaultVBarMaxOpacity : vBarMaxOpacity;
 
             // Brushes are compared by reference, so a new but equal brush still counts as a
             // change.
@@ -387,6 +389,18 @@ namespace Infragistics.Controls.Charts
             if (tempHBarStrokeThickness != _hBarStrokeThickness)
             {
                 _hBarStrokeThickness = tempHBarStrokeThickness;
+                dirty = true;
+            }
+
+            if (tempHBarMaxOpacity != _hBarMaxOpacity)
+            {
+                _hBarMaxOpacity = tempHBarMaxOpacity;
+                dirty = true;
+            }
+
+            if (tempVBarMaxOpacity != _vBarMaxOpacity)
+            {
+                _vBarMaxOpacity = tempVBarMaxOpacity;
                 dirty = true;
             }
 
@@ -543,8 +557,8 @@ namespace Infragistics.Controls.Charts
 
         private Rect InsetHorizontalViewport(SeriesViewer viewer, Rect trackViewport)
         {
-            double leftInset = 0;
-            double rightInset = 0;
+            double leftInset = _hBarTrackStartInset;
+            double rightInset = _hBarTrackEndInset;
             if (_hBarShouldAddAutoTrackInsets)
             {
                 switch (this.CurrentHorizontalPosition)
@@ -555,10 +569,10 @@ namespace Infragistics.Controls.Charts
                         if (this.CurrentVerticalMode != SeriesViewerScrollbarMode.None)
                         {
                             if (this.CurrentVerticalPosition == SeriesViewerVerticalScrollbarPosition.InsideRight)
-                                rightInset = _vBarWidth + _vBarPlotInset + 1;
+                                rightInset += _vBarWidth + _vBarPlotInset + 1;
 
                             if (this.CurrentVerticalPosition == SeriesViewerVerticalScrollbarPosition.InsideLeft)
-                                leftInset = _vBarWidth + _vBarPlotInset + 1;
+                                leftInset += _vBarWidth + _vBarPlotInset + 1;
                         }
                         break;
                 }
@@ -574,8 +588,8 @@ namespace Infragistics.Controls.Charts
 
         private Rect InsetVerticalViewport(SeriesViewer viewer, Rect trackViewport)
         {
-            double topInset = 0;
-            double botInset = 0;
+            double topInset = _vBarTrackStartInset;
+            double botInset = _vBarTrackEndInset;
             if (_vBarShouldAddAutoTrackInsets)
             {
                 switch (this.CurrentVerticalPosition)
@@ -586,10 +600,10 @@ namespace Infragistics.Controls.Charts
                         if (this.CurrentHorizontalMode != SeriesViewerScrollbarMode.None)
                         {
                             if (this.CurrentHorizontalPosition == SeriesViewerHorizontalScrollbarPosition.InsideBottom)
-                                botInset = _hBarHeight + _hBarPlotInset + 1;
+                                botInset += _hBarHeight + _hBarPlotInset + 1;
 
                             if (this.CurrentHorizontalPosition == SeriesViewerHorizontalScrollbarPosition.InsideTop)
-                                topInset = _hBarHeight + _hBarPlotInset + 1;
+                                topInset += _hBarHeight + _hBarPlotInset + 1;
                         }
                         break;
                 }
