@@ -70,7 +70,7 @@ namespace Infragistics.Controls.Charts
             this.hitPolyline1.Stroke = hitBrush;
             this.hitPolyline1.StrokeThickness = this.Model.ActualThickness + 3;
             ((Shape)this.hitPolygon01).Fill = hitBrush;
-            ((FrameworkElement)this.hitPolygon01).Opacity = 0.75;
+            ((FrameworkElement)this.hitPolygon01).Opacity = 1.0;
         }
 
         protected override void RenderOverride(Infragistics.RenderingContext context, bool isHitContext)
