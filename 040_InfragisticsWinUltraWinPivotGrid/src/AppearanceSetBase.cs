@@ -195,6 +195,7 @@ namespace Infragistics.Win.UltraWinPivotGrid
 					this.appearanceHolders[index] = new AppearanceHolder();
 
 				this.appearanceHolders[index].Appearance = value;
+				this.appearanceHolders[index].SubObjectPropChanged += this.AppearanceChangedHandler;
 
 				PropertyIds propId = FromState(state);
 				this.NotifyPropChange(propId);
