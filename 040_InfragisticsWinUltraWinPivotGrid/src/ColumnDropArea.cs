@@ -67,7 +67,7 @@ namespace Infragistics.Win.UltraWinPivotGrid
 
 			var hier = item.OlapElement as Hierarchy;
 			
-			return dataSource.AxisRemoveHierarchyAsync(AxisType.Row, hier, true, grid);
+			return dataSource.AxisRemoveHierarchyAsync(AxisType.Column, hier, true, grid);
 		}
 
 		internal override Type ElementType
