@@ -688,6 +688,12 @@ namespace Infragistics.Win.UltraWinPivotGrid.Data
 
         internal void Dispose()
         {
+            if (this.dataSource != null)
+            {
+                this.dataSource.DataSourceChanging -= new DataSourceChangingHandler(this.OnDataSourceChanging);
+                this.dataSource.DataSourceChanged -= new DataSourceChangedHandler(this.OnDataSourceChanged);
+                this.dataSource.DataSourceError -= new DataSourceErrorHandler(OnDataSourceError);
+            }
             this.control = null;
             this.dataSource = null;
         }
@@ -936,13 +942,13 @@ namespace Infragistics.Win.UltraWinPivotGrid.Data
 
         internal Dictionary<string, int> GetKeysAndIndices(AxisType axisType)
         {
-            TableViewHeaderCell[,] columnGrid = ColumnHeaderGrid;
+            TableViewHeaderCell[,] columnGrid = axisType == Infragistics.Olap.AxisType.Columns ? ColumnHeaderGrid : RowHeaderGrid;
             int rows = columnGrid.GetLength(0);
             int columns = columnGrid.GetLength(1);
 
             Dictionary<string, int> keys = new Dictionary<string, int>();
             int fieldCount = axisType == Infragistics.Olap.AxisType.Columns ? columns : rows;
-            for (int i = 0; i < columns; i++)
+            for (int i = 0; i < fieldCount; i++)
             {
                 TableViewHeaderCell header = axisType == Infragistics.Olap.AxisType.Columns ? columnGrid[rows - 1, i] : columnGrid[i, columns - 1];
                 int tupleIndex = header.TupleIndex;
