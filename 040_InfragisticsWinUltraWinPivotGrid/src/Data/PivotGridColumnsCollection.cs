@@ -154,7 +154,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.Data
 
                     this.keyLookup = new Dictionary<string, int>( count );
 
-					var pivotGrid = this.data.PivotGrid;
+					var pivotGrid = null != this.data ? this.data.PivotGrid : null;
 					for ( int i = 0; i < count; ++i )
 					{
 						var key = PivotGridAxisItemBase.GetKey(pivotGrid, AxisType.Column, i);
