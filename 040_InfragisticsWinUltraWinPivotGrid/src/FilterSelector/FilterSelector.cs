@@ -341,7 +341,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.FilterSelector
 			UIElement treeElement = this.tree != null ? this.tree.UIElement : null;
 
 			// Without a tree element there is nothing to centre the spinner on.
-			if (null == this.tree)
+			if (null == treeElement)
 				return;
 
             if (null == this.busyIndicator)
