@@ -377,7 +377,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
                 appearanceSets.Add(this.control.CellAppearance);
 
             // The precedence of the appearance sets is cell, then row, then column, then grid.
-            ResolveAppearance(this.control, appearanceSets.ToArray(), cell, ref appearance, ref flags, states,
+            ResolveAppearance(this.control, appearanceSets.ToArray(), resultCell, ref appearance, ref flags, states,
                 this.control.ComponentRole, role, (UIStates)cellState, this.CellCallback);
         }
 
@@ -1046,7 +1046,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
             List<AppearanceSetBase> appearanceSets = new List<AppearanceSetBase>();
 
             // Drop area item filter button appearance
-            if (item != null && item.ShouldSerializeRemoveButtonAppearance())
+            if (item != null && item.FilterButtonAppearance.ShouldSerialize())
                 appearanceSets.Add(item.FilterButtonAppearance);
 
             // Drop area filter button appearance
