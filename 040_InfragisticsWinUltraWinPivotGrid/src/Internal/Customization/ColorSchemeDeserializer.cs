@@ -615,7 +615,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal.Customization
                 double result = 0;
                 try
                 {
-                    result = Convert.ToDouble(value);
+                    result = Convert.ToDouble(value, System.Globalization.CultureInfo.InvariantCulture);
                 }
                 catch
                 {
