@@ -28,15 +28,15 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
 		{
 			int maxColIndex = -1;
 			int maxRowIndex = -1;
-			// Only headers on this axis set the grid size. Each header's own index is used, not
-			// index plus span, so a header spanning past the last origin would overrun the array.
+			// Only headers on this axis set the grid size. Each header's last covered index (index
+			// plus span, less one) is used, so spanned slots fit inside the array.
 			for (int i = 0, count = headers != null ? headers.Count : 0; i < count; i++)
 			{
 				TableViewHeaderCell currentHeader = headers[i];
 				if (!String.Equals(axisName, currentHeader.AxisName, StringComparison.InvariantCultureIgnoreCase))
 					continue;
-				maxColIndex = Math.Max(maxColIndex, currentHeader.ColumnIndex);
-				maxRowIndex = Math.Max(maxRowIndex, currentHeader.RowIndex);
+				maxColIndex = Math.Max(maxColIndex, Math.Max(currentHeader.ColumnIndex, currentHeader.ColumnIndex + currentHeader.ColumnSpan - 1));
+				maxRowIndex = Math.Max(maxRowIndex, Math.Max(currentHeader.RowIndex, currentHeader.RowIndex + currentHeader.RowSpan - 1));
 			}
 
 			if (maxRowIndex < 0 || maxColIndex < 0)
@@ -48,11 +48,13 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
 			maxColIndex = maxColIndex + 1;
 			maxRowIndex = maxRowIndex + 1;
 			TableViewHeaderCell[,] grid = new TableViewHeaderCell[maxRowIndex, maxColIndex];
-			// This fill pass does not check AxisName, so every header in the list is written into
+			// This fill pass checks AxisName, so only headers on the named axis are written into
 			// the grid.
 			for (int i = 0, count = headers.Count; i < count; i++)
 			{
 				TableViewHeaderCell header = headers[i];
+				if (!String.Equals(axisName, header.AxisName, StringComparison.InvariantCultureIgnoreCase))
+					continue;
 				int startRow = header.RowIndex;
 				int endRow = startRow + header.RowSpan;
 				int startCol = header.ColumnIndex;
