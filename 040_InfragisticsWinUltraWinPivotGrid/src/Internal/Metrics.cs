@@ -823,7 +823,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
             int rowHeaderX = origin.X;
             int rowHeaderY = metrics.RowDropAreaBounds.Bottom;
             int remainingHeight = bounds.Bottom - rowHeaderY;
-            int rowHeaderAreaHeight = Math.Min(rowHeaderAreaSize.Width, remainingHeight);
+            int rowHeaderAreaHeight = Math.Min(rowHeaderAreaSize.Height, remainingHeight);
             metrics.RowHeaderAreaBounds = new Rectangle(
                 rowHeaderX, rowHeaderY,
                 rowHeaderAreaSize.Width, rowHeaderAreaHeight);
@@ -837,7 +837,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
             rowDrop.Height = Math.Min(rowDrop.Height, cellAreaSize.Height);
 
             metrics.CellAreaBounds = new Rectangle(
-                origin.X + rowDropAreaWidth, rowHeaderY, rowHeaderAreaSize.Width, rowHeaderAreaSize.Height);
+                origin.X + rowDropAreaWidth, rowHeaderY, rowDrop.Width, rowDrop.Height);
 
             return metrics;
         }
