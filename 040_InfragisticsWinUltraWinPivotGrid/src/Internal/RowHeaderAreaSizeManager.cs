@@ -173,7 +173,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
         /// <summary>
         /// Compact layout: each hierarchy occupies one column. An unset column gets the default
         /// width plus one indentation per level. The header is shifted right, and narrowed, by the
-        /// indentation of the levels it does not occupy.
+        /// indentation of the levels above it.
         /// </summary>
         private int GetWidthCompact(TableViewHeaderCell header, out int left)
         {
@@ -201,8 +201,8 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
                 {
                     int wi = (w != null) ? (w.Value) : (defWidth + (levelCount) * indentation);
                     // Example: a hierarchy with 3 levels, a header at level 1 and indentation 10
-                    // gives a shift of (3 - 1) * 10 = 20.
-                    int levelNumber = levelCount - header.LevelNumber;
+                    // gives a shift of 1 * 10 = 10.
+                    int levelNumber = header.LevelNumber;
                     int wAdj = levelNumber * indentation;
                     left += wAdj;
                     int width = wi - wAdj;
@@ -385,10 +385,10 @@ namespace Infragistics.Win.UltraWinPivotGrid.Internal
             AppearancePropFlags flags = AppearancePropFlags.FontData | AppearancePropFlags.Image | AppearancePropFlags.ImageHAlign | AppearancePropFlags.ImageVAlign;
             appData.FontData.Bold = DefaultableBoolean.True;
             appData.FontData.Italic = DefaultableBoolean.True;
-            // Image and ImageHAlign are removed from the flags after being added, so the
-            // appearance resolution does not fill them in here.
-            flags &= ~AppearancePropFlags.Image;
-            flags &= ~AppearancePropFlags.ImageHAlign;
+            // Image and ImageHAlign are kept in the flags, so the
+            // appearance resolution fills them in here.
+            flags |= AppearancePropFlags.Image;
+            flags |= AppearancePropFlags.ImageHAlign;
             control.AppearanceManager.ResolveRowHeaderAppearance( ref appData, ref flags, null, null, UIStates.Normal, null );
 
             int width = 0;
