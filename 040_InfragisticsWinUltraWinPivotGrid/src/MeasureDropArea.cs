@@ -104,7 +104,10 @@ namespace Infragistics.Win.UltraWinPivotGrid
             // A missing data source, or one with no measures, leaves the area empty; the clear
             // above has already run, so stale items never survive a sync.
             if (measures == null || measures.Count == 0)
+            {
+                this.NotifyItemsSynced();
                 return;
+            }
 
             foreach (Measure measure in measures)
             {
@@ -115,6 +118,13 @@ namespace Infragistics.Win.UltraWinPivotGrid
             // picks up the properties it had when it was last shown in this area. If the cache is
             // empty this does nothing.
             this.Items.InitializeFromCache(this.ItemCache);
+
+            this.NotifyItemsSynced();
+        }
+
+        private void NotifyItemsSynced()
+        {
+            this.OnSubObjectPropChanged(new Infragistics.Shared.PropChangeInfo(this.Items, PropertyIds.CollectionChanged, (Infragistics.Shared.PropChangeInfo)null));
         }
 
         internal override bool RemoveItem(PivotGridDropAreaItem item)
