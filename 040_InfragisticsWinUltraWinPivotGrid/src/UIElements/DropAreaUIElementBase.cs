@@ -88,6 +88,8 @@ namespace Infragistics.Win.UltraWinPivotGrid.UIElements
             if (0 == items.Count)
             {
                 // If we have no items, simply display the text and return
+                this.firstItemIndex = 0;
+                this.lastItemIndex = -1;
                 AppearancePropFlags flags = (AppearancePropFlags)(AppearancePropFlags.TextHAlign | AppearancePropFlags.TextTrimming
                     | AppearancePropFlags.TextVAlign | AppearancePropFlags.BorderColor);
                 AppearanceData appearance = new AppearanceData();
@@ -182,6 +184,7 @@ namespace Infragistics.Win.UltraWinPivotGrid.UIElements
                 {
                     if (i > startIndex)
                     {
+                        this.lastItemIndex = i - 1;
                         break;
                     }
                     else
