@@ -3367,7 +3367,7 @@ namespace Infragistics.Win.UltraWinPivotGrid
                     if (this.Selection.CanSelectCell(this.activeCell.Row, this.activeCell.Column, ModifierKeys, out allowSelectedCellsToBeDeselected, out allowMultiSelect))
                     {
                         states |= UltraPivotGridStates.ActiveCellSupportsSelection;
-                        if ( ! allowMultiSelect )
+                        if ( allowMultiSelect )
                             states |= UltraPivotGridStates.ActiveCellSupportsMultiSelect;
                     }
                 }
