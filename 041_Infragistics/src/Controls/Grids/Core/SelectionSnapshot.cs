@@ -87,7 +87,7 @@ namespace Infragistics.Controls.Grids.Core
                         // The active cell's own range, merged area included, is unioned with the
                         // target range, so shift-extending from a merged cell keeps the whole
                         // merge.
-                        var activeRange = SpreadsheetPaneManager.GetCellRange(activeCell.Row, activeCell.Column, ws);
+                        var activeRange = SpreadsheetPaneManager.GetCellRange(this.ActiveCell.Row, this.ActiveCell.Column, ws);
                         var newRange = this.CellRanges.ToList();
                         var extended = range.Union(activeRange);
                         extended = SpreadsheetPaneManager.ExtendRangeForMergedCells(ws, extended, null);
