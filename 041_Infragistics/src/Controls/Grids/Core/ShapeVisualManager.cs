@@ -447,7 +447,7 @@ namespace Infragistics.Controls.Grids.Core
                     targetIndex++;
                 }
 
-                if (currentShape.Shapes != null)
+                if (currentShape.Shape.Visible && currentShape.Shapes != null)
                 {
                     targetIndex = this.AreVisibleShapesDirty(currentShape.Shapes, targetIndex);
                     // IF the return value is < 0 indicating it failed, then we need to bail
