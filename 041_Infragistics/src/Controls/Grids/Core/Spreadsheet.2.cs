@@ -585,7 +585,7 @@ namespace Infragistics.Controls.Grids.Core
 				// beginning an edit operation. If the manager cannot set its active pane for any reasone,
 				// we shouldn't be beginning an edit operation.
 				//
-				if (this._sheetManager.ActivePane == pane || !((ISpreadsheetPaneOwner)this._sheetManager).CanActivatePane(pane))
+				if (this._sheetManager.ActivePane == pane || this.ActivatePane(pane))
 				{
 					// The point is divided by each scroll region's zoom level to get an unzoomed
 					// offset before looking up the row and column.
