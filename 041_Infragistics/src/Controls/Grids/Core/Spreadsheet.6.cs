@@ -362,9 +362,9 @@ namespace Infragistics.Controls.Grids.Core
                 }
             }
 
-            // The range starts at the table's first row only when the move starts from the header
-            // row. Otherwise it starts one row lower.
-            if (!isFromHeaderRow)
+            // The range starts at the table's first row when the move starts from the header
+            // row or when the header row is hidden. Otherwise it starts one row lower.
+            if (!isFromHeaderRow && table.IsHeaderRowVisible)
             {
                 firstDataRow++;
             }
