@@ -489,14 +489,9 @@ namespace Infragistics.Controls.Grids.Core
 			// hook and unhook listeners
 			if (_sheetManager != newSheetManager)
 			{
-				// The outgoing manager is released and disposed before the listener moves to the
-				// new one. The name box snapshot belongs to the old manager and is dropped with
+				// The outgoing manager is released and disposed after it is disconnected below.
+				// The name box snapshot belongs to the old manager and is dropped with
 				// it.
-				if (_sheetManager != null)
-				{
-					_sheetManager.ReleaseResources();
-					_sheetManager.Dispose();
-				}
 
 				// We need to clear this whenever we switch pane managers.
 				//
@@ -538,10 +533,11 @@ namespace Infragistics.Controls.Grids.Core
 				if (oldSheetManager != null)
 				{
 					// Detaching the layout callback keeps the disconnected manager from calling
-					// back into this spreadsheet. Disposal happened earlier, so OnDisconnected
-					// runs on an already disposed manager.
+					// back into this spreadsheet. Disposal follows OnDisconnected.
 					oldSheetManager.OwnerState.AfterPaneManagerLayout = null;
 					oldSheetManager.OnDisconnected();
+					oldSheetManager.ReleaseResources();
+					oldSheetManager.Dispose();
 				}
 
 				// A manager change invalidates everything tied to the old sheet, including
