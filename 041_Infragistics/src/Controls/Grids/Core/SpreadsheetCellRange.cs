@@ -321,7 +321,7 @@ namespace Infragistics.Controls.Grids.Core
 
             if ( rangesAddress != null && rangesAddress.Length > 0 )
             {
-                split = rangesAddress.Split(new char[] { ',' }, StringSplitOptions.RemoveEmptyEntries);
+                split = Array.FindAll(rangesAddress.Split(new char[] { ',' }, StringSplitOptions.RemoveEmptyEntries), s => s.Trim().Length > 0);
             }
 
             int count = split == null ? 0 : split.Length;
