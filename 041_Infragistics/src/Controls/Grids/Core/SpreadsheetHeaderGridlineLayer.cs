@@ -113,7 +113,7 @@ namespace Infragistics.Controls.Grids.Core
                     idArray[i] = id2;
                     normal = headerState;
                 }
-                if (length > 0)
+                if (length > 1)
                 {
                     // The trailing edge line reuses the colour of the line before it. With length
                     // 1 this index would be -1.
