@@ -306,6 +306,7 @@ namespace Infragistics.Controls.Grids.Core
 			switch (property)
 			{
 				case "CellValueArray":
+				case "CellFillArray":
 				case "GridlinePen":
 					if (sender == this.ViewModel)
 						invalidate = true;
