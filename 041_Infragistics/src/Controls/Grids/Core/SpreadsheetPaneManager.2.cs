@@ -70,12 +70,12 @@ namespace Infragistics.Controls.Grids.Core
             this.VerifyState();
 
             var table = this.ActiveTable;
-            if (table != null && table.IsHeaderRowVisible)
+            if (table != null)
             {
                 var selection = this.ActivePane?.Selection;
                 if (selection != null)
                 {
-                    int headerRowIndex = table.HeaderRow.Index;
+                    int headerRowIndex = table.IsHeaderRowVisible ? table.HeaderRow.Index : -1;
 
                     // A selection row intersecting the headerRow only allows deleting the whole table.
                     var selectedRows = selection.AllRows;
@@ -96,8 +96,8 @@ namespace Infragistics.Controls.Grids.Core
                     return true;
                 }
             }
-            // This is also false when there is no active table, when the header row is hidden, or
-            // when the pane has no selection.
+            // This is also false when there is no active table, or when the pane has no
+            // selection.
             return false;
         }
 
@@ -553,9 +553,6 @@ namespace Infragistics.Controls.Grids.Core
             if (this.DoesSelectionIntersectMergedCells(true, verifyNotIntersectingMergedCells, mergedCellRegionsToRemove))
                 return;
 
-            foreach (var region in mergedCellRegionsToRemove)
-                region.Worksheet.MergedCellsRegions.Remove(region);
-
             // Cached up front to avoid multiple calls over the course of the operation.
             var selection = pane.Selection;
 
@@ -576,6 +573,9 @@ namespace Infragistics.Controls.Grids.Core
                     }
                 }
             }
+
+            foreach (var region in mergedCellRegionsToRemove)
+                region.Worksheet.MergedCellsRegions.Remove(region);
 
             var workbook = _worksheet.Workbook;
             WorkbookStyle normalStyle = workbook.Styles.GetBuiltInStyle(BuiltInStyleType.Normal);
