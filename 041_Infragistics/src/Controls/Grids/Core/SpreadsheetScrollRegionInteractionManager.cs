@@ -71,7 +71,7 @@ namespace Infragistics.Controls.Grids.Core
             double resizeOffsetFar = FarResizeOffset;
             Spreadsheet spreadsheet = this.Control;
             bool isInEditMode = spreadsheet != null && spreadsheet.IsInEditMode;
-            bool canResizeHeader = spreadsheet.CanResizeHeader(isRowHeader);
+            bool canResizeHeader = spreadsheet != null && spreadsheet.CanResizeHeader(isRowHeader);
             SpreadsheetHeaderResizeOperation unhideResizeOp = this._unhideOperation;
             SpreadsheetHeaderResizeOperation regularResizeOp = this._resizeOperation;
 
@@ -98,6 +98,13 @@ namespace Infragistics.Controls.Grids.Core
                 if (scrollRegion.PreviousVisibleItemIndex.HasValue)
                 {
                     // there is something hidden before the first visible item
+                    if (canResizeHeader && mousePosition < resizeOffsetFar)
+                    {
+                        unhideResizeOp.IndexToResize = scrollRegion.MaxItemIndex;
+                        return unhideResizeOp;
+                    }
+
+                    return null;
                 }
                 else if (canResizeHeader && mousePosition < resizeOffsetFar)
                 {
