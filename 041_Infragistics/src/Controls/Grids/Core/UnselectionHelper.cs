@@ -13,6 +13,7 @@ namespace Infragistics.Controls.Grids.Core
     {
         private readonly SpreadsheetCell _anchorCell;
         private SpreadsheetCell _lastTargetCell;
+        private bool _hasLastTargetCell;
         private readonly SpreadsheetSelection _selection;
 
         internal UnselectionHelper(SpreadsheetCell anchorCell, SpreadsheetSelection selection)
@@ -48,12 +49,13 @@ namespace Infragistics.Controls.Grids.Core
                 target.Column);
 
             _lastTargetCell = target;
+            _hasLastTargetCell = true;
         }
 
         internal void Update(SpreadsheetCell cell)
         {
             // A move within the same cell does not rebuild the range.
-            if (cell != _lastTargetCell)
+            if (!_hasLastTargetCell || cell != _lastTargetCell)
                 SetRangeToUnselect(cell);
         }
 
@@ -66,6 +68,7 @@ namespace Infragistics.Controls.Grids.Core
                 Math.Min(cell.FirstColumn, _anchorCell.Column),
                 Math.Max(cell.LastRow, _anchorCell.Row),
                 Math.Max(cell.LastColumn, _anchorCell.Column));
+            _hasLastTargetCell = false;
         }
     }
 }
