@@ -432,9 +432,9 @@ namespace Infragistics.Controls.Grids.Core
                 // wraps a bitmap owned by the caller.
                 using (var texture = new TextureBrush(image.Bitmap))
                 {
-                    // Offsetting by the root position plus the cell origin keeps the tiled image
+                    // Offsetting by the root position keeps the tiled image
                     // lined up across neighbouring cells rather than restarting in each one.
-                    texture.TranslateTransform((float)(rootOffsetX + x), (float)(rootOffsetY + y));
+                    texture.TranslateTransform((float)rootOffsetX, (float)rootOffsetY);
 
                     _g.FillRectangle(texture, rect);
                 }
@@ -503,10 +503,10 @@ namespace Infragistics.Controls.Grids.Core
 
         private Brush GetBrush(SpreadsheetResourceId id, System.Drawing.Rectangle rect, out bool isCached)
         {
-            // A brush is cached only when the look reports two colours for the id; every other
+            // A brush is cached only when the look reports one colour for the id; every other
             // brush is built for this call's rectangle and the caller must dispose it whenever
             // isCached comes back false.
-            isCached = SpreadsheetLook.HasTwoColors(id);
+            isCached = !SpreadsheetLook.HasTwoColors(id);
 
             // The cache key is the id alone, so a cached brush keeps whatever rectangle it was
             // first created with and is reused unchanged for later rectangles.
