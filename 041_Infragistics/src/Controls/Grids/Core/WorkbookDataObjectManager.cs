@@ -264,7 +264,7 @@ namespace Infragistics.Controls.Grids.Core
                     {
                         dataAddedCount++;
                     }
-                    else if (processLargeCellCountResponse.HasValue)
+                    else if (processLargeCellCountResponse == false)
                     {
                         return null;    
                     }
