@@ -352,7 +352,7 @@ namespace Infragistics.Controls.Grids.Dialogs
                         return i;
                     }
                 }
-                else if (nthColorValue.Equals(colorValue))
+                else if (!isNthColorValueNull && nthColorValue.Equals(colorValue))
                 {
                     return i;
                 }
