@@ -156,7 +156,8 @@ namespace Infragistics.Controls.Grids.Primitives
           
         #region OnMouseUp
         /// <summary>
-        /// This handles every mouse-up, whatever the button and wherever the pointer is. The
+        /// The highlight is updated on every mouse-up, but only a left release over the control
+        /// toggles or raises Clicked. The
         /// highlight is recomputed from the current button state, so after a left release the band
         /// usually falls back to the hover color.
         /// </summary>
@@ -167,6 +168,9 @@ namespace Infragistics.Controls.Grids.Primitives
             this._outerBackground = Control.MouseButtons.HasFlag(MouseButtons.Left) ? s_resources.OuterBackgroundHighlightPressed : s_resources.OuterBackgroundHighlight;
 
             this.Invalidate();
+
+            if (e.Button != MouseButtons.Left || !this.ClientRectangle.Contains(e.Location))
+                return;
 
             if (this.IsToggleButton)
             {
@@ -187,7 +191,7 @@ namespace Infragistics.Controls.Grids.Primitives
         {
             base.OnPaint(pe);
 
-            Rectangle clipRectangle = pe.ClipRectangle;
+            Rectangle clipRectangle = this.ClientRectangle;
             Graphics graphics = pe.Graphics;
 
             SolidBrush outerBackgroundBrush;
