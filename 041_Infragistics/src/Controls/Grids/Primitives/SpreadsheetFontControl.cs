@@ -388,7 +388,7 @@ namespace Infragistics.Controls.Grids.Primitives
                     }
                 case "SelectedFontColorInfo":
                     {
-                        if (_viewModel.SelectedFontColorInfo.IsAutomatic)
+                        if (_viewModel.SelectedFontColorInfo == null || _viewModel.SelectedFontColorInfo.IsAutomatic)
                         {
                             // The picker is only reset when it is not already automatic. This
                             // stops a round trip through ColorChanged back into the view model.
