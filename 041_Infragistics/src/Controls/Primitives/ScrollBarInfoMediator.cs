@@ -230,7 +230,7 @@ namespace Infragistics.Controls.Primitives
 				case "Extent":
 					break;
 				case "Viewport":
-					this.ScrollBar.SetViewportSize(this._scrollInfo.Viewport);
+					this.ScrollBar.SetViewportSize(double.IsInfinity(this._scrollInfo.Viewport) ? this._scrollInfo.Maximum : this._scrollInfo.Viewport);
 					break;
 				case "Offset":
 					this.ScrollBar.SetValue(this._scrollInfo.Offset);
