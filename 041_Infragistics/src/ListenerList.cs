@@ -265,7 +265,7 @@ namespace Infragistics
 
         internal override object GetOwner()
         {
-            return Owner;
+            return _wwOwner;
         }
 
 		#endregion Methods
