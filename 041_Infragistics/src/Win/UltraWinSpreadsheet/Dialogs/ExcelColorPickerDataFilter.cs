@@ -27,7 +27,7 @@ namespace Infragistics.Win.UltraWinSpreadsheet.Dialogs
                 string sCellValue = (string)cellValue;
 
                 System.Drawing.Color namedColor;
-                bool resolvedColorNameValid = ExcelColorPickerUtils.TryGetResolvedExcelColor(this._themeColorPickerControlViewModel, sCellValue, out namedColor);
+                bool resolvedColorNameValid = sCellValue != null && ExcelColorPickerUtils.TryGetResolvedExcelColor(this._themeColorPickerControlViewModel, sCellValue, out namedColor);
                 if (resolvedColorNameValid)
                 {
                     conversionArgs.Handled = true;
