@@ -21,14 +21,14 @@ namespace Infragistics.Win.UltraWinSpreadsheet.Dialogs
         /// </summary>
         public bool DrawElement(DrawPhase drawPhase, ref UIElementDrawParams drawParams)
         {
-            // Drawing is adjusted only in the after phase, which is the only phase
+            // Drawing is adjusted only in the before phase, which is the only phase
             // GetPhasesToFilter asks for.
-            if (drawPhase == DrawPhase.AfterDrawElement)
+            if (drawPhase == DrawPhase.BeforeDrawElement)
             {
                 //if we're currently drawing the color box, and the color is the automatic color, we're in the Format Cells color picker control, so we don't want to do anything;
                 //these color box draw filters account for both the color picker control and the color palette, so make sure we differentiate
                 if (drawParams.AppearanceData.BackColor.Name == "Automatic" && drawParams.Element.Parent is EmbeddableColorPickerUIElement)
-                    return true;
+                    return false;
 
                 //let's see if this color is one of our best-named colors. If so, we will change the color to be equal to the standard color it best matches, but give it a border to differentiate.
                 System.Drawing.Color resolvedNamedColor;
@@ -60,7 +60,7 @@ namespace Infragistics.Win.UltraWinSpreadsheet.Dialogs
             //only the color well, color preview box and color box elements are filtered
 
             if (element is ColorWellUIElement || element is ColorPreviewBoxUIElement || element is ColorBoxUIElement)
-                return DrawPhase.AfterDrawElement;
+                return DrawPhase.BeforeDrawElement;
 
             return DrawPhase.None;
         }
