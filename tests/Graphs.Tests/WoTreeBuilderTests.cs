@@ -49,5 +49,28 @@ INSERT INTO LABOR_TICKET (WORKORDER_TYPE, WORKORDER_BASE_ID, WORKORDER_LOT_ID, W
             Assert.Equal("WO: 02006/1\r\nPiece: 1\r\nPart Id: BOLT", nodes[3].Text);
             Assert.Equal(3, vm.TotalNodesAnalyzed);
         }
+
+        [Fact]
+        public void BuildWoTree_RootMatchingSeveralSubOrders_LoadsTheirOperationsOnce()
+        {
+            using (var c = new SqlConnection(cstring))
+            {
+                c.Open();
+                new SqlCommand(@"INSERT INTO WORK_ORDER (TYPE, BASE_ID, LOT_ID, SPLIT_ID, SUB_ID) VALUES ('W', '02007', '1', '0', '1');
+INSERT INTO WORK_ORDER (TYPE, BASE_ID, LOT_ID, SPLIT_ID, SUB_ID) VALUES ('W', '02007', '1', '0', '2');
+INSERT INTO OPERATION (WORKORDER_TYPE, WORKORDER_BASE_ID, WORKORDER_LOT_ID, WORKORDER_SPLIT_ID, WORKORDER_SUB_ID, SEQUENCE_NO, RESOURCE_ID) VALUES ('W', '02007', '1', '0', '1', 10, 'LATHE')", c).ExecuteNonQuery();
+            }
+
+            var root = new TorsatraTreeModelNodeData { NodeType = NodeType.WorkOrderHeader };
+            root.Info.BaseId = "02007";
+            root.Info.LotId = "1";
+            root.Info.SpliId = "0";
+            root.Info.SubId = "%";
+            var vm = new GoXamDiagramViewModel { ConnectionStringSysadmSql = cstring };
+            vm.BuildWoTree(ref root);
+
+            Assert.Single(vm.AllNodesForGoXam, n => n.NodeType == NodeType.Operation);
+            Assert.Single(root.ChildKeys);
+        }
     }
 }

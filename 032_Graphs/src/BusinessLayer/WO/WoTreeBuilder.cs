@@ -88,8 +88,9 @@ ORDER BY LOT_ID, SPLIT_ID, SUB_ID");
                 {
 
                     // Rows come back ordered by lot, split and sub ID. For each row the branch
-                    // below either makes a new header or reuses oNode, so several non-zero rows
-                    // load oNode's operations once per row.
+                    // below either makes a new header or reuses oNode, whose operations are
+                    // loaded once however many non-zero rows come back.
+                    bool operationsLoaded = false;
                     foreach (DataRow row in oDT.Rows)
                     {
                         //if this is the main part/wo node then add it.
@@ -123,9 +124,10 @@ ORDER BY LOT_ID, SPLIT_ID, SUB_ID");
                                 GetOperations(ref oNODE);
                             
                             }
-                            else
+                            else if (!operationsLoaded)
                             {
                                 // Uses oNode's own IDs for the query, not this row's values.
+                                operationsLoaded = true;
                                 GetOperations(ref oNode);
                             }
 
