@@ -5,7 +5,7 @@ namespace Infragistics.Win.Description
 
     /// <summary>
     /// One child grid's state inside RowIslands. It pairs the grid id and its parent row with a
-    /// nested WebGridStateDescription.
+    /// nested WebGridStateInfoDescription.
     /// </summary>
     [DontHide()]
     [DontObfuscateAttribute()]
@@ -17,7 +17,7 @@ namespace Infragistics.Win.Description
         /// "Unknown".
         /// </summary>
         private object _parentRowID;
-        private WebGridStateDescription _state;
+        private WebGridStateInfoDescription _state;
 
         public virtual string Type
         {
@@ -50,10 +50,10 @@ namespace Infragistics.Win.Description
             set { _parentRowID = value; MarkDirty("ParentRowID"); }
         }
         /// <summary>
-        /// A serialized WebGridState object which represents the state.
+        /// A WebGridStateInfo snapshot which represents the state.
         /// </summary>
         [ClientName("state")]
-        public WebGridStateDescription State
+        public WebGridStateInfoDescription State
         {
             get { return _state; }
             set { _state = value; MarkDirty("State"); }
