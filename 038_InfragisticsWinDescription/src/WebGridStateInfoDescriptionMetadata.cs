@@ -32,7 +32,7 @@ namespace Infragistics.Win.Description
             WebGroupingStateDescriptionMetadata.Register(context);
             WebGridSelectionRangeDescriptionMetadata.Register(context);
             WebPinningConfigDescriptionMetadata.Register(context);
-            // This leads, through WebGridStateCollection, to WebGridState. The seen check above is
+            // WebGridStateCollection registers WebGridStateInfo again. The seen check above is
             // what stops the recursion.
             WebGridStateCollectionDescriptionMetadata.Register(context);
             WebPivotConfigurationDescriptionMetadata.Register(context);
