@@ -31,7 +31,7 @@ namespace Infragistics.Win.Description
         private object[] _expansion;
         /// <summary>
         /// Nested state for child grids. Each entry can itself contain a full
-        /// WebGridStateDescription, so the structure can be recursive.
+        /// WebGridStateInfoDescription, so the structure can be recursive.
         /// </summary>
         private WebGridStateCollectionDescription[] _rowIslands;
         private string _id;
