@@ -132,6 +132,12 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.GoogleAds
             DataLayerScheduledAsyncBlock loadBlock = (DataLayerBlock completion) =>
             {
                 ProviderSchemaRequest gadsRequest = ProviderSchemaRequest.Create(ds, dsItem, requestContext, skipCache);
+                DataLayerErrorBlock loadErrorHandler = (ReportPlusError e) => {
+                    if (completion != null) {
+                        completion();
+                    }
+                    errorHandler(e);
+                };
                 task.AddInternalTask(gaProvider.GetSchema(context, gadsRequest, (List<TableSchemaColumn> schema) => {
                     // The handler runs only after the schema is stored, so a later request can
                     // find it in the cache.
@@ -142,8 +148,8 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.GoogleAds
                             completion(); // Do cache storage in the background
                         }
                         handler(schema); // Run with the next available thread
-                    }, errorHandler);
-                }, errorHandler));
+                    }, loadErrorHandler);
+                }, loadErrorHandler));
             };
 
             context.TaskExecutor.ExecuteAsync(() =>
