@@ -49,7 +49,7 @@ namespace Infragistics.ReportPlus.DashboardModel.Xml
             List<string> list = new List<string>();
             if (nav == null)
                 return list;
-            var childNodes = NativeXmlUtility.SelectNodeList(nav, nsResolver, "string");
+            var childNodes = NativeXmlUtility.SelectNodeList(nav, nsResolver, "string", null);
             var rawValues = childNodes.Select(n => NativeXmlUtility.GetParseElementValue(n));
             return rawValues.ToList();
         }
