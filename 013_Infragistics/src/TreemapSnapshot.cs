@@ -71,8 +71,11 @@ namespace Infragistics
 			base.Transition(newSnapshot, percent);
 			TreemapSnapshot ts = (TreemapSnapshot)newSnapshot;
 			// rootData must be non-null here. InitializeSnapshotTransition gives the from side an
-			// empty tree when it has none.
-			this.rootData.Transition(ts.rootData, percent);
+			// empty tree when it has none; a target without data has nothing to animate.
+			if (ts.rootData != null)
+			{
+				this.rootData.Transition(ts.rootData, percent);
+			}
 			ColorUtility.TransitionColorArray(this.colors, ts.colors, percent);
 			ts.strokeColor = ColorUtility.TransitionColor(this.strokeColor, ts.strokeColor, percent);
 			ts.textColor = ColorUtility.TransitionColor(this.textColor, ts.textColor, percent);
