@@ -23,11 +23,10 @@ namespace Infragistics
         {
             // The lookup key must match the one written on a miss. If the two strings differ,
             // every call rebuilds the icon and overwrites the cache.
-            var icon = this.CheckForIcon("CustomTabsTasks");
-            // The theme is fetched on every call, even on a cache hit. Its colours only reach the
-            // parts built on a miss, so the stored icon keeps the colours of whichever context
-            // built it first.
+            // The theme is fetched first, and the cache key includes its name, so each theme gets
+            // its own cached instance built from that theme's colours.
             var theme = ThemeManager.Theme(contextId);
+            var icon = this.CheckForIcon("CustomTabsTasks" + theme.Name);
             // Only a miss builds the parts. A hit returns the stored icon unchanged, with no theme
             // applied.
             if (icon == null)
@@ -330,9 +329,8 @@ namespace Infragistics
                 // The 380 passed here equals the width of the outer frame rectangle. Changing one
                 // without the other would no longer match the drawn extent.
                 icon = new PathIcon(0, 380, paths);
-                // Stores the icon under the same key that was looked up. A later call for any
-                // context gets this instance, with this theme's colours.
-                this._iconsByKey["CustomTabsTasks"] = icon;
+                // Stores the icon under the same key that was looked up, for this theme.
+                this._iconsByKey["CustomTabsTasks" + theme.Name] = icon;
 
             }
             // On a hit, this returns the stored icon. On a miss, it returns the one just built and
@@ -349,10 +347,9 @@ namespace Infragistics
         {
             // This uses a different key from the task icon, so the two previews are cached
             // separately. Reusing one key would make either method return the other's picture.
-            var icon = this.CheckForIcon("CustomTabsDiscussions");
-            // As in the task method, the theme is read on each call but only applied when the icon
-            // is built.
+            // As in the task method, the cache key includes the theme's name.
             var theme = ThemeManager.Theme(contextId);
+            var icon = this.CheckForIcon("CustomTabsDiscussions" + theme.Name);
             // Only a miss builds the parts. A hit returns the stored icon unchanged.
             if (icon == null)
             {
@@ -580,8 +577,8 @@ namespace Infragistics
 
                 // As in the task icon, 380 equals the outer frame width.
                 icon = new PathIcon(0, 380, paths);
-                // Stores the icon under the discussions key, shared by every context from now on.
-                this._iconsByKey["CustomTabsDiscussions"] = icon;
+                // Stores the icon under the discussions key for this theme.
+                this._iconsByKey["CustomTabsDiscussions" + theme.Name] = icon;
 
             }
             // On a hit, this returns the stored icon. On a miss, it returns the one just built and
