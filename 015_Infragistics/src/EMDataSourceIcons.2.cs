@@ -9,9 +9,8 @@ namespace Infragistics
 
         /// <summary>
         /// Builds each icon once and stores it in _iconsByKey, and later calls return the cached
-        /// instance, so every caller shares one PathIcon object. The theme is read on every call,
-        /// but its foreground colour only reaches the icon when it is first built, and contextId is
-        /// not part of the key.
+        /// instance. The cache key includes the theme's name, so each theme gets its own PathIcon
+        /// built with that theme's foreground colour.
         /// </summary>
         public PathIcon GetJsonAdornerIcon(string contextId)
         {
@@ -19,7 +18,7 @@ namespace Infragistics
 
             // This key must equal the key stored below; if they differ, the lookup always misses
             // and the icon is rebuilt on every call.
-            var icon = CheckForIcon("JsonAdorner");
+            var icon = CheckForIcon("JsonAdorner" + theme.Name);
 
             if (icon == null)
             {
@@ -42,9 +41,8 @@ namespace Infragistics
                 // Every icon here uses viewBoxHeight 18, and all of their path coordinates fall
                 // between about 3.4 and 15.2, so they fit inside it.
                 icon = new PathIcon( /* viewBoxWidth */0, /* viewBoxHeight */ 18, icons);
-                // The interpolated string has no holes, so it is the same key as the literal
-                // passed to CheckForIcon.
-                _iconsByKey[$"JsonAdorner"] = icon;
+                // The same key as the one passed to CheckForIcon.
+                _iconsByKey["JsonAdorner" + theme.Name] = icon;
             }
 
             return icon;
