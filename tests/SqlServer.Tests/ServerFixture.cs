@@ -35,7 +35,7 @@ namespace SqlServer.Tests
         // stubs/SqlServer/bin/<configuration>/net10.0/SqlServer.dll beside this test's own configuration.
         static string ServerDll()
         {
-            var dir = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+            var dir = new DirectoryInfo(Path.GetDirectoryName(typeof(ServerFixture).Assembly.Location));
             var config = dir.Parent?.Name ?? "Debug";
             for (var d = dir; d != null; d = d.Parent)
             {

@@ -223,7 +223,7 @@ namespace SqlServer.Tests
         // The SQL texts that a file of the program holds in <![CDATA[ … ]]> literals.
         static string[] CData(string file)
         {
-            var dir = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
+            var dir = new DirectoryInfo(Path.GetDirectoryName(typeof(ServerFixture).Assembly.Location));
             while (!File.Exists(Path.Combine(dir.FullName, file))) dir = dir.Parent ?? throw new FileNotFoundException(file);
             return Regex.Matches(File.ReadAllText(Path.Combine(dir.FullName, file)), @"<!\[CDATA\[(.*?)\]\]>", RegexOptions.Singleline).Cast<Match>().Select(m => m.Groups[1].Value).ToArray();
         }
