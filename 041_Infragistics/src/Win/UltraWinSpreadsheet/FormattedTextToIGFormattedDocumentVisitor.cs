@@ -60,7 +60,11 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 				ExitElement(extraParagraph);
 			}
 			else
+			{
 				base.VisitNodeRoot(nodeRoot);
+				while (_runs.Count > 0)
+					ExitElement(_runs.Peek());
+			}
 		}
 
 		protected override void VisitNodeText(NodeText nodeText) 
@@ -223,6 +227,12 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 		{
 			// Each text or break node becomes one leaf run: it is added to the open parent, its
 			// text is appended, and the run is closed again.
+			if (_runs.Count == 0)
+			{
+				var extraParagraph = new IGFormattedTextParagraph();
+				Document.Children.Add(extraParagraph);
+				EnterElement(extraParagraph);
+			}
 			IGFormattedTextRun run = AddToParent(new IGFormattedTextRun());
 			EnterElement(run);
 			// Push and pop around the text keep the stack balanced; the run ends on its own Start
