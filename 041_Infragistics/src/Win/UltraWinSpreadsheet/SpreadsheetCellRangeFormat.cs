@@ -386,9 +386,9 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 		/// <returns></returns>
 		protected bool ShouldSerializeVerticalAlignment()
 		{
-			// The vertical default is Top, not Center, and both ShouldSerialize and Reset must
+			// The vertical default is Bottom, not Top, and both ShouldSerialize and Reset must
 			// keep using that same value.
-			return this.VerticalAlignment != VerticalCellAlignment.Top;
+			return this.VerticalAlignment != VerticalCellAlignment.Bottom;
 		}
 
 		/// <summary>
@@ -397,7 +397,7 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 		[EditorBrowsable(EditorBrowsableState.Advanced)]
 		public void ResetVerticalAlignment()
 		{
-			this.VerticalAlignment = VerticalCellAlignment.Top;
+			this.VerticalAlignment = VerticalCellAlignment.Bottom;
 		}
 
 		#endregion //VerticalAlignment
