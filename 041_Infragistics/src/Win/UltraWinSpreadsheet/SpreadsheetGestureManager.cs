@@ -136,6 +136,7 @@ namespace Infragistics.Win.UltraWinSpreadsheet
             // The first thing we do is assume that moving here is straightforward. This supports
             // panning that's not one direction at a time.
             this.mode = PanMode.Free;
+            this.panModeDetermined = false;
 
             this.lastLocation = clientPos;
             this.currentGesture = gesture;
