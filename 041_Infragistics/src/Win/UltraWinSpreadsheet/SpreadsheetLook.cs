@@ -277,12 +277,15 @@ using Infragistics.Controls.Grids.Core;
 				// back as Color.Empty rather than the default.
 				Color setColor = GetColor(spreadsheetResourceId, color2);
 				ComponentRole role = this.spreadsheet.ComponentRole;
-				// The value from the component role is retrieved but not used for anything.
-				object unusedValue = role.GetProperty(propertyName);
+				// A colour supplied by the component role replaces the default colour as the
+				// resolved default.
+				object roleValue = role.GetProperty(propertyName);
+				Color resolvedDefault = roleValue is Color && !((Color)roleValue).IsEmpty ? (Color)roleValue : defaultColor;
 
-				// The colour set on this look and the default colour for the resource are handed
-				// to the style cache, and the value it returns is the value used from then on.
-				val = StyleUtils.CachePropertyValue(this.spreadsheet, resourceId, setColor, defaultColor, setColor );
+				// The colour set on this look, the default colour for the resource and the resolved
+				// default are handed to the style cache, and the value it returns is the value used
+				// from then on.
+				val = StyleUtils.CachePropertyValue(this.spreadsheet, resourceId, setColor, defaultColor, resolvedDefault );
 			}
 
 			return (Color)val;
@@ -600,11 +603,14 @@ using Infragistics.Controls.Grids.Core;
 		//
         protected internal bool ShouldSerialize()
 		{
-			// Returns true as soon as any primary colour differs from its default. It returns
-			// false for an empty id array.
+			// Returns true as soon as any primary or secondary colour differs from its default. It
+			// returns false for an empty id array.
 			for ( int i = 0; i < spreadsheetResourceIds.Length; ++i )
 			{
 				if (ShouldSerializeSpreadsheetResource(spreadsheetResourceIds[i]))
+					return true;
+
+				if (HasTwoColors(spreadsheetResourceIds[i]) && ShouldSerializeSpreadsheetResource2(spreadsheetResourceIds[i]))
 					return true;
 			}
 
@@ -618,10 +624,15 @@ using Infragistics.Controls.Grids.Core;
 		/// </summary>
 		public void Reset()
 		{
-			// Each id is reset through SetColor, so the resource version rises once per id and a
-			// notification is raised for each one.
+			// Each colour is reset through SetColor, so the resource version rises once per colour
+			// and a notification is raised for each one.
 			for ( int i = 0; i < spreadsheetResourceIds.Length; ++i )
+			{
 				ResetSpreadsheetResource(spreadsheetResourceIds[i]);
+
+				if (HasTwoColors(spreadsheetResourceIds[i]))
+					ResetSpreadsheetResource2(spreadsheetResourceIds[i]);
+			}
 		}
 
 
