@@ -26,6 +26,9 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 
 		internal readonly global::Infragistics.Controls.Grids.Core.SpreadsheetPane _implementation;
 
+		private SpreadsheetRowScrollRegion _hookedRowScrollRegion;
+		private SpreadsheetColumnScrollRegion _hookedColumnScrollRegion;
+
 		#endregion //Fields
 
 		#region Constructor
@@ -57,9 +60,35 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 		{
 			// Re-raises a change inside a scroll region as a change of the matching pane property,
 			// passing the region's change along as nested info. The hooks attach to the region
-			// wrappers returned at this moment.
-			this.RowScrollRegion.SubObjectPropChanged += (e) => this.NotifyPropChange( PropertyIds.RowScrollRegion, e );
-			this.ColumnScrollRegion.SubObjectPropChanged += (e) => this.NotifyPropChange( PropertyIds.ColumnScrollRegion, e );
+			// wrappers returned at this moment and move when a region is replaced.
+			this.HookRowScrollRegion();
+			this.HookColumnScrollRegion();
+		}
+
+		private void HookRowScrollRegion()
+		{
+			if (_hookedRowScrollRegion != null)
+				_hookedRowScrollRegion.SubObjectPropChanged -= this.OnRowScrollRegion_SubObjectPropChanged;
+			_hookedRowScrollRegion = this.RowScrollRegion;
+			_hookedRowScrollRegion.SubObjectPropChanged += this.OnRowScrollRegion_SubObjectPropChanged;
+		}
+
+		private void HookColumnScrollRegion()
+		{
+			if (_hookedColumnScrollRegion != null)
+				_hookedColumnScrollRegion.SubObjectPropChanged -= this.OnColumnScrollRegion_SubObjectPropChanged;
+			_hookedColumnScrollRegion = this.ColumnScrollRegion;
+			_hookedColumnScrollRegion.SubObjectPropChanged += this.OnColumnScrollRegion_SubObjectPropChanged;
+		}
+
+		private void OnRowScrollRegion_SubObjectPropChanged(PropChangeInfo e)
+		{
+			this.NotifyPropChange( PropertyIds.RowScrollRegion, e );
+		}
+
+		private void OnColumnScrollRegion_SubObjectPropChanged(PropChangeInfo e)
+		{
+			this.NotifyPropChange( PropertyIds.ColumnScrollRegion, e );
 		}
 
 		private void OnImplementation_PropertyChangedImpl(Object sender, System.ComponentModel.PropertyChangedEventArgs e)
@@ -71,10 +100,12 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 				switch (e.PropertyName)
 				{
 					case "ColumnScrollRegion":
+						this.HookColumnScrollRegion();
 						this.NotifyPropChange( PropertyIds.ColumnScrollRegion );
 						break;
 
 					case "RowScrollRegion":
+						this.HookRowScrollRegion();
 						this.NotifyPropChange( PropertyIds.RowScrollRegion );
 						break;
 
