@@ -149,9 +149,9 @@ namespace Infragistics.Win.UltraWinSpreadsheet
             // skipped below.
             if (textDecorationValues[0] == "none" && textDecorationValues[1] == "none")
                 textDecorationValues[1] = null;
-            else if (textDecorationValues[0] == "none" && textDecorationValues[1] != "none")
+            else if (textDecorationValues[0] == "none" && textDecorationValues[1] != null && textDecorationValues[1] != "none")
                 textDecorationValues[0] = null;
-            else if (textDecorationValues[0] != "none" && textDecorationValues[1] == "none")
+            else if (textDecorationValues[0] != null && textDecorationValues[0] != "none" && textDecorationValues[1] == "none")
                 textDecorationValues[1] = null;
 
             // The declaration is closed with ";" but, unlike the others, gets no trailing space.
@@ -226,7 +226,7 @@ namespace Infragistics.Win.UltraWinSpreadsheet
             {
                 if (colorInfo.Color.HasValue)
                 {
-                    string colorString = FormatColor(colorInfo.Color.Value);
+                    string colorString = FormatColor(colorInfo.Color.Value).Replace(" ", string.Empty);
 
                     colorInfoBuilder.AppendFormat(COLORTAG + "{0} ", colorString);
                 }
