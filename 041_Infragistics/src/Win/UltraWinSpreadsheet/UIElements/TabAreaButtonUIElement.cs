@@ -39,7 +39,7 @@ namespace Infragistics.Win.UltraWinSpreadsheet.UIElements
 			switch(this.tabAreaButtonType)
 			{
 				// The activate and add buttons run one command per click, so auto-repeat is off;
-				// only the two scroll buttons repeat while held down.
+				// the control drives the timer for the two scroll buttons, so it is off for them too.
 				case TabAreaButtonType.ActivatePreviousOutOfView:
 				case TabAreaButtonType.ActivateNextOutOfView:
 				case TabAreaButtonType.AddSheet:
@@ -48,7 +48,7 @@ namespace Infragistics.Win.UltraWinSpreadsheet.UIElements
 
 				case TabAreaButtonType.ScrollPrevious:
 				case TabAreaButtonType.ScrollNext:
-					this.AutoScrollEnabled = true;
+					this.AutoScrollEnabled = false;
 					break;
 
 				default:
