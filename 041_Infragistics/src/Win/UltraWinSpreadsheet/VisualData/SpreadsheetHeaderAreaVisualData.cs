@@ -52,9 +52,9 @@ namespace Infragistics.Win.UltraWinSpreadsheet.VisualData
         /// <returns></returns>
         public override string Serialize()
         {
-            // Shapes is serialized to a string first. The string is then quoted and escaped again
-            // as a string value, and an empty list yields null, so "shapes" is left out.
-            return SpreadsheetVisualData.SerializeValues(new string[] { "relativeBounds", "items", "shapes" }, new object[] { this.RelativeBounds, this.Items, SpreadsheetVisualData.SerializeItems(this.Shapes) });
+            // Shapes is serialized as a list in the same way as Items, so an empty list leaves
+            // "shapes" out.
+            return SpreadsheetVisualData.SerializeValues(new string[] { "relativeBounds", "items", "shapes" }, new object[] { this.RelativeBounds, this.Items, this.Shapes });
         }
 
         #endregion
