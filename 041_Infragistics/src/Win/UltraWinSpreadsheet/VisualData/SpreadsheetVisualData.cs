@@ -102,8 +102,11 @@ namespace Infragistics.Win.UltraWinSpreadsheet.VisualData
             if (value is DateTime)
                 return ((DateTime)value).ToString("o");
 
-            // Numbers and booleans go through the invariant culture so a decimal is always written
-            // with a period, e.g. 1.5 rather than "1,5". Booleans come out as "True" or "False".
+            if (value is bool)
+                return (bool)value ? "true" : "false";
+
+            // Numbers go through the invariant culture so a decimal is always written
+            // with a period, e.g. 1.5 rather than "1,5". Booleans come out as "true" or "false".
             IConvertible convertibleValue = value as IConvertible;
             if (convertibleValue != null)
                 return convertibleValue.ToString(CultureInfo.InvariantCulture);
