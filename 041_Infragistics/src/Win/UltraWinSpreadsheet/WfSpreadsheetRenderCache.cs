@@ -33,6 +33,10 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 		//
 		private static readonly object ScaleToFitFontKey = new object();
 
+		// key for the unscaled metrics provider used only to get underline heights
+		//
+		private static readonly object UnderlineMetricsProviderKey = new object();
+
 		#region Construction
 
 		internal WfSpreadsheetRenderCache( UltraSpreadsheet control )
@@ -228,9 +232,10 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 			}
 
 			Font font = this.GetWinFormsTextMetricsProviderFont(format);
-			// Only the width is divided by the zoom below; the height is left in measured units.
+			// Both the width and the height are divided by the zoom below.
 			var textSize = this.Control.MeasureStringF(g, text, font, (int)Math.Floor(availableWidth), null, GdiDrawStringFlags.SingleLineLeftAlign, null);
 			textSize.Width /= (float)this.ZoomFactor;
+			textSize.Height /= (float)this.ZoomFactor;
 			return new WfSpreadsheetText( Size.Ceiling( textSize ), format, text);
 		}
 
@@ -463,8 +468,8 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 			// will cache resources just long enough for the underlying calls to get metrics for the
 			// font programmatically. Otherwise we leak gdi resources because the underlying apis
 			// will fail to get a menudc because they are in process of painting
-			var textMetricsProvider = this.GetCachedResource<WinFormsTextMetricsProvider>(true, null) ??
-				this.CacheResource<WinFormsTextMetricsProvider>(true, new WinFormsTextMetricsProvider(this.Control.Implementation.Workbook, false, 1), null);
+			var textMetricsProvider = this.GetCachedResource<WinFormsTextMetricsProvider>(true, UnderlineMetricsProviderKey) ??
+				this.CacheResource<WinFormsTextMetricsProvider>(true, new WinFormsTextMetricsProvider(this.Control.Implementation.Workbook, false, 1), UnderlineMetricsProviderKey);
 
 			return textMetricsProvider.GetUnderlineHeight(format);
 		}
