@@ -498,7 +498,8 @@ namespace Infragistics.Controls.Charts
 
 			foreach (Series series in targetAxis.Series)
 			{
-				result.Add(series);
+				if (IsSeriesValid(series))
+					result.Add(series);
 			}
 			return result;
 		}
