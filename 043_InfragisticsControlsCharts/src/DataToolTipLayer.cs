@@ -29,7 +29,7 @@ namespace Infragistics.Controls.Charts
         internal const string GroupedPositionModeXPropertyName = "GroupedPositionModeX";
         private const string ActualGroupedPositionModeXPropertyName = "ActualGroupedPositionModeX";
 		internal const string GroupedPositionModeYPropertyName = "GroupedPositionModeY";
-		private const string ActualGroupedPositionModeYPropertyName = "ActualPositionModeY";
+		private const string ActualGroupedPositionModeYPropertyName = "ActualGroupedPositionModeY";
 		internal const string ShouldUpdateWhenSeriesDataChangesPropertyName = "ShouldUpdateWhenSeriesDataChanges";
 		internal const string IncludedSeriesPropertyName = "IncludedSeries";
 		internal const string ExcludedSeriesPropertyName = "ExcludedSeries";
