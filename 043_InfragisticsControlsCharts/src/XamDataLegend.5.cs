@@ -46,7 +46,7 @@ namespace Infragistics.Controls.Charts
             {
                 // A badge is drawn only with a positive size, on a visible badge, and never on a
                 // header or summary row. Its pool slot is taken before the count is advanced.
-                if ( row.BadgeSize.Height > 0 && !row.IsHeaderRow && !row.IsSummaryRow && row.IsBadgeVisible )
+                if ( row.BadgeSize.Height > 0 && !row.IsHeaderRow && !row.IsSummaryRow && row.IsBadgeVisible && this.ActualBadgesVisible )
                 {
                     ContentControl badge = View.LegendBadges[context.LegendBadgeCount];
                     context.LegendBadgeCount++;
