@@ -503,11 +503,19 @@ namespace Infragistics.Controls.Gauges
 					if ( oldRanges != null )
 					{
 						( (System.Collections.Specialized.INotifyCollectionChanged)oldRanges ).CollectionChanged -= this.Ranges_CollectionChanged;
+						foreach ( XamRadialGaugeRange range in oldRanges )
+						{
+							range.PropertyChanged -= new System.ComponentModel.PropertyChangedEventHandler( this.Range_PropertyChanged );
+						}
 					}
 
 					if ( newRanges != null )
 					{
 						( (System.Collections.Specialized.INotifyCollectionChanged)newRanges ).CollectionChanged += this.Ranges_CollectionChanged;
+						foreach ( XamRadialGaugeRange range in newRanges )
+						{
+							range.PropertyChanged += new System.ComponentModel.PropertyChangedEventHandler( this.Range_PropertyChanged );
+						}
 					}
 
 					this.IsDirty = true;
