@@ -221,10 +221,10 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Higher numbers bind tighter. The multiplicative operators (110-130) sit above the
-        /// additive ones (90-100), then comparisons (30-80), then and (20), then or (10). Each
-        /// operator has a distinct value, so even operators that belong together, like lt (80) and
-        /// le (60), do not share a precedence level.
+        /// Higher numbers bind tighter. The multiplicative operators (130) sit above the
+        /// additive ones (100), then comparisons (30-80), then and (20), then or (10). Each
+        /// comparison has a distinct value, so even comparisons that belong together, like lt (80)
+        /// and le (60), do not share a precedence level.
         /// </summary>
         private int BindingPower(List<FilterSyntaxToken> tokens, int currPosition, int fullLen)
         {
@@ -254,13 +254,13 @@ namespace Infragistics
                 case FilterSyntaxTokenType.AddToken:
                     return 100;
                 case FilterSyntaxTokenType.SubToken:
-                    return 90;
+                    return 100;
                 case FilterSyntaxTokenType.MulToken:
                     return 130;
                 case FilterSyntaxTokenType.DivToken:
-                    return 120;
+                    return 130;
                 case FilterSyntaxTokenType.ModToken:
-                    return 110;
+                    return 130;
                 case FilterSyntaxTokenType.OpenParen:
                     return 140;
                 default:
