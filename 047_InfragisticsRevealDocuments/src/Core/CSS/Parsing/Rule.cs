@@ -57,7 +57,7 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Parsing
 			MediaRule media = prelude as MediaRule;
 			if (media != null)
 			{
-				if (this.Block == null || this.Block.Type != SimpleBlockType.CurlyBracket)
+				if (this.Block == null || this.Block.Type != SimpleBlockType.Brace)
 				{
 					return null;
 				}
@@ -79,7 +79,7 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Parsing
 			FontFaceRule fontFace = prelude as FontFaceRule;
 			if (fontFace != null)
 			{
-				if (this.Block == null || this.Block.Type != SimpleBlockType.CurlyBracket)
+				if (this.Block == null || this.Block.Type != SimpleBlockType.Brace)
 				{
 					return null;
 				}
@@ -91,7 +91,7 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Parsing
 			PageRule page = prelude as PageRule;
 			if (page != null)
 			{
-				if (this.Block == null || this.Block.Type != SimpleBlockType.CurlyBracket)
+				if (this.Block == null || this.Block.Type != SimpleBlockType.Brace)
 				{
 					return null;
 				}
