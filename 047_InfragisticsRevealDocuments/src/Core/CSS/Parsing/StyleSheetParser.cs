@@ -337,7 +337,12 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Parsing
 			}
 
 			styleSheetStream.Seek(startPosition, SeekOrigin.Begin);
-			return encoding ?? DetermineFallbackEncoding(context, styleSheetStream);
+			if (encoding == null)
+			{
+				encoding = DetermineFallbackEncoding(context, styleSheetStream);
+				styleSheetStream.Seek(startPosition, SeekOrigin.Begin);
+			}
+			return encoding;
 		}
 
 		private static Encoding DetermineFallbackEncoding( ParseContext context, Stream styleSheetStream )
@@ -351,8 +356,7 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Parsing
 			// Pre-scan the file for an encoding as per: http://dev.w3.org/csswg/css-syntax/#@charset-rule
 			const string CharsetRuleValue = "@charset \"";
 			byte[] opening = new byte[CharsetRuleValue.Length];
-			// The stream is not rewound here; the reader in ParseCSSStyleSheet seeks back via
-			// DetectEncoding's prior seek only, so bytes read here are consumed.
+			// The stream is not rewound here; DetectEncoding seeks back after this returns.
 			if (CharsetRuleValue.Length == styleSheetStream.Read(opening, 0, opening.Length))
 			{
 				if (opening[0] == '@' &&
