@@ -119,14 +119,14 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Parsing
 					return new Token(TokenType.Comma, initialIndex, GetNextIndex() - initialIndex);
 				case '-':
 					// The order matters. "-5" must be tried as a number before "-x" is tried as an
-					// identifier, and "->" only after both fail.
+					// identifier, and "-->" only after both fail.
 					if (CSSUtilities.IsNumberStart(_currentChar, PeekCodePoint(1), PeekCodePoint(2))) {
 						this.ReconsumeCurrentInputCodePoint();
 						return this.ConsumeNumericToken();
 					} else if (CSSUtilities.IsIdentifierStart(_currentChar, PeekCodePoint(1), PeekCodePoint(2))) {
 						this.ReconsumeCurrentInputCodePoint();
 						return ConsumeIdentifierLikeToken();
-					} else if (_currentChar == '-' && PeekCodePoint(1) == '>') {
+					} else if (PeekCodePoint(1) == '-' && PeekCodePoint(2) == '>') {
 						this.ConsumeNextCodePoint();
 						this.ConsumeNextCodePoint();
 						return new Token(TokenType.CloseHtmlComment, initialIndex, this.GetNextIndex() - initialIndex);
@@ -397,9 +397,10 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Parsing
 				}
 			}
 			// A number without a fraction or exponent is boxed as Int32, and anything else as
-			// Double. Integer text too large for Int32 makes Parse throw.
-			if (isInteger) {
-				return Int32.Parse(_builder.ToString(), NumberStyles.Integer, CultureInfo.InvariantCulture);
+			// Double. Integer text too large for Int32 is also boxed as Double.
+			int intValue;
+			if (isInteger && Int32.TryParse(_builder.ToString(), NumberStyles.Integer, CultureInfo.InvariantCulture, out intValue)) {
+				return intValue;
 			} else {
 				return Double.Parse(_builder.ToString(), NumberStyles.Float, CultureInfo.InvariantCulture);
 			}
