@@ -377,11 +377,11 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Properties
 				v => v.ToCSSValue(),
 				CSSAbsoluteOrRelativeLength.GetComputedValue, false);
 
-			// max-height starts at Zero and has no "none" option, while max-width starts at None
-			// and its parser accepts "none". The two differ in both starting value and parser.
+			// max-height and max-width both start at None, and their parsers accept "none".
+			// The two share both starting value and parser.
 			table.AddProp("max-height",
-				CSSAbsoluteOrRelativeLength.Zero, false,
-				CSSAbsoluteOrRelativeLength.TryParsePositiveOnly,
+				CSSAbsoluteOrRelativeLength.None, false,
+				CSSAbsoluteOrRelativeLength.TryParsePositiveOnlyAllowNone,
 				v => v.ToCSSValue(),
 				CSSAbsoluteOrRelativeLength.GetComputedValue, false);
 
