@@ -303,7 +303,7 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Properties {
                     return false; // Sub-property declaration not simple, we can't merge it back into the shorthand
                 // Toggle logic: the first member of a pair adds its partner as pending, and seeing
                 // the partner removes it. Pairs with a delimiter placeholder are not tracked here.
-                if (!_pendingDependentPropertiesInMerge.Remove(subProperty) && _dependentPropertyPairs.TryGetValue(subProperty, out PropertyDefinitionBase otherProp) && !(otherProp is DelimiterPlaceholderProperty)) {
+                if (subDeclaration != null && !_pendingDependentPropertiesInMerge.Remove(subProperty) && _dependentPropertyPairs.TryGetValue(subProperty, out PropertyDefinitionBase otherProp) && !(otherProp is DelimiterPlaceholderProperty)) {
                     _pendingDependentPropertiesInMerge.Add(otherProp);
                 }
             }
