@@ -51,7 +51,7 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Selectors
                 string localName;
                 HtmlUtilities.ParsePrefixedName(attribute.Name, out prefix, out localName);
 
-                if (!string.Equals(prefix, this.AttributeName, StringComparison.CurrentCultureIgnoreCase))
+                if (!string.Equals(localName, this.AttributeName, StringComparison.CurrentCultureIgnoreCase))
                     continue;
 
                 // If the prefix is the empty string (e.g., "[foo]" or "[|*]"), then the attribute is required
@@ -63,7 +63,7 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Selectors
                 }
                 // If the namespace prefix is the universal namespace prefix (i.e., "*", such as "[*|foo]"), then
                 // all namespaces apply.
-                else if (effectiveNamespaceUri != "*" && !string.Equals(localName, this.NamespacePrefix))
+                else if (effectiveNamespaceUri != "*" && !string.Equals(prefix, this.NamespacePrefix))
                     continue;
 
                 // Check the conditions.
