@@ -26,13 +26,15 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Core
             switch (value)
             {
                 case "t":
+                case "true":
                 case "True":
                     return true;
                 case "f":
+                case "false":
                 case "False":
                     return false;
                 default:
-                    // Only the exact spellings above are accepted; "true" in lower case throws a
+                    // Only the exact spellings above are accepted; any other value throws a
                     // format exception.
                     throw Utilities.CreateFormatException<ST_TrueFalseBlank>(value);
             }
