@@ -88,7 +88,7 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Core
 
 				case ST_UniversalMeasure_UnitType.pc:
 				case ST_UniversalMeasure_UnitType.pi:
-					numericValue /= 12; // Convert to points.
+					numericValue *= 12; // Convert to points.
 					goto case ST_UniversalMeasure_UnitType.points;
 
 				case ST_UniversalMeasure_UnitType.points:
