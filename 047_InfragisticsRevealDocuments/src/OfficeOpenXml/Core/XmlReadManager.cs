@@ -841,7 +841,7 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Core
 			{
 				// A rejected Choice has its child elements skipped. The final Read then leaves its
 				// end tag, matching the reader position after an unaccepted Choice.
-				while (_xmlReader.NodeType == XmlNodeType.Element)
+				while (!isEmptyElement && _xmlReader.NodeType == XmlNodeType.Element)
 				{
 					_xmlReader.Skip();
 					if (_xmlReader.NodeType == XmlNodeType.Whitespace)
@@ -865,15 +865,18 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Core
 			{
 				_alternateContentChoiceContexts.Push(new AlternateContentChoiceContext());
                 WorkItem wi = LoadChildElementsHelper(_loadChildContextStack.Count, 0, AlternateContentStatus.NotInAlternateContent);
-				var context = _alternateContentChoiceContexts.Pop();
-				if (context.IsUnsupported)
-				{
-					_xmlReader.Read();
-					result = false;
-				}
 				return wi;
 			}).Then(() =>
 			{
+				if (!isEmptyElement)
+				{
+					var context = _alternateContentChoiceContexts.Pop();
+					if (context.IsUnsupported)
+					{
+						_xmlReader.Read();
+						result = false;
+					}
+				}
 				return result;
 			},WorkItemContinuationType.AfterAllWork);
 		}
