@@ -200,11 +200,12 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Core
         }
 
         /// <summary>
-        /// Does not flush pending ignorable prefixes, so they stay attached to the element started
+        /// Flushes pending ignorable prefixes first, so they stay attached to the element started
         /// before it.
         /// </summary>
         public void WriteStartElementLocal(string localName)
         {
+            VerifyIgnorableAttribute();
             _writer.WriteStartElement(localName);
         }
 
