@@ -616,23 +616,22 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Excel.NamespaceDefinitions
 				var value = passwordValue.Value.ToString();
 				partManager.XmlWriteManager.WriteAttribute(SpreadsheetMLMain.password_Attribute, value);
 			}
-			// The objects and scenarios attributes are written only while the sheet attribute is
-			// written. If sheetValue is false they are dropped even when true, so a round trip of
-			// sheet=0 with objects=1 loses objects.
+			// The objects and scenarios attributes are written independently of the sheet
+			// attribute, each only when true.
 			if (sheetValue != false)
 			{
 				var value = ST_OnOff.ToString(sheetValue);
 				partManager.XmlWriteManager.WriteAttribute(SpreadsheetMLMain.sheet_Attribute, value);
-				if (objectsValue != false)
-				{
-					value = ST_OnOff.ToString(objectsValue);
-					partManager.XmlWriteManager.WriteAttribute(SpreadsheetMLMain.objects_Attribute, value);
-				}
-				if (scenariosValue != false)
-				{
-					value = ST_OnOff.ToString(scenariosValue);
-					partManager.XmlWriteManager.WriteAttribute(SpreadsheetMLMain.scenarios_Attribute, value);
-				}
+			}
+			if (objectsValue != false)
+			{
+				var value = ST_OnOff.ToString(objectsValue);
+				partManager.XmlWriteManager.WriteAttribute(SpreadsheetMLMain.objects_Attribute, value);
+			}
+			if (scenariosValue != false)
+			{
+				var value = ST_OnOff.ToString(scenariosValue);
+				partManager.XmlWriteManager.WriteAttribute(SpreadsheetMLMain.scenarios_Attribute, value);
 			}
 			if (formatCellsValue != true)
 			{
