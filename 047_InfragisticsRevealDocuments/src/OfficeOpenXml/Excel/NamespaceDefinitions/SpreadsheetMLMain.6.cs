@@ -142,8 +142,8 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Excel.NamespaceDefinitions
 				partManager.XmlWriteManager.WriteAttribute( SpreadsheetMLMain.showRuler_Attribute, attribValString );
 			}
 
-			// topLeftCell is written whatever its value, including when it is left at the null
-			// default.
+			// topLeftCell is passed on unchecked; WriteAttribute omits it when it is left at the null
+			// default and writes any other value, including an empty string.
 			attribValString = topLeftCellValue;
 			partManager.XmlWriteManager.WriteAttribute( SpreadsheetMLMain.topLeftCell_Attribute, attribValString );
 		}
