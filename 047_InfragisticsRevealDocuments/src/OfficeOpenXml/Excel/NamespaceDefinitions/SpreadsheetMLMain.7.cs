@@ -400,8 +400,8 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Excel.NamespaceDefinitions
                         valValue = Double.Parse(attribute.Value, CultureInfo.InvariantCulture);
                         break;
                     case valIso_Attribute:// "valIso":
-                        // DateTime.Parse with the invariant culture accepts both ISO 8601 text and
-                        // the invariant general pattern that WriteDynamicFilterElement produces. A
+                        // DateTime.Parse with the invariant culture accepts both ISO 8601 text, as
+                        // WriteDynamicFilterElement produces, and the invariant general pattern. A
                         // value it cannot parse throws FormatException and stops the read.
                         valIsoValue = DateTime.Parse(attribute.Value, CultureInfo.InvariantCulture);
                         break;
@@ -429,16 +429,15 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Excel.NamespaceDefinitions
 
             if (valIsoValue != null)
             {
-                // DateTime.ToString with only a culture gives the invariant general date and time
-                // pattern, not an ISO 8601 string; ReadDynamicFilterElement parses the value back
-                // with DateTime.Parse under the same invariant culture.
-                attributeValue = valIsoValue.Value.ToString(CultureInfo.InvariantCulture);
+                // The "s" format gives an ISO 8601 date-time string; ReadDynamicFilterElement
+                // parses the value back with DateTime.Parse under the same invariant culture.
+                attributeValue = valIsoValue.Value.ToString("s", CultureInfo.InvariantCulture);
                 partManager.XmlWriteManager.WriteAttribute(SpreadsheetMLMain.valIso_Attribute, attributeValue);
             }
 
             if (maxValIsoValue != null)
             {
-                attributeValue = maxValIsoValue.Value.ToString(CultureInfo.InvariantCulture);
+                attributeValue = maxValIsoValue.Value.ToString("s", CultureInfo.InvariantCulture);
                 partManager.XmlWriteManager.WriteAttribute(SpreadsheetMLMain.maxValIso_Attribute, attributeValue);
             }
         }
