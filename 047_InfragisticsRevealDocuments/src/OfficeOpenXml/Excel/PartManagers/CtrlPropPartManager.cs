@@ -69,7 +69,7 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Excel.PartManagers
 
         public sealed override bool IsNumbered
         {
-            get { return false; }
+            get { return true; }
         } 
         #endregion //PartManagerBase Members
     }
