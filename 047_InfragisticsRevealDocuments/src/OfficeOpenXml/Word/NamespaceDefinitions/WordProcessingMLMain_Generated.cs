@@ -129,7 +129,7 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Word.NamespaceDefinitions
             {
                 // Written with the invariant culture to match the invariant parse in
                 // ReadInsElement, so a date written here reads back on any machine.
-                valueString = dateValue.Value.ToString(CultureInfo.InvariantCulture);
+                valueString = dateValue.Value.ToString("s", CultureInfo.InvariantCulture);
                 partManager.XmlWriteManager.WriteAttribute(date, valueString);
             }
 
