@@ -142,7 +142,6 @@ namespace Infragistics.Reveal.Documents.Excel.CalcEngine
             // With these tables a digit 1 above the units is dropped, so 10 becomes factors[1]
             // alone instead of digits[1] + factors[1].
             bool digitsDoesHaveManyZeros = digits == wide || digits == ja1;
-            bool dbNumIs1 = dbNum == 2;
 
             System.Text.StringBuilder sb = new System.Text.StringBuilder();
 
@@ -199,10 +198,10 @@ namespace Infragistics.Reveal.Documents.Excel.CalcEngine
                         }
 
                         // This is the position within the group: 0 units, 1 tens, 2 hundreds, 3
-                        // thousands.
+                        // thousands. A units digit 1 that these tables drop is written as factors[0].
                         int factor = (n - 5) % 4;
 
-                        if ((factor > 0) || (!dbNumIs1 && digit == 1))
+                        if ((factor > 0) || (digitsDoesHaveManyZeros && digit == 1))
                         {
                             sb.Insert(0, factors[factor]);
                         }
