@@ -233,7 +233,7 @@ namespace Infragistics.Reveal.Documents.Excel.CalcEngine
 
             // Cells count as referenced when a region formula covers them, even without explicit
             // successors.
-            return reference.IsInCalcNetwork && HasSuccessorsResolved(reference);
+            return HasSuccessorsResolved(reference);
         }
 
         public void OnCachedValueLoaded(CellCalcReference calcReference)
