@@ -310,10 +310,21 @@ namespace Infragistics.Reveal.Documents.Excel.CalcEngine
 					// dirtied during evaluation cannot alter the collection being iterated.
 					HashSet<WorksheetDataTable> oldSet = _dirtyTables;
 					_dirtyTables = new HashSet<WorksheetDataTable>();
-					foreach (WorksheetDataTable dataTable in oldSet)
-						this.EvaluateFormulasForDataTable(dataTable);
-
-					_isEvaluatingDataTables = false;
+					try
+					{
+						foreach (WorksheetDataTable dataTable in oldSet)
+							this.EvaluateFormulasForDataTable(dataTable);
+					}
+					catch
+					{
+						// Tables from this pass stay pending for the next recalculation.
+						_dirtyTables.UnionWith(oldSet);
+						throw;
+					}
+					finally
+					{
+						_isEvaluatingDataTables = false;
+					}
 				}
 
 				// This runs after the data tables, whose methods re-dirty the input cells on exit,
