@@ -28,9 +28,16 @@ namespace Infragistics.Reveal.Documents.Excel.CalcEngine
             if (!exponent.ToDouble(out expTo) || !toRaise.ToDouble(out raiseTo))
                 return new ExcelCalcValue(new ExcelCalcErrorValue(ExcelCalcErrorCode.Value));
 
-            // Math.Pow results are wrapped unchanged, so (-8)^(1/3) gives NaN and 0^-1 gives
-            // positive infinity.
-            return new ExcelCalcValue(Math.Pow(raiseTo, expTo));
+            // Zero raised to a negative power is a division by zero, and a result that is not a
+            // number, such as (-8)^(1/3), is a Num error.
+            if (raiseTo == 0 && expTo < 0)
+                return new ExcelCalcValue(new ExcelCalcErrorValue(ExcelCalcErrorCode.Div));
+
+            double result = Math.Pow(raiseTo, expTo);
+            if (double.IsNaN(result))
+                return new ExcelCalcValue(new ExcelCalcErrorValue(ExcelCalcErrorCode.Num));
+
+            return new ExcelCalcValue(result);
         }
 
         protected internal override bool DoesParameterAllowIntermediateResultArray(int parameterIndex, bool isCreatedFromRegionReference)
