@@ -45,7 +45,7 @@ namespace Infragistics.Reveal.Documents.Excel {
 				return this.cellFormatData;
 			}
 			// Setting null marks the format as cleared until this instance is discarded; the flag
-			// is never reset, not even by GetOrCreate.
+			// is reset when GetOrCreate reuses the instance.
 			set {
 				if (value == null)
 					this.cellFormatDataWasCleared = true;
@@ -193,7 +193,7 @@ namespace Infragistics.Reveal.Documents.Excel {
         [ThreadStatic]
         static CellDataContext _cachedItem;
         /// <summary>
-        /// Reuses the per-thread spare if there is one, otherwise allocates. Reuse does not clear
+        /// Reuses the per-thread spare if there is one, otherwise allocates. Reuse clears
         /// cellFormatDataWasCleared.
         /// </summary>
         internal static CellDataContext GetOrCreate(short columnIndex, WorksheetCellBlock cellBlock, WorksheetCellFormatData cellFormatData, bool hasFormat, WorksheetCellBlock.DataType dataType, WorksheetCellBlock.CellValue cellValue)
@@ -205,6 +205,7 @@ namespace Infragistics.Reveal.Documents.Excel {
                 retValue.columnIndex = columnIndex;
                 retValue.cellBlock = cellBlock;
                 retValue.cellFormatData = cellFormatData;
+                retValue.cellFormatDataWasCleared = false;
                 retValue.hasFormat = hasFormat;
                 retValue.cellValue = cellValue;
                 retValue.dataType = dataType;
