@@ -298,6 +298,8 @@ namespace Infragistics.Reveal.Documents.Excel
             if ( null == comboChartGroup )
                 throw new ArgumentNullException( "comboChartGroup" );
 
+            this.VerifyIsMutable();
+
             string key = ComboChartGroup.BuildKey( comboChartGroup.ChartType, comboChartGroup.AxisGroup );
             ComboChartGroup existingGroup;            
             // The match is by reference. A different group object with the same type and axis is
