@@ -348,9 +348,9 @@ namespace Infragistics.Reveal.Documents.Excel
         }
 
         /// <summary>
-        /// Adds a stacking test to the group test: two types of the same series type conflict when
-        /// both have a stacking style and the styles differ. LineStacked and LineStacked100 fail;
-        /// Line and ColumnStacked are still compared only by group.
+        /// With evaluateStackedness set, adds a stacking test to the group test: two types of the
+        /// same series type conflict when both have a stacking style and the styles differ.
+        /// LineStacked and LineStacked100 fail; Line and ColumnStacked are still compared only by group.
         /// </summary>
         public static bool CanExistOnSameAxis( this Infragistics.Reveal.Documents.Excel.Charts.ChartType instance, Infragistics.Reveal.Documents.Excel.Charts.ChartType value, bool evaluateStackedness = false )
         {
@@ -358,7 +358,7 @@ namespace Infragistics.Reveal.Documents.Excel
             SeriesChartTypeGroup chartGroupV = ComboChartGroup.ToSeriesChartTypeGroup( value );
 
             bool canexist = CanExistOnSameAxis( chartGroupI, chartGroupV );
-            if( canexist ) // evaluate stackedness.
+            if( canexist && evaluateStackedness ) // evaluate stackedness.
             {
                 Infragistics.Reveal.Documents.Excel.Charts.SeriesType sti = Utilities.ToSeriesType( instance );
                 Infragistics.Reveal.Documents.Excel.Charts.SeriesType stv = Utilities.ToSeriesType( value );
@@ -612,6 +612,9 @@ namespace Infragistics.Reveal.Documents.Excel
             for( int j = 0; j < i; j++ )
             {
                 chartTypeList.Add( last );
+            }
+            for( int j = axisGroupList.Count; j < chartTypeList.Count; j++ )
+            {
                 axisGroupList.Add( lastAg );
             }
 
