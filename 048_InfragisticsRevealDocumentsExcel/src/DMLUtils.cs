@@ -647,7 +647,7 @@ using System;using System.Collections.Generic;using System.Linq;using System.Tex
                     // The embed attribute lives in the relationships namespace. Its strict
                     // qualified name therefore carries the full namespace URI as a prefix, and the
                     // bare name "embed" would never match.
-                    case "http://schemas.openxmlformats.org/officeDocument/2006/relationships:embed":
+                    case "http://purl.oclc.org/ooxml/officeDocument/relationships/embed":
                         embed = av.Value;
                         break;
 
@@ -1496,7 +1496,7 @@ using System;using System.Collections.Generic;using System.Linq;using System.Tex
             {
                 attrName = "charset";
                 // Charset is a nullable sbyte and is written only when set.
-                attrValue = instance.Charset.Value.ToString(CultureInfo.CurrentCulture);
+                attrValue = instance.Charset.Value.ToString(CultureInfo.InvariantCulture);
                 partManager.XmlWriteManager.WriteAttribute(attrName, attrValue);
             }
 
