@@ -65,7 +65,10 @@ namespace Infragistics.Reveal.Documents.Excel
 		/// </summary>
 		protected virtual void ResetCore()
 		{
+			var oldVisibility = this.visibility;
 			this.visibility = WorksheetVisibility.Visible;
+			if (oldVisibility != this.visibility)
+				this.OnVisibilityChanged(oldVisibility, this.visibility);
 
 			if (this.IsSheetOptions)
 			{
