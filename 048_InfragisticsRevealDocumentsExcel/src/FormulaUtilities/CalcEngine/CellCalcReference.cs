@@ -41,7 +41,7 @@ namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities.CalcEngine
 
             CellCalcReference cellReference = refBase as CellCalcReference;
             if (cellReference != null)
-                return this == cellReference;
+                return this._rowReadOnly == cellReference._rowReadOnly && this._columnIndexReadOnly == cellReference._columnIndexReadOnly;
 
             IList<WorksheetRegion> regionGroup = CalcUtilities.GetRegionGroup(refBase);
             int regionGroupCount = regionGroup.Count;
