@@ -383,7 +383,7 @@ namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities.CalcEngine
 
             return this.firstWorksheetReference == reference.firstWorksheetReference &&
                 this.lastWorksheetReference == reference.lastWorksheetReference &&
-                this.regionGroup == reference.regionGroup;
+                this.regionAddress == reference.regionAddress;
         }
 
         #endregion EqualsReferenceHelper
@@ -397,7 +397,7 @@ namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities.CalcEngine
         {
             // Built from the same three fields EqualsReferenceHelper compares, so equal references
             // hash alike.
-            return this.firstWorksheetReference.GetHashCode() ^ (this.lastWorksheetReference.GetHashCode() << 1) ^ (this.regionGroup.GetHashCode() << 2);
+            return this.firstWorksheetReference.GetHashCode() ^ (this.lastWorksheetReference.GetHashCode() << 1) ^ (this.regionAddress.GetHashCode() << 2);
         }
 
         #endregion GetHashCode
