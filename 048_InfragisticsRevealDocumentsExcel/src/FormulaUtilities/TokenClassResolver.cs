@@ -337,7 +337,8 @@ namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities
                         case FormulaType.NamedReferenceFormula:
                         case FormulaType.ExternalNamedReferenceFormula:
                         case FormulaType.ArrayFormula:
-                            forceArrayClass = true;
+                            if (formulaToken.TokenClass != TokenClass.Reference)
+                                forceArrayClass = true;
                             break;
                     }
                 }
