@@ -33,15 +33,15 @@ namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities
 
         /// <summary>
         /// Add-in functions get the add-in prefix unless they are newer-format-only, in which case
-        /// they get the future-function prefix when flagged; non-add-ins are returned unchanged
-        /// here.
+        /// they get the future-function prefix when flagged; non-add-ins get the future-function
+        /// prefix when flagged.
         /// </summary>
         protected override string CreateFunctionNameStackItem(IFunctionToken token, string functionName)
         {
             var tok = token as FunctionOperator;
-            if (tok != null && tok.Function.IsAddIn)
+            if (tok != null)
             {
-                if(tok.Function.IsExcel2007OnlyFunction == false)
+                if(tok.Function.IsAddIn && tok.Function.IsExcel2007OnlyFunction == false)
                     functionName = AddInFunctionNamePrefix + functionName;
                 else if (tok.Function.NeedsFutureFunctionPrefix)
                     functionName = FutureFunctionNamePrefix + functionName;
