@@ -46,12 +46,15 @@ namespace Infragistics.Reveal.Documents.Excel
 				token = token.Accept( CloneTokenVisitor.Instance );
 
 				if ( null != to3DConverter )
+				{
+					to3DConverter.Reset( );
 					token = token.Accept( to3DConverter );
+				}
 
 				infixList[i] = token;
 			}
 
-			// Reset once, after every token has been visited.
+			// Reset again after the last token has been visited.
 			if ( null != to3DConverter )
 				to3DConverter.Reset( );
 
