@@ -98,10 +98,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.BiffRecords
 
         public override void Save(WorkbookSaveManagerExcel2003 saveManager)
         {
-            // Names without a formula are not written at all.
+            // Names without a formula are not written at all, except OLE object names.
             var namedReference = saveManager.ContextStack.Get<NamedReferenceBase>();
 
-            if (namedReference == null || namedReference.FormulaInternal == null)
+            if (namedReference == null || (namedReference.FormulaInternal == null && namedReference.Type != NameType.OleObject))
                 return;
 
             bool advise = false;
