@@ -65,6 +65,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.BiffRecords
             Filter filter = null;
             double? minDate = null;
             double? maxDate = null;
+            uint cAFDOperRead = 0;
             // The low byte of this value is the dynamic filter type passed on below.
             switch (grbitAFDoper)
             {
@@ -74,6 +75,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.BiffRecords
                     Biff8RecordStream.AFDOper afDoper1 = null;
                     if (cAFDOper >= 1)
                         afDoper1 = loadManager.CurrentRecordStream.ReadAF12Criteria(sheet);
+                    cAFDOperRead = cAFDOper >= 1 ? 1u : 0u;
                     ST_FilterOperator op = grbitAFDoper == CFTAboveAverage ? ST_FilterOperator.greaterThan : ST_FilterOperator.lessThan;
                     // The average is kept only if the condition is numeric (vt 4) and its operator
                     // matches above or below average.
@@ -106,6 +108,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.BiffRecords
                         if (cAFDOper >= 2)
                             afDoper2 = loadManager.CurrentRecordStream.ReadAF12Criteria(sheet);
                     }
+                    cAFDOperRead = cAFDOper >= 2 ? 2u : cAFDOper;
                     // Right now the min date should be greater than or equal to some value and the
                     // max date should be less than some value.
                     if (afDoper1 != null && afDoper1.vt == 4 && afDoper1.grbitSign == ST_FilterOperator.greaterThanOrEqual)
@@ -143,6 +146,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.BiffRecords
                         if (cAFDOper >= 2)
                             afDoper2 = loadManager.CurrentRecordStream.ReadAF12Criteria(sheet);
                     }
+                    cAFDOperRead = cAFDOper >= 2 ? 2u : cAFDOper;
 
                     break;
                 }
@@ -162,12 +166,12 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.BiffRecords
                     {
                         FixedValuesFilter fvf = null;
                         // With a dynamic type that yields no filter, criteria already consumed
-                        // above are counted again here, so cAFDOper covers both.
-                        if (cAFDOper != 0)
+                        // above are skipped here, so only the remaining ones are read.
+                        if (cAFDOper > cAFDOperRead)
                         {
                             if (fvf == null)
                                 fvf = new FixedValuesFilter(filterable);
-                            for (int i = 0; i < cAFDOper; i++)
+                            for (int i = (int)cAFDOperRead; i < cAFDOper; i++)
                             {
                                 Biff8RecordStream.AFDOper afdoper = loadManager.CurrentRecordStream.ReadAF12Criteria(sheet);
                                 // Error type 12 in a criterion stands for blanks, matching how
