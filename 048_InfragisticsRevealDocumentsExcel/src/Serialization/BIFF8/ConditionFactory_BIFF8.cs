@@ -261,10 +261,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8
             SetBaseProps(condition, cf);
             SetCellFormat(condition, cf);
 
-            // Text parameters are dereferenced on the next line, so a text rule read without
-            // template parameters throws here.
+            // When a text rule is read without text parameters, the operator stays Contains.
             var text = cf.TemplateParams != null ? cf.TemplateParams.TextParams : null;
-            condition.TextOperator = text.TextOperator.ToFormatConditionTextOperator();
+            if (text != null)
+                condition.TextOperator = text.TextOperator.ToFormatConditionTextOperator();
 
             string txt = null;
             // Only the first string token in the postfix list is taken as the text; with no string
