@@ -342,7 +342,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.EscherRecords 
                         this.properties[i].PropertyType == PropertyType.GroupShapeName || 
                         this.properties[i].PropertyType == PropertyType.GroupShapeDescription) {
                         // Name properties are dumped as UTF-16 with the last two bytes dropped.
-                        sb.AppendFormat("\tValue: {0}\n", Encoding.Unicode.GetString((Byte[])this.properties[i].Value, 0, ((Byte[])this.properties[i].Value).Length - 2));
+                        sb.AppendFormat("\tValue: {0}\n", Encoding.Unicode.GetString(((BinaryData)this.properties[i].Value).Buffer, 0, Math.Max(0, ((BinaryData)this.properties[i].Value).Buffer.Length - 2)));
                     }
                     else if (this.properties[i].Value is Byte[]) {
                         sb.AppendFormat("\tValue: {0}\n", BitConverter.ToString((Byte[])this.properties[i].Value));
