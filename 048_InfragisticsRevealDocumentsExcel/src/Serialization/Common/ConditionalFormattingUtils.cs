@@ -82,7 +82,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Common
                 return null;
             }
             // Null text is treated as empty.
-            string text = (condition.Text != null) ? condition.Text : string.Empty;
+            string text = ((condition.Text != null) ? condition.Text : string.Empty).Replace("\"", "\"\"");
             switch (condition.TextOperator)
             {
                 case FormatConditionTextOperator.Contains:
