@@ -69,7 +69,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
             if( txCharProps == null )
                 return;
             CT_TextFont font = DMLUtils.Read_CT_TextFont( pmgr, "http://purl.oclc.org/ooxml/drawingml/main/sym" );
-            txCharProps.Latin = font;
+            txCharProps.Sym = font;
         }
 
         public static void LoadHlinkClick( XmlPartManagerBase partManager )
@@ -130,6 +130,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
             if( lineProps == null )
                 return;
             CT_LineJoinRound lineJoin = new CT_LineJoinRound();
+            lineProps.SetProperty( ElementPropertyIds.ROUND_05, lineJoin );
             Push( pmgr, lineJoin );
         }
 
