@@ -252,8 +252,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 			if (custSplit == null)
 				return;
 			var secondPiePt = CT_UnsignedInt.Read(om, false);
-			// The list is created on the first point only, so a custom split with no secondPiePt
-			// children leaves SecondPiePt null; each later point is appended in document order.
+			// LoadCustSplit gives the split the same list the chart holds, so each point is
+			// appended to the chart's list in document order.
 			if (custSplit.SecondPiePt == null)
 				custSplit.SecondPiePt = new List<CT_UnsignedInt>();
 			custSplit.SecondPiePt.Add(secondPiePt);
