@@ -21,7 +21,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
         public static void LoadLvlpPrHelper(XmlPartManagerBase partManager, ElementPropertyIds propId)
         {
             var om = partManager as ObjectModelChartPartManager;
-            CT_TextListStyle_DML ts = Get<CT_TextListStyle_DML>(om);
+            CT_TextListStyle_DML ts = Get<CT_TextListStyle_DML>(partManager);
             // No text list style in context means this level is not loaded or stored.
             if (ts == null) { return; }
 
@@ -32,7 +32,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 
             // Pushed after the property is set so the paragraph properties become the context for
             // the child elements that are read next.
-            Push(om, pTextPara);
+            Push(partManager, pTextPara);
         }
         #endregion // LoadLvlpPrHelper
     }
