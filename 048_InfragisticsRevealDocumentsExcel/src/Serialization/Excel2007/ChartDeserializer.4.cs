@@ -684,7 +684,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 				return;
 
 			Serialization.XLSX.DML.CT_TextNoAutofit obj = new Serialization.XLSX.DML.CT_TextNoAutofit();
-			parent.SetProperty( OfficeOpenXml.Core.ElementPropertyIds.normAutofit, obj );
+			parent.SetProperty( OfficeOpenXml.Core.ElementPropertyIds.noAutofit, obj );
 
 			// CT_TextNoAutofit
 			//	XSD.
