@@ -24,7 +24,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
             // apart from an explicit zero.
             CT_Shape3D.Read(partManager, out z, out extrusionH, out contourW, out prstMaterial);
 
-            CT_Shape3D CT_Shape3D_ = new CT_Shape3D() { Z = z, ExtrusionH = extrusionH, ContourW = contourW };
+            CT_Shape3D CT_Shape3D_ = new CT_Shape3D() { Z = z, ExtrusionH = extrusionH, ContourW = contourW, PrstMaterial = prstMaterial };
             // The same shape element can sit under text body properties or under shape properties.
             // The lookup takes whichever of these two types the manager can supply, and if it
             // finds neither, the element is skipped.
@@ -337,7 +337,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
             if (host == null)
                 return;
             CT_HslColor CT_HslColor_ = CT_HslColor.Read(objectModelChartPartManager);
-            host.SetProperty(ElementPropertyIds.SrgbClr, CT_HslColor_);
+            host.SetProperty(ElementPropertyIds.HslClr, CT_HslColor_);
             Push(objectModelChartPartManager, CT_HslColor_);
         }
 
