@@ -68,9 +68,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 				return;
 
 			var value = DML.CT_PresetColor.Read( objectModelPartManager );
-			// Unlike the scheme color, the preset color is not pushed here, so any transform
-			// elements nested inside it look up their parent without this value on the stack.
+			// Like the scheme color, the preset color is pushed here, so any transform
+			// elements nested inside it find this value as their parent.
 			propSetter.SetProperty( TElementType.PrstClrColor, value );
+			Push( objectModelPartManager, value );
 			return;
 		}
 
