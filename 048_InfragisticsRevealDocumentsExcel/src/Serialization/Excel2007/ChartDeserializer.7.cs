@@ -168,7 +168,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 			{
 				Val = val
 			};
-			properties.SetProperty(ElementPropertyIds.BuSzTx, obj);
+			properties.SetProperty(ElementPropertyIds.BuSzPct, obj);
 		}
 
 		#endregion BuSzPct
