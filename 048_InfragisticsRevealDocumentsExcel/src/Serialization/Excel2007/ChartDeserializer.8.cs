@@ -139,7 +139,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
             {
                 Rad = val
             };
-            cont.SetProperty( ElementPropertyIds.EffectRef, el );
+            cont.SetProperty( ElementPropertyIds.AlphaOutset_CT_AlphaOutsetEffect, el );
         }
 
         #endregion ReadOffset
