@@ -252,7 +252,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007 {
 
 			// The tint model is not pushed, because transforms here have no children handled by
 			// these loaders.
-			Infragistics.Reveal.Documents.OfficeOpenXml.Core.CT_PositiveFixedPercentage model = new Infragistics.Reveal.Documents.OfficeOpenXml.Core.CT_PositiveFixedPercentage();
+			Infragistics.Reveal.Documents.OfficeOpenXml.Core.CT_PositiveFixedPercentage model = Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.DMLUtils.Read_CT_PositiveFixedPercentage(om);
 			ISupportSetProperty specificOwner = Infragistics.Reveal.Documents.Excel.Serialization.XLSX.SerializationUtils.GetISupportSetPropertyImpl(om, propOwners, false); // skipUnsupported == false - throw if owner is not found...
 			// The property id selects which member of the owner receives the value. The same id is
 			// used for every one of the six colour owners.
@@ -276,7 +276,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007 {
 };
 			Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartManagers.ObjectModelChartExPartManager om = partManager as Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartManagers.ObjectModelChartExPartManager;
 
-			Infragistics.Reveal.Documents.OfficeOpenXml.Core.CT_PositiveFixedPercentage model = new Infragistics.Reveal.Documents.OfficeOpenXml.Core.CT_PositiveFixedPercentage();
+			Infragistics.Reveal.Documents.OfficeOpenXml.Core.CT_PositiveFixedPercentage model = Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.DMLUtils.Read_CT_PositiveFixedPercentage(om);
 			ISupportSetProperty specificOwner = Infragistics.Reveal.Documents.Excel.Serialization.XLSX.SerializationUtils.GetISupportSetPropertyImpl(om, propOwners, false); // skipUnsupported == false - throw if owner is not found...
 			if (null != specificOwner) {
 				specificOwner.SetProperty((ElementPropertyIds)1459, model);
