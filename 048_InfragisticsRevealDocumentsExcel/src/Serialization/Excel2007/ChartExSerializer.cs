@@ -976,9 +976,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
                 result.Align = tuple.Item2;
             }
             result.Overlay = igLegend.Overlay;
-            // Shape properties are written only when the legend has a fill; a legend with a border
-            // but no fill loses its border.
-            if (igLegend.Fill != null)
+            // Shape properties are written only when the legend has a fill or a border.
+            if (igLegend.Fill != null || igLegend.Border != null)
                 result.SpPr = ChartSerializer.To_CT_ShapeProperties_DML(sheet, igLegend.Fill, igLegend.Border, null);
             if (igLegend.ShouldSerializeFont())
             {
