@@ -819,10 +819,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 				foreach ( var t in instance.Trendline )
 					t.Save( partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/chart/trendline" ) ;
 
-			// Only the first error-bar entry is written, so a bubble series carries at most one
-			// errBars element in the output even when the list holds more.
-			if ( instance.ErrBars != null && instance.ErrBars.Count > 0 )
-				instance.ErrBars[ 0 ].Save( partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/chart/errBars" ) ;
+			// A null error-bar list writes nothing; each error-bar entry in the list is written as
+			// its own errBars element.
+			if ( instance.ErrBars != null )
+				foreach ( var eb in instance.ErrBars )
+					eb.Save( partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/chart/errBars" ) ;
 
 			if ( instance.XVal != null )
 				instance.XVal.Save( partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/chart/xVal" ) ;
