@@ -137,9 +137,9 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 			// primary
 			if (minLength == null || maxLength == null || minLength == default_minLength && maxLength == default_maxLength)
 			{
-				// The lifted comparison is false when either extended length is null. So the
-				// extended lengths are used only when both are present and equal exactly 0 and
-				// 100. Other extended values, such as 20/80, never reach the result.
+				// The lifted comparison is false when either extended length is null. So this
+				// branch applies only when both extended lengths are present and equal exactly 0
+				// and 100. Other extended values, such as 20/80, are taken in the else branch.
 				if (x14_minLength == DefaultMinLengthX14 && x14_maxLength == DefaultMaxLengthX14)
 				{
 					// Primary lengths are absent or equal to 10/90, and the extension holds its
@@ -149,10 +149,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 				}
 				else
 				{
-					// One missing primary length is filled on its own. For example, minLength 25
-					// with maxLength omitted resolves to 25/90.
-					resolvedDataBar.MinLength = minLength ?? default_minLength;
-					resolvedDataBar.MaxLength = maxLength ?? default_maxLength;
+					// An extended length wins when present. Otherwise one missing primary length is
+					// filled on its own. For example, minLength 25 with maxLength omitted and no
+					// extension resolves to 25/90.
+					resolvedDataBar.MinLength = x14_minLength ?? minLength ?? default_minLength;
+					resolvedDataBar.MaxLength = x14_maxLength ?? maxLength ?? default_maxLength;
 				}
 			}
 			else
