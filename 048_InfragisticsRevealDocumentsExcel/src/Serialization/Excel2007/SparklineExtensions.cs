@@ -124,7 +124,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 				if ( !string.IsNullOrEmpty(text) )
 				{
 					sqref = text;
-					draedWorksheetRegion = ws.GetRegion(sqref, ws.CellReferenceMode);
+					draedWorksheetRegion = ws.GetRegion(sqref, CellReferenceMode.A1);
 					break;
 				}
 			}
