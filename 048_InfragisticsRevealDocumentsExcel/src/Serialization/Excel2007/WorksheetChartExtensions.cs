@@ -1070,9 +1070,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 				if ( ctData.StrDim != null )
 				{
 					NamedReference reference = null;
-					// formula keeps the string-dimension reference. If the numeric or color
-					// dimension below has no resolvable reference, that earlier formula is reused
-					// for the values.
+					// formula keeps the string-dimension reference. The numeric or color
+					// dimension below resolves its own reference and does not reuse this one.
 					if ( ctData.StrDim.F != null && chartSpace.NamedReferences.TryGetValue( ctData.StrDim.F.Value, out reference ) )
 					{
 						formula = reference.FormulaInternal;
@@ -1082,6 +1081,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 
 				if ( ctData.NumDim != null )
 				{
+					formula = null;
 					NamedReference reference = null;
 					if ( ctData.NumDim.F != null && chartSpace.NamedReferences.TryGetValue( ctData.NumDim.F.Value, out reference ) )
 					{
@@ -1092,6 +1092,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 				}
 				else if ( ctData.StrDimColor != null )
 				{
+					formula = null;
 					NamedReference reference = null;
 					if ( ctData.StrDimColor.F != null && chartSpace.NamedReferences.TryGetValue( ctData.StrDimColor.F.Value, out reference ) )
 					{
