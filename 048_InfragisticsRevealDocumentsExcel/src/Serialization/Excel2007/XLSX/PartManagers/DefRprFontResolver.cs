@@ -27,9 +27,14 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartM
 				return;
 
 			// The default font is built lazily on the first call and reused after that. If defRPr
-			// is null, CreateFont returns null and the reads of _font below throw.
+			// is null, CreateFont returns null and only the built-in defaults apply.
 			if (_font == null)
 				_font = CreateFont(_defRPr, _workbook);
+			if (_font == null)
+			{
+				UltimateFontDefaultsResolver.Instance.ResolveDefaults(font);
+				return;
+			}
 
 			if (font.Bold == ExcelDefaultableBoolean.Default)
 				font.Bold = _font.Bold;
