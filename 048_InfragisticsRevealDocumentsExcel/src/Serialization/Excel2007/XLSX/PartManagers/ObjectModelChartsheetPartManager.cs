@@ -515,7 +515,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartM
 			this.SaveSheetProtectionElement();
 			this.SaveCustomSheetViewsElement();
 			ObjectModelWorksheetPartManager.SavePageMarginsElement(this, printOptions);
-			ObjectModelWorksheetPartManager.SavePageSetupElement(this, printOptions);
+			this.SavePageSetupElement(printOptions);
 			ObjectModelWorksheetPartManager.SaveHeaderFooterElement(this, printOptions);
 			ObjectModelWorksheetPartManager.SaveDrawingElement(this, relationships.DrawingRelationshipId);
 			ObjectModelWorksheetPartManager.SaveLegacyDrawingElement(this, relationships.LegacyDrawingRelationshipId);
