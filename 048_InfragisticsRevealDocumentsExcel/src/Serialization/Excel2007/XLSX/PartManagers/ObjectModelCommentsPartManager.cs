@@ -57,8 +57,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartM
             List<string> authors = new List<string>();
             // Authors are kept sorted and distinct through BinarySearch. When the search misses,
             // the complement of the result is the insertion point, for example ~(-3) = 2. Because
-            // the list is sorted, each stored index is the author's position in the authors
-            // element that is written out.
+            // later insertions can shift positions, each comment's author index is looked up again
+            // in the final sorted list when the comment is written out.
             foreach (WorksheetCellComment comment in cache.CommentShapes)
             {
                 int authorIndex = authors.BinarySearch(comment.Author);
@@ -101,7 +101,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartM
                 //<comment>
                 NamespaceDefinitions.SpreadsheetMLMain.WriteCommentElement(this,
                     CellAddress.GetCellReferenceString(cell.RowIndex, cell.ColumnIndex, saveManager.Workbook.CurrentFormat, true, true, -1, -1, false, CellReferenceMode.A1),
-                    data.AuthorId);
+                    (uint)authors.BinarySearch(data.Comment.Author));
 
                 //<text>
                 ObjectModelCommonPartHelpers.SaveFormattedStringElement(this, saveManager, data.Comment.Text.Element, NamespaceDefinitions.SpreadsheetMLMain.WriteTextElement);
