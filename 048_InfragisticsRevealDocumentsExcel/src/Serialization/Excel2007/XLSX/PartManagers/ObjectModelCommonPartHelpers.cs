@@ -310,6 +310,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartM
             namedReference.Name = name;
             namedReference.IsFunction = function == true;
             namedReference.Comment = comment;
+            namedReference.IsBuiltIn = isBuiltIn;
 
 			// Preprocess the load formula for any potentially bad external reference syntax. This
 			// should appear at most only once per file as the new syntax now guarantees it won't
