@@ -431,8 +431,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartM
 			uint rowIndex;
 			SpreadsheetMLMain.ReadRowElement(partManager, out rowIndex);
 
-			// Row numbers are passed through as read, without the -1 that the save side adds.
-			partManager.ContextStack.Push(worksheetReference.GetRowValues((int)rowIndex));
+			// Row numbers in the file are 1-based, so 1 is taken off to undo the +1 the save side adds.
+			partManager.ContextStack.Push(worksheetReference.GetRowValues((int)rowIndex - 1));
 		}
 
 		#endregion // LoadRowElement
