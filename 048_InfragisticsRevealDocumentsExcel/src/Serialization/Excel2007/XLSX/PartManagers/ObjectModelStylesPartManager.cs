@@ -221,13 +221,12 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartM
             }
             else
             {
-                // If the first border read into the shared list is not a dxf border, it is
-                // replaced by an all-None default and its own sides are not kept. The element is
-                // still pushed below, so its side elements update an object nothing holds.
+                // If the first border read into the shared list is not a dxf border, its sides
+                // start as None and its own side elements, read after it is pushed below, update it.
                 if (excelDocumentManager.LoadManager.Borders.Count == 0)
                 {
-                    // Having no borders isn't valid Excel, so we'll create a default border.
-                    BorderInfo defaultBorderInfo = new BorderInfo();
+                    // Having no borders isn't valid Excel, so the first border starts from a default.
+                    BorderInfo defaultBorderInfo = borderInfo;
                     defaultBorderInfo.Bottom.BorderStyle = CellBorderLineStyle.None;
                     defaultBorderInfo.Diagonal.BorderStyle = CellBorderLineStyle.None;
                     defaultBorderInfo.Left.BorderStyle = CellBorderLineStyle.None;
