@@ -589,7 +589,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization
           {
             foreach ( var cf in condFmt.Cfs )
             {
-              var resolvedType = Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.ConditionFactory_BIFF8.GetFormatConditionType( cf.Type, cf.CommonProps.Template );
+              var resolvedType = Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.ConditionFactory_BIFF8.GetFormatConditionType( cf.Type, cf.CommonProps == null ? null : cf.CommonProps.Template );
               var cond = Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.ConditionFactory_BIFF8.Create( resolvedType, condFmt, cf, worksheet );
               var priority = cf.CommonProps == null ? ( cf.NonCf12 == null ? 0 : cf.NonCf12.CommonProps.Priority ) : cf.CommonProps.Priority;
               if ( cond != null )
