@@ -270,14 +270,14 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.ChartStyle
             }
             if (formatScheme != null && this.EffectRef != null && this.EffectRef.Idx > 0U)
             {
-                // Effect and line indexes are used as given to index into their lists, with no
-                // adjustment like the one applied to fills.
-                index = (int)this.EffectRef.Idx;
+                // Effect and line indexes are one-based, so one is subtracted before indexing into
+                // their lists.
+                index = (int)this.EffectRef.Idx - 1;
                 this.Effect = formatScheme.EffectStyleLst.EffectStyle[index];
             }
             if (formatScheme != null && this.LnRef != null && this.LnRef.Idx > 0U)
             {
-                index = (int)this.LnRef.Idx;
+                index = (int)this.LnRef.Idx - 1;
                 this.LineProperties = formatScheme.LnStyleLst.Ln[index];
             }
             // Fonts are resolved even when the theme has no format scheme. A font index other than
