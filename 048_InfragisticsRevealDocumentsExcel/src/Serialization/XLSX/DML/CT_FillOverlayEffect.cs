@@ -149,6 +149,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
 			if (blipFill != null)
 				blipFill.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/blipFill");
 
+			var solidFill = this.Group.SolidFill;
+			if (solidFill != null)
+				solidFill.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/solidFill");
+
 			CT_GradientFillProperties gradFill = this.Group.GradFill;
 			if (gradFill != null)
 				gradFill.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/gradFill");
