@@ -77,7 +77,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML {
         }
         /// <summary>
         /// Single fonts replace any earlier value. Supplemental font children are appended to Font,
-        /// which must already be assigned. Unknown ids are ignored.
+        /// which is created if not yet assigned. Unknown ids are ignored.
         /// </summary>
         public void SetProperty(Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds propId, object value)
         {
@@ -89,6 +89,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML {
                     this.Ea =  value as Infragistics.Reveal.Documents.OfficeOpenXml.Core.CT_TextFont ;
                     return ;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.font :
+                    if (this.Font == null)
+                        this.Font = new System.Collections.Generic.List<CT_SupplementalFont>();
                     this.Font.Add( value as CT_SupplementalFont );
                     return ;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.extLst :
