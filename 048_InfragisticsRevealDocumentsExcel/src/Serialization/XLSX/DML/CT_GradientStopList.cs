@@ -15,7 +15,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
         #region Member Variables
 
         /// <summary>
-        /// Never created by the constructor, so it stays null until it is assigned directly or
+        /// Created empty by the constructor, and replaced when it is assigned directly or
         /// through the implicit conversion.
         /// </summary>
         private List<CT_GradientStop> gsField;
@@ -29,6 +29,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
         /// </summary>
         public CT_GradientStopList()
         {
+            this.gsField = new List<CT_GradientStop>();
         }
         #endregion //Constructor
 
@@ -65,7 +66,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
             switch (propId)
             {
                 case ElementPropertyIds.Gs:            // Gs_CT_GradientStop
-                    // Throws NullReferenceException if Gs has not been assigned first. A value
+                    // Throws NullReferenceException if Gs has been set to null. A value
                     // that is not a CT_GradientStop is added as a null entry, and document order
                     // of the stops is kept.
                     this.Gs.Add(value as CT_GradientStop);
