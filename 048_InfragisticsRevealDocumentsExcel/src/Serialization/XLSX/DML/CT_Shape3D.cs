@@ -78,9 +78,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
         }
 
         /// <summary>
-        /// Only ExtrusionH, ContourW and Z are copied onto the result. The parsed prstMaterial is
-        /// not assigned, so PrstMaterial stays null on objects built here even when the attribute
-        /// was present.
+        /// ExtrusionH, ContourW, Z and PrstMaterial are copied onto the result.
         /// </summary>
         internal static Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.CT_Shape3D Read(Infragistics.Reveal.Documents.OfficeOpenXml.Core.PartManagers.XmlPartManagerBase partManager)
         {
@@ -93,6 +91,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
             ret.ExtrusionH = extrusionH;
             ret.ContourW = contourW;
             ret.Z = z;
+            ret.PrstMaterial = prstMaterial;
             return ret;
         }
         /// <summary>
