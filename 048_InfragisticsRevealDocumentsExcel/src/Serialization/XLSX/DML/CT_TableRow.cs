@@ -143,9 +143,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
         {
             switch (propId)
             {
-                // Tc.Add throws NullReferenceException if Tc was never assigned a list. A value
+                // Tc is created on the first cell if it was never assigned a list. A value
                 // that is not a CT_TableCell is added as null through the "as" cast.
                 case ElementPropertyIds.Table_TableCell:
+                    if (Tc == null)
+                        Tc = new List<CT_TableCell>();
                     Tc.Add(value as CT_TableCell);
                     break;
                 case ElementPropertyIds.Table_TableRow_Extensions:
