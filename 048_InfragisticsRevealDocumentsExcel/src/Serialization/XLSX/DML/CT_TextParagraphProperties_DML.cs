@@ -304,20 +304,6 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
 			if (SpcAft != null)
 				SpcAft.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/spcAft");
 
-			if (TabLst != null)
-				foreach (CT_TextTabStop tabStop in TabLst)
-					tabStop.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/tabLst");
-			
-			// The base class types DefRPr more loosely; only the DML subtype can save, so any
-			// other run-properties object is skipped.
-			var rPr = this.DefRPr as CT_TextCharacterProperties_DML;
-
-			if ( rPr != null )
-				rPr.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/defRPr");
-
-			if ( ExtLst != null )
-				ExtLst.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/extLst");
-
 			// Groups are saved with no element name, as each group writes its own chosen child; an
 			// empty group is expected to write nothing.
 			if ( Group1 != null )
@@ -331,6 +317,24 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
 
 			if (Group4 != null)
 				Group4.Save(partManager, saveManager, writer, null);
+
+			if (TabLst != null)
+			{
+				writer.WriteStartElement("http://purl.oclc.org/ooxml/drawingml/main/tabLst", "a");
+				foreach (CT_TextTabStop tabStop in TabLst)
+					tabStop.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/tab");
+				writer.WriteEndElement();
+			}
+			
+			// The base class types DefRPr more loosely; only the DML subtype can save, so any
+			// other run-properties object is skipped.
+			var rPr = this.DefRPr as CT_TextCharacterProperties_DML;
+
+			if ( rPr != null )
+				rPr.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/defRPr");
+
+			if ( ExtLst != null )
+				ExtLst.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/extLst");
 			
 			writer.WriteEndElement();
 		}
