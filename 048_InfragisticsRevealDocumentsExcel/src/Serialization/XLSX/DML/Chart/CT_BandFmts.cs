@@ -41,6 +41,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
             switch (propId)
             {
                 case ElementPropertyIds.bandFmt:
+                    if (this.BandFmt == null)
+                        this.BandFmt = new System.Collections.Generic.List<CT_BandFmt>();
                     this.BandFmt.Add(value as CT_BandFmt);
                     break;
             }
