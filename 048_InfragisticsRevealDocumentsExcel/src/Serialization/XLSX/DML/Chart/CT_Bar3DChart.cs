@@ -111,8 +111,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 					this.Shape = value as CT_Shape_Chart;
 					break;
 				case ElementPropertyIds.axId:
-					// AxId has no initializer here, so this line needs the list to exist before
-					// the first axis id arrives.
+					// AxId has no initializer here, so the list is created when the first axis id
+					// arrives.
+					if (this.AxId == null)
+						this.AxId = new List<CT_UnsignedInt>();
 					this.AxId.Add(value as CT_UnsignedInt);
 					break;
 				case ElementPropertyIds.extLst:
@@ -253,8 +255,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 						}
 						break;
 					}
-					// Standard grouping with no shape maps to the 100 percent stacked types.
-					return bIsColumn ? ChartType.Column3DStacked100 : ChartType.Bar3DStacked100;
+					// Standard grouping with no shape maps to the box types.
+					return bIsColumn ? ChartType.Column3D : ChartType.Bar3DStacked;
 
 			}
 			// Fallback for any grouping or shape not returned above.
