@@ -14,6 +14,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart {
 		private System.Collections.Generic.List<CT_Extension> extLstField;
 		private EG_BarChartShared _group;
 		public CT_BarChart() {
+			this.serLinesField = new System.Collections.Generic.List<CT_ChartLines>();
+			this.axIdField = new System.Collections.Generic.List<CT_UnsignedInt>();
 			
 		}
 		#endregion
@@ -131,10 +133,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart {
 				case ST_BarGrouping.percentStacked:
 					if (isVertical)
 						return Infragistics.Reveal.Documents.Excel.Charts.ChartType.ColumnStacked100; else return Infragistics.Reveal.Documents.Excel.Charts.ChartType.BarStacked100;
-				// Standard grouping, or any grouping not listed above, maps to BarStacked whatever
-				// the direction.
+				// Standard grouping, or any grouping not listed above, maps to clustered in the
+				// chart's direction.
 				default:
-					return Infragistics.Reveal.Documents.Excel.Charts.ChartType.BarStacked;
+					if (isVertical)
+						return Infragistics.Reveal.Documents.Excel.Charts.ChartType.ColumnClustered; else return Infragistics.Reveal.Documents.Excel.Charts.ChartType.BarClustered;
 			}
 		}
 		Infragistics.Reveal.Documents.Excel.Charts.SeriesType IChart.SeriesType { get { return Infragistics.Reveal.Documents.Excel.Charts.SeriesType.Bar; } }
