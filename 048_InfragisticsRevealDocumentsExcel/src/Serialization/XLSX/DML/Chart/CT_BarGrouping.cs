@@ -42,8 +42,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 
 		#region Defaults
 		/// <summary>
-		/// Read does not use this value; a missing attribute reads as percentStacked, not
-		/// clustered.
+		/// Read uses this value when the attribute is missing or cannot be parsed.
 		/// </summary>
 		internal const ST_BarGrouping DefaultVal = ST_BarGrouping.clustered;
 		#endregion
@@ -53,7 +52,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 		internal static void Read(OX.XmlPartManagerBase partManager, out ST_BarGrouping val)
 		{
 			// Applies when the element has no val attribute.
-			val = ST_BarGrouping.percentStacked; // default
+			val = DefaultVal; // default
 
 			foreach (s.AttributeValue attr in partManager.XmlReadManager.CurrentElementAttributes)
 			{
@@ -72,8 +71,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 
 
 		case "val":
-					// An unparsable value also falls back to percentStacked.
-					val = NM.XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_BarGrouping>(attr.Value, ST_BarGrouping.percentStacked);
+					// An unparsable value also falls back to the default.
+					val = NM.XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_BarGrouping>(attr.Value, DefaultVal);
 			break;
 	}
 			}
