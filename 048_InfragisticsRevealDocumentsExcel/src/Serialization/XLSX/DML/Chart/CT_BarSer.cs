@@ -126,14 +126,16 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart {
 					this.PictureOptions = value as CT_PictureOptions;
 					break;
 				case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.Chart__DPt:
-					// DPt, Trendline and their lists are never created by this class, so these Add
-					// calls need the list to have been assigned before reading reaches them.
+					// The DPt and Trendline lists are created here when the first item of each
+					// is read.
+					if (this.DPt == null) this.DPt = new System.Collections.Generic.List<CT_DPt>();
 					this.DPt.Add(value as CT_DPt);
 					break;
 				case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.Chart_DLbls_bubble3dseries_focus:
 					this.DLbls = value as CT_DLbls;
 					break;
 				case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.Chart__Trendline:
+					if (this.Trendline == null) this.Trendline = new System.Collections.Generic.List<CT_Trendline>();
 					this.Trendline.Add(value as CT_Trendline);
 					break;
 				case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.Chart_ErrBars_bubble3dseries_focus:
