@@ -52,6 +52,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                     this.VaryColors = value as CT_Boolean;
                     break;
                 case ElementPropertyIds.ser:
+                    if (this.Ser == null)
+                        this.Ser = new List<CT_BubbleSer>();
                     this.Ser.Add(value as CT_BubbleSer);
                     break;
                 case ElementPropertyIds.dLbls:
@@ -70,6 +72,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                     this.SizeRepresents = value as CT_SizeRepresents;
                     break;
                 case ElementPropertyIds.axId:
+                    if (this.AxId == null)
+                        this.AxId = new List<CT_UnsignedInt>();
                     this.AxId.Add(value as CT_UnsignedInt);
                     break;
                 case ElementPropertyIds.extLst:
