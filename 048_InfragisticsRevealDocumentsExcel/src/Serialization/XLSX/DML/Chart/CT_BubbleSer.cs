@@ -272,10 +272,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 				case ElementPropertyIds.Unknown848: this.InvertIfNegative = value as CT_Boolean; break;
 				// Data points, trendlines and error bars can each occur more than once, so they
 				// are appended in document order rather than replaced.
-				case ElementPropertyIds.Unknown408: this.DPt.Add(value as CT_DPt); break;
+				case ElementPropertyIds.Unknown408: if (this.DPt == null) this.DPt = new List<CT_DPt>(); this.DPt.Add(value as CT_DPt); break;
 				case ElementPropertyIds.Unknown406: this.DLbls = value as CT_DLbls; break;
-				case ElementPropertyIds.Unknown1767: this.Trendline.Add(value as CT_Trendline); break;
-				case ElementPropertyIds.Unknown590: this.ErrBars.Add(value as CT_ErrBars); break;
+				case ElementPropertyIds.Unknown1767: if (this.Trendline == null) this.Trendline = new List<CT_Trendline>(); this.Trendline.Add(value as CT_Trendline); break;
+				case ElementPropertyIds.Unknown590: if (this.ErrBars == null) this.ErrBars = new List<CT_ErrBars>(); this.ErrBars.Add(value as CT_ErrBars); break;
 				case ElementPropertyIds.Unknown1890: this.XVal = value as CT_AxDataSource; break;
 				case ElementPropertyIds.Unknown1898: this.YVal = value as CT_NumDataSource; break;
 				case ElementPropertyIds.Unknown186: this.BubbleSize = value as CT_NumDataSource; break;
