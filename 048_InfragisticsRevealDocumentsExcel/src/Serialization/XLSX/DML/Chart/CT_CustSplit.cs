@@ -19,6 +19,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
         
         public CT_CustSplit()
         {
+            this.secondPiePtField = new System.Collections.Generic.List<CT_UnsignedInt>();
         }
         
         public System.Collections.Generic.List<CT_UnsignedInt> SecondPiePt
