@@ -54,11 +54,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 
 		/// <summary>
 		/// Gives the val attribute of the current element as a layout mode enum. A missing
-		/// attribute yields edge.
+		/// attribute yields the default value.
 		/// </summary>
 		internal static void Read(XmlPartManagerBase partManager, out ST_LayoutMode val)
 		{
-			val = ST_LayoutMode.edge;
+			val = DefaultVal;
 
 			foreach (AttributeValue attr in partManager.XmlReadManager.CurrentElementAttributes)
 			{
@@ -68,9 +68,9 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 				{
 						// Attributes
 					case @"val":
-						// An unrecognised mode string falls back to edge, the same value used when
+						// An unrecognised mode string falls back to the default, the same value used when
 						// the attribute is absent.
-						val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_LayoutMode>(attr.Value, ST_LayoutMode.edge);
+						val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_LayoutMode>(attr.Value, DefaultVal);
 						break;
 				}
 			}	// foreach ()
