@@ -54,11 +54,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 
 		/// <summary>
 		/// Gives the val attribute of the current element as a layout target enum. A missing
-		/// attribute yields inner.
+		/// attribute yields the default, outer.
 		/// </summary>
 		internal static void Read(XmlPartManagerBase partManager, out ST_LayoutTarget val)
 		{
-			val = ST_LayoutTarget.inner;
+			val = DefaultVal;
 
 			foreach (AttributeValue attr in partManager.XmlReadManager.CurrentElementAttributes)
 			{
@@ -68,9 +68,9 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 				{
 						// Attributes
 					case @"val":
-						// An unrecognised target string falls back to inner, the same value used
+						// An unrecognised target string falls back to the default, the same value used
 						// when the attribute is absent.
-						val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_LayoutTarget>(attr.Value, ST_LayoutTarget.inner);
+						val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_LayoutTarget>(attr.Value, DefaultVal);
 						break;
 				}
 			}	// foreach ()
