@@ -54,11 +54,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 
 		/// <summary>
 		/// Gives the val attribute of the current element as a legend position enum. A missing
-		/// attribute yields b.
+		/// attribute yields r.
 		/// </summary>
 		internal static void Read(XmlPartManagerBase partManager, out ST_LegendPos val)
 		{
-			val = ST_LegendPos.b;
+			val = DefaultVal;
 
 			foreach (AttributeValue attr in partManager.XmlReadManager.CurrentElementAttributes)
 			{
@@ -68,9 +68,9 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 				{
 						// Attributes
 					case @"val":
-						// An unrecognised position string falls back to b, the same as an absent
+						// An unrecognised position string falls back to r, the same as an absent
 						// attribute.
-						val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_LegendPos>(attr.Value, ST_LegendPos.b);
+						val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_LegendPos>(attr.Value, DefaultVal);
 						break;
 				}
 			}	// foreach ()
