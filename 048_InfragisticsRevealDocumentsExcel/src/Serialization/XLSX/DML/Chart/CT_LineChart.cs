@@ -143,6 +143,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                     break;
                 
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.AxId:
+                    if (this.AxId == null)
+                        this.AxId = new System.Collections.Generic.List<CT_UnsignedInt>();
                     this.AxId.Add(value as CT_UnsignedInt);
                     break;
                 
