@@ -178,6 +178,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                     break;
 
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.DPt:
+                    if (this.DPt == null)
+                        this.DPt = new System.Collections.Generic.List<CT_DPt>();
                     this.DPt.Add(value as CT_DPt);
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.DLbls:
@@ -185,6 +187,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                     break;
 
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.Trendline:
+                    if (this.Trendline == null)
+                        this.Trendline = new System.Collections.Generic.List<CT_Trendline>();
                     this.Trendline.Add(value as CT_Trendline);
                     break;
 
