@@ -43,6 +43,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
             switch (propId)
             {
                 case ElementPropertyIds.pt:
+                    if (this.Pt == null)
+                        this.Pt = new System.Collections.Generic.List<CT_StrVal>();
                     this.Pt.Add(value as CT_StrVal);
                     break;
             }
