@@ -184,8 +184,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 					this.SecondPieSize = value as CT_SecondPieSize;
 					break;
 				case ElementPropertyIds.serLines:
-					// SerLines has no initializer here, so the list must exist before the first
+					// SerLines has no initializer here, so the list is created when the first
 					// series line arrives.
+					if (this.SerLines == null)
+						this.SerLines = new List<CT_ChartLines>();
 					this.SerLines.Add(value as CT_ChartLines);
 					break;
 				case ElementPropertyIds.extLst:
