@@ -108,8 +108,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 					this.Explosion = value as CT_UnsignedInt;
 					break;
 				case ElementPropertyIds.dPt:
-					// DPt has no initializer here, so the list must exist before the first data
+					// DPt has no initializer here, so the list is created when the first data
 					// point arrives.
+					if (this.DPt == null)
+						this.DPt = new List<CT_DPt>();
 					this.DPt.Add(value as CT_DPt);
 					break;
 				case ElementPropertyIds.dLbls:
