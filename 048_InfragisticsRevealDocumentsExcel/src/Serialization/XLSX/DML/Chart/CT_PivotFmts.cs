@@ -19,6 +19,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
         
         public CT_PivotFmts()
         {
+            this.pivotFmtField = new System.Collections.Generic.List<CT_PivotFmt>();
         }
         
         public System.Collections.Generic.List<CT_PivotFmt> PivotFmt
