@@ -121,15 +121,18 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.VaryColors:
                     this.VaryColors = value as CT_Boolean;
                     break;
-                // Ser and AxId must already be assigned, because these calls add to them without
-                // creating the lists.
+                // Ser and AxId are created on first use when they have not been assigned yet.
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.Ser:
+                    if (this.Ser == null)
+                        this.Ser = new System.Collections.Generic.List<CT_RadarSer>();
                     this.Ser.Add(value as CT_RadarSer);
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.DLbls:
                     this.DLbls = value as CT_DLbls;
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.AxId:
+                    if (this.AxId == null)
+                        this.AxId = new System.Collections.Generic.List<CT_UnsignedInt>();
                     this.AxId.Add(value as CT_UnsignedInt);
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.ExtLst:
