@@ -33,6 +33,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
         [SuppressMessage("Microsoft.Usage", "CA2214:DoNotCallOverridableMethodsInConstructors")]
         public CT_ScatterChart()
         {
+            this.serField = new System.Collections.Generic.List<CT_ScatterSer>();
+            this.axIdField = new System.Collections.Generic.List<CT_UnsignedInt>();
         }
 
         public CT_ScatterStyle ScatterStyle
@@ -122,8 +124,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                     this.VaryColors = value as CT_Boolean;
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.Ser:
-                    // Ser and AxId must already be assigned, because these calls add to them
-                    // without creating the lists.
+                    // Ser and AxId are created by the constructor, so these calls can add to
+                    // them directly.
                     this.Ser.Add(value as CT_ScatterSer);
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.DLbls:
