@@ -20,8 +20,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
         private CT_Marker_Chart markerField;
 
         /// <summary>
-        /// The list fields are never created here, so whoever builds this object must assign DPt,
-        /// Trendline and ErrBars before SetProperty adds to them.
+        /// The list fields are never created here; SetProperty creates DPt, Trendline and ErrBars
+        /// when their first entry arrives, unless whoever builds this object assigned them already.
         /// </summary>
         private System.Collections.Generic.List<CT_DPt> dPtField;
 
@@ -140,15 +140,18 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                     this.Marker = value as CT_Marker_Chart;
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.DPt:
+                    if (this.DPt == null) this.DPt = new System.Collections.Generic.List<CT_DPt>();
                     this.DPt.Add(value as CT_DPt);
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.DLbls:
                     this.DLbls = value as CT_DLbls;
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.Trendline:
+                    if (this.Trendline == null) this.Trendline = new System.Collections.Generic.List<CT_Trendline>();
                     this.Trendline.Add(value as CT_Trendline);
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.ErrBars:
+                    if (this.ErrBars == null) this.ErrBars = new System.Collections.Generic.List<CT_ErrBars>();
                     this.ErrBars.Add(value as CT_ErrBars);
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.XVal:
