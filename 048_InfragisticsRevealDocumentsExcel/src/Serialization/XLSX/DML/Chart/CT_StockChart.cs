@@ -34,6 +34,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 
 	    public CT_StockChart()
 	    {
+	        this.serField = new System.Collections.Generic.List<CT_LineSer>();
+	        this.axIdField = new System.Collections.Generic.List<CT_UnsignedInt>();
 	    }
 	    
 		public System.Collections.Generic.List<CT_LineSer> Ser
