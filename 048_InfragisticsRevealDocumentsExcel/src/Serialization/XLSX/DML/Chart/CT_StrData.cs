@@ -73,6 +73,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 					break;
 
 				case ElementPropertyIds.pt:
+					if (this.Pt == null)
+						this.Pt = new List<CT_StrVal>();
 					this.Pt.Add(value as CT_StrVal);
 					break;
 
