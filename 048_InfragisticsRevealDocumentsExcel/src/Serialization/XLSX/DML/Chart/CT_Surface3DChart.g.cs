@@ -18,7 +18,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
     internal class CT_Surface3DChart : ISupportSetProperty, IChart, IChart3D
     {
         /// <remarks/>
-        public List<CT_UnsignedInt> AxId { get; set; }
+        public List<CT_UnsignedInt> AxId { get; set; } = new List<CT_UnsignedInt>();
 
         /// <remarks/>
         public List<CT_Extension> ExtLst { get; set; }
