@@ -11,7 +11,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
   internal class CT_ErrValType
   {
     /// <summary>
-    /// DefaultVal is fixedVal, but Read falls back to cust. The two differ.
+    /// DefaultVal is fixedVal, and Read falls back to it.
     /// </summary>
     internal const ST_ErrValType DefaultVal = ST_ErrValType.fixedVal;
     private ST_ErrValType valField;
@@ -30,15 +30,15 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 
     internal static void Read(XmlPartManagerBase partManager, out ST_ErrValType val)
     {
-      // A missing or unparsable val gives cust, not DefaultVal.
-      val = ST_ErrValType.cust;
+      // A missing or unparsable val gives DefaultVal.
+      val = CT_ErrValType.DefaultVal;
       foreach (AttributeValue attributeValue in partManager.XmlReadManager.CurrentElementAttributes)
       {
         QualifiedNameInfo attributeName = attributeValue.AttributeName;
         switch (attributeName.GetStrictQualifiedName(((PartManagerBase) partManager).DocumentManager))
         {
           case "val":
-            val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_ErrValType>(attributeValue.Value, ST_ErrValType.cust);
+            val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_ErrValType>(attributeValue.Value, CT_ErrValType.DefaultVal);
             break;
         }
       }
