@@ -11,7 +11,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
   internal class CT_TrendlineType
   {
     /// <summary>
-    /// DefaultVal is linear, while Read falls back to exp. Code that relies on one must not assume
+    /// DefaultVal is linear, and Read falls back to it. Code that relies on one may assume
     /// it matches the other.
     /// </summary>
     internal const ST_TrendlineType DefaultVal = ST_TrendlineType.linear;
@@ -30,18 +30,18 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
     }
 
     /// <summary>
-    /// A missing or unparsable val gives exp, not DefaultVal.
+    /// A missing or unparsable val gives DefaultVal.
     /// </summary>
     internal static void Read(XmlPartManagerBase partManager, out ST_TrendlineType val)
     {
-      val = ST_TrendlineType.exp;
+      val = CT_TrendlineType.DefaultVal;
       foreach (AttributeValue attributeValue in partManager.XmlReadManager.CurrentElementAttributes)
       {
         QualifiedNameInfo attributeName = attributeValue.AttributeName;
         switch (attributeName.GetStrictQualifiedName(((PartManagerBase) partManager).DocumentManager))
         {
           case "val":
-            val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_TrendlineType>(attributeValue.Value, ST_TrendlineType.exp);
+            val = XmlNamespaceDefinitionBase.ParseAttributeEnumValue<ST_TrendlineType>(attributeValue.Value, CT_TrendlineType.DefaultVal);
             break;
         }
       }
