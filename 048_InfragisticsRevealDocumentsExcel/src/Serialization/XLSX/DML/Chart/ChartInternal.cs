@@ -1148,10 +1148,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 		/// </summary>
 		internal static void Read(Infragistics.Reveal.Documents.OfficeOpenXml.Core.PartManagers.XmlPartManagerBase partManager, out bool alignWithMargins, out bool differentOddEven, out bool differentFirst)
 		{
-			// alignWithMargins starts at false here rather than at DefaultAlignWithMargins, so an
-			// element without the attribute reads as false. The other two flags start at their
+			// alignWithMargins starts at DefaultAlignWithMargins, so an element without the
+			// attribute reads as true. The other two flags start at their
 			// declared defaults.
-			alignWithMargins = false;
+			alignWithMargins = DefaultAlignWithMargins;
 			differentOddEven = DefaultDifferentOddEven;
 			differentFirst = DefaultDifferentFirst;
 
