@@ -1205,7 +1205,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 					case DataLabelPosition.InsideEnd:
 						return instance;
 					// OutsideEnd is kept only when stackedBarChart is true and otherwise becomes
-					// Default. This branch is the only place that reads that flag.
+					// Default. This branch is the only place that reads that flag, which holds
+					// IsBarChart's isClustered output, so it is true for clustered bars.
 					case DataLabelPosition.OutsideEnd:
 						{
 							if (stackedBarChart)
@@ -2666,9 +2667,6 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 
 			if (instance.PPr != null)
 				instance.PPr.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/pPr");
-			if (instance.EndParaRPr != null)
-				instance.EndParaRPr.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/endParaRPr");
-
 			if (instance.Runs != null)
 			{
 				foreach (EG_TextRun run in instance.Runs)
@@ -2676,6 +2674,9 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 					run.Save(partManager,saveManager,writer);
 				}
 			}
+
+			if (instance.EndParaRPr != null)
+				instance.EndParaRPr.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/endParaRPr");
 
 			writer.WriteEndElement();
 		}
