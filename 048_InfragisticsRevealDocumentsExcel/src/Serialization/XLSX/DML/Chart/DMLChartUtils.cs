@@ -724,7 +724,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 				foreach (CT_NumVal numVal in numData.Pt)
 				{
 					double value = 0;
-					if (numVal.V != null && double.TryParse(numVal.V, out value))
+					if (numVal.V != null && double.TryParse(numVal.V, NumberStyles.Float | NumberStyles.AllowThousands, CultureInfo.InvariantCulture, out value))
 						values.Add(value);
 				}
 			}
@@ -1175,14 +1175,19 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 			{
 				Color color = colorInfo.GetResolvedColor(workbook);
 				ST_SystemColorVal? systemColorVal = null;
-				// If a system colour has a DrawingML system value, the method returns with only
-				// the RGB output left null. Otherwise the colour falls through and is written as
+				// If a system colour has a DrawingML system value, the method returns with it as
+				// the system colour output. Otherwise the colour falls through and is written as
 				// RGB.
 				if (colorInfo.IsSystemColor)
 				{
 					systemColorVal = XlsxUtilities.ToST_SystemColorVal(color);
 					if (systemColorVal != null)
+					{
+						sysClr = new CT_SystemColor() { Val = systemColorVal.Value };
+						if (colorInfo.Transform != null)
+							sysClr.Group.InitializeFrom(colorInfo.Transform);
 						return;
+					}
 
 					//else continue to process the color as DrawingML color
 				}
