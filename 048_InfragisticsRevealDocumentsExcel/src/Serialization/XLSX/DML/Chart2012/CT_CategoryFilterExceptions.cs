@@ -5,7 +5,7 @@ using Infragistics.Reveal.Documents.OfficeOpenXml.Core;
 namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart2012
 {
 	/// <summary>
-	/// Collects category filter exception entries; the list starts null and is not created here.
+	/// Collects category filter exception entries; the list starts null and is created when the first entry arrives.
 	/// </summary>
 	internal class CT_CategoryFilterExceptions : ISupportSetProperty
 	{
@@ -26,9 +26,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart2012
             switch (propId)
             {
                 case ElementPropertyIds.CategoryFilterException:
-                    // Adds to the existing list, so CategoryFilterException must be assigned a
-                    // list before the first entry arrives. A value of the wrong type is added as
-                    // null.
+                    // Adds to the list, creating it when the first entry arrives. A value of the
+                    // wrong type is added as null.
+                    if (this.categoryFilterExceptionField == null)
+                        this.categoryFilterExceptionField = new List<CT_CategoryFilterException>();
                     CategoryFilterException.Add(value as Chart2012.CT_CategoryFilterException);
                     break;
             }
