@@ -5,7 +5,7 @@ using Infragistics.Reveal.Documents.OfficeOpenXml.Core;
 namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart2012
 {
 	/// <summary>
-	/// Collects data label field table entries; the list starts null and is not created here.
+	/// Collects data label field table entries; the list starts null and is created when the first entry arrives.
 	/// </summary>
 	internal class CT_DataLabelFieldTable : ISupportSetProperty
 	{
@@ -26,8 +26,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart2012
             switch (propId)
             {
                 case ElementPropertyIds.DlblFTEntry:
-                    // Adds to the existing list, so DlblFTEntry must be assigned a list before the
-                    // first entry arrives. A value of the wrong type is added as null.
+                    // Adds to the existing list, creating it when the first entry arrives.
+                    // A value of the wrong type is added as null.
+                    if (this.DlblFTEntry == null)
+                        this.DlblFTEntry = new List<CT_DataLabelFieldTableEntry>();
                     this.DlblFTEntry.Add(value as Chart2012.CT_DataLabelFieldTableEntry);
                     break;
             }
