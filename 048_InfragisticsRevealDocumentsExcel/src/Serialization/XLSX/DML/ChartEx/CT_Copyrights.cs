@@ -18,10 +18,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
         #region constructors
 
         /// <summary>
-        /// The string list is not created here and must be assigned before entries are added.
+        /// The string list is created here so that entries can be added.
         /// </summary>
         public CT_Copyrights()
         {
+            this.copyrightField = new List<string>();
         }
 
         #endregion // constructors
