@@ -12,11 +12,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
         /// <summary>
         /// This field has the <see cref="ElementName">'fmtOvr'</see> element
         /// </summary>
-        private List<CT_FormatOverride> fmtOvrField;
+        private List<CT_FormatOverride> fmtOvrField = new List<CT_FormatOverride>();
 
         /// <summary>
-        /// The reader only appends to this list and never creates it, so it must be assigned before
-        /// any fmtOvr element arrives.
+        /// The reader only appends to this list and never creates it, so it is created together
+        /// with the instance.
         /// </summary>
         public List<CT_FormatOverride> FmtOvr
         {
