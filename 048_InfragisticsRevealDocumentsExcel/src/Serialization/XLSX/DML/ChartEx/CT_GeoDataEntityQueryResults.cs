@@ -18,7 +18,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
         #region constructors
 
         /// <summary>
-        /// The result list is not created here and must be assigned before results are added.
+        /// The result list is not created here; it is created when the first result is set.
         /// </summary>
         public CT_GeoDataEntityQueryResults()
         {
@@ -65,6 +65,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
             {
                 case ElementPropertyIds.GeoDataEntityQueryResult_List_of_CT_GeoDataEntityQueryResults_CT_GeoDataEntityQueryResult:
                     // Results are kept in the order they appear in the file.
+                    if (this.GeoDataEntityQueryResult == null)
+                        this.GeoDataEntityQueryResult = new List<CT_GeoDataEntityQueryResult>();
                     this.GeoDataEntityQueryResult.Add(value as CT_GeoDataEntityQueryResult);
                     break;
                 default:
