@@ -18,10 +18,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
         #region constructors
 
         /// <summary>
-        /// The result list is not created here and must be assigned before results are added.
+        /// The result list is created here so that results can be added.
         /// </summary>
         public CT_GeoLocationQueryResults()
         {
+            this.geoLocationQueryResultField = new List<CT_GeoLocationQueryResult>();
         }
 
         #endregion // constructors
