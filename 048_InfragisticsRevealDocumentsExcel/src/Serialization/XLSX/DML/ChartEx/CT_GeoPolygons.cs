@@ -16,10 +16,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
     internal class CT_GeoPolygons : ISupportSetProperty
     {
         /// <summary>
-        /// The polygon list is not created here and must be assigned before polygons are added.
+        /// Creates an empty polygon list.
         /// </summary>
         public CT_GeoPolygons()
         {
+            this.geoPolygonField = new List<CT_GeoPolygon>();
         }
 
         #region properties
