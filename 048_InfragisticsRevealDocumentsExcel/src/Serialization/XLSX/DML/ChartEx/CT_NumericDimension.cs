@@ -149,7 +149,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
                 case ElementPropertyIds.F_of_CT_NumericDimension:
                     F = value as CT_Formula;
                     break;
-                case ElementPropertyIds.Nf_of_CT_StringDimension:
+                case ElementPropertyIds.Nf_of_CT_NumericDimension:
                     Nf = value as CT_Formula;
                     break;
                 case ElementPropertyIds.Lvl_List_of_CT_NumericDimension_CT_NumericLevel:
