@@ -96,7 +96,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
             partManager.XmlWriteManager.WriteStartElement(elementName, NamespaceDefinitionDML_ChartEx.NamespacePrefix);
 
             // The index is written with invariant formatting, so 7 is always written as "7".
-            partManager.XmlWriteManager.WriteAttribute("http://schemas.microsoft.com/office/drawing/2014/chartex/idx", idx.ToString(CultureInfo.InvariantCulture));
+            partManager.XmlWriteManager.WriteAttribute("idx", idx.ToString(CultureInfo.InvariantCulture));
         }
         #endregion // Write
     }
