@@ -99,6 +99,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
                     SpPr = value as CT_ShapeProperties_DML;
                     break;
                 case ElementPropertyIds.ExtLst_List_CT_Extension:
+                    if (ExtLst == null)
+                        ExtLst = new List<CT_Extension>();
                     ExtLst.Add(value as CT_Extension);
                     break;
                 default:
