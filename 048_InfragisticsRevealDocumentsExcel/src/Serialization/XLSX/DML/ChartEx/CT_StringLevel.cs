@@ -20,7 +20,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
         #region constructors
 
         /// <summary>
-        /// Pt is not created here. It depends on a list being assigned before points are added.
+        /// Pt is not created here. It is created when the first point is added, unless a list was assigned before.
         /// </summary>
         public CT_StringLevel()
         {
@@ -180,6 +180,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
             switch (propId)
             {
                 case ElementPropertyIds.Pt_List_of_CT_StringLevel_CT_StringValue:
+                    if (Pt == null)
+                        Pt = new List<CT_StringValue>();
                     Pt.Add(value as CT_StringValue);
                     break;
                 default:
