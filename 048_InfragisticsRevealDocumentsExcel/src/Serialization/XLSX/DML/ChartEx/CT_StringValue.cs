@@ -85,7 +85,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
 
             // The idx value is formatted with the invariant culture, so point 1234 is written as
             // "1234" with no group separator in any locale.
-            partManager.XmlWriteManager.WriteAttribute("http://schemas.microsoft.com/office/drawing/2014/chartex/idx", idx.ToString(CultureInfo.InvariantCulture));
+            partManager.XmlWriteManager.WriteAttribute("idx", idx.ToString(CultureInfo.InvariantCulture));
         }
 
         #endregion // Write
