@@ -1676,6 +1676,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.ChartEx
 			CT_ColorMapping.Write(partManager, elementName, instance.Accent1, instance.Accent2, instance.Accent3, instance.Accent4, instance.Accent5, instance.Accent6, instance.Bg1, instance.Bg2, instance.FolHlink, instance.Hlink, instance.Tx1, instance.Tx2);
             if (instance.ExtLst != null)
                 instance.ExtLst.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/extLst");
+            writer.WriteEndElement();
         }
 
         #region List<> Extension Methods
