@@ -42,11 +42,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
 			if (instance == null)
 				return;
 
-			writer.WriteStartElement(elementName, "a");
 			CT_Blip_DML.Write(partManager, elementName, instance.CState);
 			if (instance.AlphaBiLevel != null)
 			{
 				CT_AlphaBiLevelEffect.Write(partManager, "http://purl.oclc.org/ooxml/drawingml/main/alphaBiLevel", instance.AlphaBiLevel.Thresh);
+				writer.WriteEndElement();
 			}
 
 			// Only an empty alphaCeiling element is written. No field of AlphaCeiling is read, so
@@ -280,7 +280,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
 			{
 				foreach (ISaveToXLSX fillStyle in instance.List)
 				{
-					fillStyle.Save(partManager, writer, elementName, saveManager);
+					fillStyle.Save(partManager, writer, fillStyle.ElementName, saveManager);
 				}
 			}
 			writer.WriteEndElement();
@@ -1184,10 +1184,6 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
 				instance.PPr.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/pPr");
 			}
 
-			if (instance.EndParaRPr != null)
-			{
-				instance.EndParaRPr.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/endParaRPr");
-			}
 			// Each run is saved with a null name, so its element is named by the run's own Save.
 			if (instance.Runs != null)
 			{
@@ -1195,6 +1191,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
 				{
 					run.Save(partManager, saveManager, writer, null);
 				}
+			}
+			if (instance.EndParaRPr != null)
+			{
+				instance.EndParaRPr.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/endParaRPr");
 			}
 			writer.WriteEndElement();
 		}
