@@ -54,8 +54,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.SML
         #region Read
         /// <summary>
         /// Only attributes are read here; child thresholds arrive later through SetProperty. Absent
-        /// attributes stay null, except percent, which starts at false rather than at
-        /// DefaultPercent.
+        /// attributes stay null, except percent, which starts at DefaultPercent.
         /// </summary>
         internal static void Read(XmlPartManagerBase partManager,
             out ST_IconSetType? iconSet,
@@ -65,7 +64,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.SML
         {
             iconSet = null;
             showValue = null;
-            percent = false;
+            percent = DefaultPercent;
 			reverse = null;
 
 			// Unknown attributes fall through the switch and are ignored; if an attribute repeats,
