@@ -226,21 +226,20 @@ public CT_PivotArea()
 							}
 						
 	/// <summary>
-	/// The initial values differ from the Default constants: outline and dataOnly start as false
-	/// while their defaults are true, and type starts as none while its default is normal. An
-	/// element that leaves these attributes out is read with those values.
+	/// The initial values match the Default constants, so an element that leaves these
+	/// attributes out is read with their default values.
 	/// </summary>
 	internal static void Read(
 	DocumentTypesPartManagers.XmlPartManagerBase partManager, out System.Nullable<int> field, out ST_PivotAreaType type, out bool dataOnly, out bool labelOnly, out bool grandRow, out bool grandCol, out bool cacheIndex, out bool outline, out string offset, out bool collapsedLevelsAreSubtotals, out System.Nullable<ST_Axis> axis, out System.Nullable<uint> fieldPosition)
 	{
 		field = default(System.Nullable<int>);
-		type = ST_PivotAreaType.none;
-		dataOnly = false;
+		type = DefaultType;
+		dataOnly = DefaultDataOnly;
 		labelOnly = false;
 		grandRow = false;
 		grandCol = false;
 		cacheIndex = false;
-		outline = false;
+		outline = DefaultOutline;
 		offset = null;
 		collapsedLevelsAreSubtotals = false;
 		axis = default(System.Nullable<ST_Axis>);
