@@ -119,8 +119,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.SML
         //
         public bool VarPSubtotal { get; set; }
         /// <summary>
-        /// Reads the attributes of the current reference element into out values. Every flag starts
-        /// false, count starts 0 and field starts null, so an attribute that is absent keeps that
+        /// Reads the attributes of the current reference element into out values. Selected starts
+        /// true, every other flag starts false, count starts 0 and field starts null, so an attribute that is absent keeps that
         /// starting value. Read does not compare count with the number of x children.
         /// </summary>
         internal static void Read(XmlPartManagerBase partManager,
@@ -146,9 +146,9 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.SML
             field = null;
             // count falls back to 0 here, the same as a reference with no counted items.
             count = 0;
-            // selected starts false here even though DefaultSelected is true. An element with no
-            // selected attribute reads back as false.
-            selected = false;
+            // selected starts true here, matching DefaultSelected. An element with no
+            // selected attribute reads back as true.
+            selected = true;
             byPosition = false;
             relative = false;
             defaultSubtotal = false;
