@@ -886,7 +886,7 @@ namespace Infragistics.Reveal.Documents.Excel
 						// All regions must have the same cross size, e.g. same column count for a
 						// vertical split, so each slice has equal width.
 						if (isVertical)
-							areLocationConstraintsSatisfied = minColumnCount == maxColumnCount;
+							areLocationConstraintsSatisfied = areLocationConstraintsSatisfied && minColumnCount == maxColumnCount;
 						else
 							areLocationConstraintsSatisfied = minRowCount == maxRowCount;
 					}
