@@ -799,7 +799,10 @@ namespace Infragistics.Reveal.Documents.Excel
 			{
 				WorksheetRegion region = tempRegions[0];
 
-				return region.TopRow.Cells[region.FirstColumnInternal];
+				if (tempRegions.Length == 1 && region.FirstRow == region.LastRow && region.FirstColumnInternal == region.LastColumnInternal)
+					return region.TopRow.Cells[region.FirstColumnInternal];
+
+				return null;
 			}
 
 			if (couldNotFindCurrentSheetName)
