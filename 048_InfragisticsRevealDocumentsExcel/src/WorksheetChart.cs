@@ -756,10 +756,13 @@ namespace Infragistics.Reveal.Documents.Excel
                         if (seriesChartTypes != null && seriesChartTypes.Length > 0)
                         {
                             // A combo chart needs at least two series to carry different types.
-                            // This throws inside the try block, so EndInitialize still runs, but
-                            // the transaction opened above is not ended on this path.
+                            // This throws inside the try block, so EndInitialize still runs, and
+                            // the transaction opened above is ended before throwing.
                             if (this.SeriesCollection.Count < 2)
+                            {
+                                this.OnTransactionalChangeEnd(returnValue);
                                 throw new Exception(Utilities.GetString("LE_WorksheetChart_SetSourceData_NotEnoughSeries"));
+                            }
 
                             var axisGroups = comboChartGroupValidation.GetAxisGroups(seriesChartTypes);
 
@@ -1063,10 +1066,17 @@ namespace Infragistics.Reveal.Documents.Excel
 
                 if (firstSplit != null)
                 {
+                    var valuesAddress = firstSplit.Item2;
+
+                    if (headerLineCount > 0)
+                        valuesAddress = plotByRows
+                            ? valuesAddress.WithFirstColumnIndex((short)(valuesAddress.FirstColumnIndex + headerLineCount))
+                            : valuesAddress.WithFirstRowIndex(valuesAddress.FirstRowIndex + headerLineCount);
+
                     reference = Utilities.CreateReferenceString(null, firstSplit.Item1.Name);
 
                     series.Values = new SeriesValues(firstSplit.Item1,
-                        reference + splitAddress.ToString(false, false, sheet.Workbook.CurrentFormat, CellReferenceMode.A1, null),
+                        reference + valuesAddress.ToString(false, false, sheet.Workbook.CurrentFormat, CellReferenceMode.A1, null),
                         CellReferenceMode.A1,
                         SeriesValuesColorBy.NumericalValue);
                 }
@@ -1185,6 +1195,7 @@ namespace Infragistics.Reveal.Documents.Excel
                     int rowMax = xValuesEndAddress.LastRowIndex;
 
                     xValuesAddress = new WorksheetRegionAddress(rowMin, rowMax, columnMin, columnMax);
+                    xValuesSheet = splits[xValuesSplitIndexMin.Value].Item1;
                     xValuesReference = splits[xValuesSplitIndexMax.Value].Item3;
                 }
             }
@@ -1209,6 +1220,8 @@ namespace Infragistics.Reveal.Documents.Excel
             if (!valuesAddress.HasValue)
             {
                 valuesAddress = splits[0].Item2;
+                valuesSheet = splits[0].Item1;
+                valuesReference = splits[0].Item3;
 
                 xValuesAddress = null;
                 xValuesSheet = null;
@@ -1519,7 +1532,7 @@ namespace Infragistics.Reveal.Documents.Excel
                 {
                     // Secondary axes mirror the primary ones. With horizontal bars, the secondary
                     // category axis goes right and the secondary value axis goes top.
-                    position = isCategoryAxis ? (isPrimaryAxisGroup ? AxisPosition.Bottom : AxisPosition.Right) : (isPrimaryAxisGroup ? AxisPosition.Left : AxisPosition.Top);
+                    position = isCategoryAxis ? (isPrimaryAxisGroup ? AxisPosition.Left : AxisPosition.Right) : (isPrimaryAxisGroup ? AxisPosition.Bottom : AxisPosition.Top);
                 }
                 else
                 {
