@@ -557,10 +557,10 @@ namespace Infragistics.Reveal.Documents.Excel {
 
 		private void UpdateSourceCellFromRegion() {
 			var region = SourceRegion;
-			// An existing live cell is kept; it is replaced only when it is missing or detached
-			// from its worksheet.
+			// An existing live cell is kept; it is replaced only when it is missing, detached
+			// from its worksheet, or no longer the cell of the region.
 			if (region.IsSingleCell) {
-				if (_sourceCell == null || _sourceCell.Worksheet == null)
+				if (_sourceCell == null || _sourceCell.Worksheet != region.Worksheet || _sourceCell.RowIndex != region.FirstRow || _sourceCell.ColumnIndex != region.FirstColumn)
 					_sourceCell = region.TopRow.Cells[region.FirstColumn];
 			} else {
 				_sourceCell = null;
