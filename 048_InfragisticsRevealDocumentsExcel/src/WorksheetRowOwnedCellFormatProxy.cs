@@ -4,9 +4,9 @@ namespace Infragistics.Reveal.Documents.Excel {
 	/// </summary>
 	internal sealed class WorksheetRowOwnedCellFormatProxy : WorksheetCellFormatProxy {
 		/// <summary>
-		/// Shared by every instance; row format edits need permission to format cells or columns.
+		/// Shared by every instance; row format edits need permission to format cells or rows.
 		/// </summary>
-		private static readonly ChangeInfo[] _ChangeInfos = WorksheetCellFormatProxy.CreateChangeInfos( ExcelChangeAction.RowFormat, WorksheetPermissions.FormatCells | WorksheetPermissions.FormatColumns );
+		private static readonly ChangeInfo[] _ChangeInfos = WorksheetCellFormatProxy.CreateChangeInfos( ExcelChangeAction.RowFormat, WorksheetPermissions.FormatCells | WorksheetPermissions.FormatRows );
 
 		public WorksheetRowOwnedCellFormatProxy( GenericCachedCollectionEx<WorksheetCellFormatData> data, IWorksheetCellFormatProxyOwner owner )
 			: base( data, owner ) {
