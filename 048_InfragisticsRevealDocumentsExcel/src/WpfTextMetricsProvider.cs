@@ -72,9 +72,9 @@ namespace Infragistics.Reveal.Documents.Excel
         {
             IGTextRunProperties runProps = this.GetTextRunProperties(format);
             StringTextSource textSource = new StringTextSource(text, 0, text.Length, runProps);
-            // Text wraps only when a size is proposed and the format wraps text; otherwise it is
-            // measured as one line.
-            TextWrapping wrapping = proposedSize.HasValue && format.ComputedWrapText ? TextWrapping.Wrap : TextWrapping.NoWrap;
+            // Text wraps only when a size is proposed, the format wraps text and a single line is not
+            // forced; otherwise it is measured as one line.
+            TextWrapping wrapping = !forceSingleLine && proposedSize.HasValue && format.ComputedWrapText ? TextWrapping.Wrap : TextWrapping.NoWrap;
 
             IGTextParagraphProperties paraProps = new IGTextParagraphProperties(
                 FlowDirection.LeftToRight,
