@@ -147,10 +147,10 @@ namespace Infragistics.Reveal.Controls.Primitives
                     return null;
                 }
             }
-            else if (value != null && value.GetType().IsPrimitive)
+            else if (value is decimal || (value != null && value.GetType().IsPrimitive))
             {
-                // Unlike Convert, decimal is not a primitive and is not listed here, so a decimal
-                // falls through and is returned unscaled.
+                // As in Convert, decimal is not a primitive, so it is listed separately and is
+                // de-scaled like the primitive numerics.
                 value = System.Convert.ToDouble(value, culture);
 
                 return this.ConvertBack(value, targetType, parameter, culture);
