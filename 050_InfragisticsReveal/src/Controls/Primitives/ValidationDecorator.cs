@@ -126,7 +126,7 @@ namespace Infragistics.Reveal.Controls.Primitives {
                 }
 
                 // handle the case for existing invalid state
-                ReadOnlyObservableCollection<ValidationError> errors = Validation.GetErrors(_templatedParent);
+                ReadOnlyObservableCollection<ValidationError> errors = _templatedParent != null ? Validation.GetErrors(_templatedParent) : null;
                 if (errors != null && errors.Count > 0) {
                     UpdateForValidationError(errors[errors.Count - 1]);
                 }
