@@ -566,7 +566,7 @@ namespace Infragistics.Reveal.Windows.Internal
                             //
                             if (totalTiles < extentValue || _scrollPosition > 0 ||
                                 _normalModeRowColumnsInViewActual > _normalModeRowColumnsInView)
-                                totalTiles = Math.Min(2, Math.Max(1, _normalModeRowColumnsInView - 1));
+                                totalTiles = Math.Max(1, _normalModeRowColumnsInView - 1);
 
                             smallChangeValue = 1;
                             largeChangeValue = _normalModeRowColumnsInView;
