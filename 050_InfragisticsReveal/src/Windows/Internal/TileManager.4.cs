@@ -884,8 +884,8 @@ namespace Infragistics.Reveal.Windows.Internal
                     // minimized behaves in the same manner
                     GridBagLayoutManager minManager = this.GridBagLayoutMinimized;
                     int idx = minManager.LayoutItems.IndexOf(baseItem);
-                    // Index 0 or not found is reported as -1.
-                    if (idx < 1)
+                    // Not found is reported as -1.
+                    if (idx < 0)
                     {
                         return -1;
                     }
