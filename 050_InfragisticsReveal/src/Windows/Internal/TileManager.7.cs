@@ -153,11 +153,10 @@ namespace Infragistics.Reveal.Windows.Internal
 			//
 			internal void Add(IGridBagConstraint item, int start, int end)
 			{
-				// Widens the section to cover the new range. Min and max use the current fields,
-				// which start at 0, so a section whose first range starts after 0 keeps 0 as its
-				// start.
-				_startRowCol = Math.Min(start, _startRowCol);
-				_endRowCol = Math.Max(end, _endRowCol);
+				// Widens the section to cover the new range. The first range added sets both
+				// bounds directly.
+				_startRowCol = _items.Count == 0 ? start : Math.Min(start, _startRowCol);
+				_endRowCol = _items.Count == 0 ? end : Math.Max(end, _endRowCol);
 
 				// Calculate the span
 				_span = (_endRowCol + 1) - _startRowCol;
@@ -859,11 +858,15 @@ namespace Infragistics.Reveal.Windows.Internal
 			//
 			internal int GetLastScrollPosition()
 			{
-				// This scan reads ItemInfo without a null check, so every child must have item
-				// info here.
+				// Children whose item info is null or whose position is negative are skipped.
 				for (int i = this._gridBagManager.LayoutItems.Count - 1; i >= 0; i--)
 				{
-					int scrollPosition = ((TileManager.LayoutItem)this._gridBagManager.LayoutItems[i]).ItemInfo.ScrollPosition;
+					var itemInfo = ((TileManager.LayoutItem)this._gridBagManager.LayoutItems[i]).ItemInfo;
+
+					if (itemInfo == null)
+						continue;
+
+					int scrollPosition = itemInfo.ScrollPosition;
 
 					if (scrollPosition >= 0)
 						return scrollPosition;
