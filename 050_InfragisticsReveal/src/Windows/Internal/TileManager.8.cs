@@ -760,6 +760,9 @@ namespace Infragistics.Reveal.Windows.Internal
 			if ( this._type == typeof( string ) )
 				return resultString;
 
+			if ( string.IsNullOrEmpty( resultString ) )
+				return null;
+
 			// The XmlConvert parsers expect XML schema lexical forms. For example, "1" and "true"
 			// both yield true for bool, and dates keep their kind and offset through
 			// RoundtripKind.
