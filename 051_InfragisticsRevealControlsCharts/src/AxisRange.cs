@@ -34,7 +34,10 @@ namespace Infragistics.Reveal.Controls.Charts
 
 		public override int GetHashCode()
 		{
-			return base.GetHashCode();
+			unchecked
+			{
+				return (this.Minimum.GetHashCode() * 397) ^ this.Maximum.GetHashCode();
+			}
 		}
 	}
 }
