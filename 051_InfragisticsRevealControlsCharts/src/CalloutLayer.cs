@@ -3349,7 +3349,7 @@ namespace Infragistics.Reveal.Controls.Charts
                 this._zoomedOut = true;
             }
 
-            if (amount < 0 && this._zoomPixelChange > 5)
+            if (amount < 0 && -this._zoomPixelChange > 5)
             {
                 this._zoomedIn = true;
             }
