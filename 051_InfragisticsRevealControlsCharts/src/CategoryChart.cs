@@ -179,6 +179,10 @@ namespace Infragistics.Reveal.Controls.Charts
             catSeries.IsTransitionInEnabled = this.IsTransitionInEnabled;
             catSeries.TransitionInMode = this.TransitionInMode;
             catSeries.TransitionInSpeedType = this.TransitionInSpeedType;
+            if (catSeries.IsSpline)
+            {
+                catSeries.SetSplinePartOfRange(this.IsSplineShapePartOfRange);
+            }
             // Trend line brushes are picked by the series index through GetModulus, so fewer
             // brushes than series are reused rather than running out.
             catSeries.TrendLineBrush = TrendLineBrushes.GetModulus(index);
