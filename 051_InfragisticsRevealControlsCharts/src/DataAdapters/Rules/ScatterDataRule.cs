@@ -139,13 +139,13 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters.Rules
                 }
                 else
                 {
-                    // Sources larger than MonotonicCheckAmount skip the monotonic scan and go
+                    // Sources larger than a nonzero MonotonicCheckAmount skip the monotonic scan and go
                     // straight to Scatter.
-                    if (data.ItemsTotal <= MonotonicCheckAmount)
+                    if (MonotonicCheckAmount == 0 || data.ItemsTotal <= MonotonicCheckAmount)
                     {
-                        // Check for linearity
-                        if (data.Analyzer.IsMonotonic(data.Provider, data.BindingX.Path, MonotonicCheckAmount) ||
-                            data.Analyzer.IsMonotonic(data.Provider, data.BindingY.Path, MonotonicCheckAmount))
+                        // Check for linearity over all items (IsMonotonic would scan none for 0)
+                        if (data.Analyzer.IsMonotonic(data.Provider, data.BindingX.Path, data.ItemsTotal) ||
+                            data.Analyzer.IsMonotonic(data.Provider, data.BindingY.Path, data.ItemsTotal))
                         {
                             dataSeries.SuggestedSeries = DataSeriesType.Line;
                         }
@@ -278,7 +278,7 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters.Rules
                         data.ShapesTotal += data.Provider.ActualCount;
 
                         // Pushes a sub-provider that must be popped after the loop; the pop at the
-                        // end of the loop balances this push.
+                        // end of the loop, or the one for an empty collection, balances this push.
                         IDataSourceLocalDataProvider shapesProvider = context.GetSubProvider(shapes, data.BindingShapes.Path);
                         if (shapesProvider.ActualCount > 0)
                         {
@@ -330,10 +330,9 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters.Rules
                                             }
                                         }
 
-                                        // This pop only happens when pointsCount > 0, matching
-                                        // that branch.
-                                        context.PopSubProvider();
                                     }
+                                    // This pop balances the push of the points sub-provider.
+                                    context.PopSubProvider();
                                 }
                             }
                             context.PopSubProvider();
@@ -353,6 +352,8 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters.Rules
                             }
 
                         }
+                        else
+                            context.PopSubProvider();
                     }
                 }
                 else
