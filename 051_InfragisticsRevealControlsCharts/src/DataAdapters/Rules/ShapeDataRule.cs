@@ -129,8 +129,8 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters.Rules
                         {
                             dataSeries.SuggestedSeries = DataSeriesType.Polygon;
                         }
-            dataSeries.SuggestedPrimaryAxis = DataSeriesAxisType.Category;
-            dataSeries.SuggestedSecondaryAxis = DataSeriesAxisType.Category;
+            dataSeries.SuggestedPrimaryAxis = DataSeriesAxisType.Linear;
+            dataSeries.SuggestedSecondaryAxis = DataSeriesAxisType.Linear;
             dataSeries.Title = context.Analyzer.ExpandCamelCasedWords(dataSeries.Title);
 
             context.AddDataSeries(dataSeries, this);
