@@ -970,7 +970,7 @@ namespace Infragistics.Reveal.Controls.Charts
 
         #region Meta
 
-        internal const string InitialHighlightFilterPropertyName = "InitialFilter";
+        internal const string InitialHighlightFilterPropertyName = "InitialHighlightFilter";
 
         #endregion
         #endregion InitialHighlightFilter
