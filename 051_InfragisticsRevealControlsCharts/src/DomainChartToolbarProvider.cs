@@ -580,10 +580,15 @@ namespace Infragistics.Reveal.Controls.Charts
 					target.ValueLines = new ValueModeCollection();
 				}
 
-				// Only the line is added here, with no brush, unlike the global min, max and
-				// average commands. Any later paired RemoveAt on brushes assumes both lists share
-				// indexes.
+				if (target.ValueLinesBrushes == null)
+				{
+					target.ValueLinesBrushes = new BrushCollection();
+				}
+
+				// The line is added with an empty brush slot so that the paired RemoveAt on
+				// brushes in the other commands keeps both lists sharing indexes.
 				target.ValueLines.Add(ValueLayerValueMode.Average);
+				target.ValueLinesBrushes.Add(null);
 			}
 			else
 			{
@@ -594,6 +599,10 @@ namespace Infragistics.Reveal.Controls.Charts
 					if (target.ValueLines[i] == ValueLayerValueMode.Average)
 					{
 						target.ValueLines.RemoveAt(i);
+						if (target.ValueLinesBrushes != null && i < target.ValueLinesBrushes.Count)
+						{
+							target.ValueLinesBrushes.RemoveAt(i);
+						}
 						i--;
 					}
 				}
@@ -698,7 +707,8 @@ namespace Infragistics.Reveal.Controls.Charts
 
 			if ( IsCommandEnabled( command, commandName) )
 			{
-				if ( false == included )
+				// A null IncludedProperties already shows every field, so nothing is added then.
+				if ( false == included && null != target.IncludedProperties )
 				{
 					// This path reads IncludedProperties.Length, so it expects IncludedProperties
 					// to be non-null here.
