@@ -412,10 +412,18 @@ namespace Infragistics.Reveal.Controls.Gauges
 						if (oldRanges != null)
 						{
 							((System.Collections.Specialized.INotifyCollectionChanged)oldRanges).CollectionChanged -= this.Ranges_CollectionChanged;
+							foreach (XamRadialGaugeRange range in oldRanges)
+							{
+								range.PropertyChanged -= this.Range_PropertyChanged;
+							}
 						}
 						if (newRanges != null)
 						{
 							((System.Collections.Specialized.INotifyCollectionChanged)newRanges).CollectionChanged += this.Ranges_CollectionChanged;
+							foreach (XamRadialGaugeRange range in newRanges)
+							{
+								range.PropertyChanged += this.Range_PropertyChanged;
+							}
 						}
 						IsDirty = true;
 						View.ScheduleArrange();
