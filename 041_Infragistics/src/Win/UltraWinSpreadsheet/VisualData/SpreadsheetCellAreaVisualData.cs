@@ -58,9 +58,9 @@ namespace Infragistics.Win.UltraWinSpreadsheet.VisualData
         /// <returns></returns>
         public override string Serialize()
         {
-            // Shapes is passed as a pre-serialized string, so it is written as a quoted string. It
-            // is left out when the list is empty.
-            return SpreadsheetVisualData.SerializeValues(new string[] { "relativeBounds", "columns", "rows", "shapes" }, new object[] { this.RelativeBounds, this.Columns, this.Rows, SpreadsheetVisualData.SerializeItems(this.Shapes) });
+            // Shapes is serialized as a list in the same way as Rows and Columns, so an empty list
+            // leaves "shapes" out.
+            return SpreadsheetVisualData.SerializeValues(new string[] { "relativeBounds", "columns", "rows", "shapes" }, new object[] { this.RelativeBounds, this.Columns, this.Rows, this.Shapes });
         }
 
         #endregion // Methods
