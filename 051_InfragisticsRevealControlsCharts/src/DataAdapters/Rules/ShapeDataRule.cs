@@ -74,11 +74,11 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters.Rules
                         }
                         else
                         {
-                            if (data.ItemsTotal <= MonotonicCheckAmount)
+                            if (MonotonicCheckAmount == 0 || data.ItemsTotal <= MonotonicCheckAmount)
                             {
-                                // Check for linearity
-                                if (data.Analyzer.IsMonotonic(data.Provider, data.BindingX.Path, MonotonicCheckAmount) ||
-                                    data.Analyzer.IsMonotonic(data.Provider, data.BindingY.Path, MonotonicCheckAmount))
+                                // Check for linearity over all items (IsMonotonic would scan none for 0)
+                                if (data.Analyzer.IsMonotonic(data.Provider, data.BindingX.Path, data.ItemsTotal) ||
+                                    data.Analyzer.IsMonotonic(data.Provider, data.BindingY.Path, data.ItemsTotal))
                                 {
                                     dataSeries.SuggestedSeries = DataSeriesType.Line;
                                 }
