@@ -185,9 +185,9 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters.Rules
                 dataSeries.SuggestedSeries = DataSeriesType.Column;
                 dataSeries.Title = ResolveCombinedTitle(context, data.BindingX.Path, data.BindingY.Path);
             }
-            // Both axes are always suggested as Category, whatever series was picked.
-            dataSeries.SuggestedPrimaryAxis = DataSeriesAxisType.Category;
-            dataSeries.SuggestedSecondaryAxis = DataSeriesAxisType.Category;
+            // Both axes are always suggested as Linear, whatever series was picked.
+            dataSeries.SuggestedPrimaryAxis = DataSeriesAxisType.Linear;
+            dataSeries.SuggestedSecondaryAxis = DataSeriesAxisType.Linear;
             // Runs last, so every title above, whether a path or a combined title, gets its
             // camel-cased words split.
             dataSeries.Title = context.Analyzer.ExpandCamelCasedWords(dataSeries.Title);
