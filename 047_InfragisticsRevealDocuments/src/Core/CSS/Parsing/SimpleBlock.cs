@@ -51,7 +51,7 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Parsing
 		/// </summary>
 		public void ToCSSStyleDeclarationBlock(CSSParseContext context, StyleDeclarationBlock declarationBlock, string originalText)
 		{
-			if (this.Type != SimpleBlockType.CurlyBracket)
+			if (this.Type != SimpleBlockType.Brace)
 				return;
 
 			CSSComponentValueParser parser = new CSSComponentValueParser(context, this.Values, originalText);
