@@ -221,22 +221,22 @@ namespace Infragistics.Reveal.Documents.OfficeOpenXml.Excel.NamespaceDefinitions
                 attributeValue = ST_OnOff.ToString(sheetValue);
 
                 partManager.XmlWriteManager.WriteAttribute(sheet_Attribute, attributeValue);
+            }
 
-                // Write objects attribute.
-                if (objectsValue == true)
-                {
-                    attributeValue = ST_OnOff.ToString(objectsValue);
+            // Write objects attribute.
+            if (objectsValue == true)
+            {
+                attributeValue = ST_OnOff.ToString(objectsValue);
 
-                    partManager.XmlWriteManager.WriteAttribute(objects_Attribute, attributeValue);
-                }
+                partManager.XmlWriteManager.WriteAttribute(objects_Attribute, attributeValue);
+            }
 
-                // Write scenarios attribute.
-                if (scenariosValue == true)
-                {
-                    attributeValue = ST_OnOff.ToString(scenariosValue);
+            // Write scenarios attribute.
+            if (scenariosValue == true)
+            {
+                attributeValue = ST_OnOff.ToString(scenariosValue);
 
-                    partManager.XmlWriteManager.WriteAttribute(scenarios_Attribute, attributeValue);
-                }
+                partManager.XmlWriteManager.WriteAttribute(scenarios_Attribute, attributeValue);
             }
 
             // Write formatCells attribute.
