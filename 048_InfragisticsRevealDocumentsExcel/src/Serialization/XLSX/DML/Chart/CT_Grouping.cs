@@ -39,13 +39,13 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
         #region Manual Code
 
         /// <summary>
-        /// Leaves val at percentStacked unless a "val" attribute is present. An attribute value
-        /// that cannot be parsed also falls back to percentStacked. If "val" appears more than
+        /// Leaves val at DefaultVal (standard) unless a "val" attribute is present. An attribute
+        /// value that cannot be parsed also falls back to DefaultVal. If "val" appears more than
         /// once, the last one read wins.
         /// </summary>
         internal static void Read(XmlPartManagerBase partManager, out ST_Grouping val)
         {
-            val = ST_Grouping.percentStacked;
+            val = DefaultVal;
 
             foreach (AttributeValue attr in partManager.XmlReadManager.CurrentElementAttributes)
             {
@@ -59,7 +59,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                 {
                     case "val":
                         
-                        val = (ST_Grouping)XmlNamespaceDefinitionBase.ParseAttributeEnumValue(attr.Value, ST_Grouping.percentStacked);
+                        val = (ST_Grouping)XmlNamespaceDefinitionBase.ParseAttributeEnumValue(attr.Value, DefaultVal);
                         break;
 
                 }
