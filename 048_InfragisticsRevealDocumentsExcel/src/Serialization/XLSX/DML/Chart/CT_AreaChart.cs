@@ -60,6 +60,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 			{
                 // CT_AreaChart specific properties
 				case ElementPropertyIds.axId:
+					if (this.AxId == null)
+						this.AxId = new List<CT_UnsignedInt>();
 					this.AxId.Add( value as CT_UnsignedInt );
 					break;
 				case ElementPropertyIds.extLst:
