@@ -107,15 +107,21 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
 					this.PictureOptions = value as CT_PictureOptions;
 					break;
 				case ElementPropertyIds.dPt:
+					if (this.DPt == null)
+						this.DPt = new List<CT_DPt>();
 					this.DPt.Add( value as CT_DPt );
 					break;
 				case ElementPropertyIds.dLbls:
 					this.DLbls = value as CT_DLbls;
 					break;
 				case ElementPropertyIds.trendline:
+					if (this.Trendline == null)
+						this.Trendline = new List<CT_Trendline>();
 					this.Trendline.Add( value as CT_Trendline );
 					break;
 				case ElementPropertyIds.errBars:
+					if (this.ErrBars == null)
+						this.ErrBars = new List<CT_ErrBars>();
 					this.ErrBars.Add( value as CT_ErrBars );
 					break;
 				case ElementPropertyIds.cat:
