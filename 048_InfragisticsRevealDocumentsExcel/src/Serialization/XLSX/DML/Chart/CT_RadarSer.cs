@@ -21,8 +21,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
         private CT_Marker_Chart markerField;
 
         /// <summary>
-        /// The list fields are never created here, so whoever builds this object must assign DPt
-        /// before SetProperty adds to it.
+        /// The list fields are never created here; SetProperty creates DPt when the first data
+        /// point arrives.
         /// </summary>
         private System.Collections.Generic.List<CT_DPt> dPtField;
 
@@ -117,6 +117,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                     this.Marker = value as CT_Marker_Chart;
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.DPt:
+                    if (this.DPt == null)
+                        this.DPt = new System.Collections.Generic.List<CT_DPt>();
                     this.DPt.Add(value as CT_DPt);
                     break;
                 case Infragistics.Reveal.Documents.OfficeOpenXml.Core.ElementPropertyIds.DLbls:
