@@ -443,8 +443,12 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8
 
         private static void SetBaseProps(Ctxt.ConditionBase condition, CfWrapper cf)
         {
-            // Priority and StopIfTrue come from the common properties, so CommonProps must be
-            // non-null for every record.
+            // Priority and StopIfTrue come from the common properties. A plain CF record may have
+            // none; both then keep their defaults, and the load manager orders it by its own
+            // priority.
+            if (cf.CommonProps == null)
+                return;
+
             condition.Priority = cf.CommonProps.Priority;
             condition.StopIfTrue = cf.CommonProps.StopIfTrue;
         }
