@@ -178,7 +178,7 @@ namespace Infragistics.Reveal.Controls.Charts
             {
                 textblock.TextWrapping = TextWrapping.NoWrap;
                 element.Measure(RectUtil.Size(arrangeBounds));
-                rect = new Rect(arrangeBounds.X, arrangeBounds.Y, textblock.DesiredSize.Width, textblock.DesiredSize.Height);
+                rect = new Rect(arrangeBounds.X, arrangeBounds.Y, element.DesiredSize.Width, element.DesiredSize.Height);
             }
 
             element.VerticalAlignment = System.Windows.VerticalAlignment.Top;
