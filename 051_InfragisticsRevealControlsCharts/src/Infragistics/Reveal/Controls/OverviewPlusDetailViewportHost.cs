@@ -77,7 +77,8 @@ namespace Infragistics.Reveal.Controls
                 }
                 else
                 {
-                    return Rect.Empty;
+                    Rect viewportRect = this.View.OverviewPlusDetailPane.PreviewViewportdRect;
+                    return chart.GetScaledEffectiveViewport(viewportRect, chart.ViewportRect, chart.ContentViewport);
                 }
             }
             else
