@@ -409,7 +409,7 @@ namespace Infragistics.Reveal.Controls.Charts
                 var groupWidth = groupsTotalWidth / (this.Mode2GroupCount - (this.Mode2GroupCount - 1) * overlap);
 
                 var groupEmptyWidth = (groupsTotalWidth - groupWidth) / (this.Mode2GroupCount - 1);
-                itemInGroupCenterRatio = 0.25 * gap + 0.5 * groupWidth + index * (groupEmptyWidth);
+                itemInGroupCenterRatio = 0.25 * gap + 0.5 * groupWidth + seriesIndex * (groupEmptyWidth);
                 
             }
 
@@ -629,6 +629,11 @@ namespace Infragistics.Reveal.Controls.Charts
                             // When no value is usable the sum is NaN, and each item falls back to
                             // an equal share of the count.
                             currentValue = 1.0 / this.ItemsCount;
+                            this._starts.Add(arcLeftOver);
+                            this._widths.Add(currentValue);
+                            this._isOthersValue.Add(false);
+                            arcLeftOver += currentValue;
+                            continue;
                         }
                         else
                         {
