@@ -82,10 +82,12 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
 
 					b.Append(this.Slices[i].Serialize());
 				}
+
+				b.Append("]");
 			}
 
 
-			b.AppendLine("]}");
+			b.AppendLine("}");
 
 			return b.ToString();
 		}
