@@ -61,8 +61,8 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
 
             str.AppendLine("{");
 
-            // Name is written unquoted and appears as the bare text name: when null.
-            str.AppendLine("name: " + this.Name + ",");
+            // Name is written as a quoted, escaped string, or as null when not set.
+            str.AppendLine("name: " + (this.Name == null ? "null" : "\"" + this.Name.Replace("\\", "\\\\").Replace("\"", "\\\"") + "\"") + ",");
             str.AppendLine("leaderLineMargin: " + this.LeaderLineMargin + ",");
             str.AppendLine("radiusFactor: " + this.RadiusFactor + ",");
             str.AppendLine("width: " + this.Width + ",");
