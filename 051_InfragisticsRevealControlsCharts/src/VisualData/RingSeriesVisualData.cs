@@ -1,4 +1,5 @@
 using System.Runtime.CompilerServices;
+using System.Globalization;
 using System;
 using System.Text;
 
@@ -19,8 +20,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
         public RingVisualDataList Rings { get; set; }
 
         /// <summary>
-        /// String members are wrapped in single quotes with no escaping, so a value containing a
-        /// quote changes the output's structure.
+        /// String members are wrapped in single quotes, with backslashes and quotes escaped.
         /// </summary>
         public String Serialize()
         {
@@ -37,7 +37,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("name: ");
-                str.AppendLine("'" + this.Name + "'");
+                str.AppendLine("'" + EscapeString(this.Name) + "'");
             }
 
             // NaN numeric members are left out entirely rather than written as NaN.
@@ -49,7 +49,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("labelExtent: ");
-                str.AppendLine(this.LabelExtent.ToString());
+                str.AppendLine(this.LabelExtent.ToString(CultureInfo.InvariantCulture));
             }   
 
             if (this.LabelsPosition != null)
@@ -60,7 +60,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("labelsPosition: ");
-                str.AppendLine("'" + this.LabelsPosition + "'");
+                str.AppendLine("'" + EscapeString(this.LabelsPosition) + "'");
             }
 
             if (this.LeaderLineType != null)
@@ -71,12 +71,16 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("leaderLineType: ");
-                str.AppendLine("'" + this.LeaderLineType + "'");
+                str.AppendLine("'" + EscapeString(this.LeaderLineType) + "'");
             }
 
-            // The leading comma here is unconditional. If Name, LabelExtent, LabelsPosition and
-            // LeaderLineType are all absent, the text starts with "{, ".
-            str.Append(", leaderLineVisibility: ");
+            // leaderLineVisibility is always written.
+            if (first)
+                first = false;
+            else
+                str.Append(", ");
+
+            str.Append("leaderLineVisibility: ");
             str.AppendLine(this.LeaderLineVisibility ? "true" : "false");
 
             if (!Double.IsNaN(this.LeaderLineMargin))
@@ -87,7 +91,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("leaderLineMargin: ");
-                str.AppendLine(this.LeaderLineMargin.ToString());
+                str.AppendLine(this.LeaderLineMargin.ToString(CultureInfo.InvariantCulture));
             }
 
             // Rings is read without a null check, so a null Rings throws here. The rings array and
@@ -103,6 +107,11 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
             str.AppendLine("]}");
 
             return str.ToString();
+        }
+
+        private static string EscapeString(string value)
+        {
+            return value.Replace("\\", "\\\\").Replace("'", "\\'");
         }
     }
 }
