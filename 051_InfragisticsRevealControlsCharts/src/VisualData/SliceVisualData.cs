@@ -2,6 +2,7 @@ using Infragistics.Reveal;
 using System.Runtime.CompilerServices;
 using System;
 using System.Text;
+using System.Globalization;
 
 namespace Infragistics.Reveal.Controls.Charts.VisualData
 {
@@ -106,7 +107,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("explodedOrigin: ");
-                str.AppendLine("{ x: " + this.ExplodedOrigin.X.ToString() + ", y: " + this.ExplodedOrigin.Y.ToString() + "}");
+                str.AppendLine("{ x: " + this.ExplodedOrigin.X.ToString(CultureInfo.InvariantCulture) + ", y: " + this.ExplodedOrigin.Y.ToString(CultureInfo.InvariantCulture) + "}");
             }
 
             if (!Double.IsNaN(this.Origin.X) && !Double.IsNaN(this.Origin.Y))
@@ -117,7 +118,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("origin: ");
-                str.AppendLine("{ x: " + this.Origin.X.ToString() + ", y: " + this.Origin.Y.ToString() + "}");
+                str.AppendLine("{ x: " + this.Origin.X.ToString(CultureInfo.InvariantCulture) + ", y: " + this.Origin.Y.ToString(CultureInfo.InvariantCulture) + "}");
             }
 
             // Index is an int, so it is never NaN and is always written.
@@ -129,7 +130,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("index: ");
-                str.AppendLine(this.Index.ToString());
+                str.AppendLine(this.Index.ToString(CultureInfo.InvariantCulture));
             }
 
             if (!Double.IsNaN(this.Radius))
@@ -140,7 +141,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("radius: ");
-                str.AppendLine(this.Radius.ToString());
+                str.AppendLine(this.Radius.ToString(CultureInfo.InvariantCulture));
             }
 
             // This comma is written unconditionally. That is sound only because isExploded has
@@ -148,8 +149,8 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
             str.Append(", visibility: ");
             str.AppendLine(this.Visibility ? "true" : "false");
 
-            // Numbers use the current culture's ToString, so the renderer must accept whatever
-            // decimal separator that culture produces.
+            // Numbers use the invariant culture's ToString, so the renderer always receives a
+            // period as the decimal separator.
             if (!Double.IsNaN(this.StartAngle))
             {
                 if (first)
@@ -158,7 +159,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("startAngle: ");
-                str.AppendLine(this.StartAngle.ToString());
+                str.AppendLine(this.StartAngle.ToString(CultureInfo.InvariantCulture));
             }
 
             if (!Double.IsNaN(this.EndAngle))
@@ -169,7 +170,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("endAngle: ");
-                str.AppendLine(this.EndAngle.ToString());
+                str.AppendLine(this.EndAngle.ToString(CultureInfo.InvariantCulture));
             }
 
             str.AppendLine("}");
