@@ -230,6 +230,12 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
             for (int i = 0; i < points.Count; i++)
             {
                 List<PointData> polyPoints = points[i];
+                // Inner lists are separated by commas, so the outer array reads as an array
+                // of arrays.
+                if (i != 0)
+                {
+                    sb.Append(", ");
+                }
                 sb.AppendLine("[");
                 for (int j = 0; j < polyPoints.Count; j++)
                 {
@@ -238,8 +244,6 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                         sb.Append(", ");
                     }
 
-                    // Inner lists are emitted back to back without a comma between them, so the
-                    // outer array is only parseable by a lenient reader that tolerates that.
                     sb.Append("{ x: " + polyPoints[j].X + ", y: " + polyPoints[j].Y + "}");
                 }
                 sb.AppendLine("]");
