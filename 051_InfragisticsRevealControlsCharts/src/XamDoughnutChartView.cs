@@ -127,7 +127,7 @@ namespace Infragistics.Reveal.Controls.Charts
             doughnutChart.Height = Model.ActualHeight;
             // Hole radius = Height / 2 × InnerExtent / 100 × the first series' RadiusFactor. For
             // example, 200, 40 and 0.9 give 36. At least one series is required.
-            doughnutChart.HoleRadius = Model.Height / 2 * Model.InnerExtent / 100 * Model.Series[0].RadiusFactor; ;
+            doughnutChart.HoleRadius = Model.ActualHeight / 2 * Model.InnerExtent / 100 * Model.Series[0].RadiusFactor; ;
 
             for (int i = 0; i < Model.Series.Count; i++)
             {
@@ -170,7 +170,7 @@ namespace Infragistics.Reveal.Controls.Charts
                                 svd.IsSelected = slice.IsSelected;
                                 svd.Outline = AppearanceHelper.FromBrushExtended(slice.BorderBrush);
                                 svd.BackgroundPath = new PathVisualData("slicePath", slice.View.GetSlicePath()); 
-                                doughnutChart.Series[i].Rings[j].Arcs[k].Slices[l] = svd;
+                                doughnutChart.Series[i].Rings[j].Arcs[k].Slices[doughnutChart.Series[i].Rings[j].Arcs[k].Slices.Count - 1] = svd;
 
                                 //Slice label
                                 PieLabel label = slice.Label;
@@ -180,7 +180,7 @@ namespace Infragistics.Reveal.Controls.Charts
 
                                     // label.Label is cast to TextBlock, so other content types
                                     // throw.
-                                    doughnutChart.Series[i].Rings[j].Arcs[k].Slices[l].LabelVisualData = new DoughnutChartLabelVisualData()
+                                    svd.LabelVisualData = new DoughnutChartLabelVisualData()
                                     {
                                         LabelSize = SizeData.FromSize(RectUtil.Size(label.Bounds)),
                                         LabelValue = ((TextBlock)label.Label).Text
@@ -192,7 +192,7 @@ namespace Infragistics.Reveal.Controls.Charts
                                     {
                                         if (!double.IsNaN(label.Bounds.Top))
                                         {
-                                            doughnutChart.Series[i].Rings[j].Arcs[k].Slices[l].LabelVisualData.LabelPosition = new PointData(label.Bounds.Left, label.Bounds.Top);
+                                            svd.LabelVisualData.LabelPosition = new PointData(label.Bounds.Left, label.Bounds.Top);
                                         }
                                     }
                                 }
