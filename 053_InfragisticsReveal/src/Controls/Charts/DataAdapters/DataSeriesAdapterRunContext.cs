@@ -218,11 +218,11 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters
         /// <returns>the full data path</returns>
         public string GetCurrentPath()
         {
-            // A Stack enumerates from the most recently pushed item, so the innermost segment
-            // comes first. For example, pushing "a" and then "b" gives "b.a".
+            // A Stack enumerates from the most recently pushed item, so it is reversed to put the
+            // outermost segment first. For example, pushing "a" and then "b" gives "a.b".
             string retVal = "";
             bool isFirst = true;
-            foreach (string path in _paths)
+            foreach (string path in _paths.Reverse())
             {
                 if (isFirst)
                     isFirst = false;
