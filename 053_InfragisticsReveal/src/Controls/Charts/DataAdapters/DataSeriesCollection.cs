@@ -27,8 +27,8 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters
         }
 
         /// <summary>
-        /// Mirrors changes made directly on Inner into this collection. Move and Reset are not
-        /// mirrored here, so after either one this list can differ from Inner.
+        /// Mirrors changes made directly on Inner into this collection. Move is not mirrored
+        /// here, so after one this list can differ from Inner.
         /// </summary>
         private void Inner_CollectionChanged(object sender, NotifyCollectionChangedEventArgs e)
         {
@@ -83,6 +83,9 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters
                 case NotifyCollectionChangedAction.Move:
                     break;
                 case NotifyCollectionChangedAction.Reset:
+                    this.Clear();
+                    foreach (DataSeries item in this.Inner)
+                        this.Add(item);
                     break;
             }
             _ignoreExternalChanges = false;
@@ -180,8 +183,8 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters
         }
 
         /// <summary>
-        /// Does the same job as the handler in DataSeriesCollection, applied to rules. Move and
-        /// Reset coming from Inner are likewise not mirrored.
+        /// Does the same job as the handler in DataSeriesCollection, applied to rules. A Move
+        /// coming from Inner is likewise not mirrored.
         /// </summary>
         private void Inner_CollectionChanged(object sender, NotifyCollectionChangedEventArgs e)
         {
@@ -230,6 +233,9 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters
                 case NotifyCollectionChangedAction.Move:
                     break;
                 case NotifyCollectionChangedAction.Reset:
+                    this.Clear();
+                    foreach (IDataSeriesAdapterRule item in this.Inner)
+                        this.Add(item);
                     break;
             }
             _ignoreExternalChanges = false;
