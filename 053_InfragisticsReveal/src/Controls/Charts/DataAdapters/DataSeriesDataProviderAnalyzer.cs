@@ -353,10 +353,9 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters
 			IDataSourceLocalDataProvider ds = this.Owner.GetCurrentDataSource();
 			
 			List<string> ret = new List<string>();
-			// This walks item indices yet reads property names by the same index, so it relies on
-			// item i lining up with schema property i.
-			for ( int i = 0; i < ds.ActualCount; i++ )
-				if ( IsCollection( ds.GetItemAtIndex( i ) ) )
+			// Each object property is judged by its first non-null value across the items.
+			for ( int i = 0; i < ds.ActualSchema.PropertyNames.Length; i++ )
+				if ( IsObjectType( ds.ActualSchema.PropertyTypes[i] ) && IsCollection( this.GetNonNullPropertyValue( ds.ActualSchema.PropertyNames[i] ) ) )
 					ret.Add( ds.ActualSchema.PropertyNames[i] );
 
 			return ret.ToArray();
@@ -931,7 +930,7 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters
 
 		/// <summary>
 		/// With no item, the first non-null value of the property across the data source is used.
-		/// ToString is then called on it, so the property must have at least one non-null value.
+		/// ToString is then called on it, and null is returned when there is no such value.
 		/// </summary>
 		private string ExtractTitle(object specificItem, IDataSourceLocalDataProvider provider, string titleString)
 		{
@@ -945,7 +944,8 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters
 			else
 			{
 				//This is a slippery problem. We need to make some guesses here about how to match the data appropriately - but this is a hinky alternative 
-				titleString = this.GetNonNullPropertyValue(titleString).ToString();
+				object nonNullValue = this.GetNonNullPropertyValue(titleString);
+				titleString = nonNullValue == null ? null : nonNullValue.ToString();
 			}
 			return titleString;
 		}
@@ -997,7 +997,7 @@ namespace Infragistics.Reveal.Controls.Charts.DataAdapters
 				object currentValue = ds.GetItemValue(ds.GetItemAtIndex(i), propertyName);
 				// Null maps to DateTime.MinValue, so two nulls, or a null and a real MinValue,
 				// count as duplicates.
-				DateTime currentDateTime = currentValue == null ? DateTime.MinValue : Convert.ToDateTime(currentValue);
+				DateTime currentDateTime = currentValue == null ? DateTime.MinValue : currentValue is DateTimeOffset ? ((DateTimeOffset)currentValue).UtcDateTime : Convert.ToDateTime(currentValue);
 
 				if (existingSet.Contains(currentDateTime))
 					return false;
