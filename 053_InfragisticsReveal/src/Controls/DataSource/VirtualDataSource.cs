@@ -241,7 +241,7 @@ namespace Infragistics.Reveal.Controls.DataSource
 
 		/// <summary>
 		/// Copies engine-side changes into the matching dependency properties. Any other name is
-		/// ignored; this handler never updates the two lookup flags.
+		/// ignored.
 		/// </summary>
 		private void _VirtualDataSourceImplementation_PropertyChanged(object sender, PropertyChangedEventArgs args)
 		{
@@ -264,6 +264,12 @@ namespace Infragistics.Reveal.Controls.DataSource
 					break;
 				case "ActualPageSize":
 					ActualPageSize = _VirtualDataSourceImplementation.ActualPageSize;
+					break;
+				case "IsItemIndexLookupSupported":
+					SetValue(IsItemIndexLookupSupportedProperty, _VirtualDataSourceImplementation.IsItemIndexLookupSupported);
+					break;
+				case "IsKeyIndexLookupSupported":
+					SetValue(IsKeyIndexLookupSupportedProperty, _VirtualDataSourceImplementation.IsKeyIndexLookupSupported);
 					break;
 				default:
 					break;
