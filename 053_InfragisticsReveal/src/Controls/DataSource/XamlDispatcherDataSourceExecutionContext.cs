@@ -68,7 +68,7 @@ namespace Infragistics.Reveal.Controls.DataSource
 				// No free timer was found, so the pool grows by one and never shrinks.
 				if (toUse == null)
 				{
-					toUse = new DispatcherTimer();
+					toUse = new DispatcherTimer(DispatcherPriority.Background, _dispatcher);
 					this._inUse.Add(true);
 					this._timers.Add(toUse);
 				}
