@@ -231,14 +231,16 @@ namespace Infragistics.Reveal.Controls.Gauges
             Point endInner = new Point(endCos * innerRadius + centerX, endSin * innerRadius + centerY);
             // The end edge is drawn parallel to the unswept end radius through endOuter. Its Y
             // value is taken where that line crosses x = centerX. A vertical radius has no slope,
-            // so that case keeps endOuter.Y.
-            double endInnerY = endOuter.Y;
+            // so that case uses the vertical line through endOuter.
+            double endInnerX = endOuter.X;
+            double endInnerY = centerY;
             if (unsweptEndOuter.X - unsweptEndInner.X != 0)
             {
+                endInnerX = centerX;
                 endInnerY = (unsweptEndOuter.Y - unsweptEndInner.Y) / (unsweptEndOuter.X - unsweptEndInner.X) * (centerX - endOuter.X) + endOuter.Y;
             }
 
-            endInner = new Point(centerX, endInnerY);
+            endInner = new Point(endInnerX, endInnerY);
             // If the projected point lands on endOuter, the line is degenerate. The unswept inner
             // point is used instead so the circle intersection has a direction.
             if (this.CloseEnough(endInner.X, endOuter.X) && this.CloseEnough(endInner.Y, endOuter.Y))
@@ -318,18 +320,18 @@ namespace Infragistics.Reveal.Controls.Gauges
 
                 double endInnerAngle = GeometryUtil.GetAngleTo(new Point(centerX, centerY), endInnerPoint);
                 double startInnerAngle = GeometryUtil.GetAngleTo(new Point(centerX, centerY), startInnerPoint);
-                // The start angle is raised by whole turns until it is at or above the end angle,
-                // so the difference is the clockwise sweep of the inner arc. Example: end 5.0 and
-                // start 1.0 become 7.283, a sweep of 2.283.
-                while (startInnerAngle < endInnerAngle)
+                // The end angle is raised by whole turns until it is at or above the start angle,
+                // so the difference is the counterclockwise sweep of the inner arc. Example: start
+                // 5.0 and end 1.0 become 7.283, a sweep of 2.283.
+                while (endInnerAngle < startInnerAngle)
                 {
-                    startInnerAngle += 6.2831853071795862;
+                    endInnerAngle += 6.2831853071795862;
                 }
 
                 ArcSegment innerArc = new ArcSegment();
                 innerArc.Point = startInnerPoint;
-                innerArc.IsLargeArc = startInnerAngle - endInnerAngle > 3.141592653589793;
-                innerArc.SweepDirection = SweepDirection.Clockwise;
+                innerArc.IsLargeArc = endInnerAngle - startInnerAngle > 3.141592653589793;
+                innerArc.SweepDirection = SweepDirection.Counterclockwise;
                 innerArc.Size = new Size(innerRadius, innerRadius);
                 pf.Segments.Add(innerArc);
 
