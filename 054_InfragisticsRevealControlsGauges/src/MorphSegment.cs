@@ -210,9 +210,9 @@ namespace Infragistics.Reveal.Controls.Gauges
             if (next.IsTween)
                 sp1 = next.TweenPoints;
             ms.TweenPoints.Clear();
-            // The result stays an arc only when both sides are arcs. Any mismatch in kind has
-            // already forced the tween path above.
-            if (previous.IsArcPhase && next.IsArcPhase)
+            // The result stays an arc only when both sides are arcs and no tween was forced
+            // above; a tween is drawn as a polyline.
+            if (previous.IsArcPhase && next.IsArcPhase && !ms.IsTween)
                 ms.IsArcPhase = true;
             InterpolationUtil.InterpolatePoints(ms.SegmentPoints, p, sp0, sp1);
             if (ms.IsTween)
