@@ -207,7 +207,7 @@ namespace Infragistics.Reveal.Controls.Gauges.VisualData
             else
                 strBuilder.Append(", ");
             strBuilder.Append("viewport: {");
-            strBuilder.Append(string.Format("left: {0}, top: {1}, width: {2}, height: {3}", Viewport.Left, Viewport.Top, Viewport.Width, Viewport.Height));
+            strBuilder.Append(string.Format(System.Globalization.CultureInfo.InvariantCulture, "left: {0}, top: {1}, width: {2}, height: {3}", Viewport.Left, Viewport.Top, Viewport.Width, Viewport.Height));
             strBuilder.AppendLine("}");
 
             // Append, not AppendLine, so the text ends exactly in "}". Subclasses cut that one
