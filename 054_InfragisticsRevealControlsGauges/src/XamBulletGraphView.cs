@@ -489,9 +489,9 @@ namespace Infragistics.Reveal.Controls.Gauges
             // The popup opens only when a tooltip is configured for this type and the resolved
             // context has an item.
             bool open = toolTipObject != null && this.ToolTipContext.Item != null;
-            // Content is rebuilt when the popup opens with something to show, or when the hovered
+            // Content is rebuilt when there is something to show and the popup opens or the hovered
             // item or type has changed. Otherwise only the position below is updated.
-            if (contextChanged && open || tooltipIndexChanged)
+            if ((contextChanged || tooltipIndexChanged) && open)
             {
                 this.ToolTipPopup.DataContext = this.ToolTipContext;
                 this.UpdateToolTipContent(toolTipControl, this.ToolTipContext, type);
