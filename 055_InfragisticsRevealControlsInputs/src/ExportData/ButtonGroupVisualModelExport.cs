@@ -82,7 +82,7 @@ namespace Infragistics.Reveal.Controls.Inputs.ExportData
             // ButtonVisualModelExport writes the same enums as numbers.
             serialized.Append( "baseTheme : " + this.BaseTheme + ", " );
             serialized.Append( "actualDensity : " + this.ActualDensity + ", " );
-            serialized.Append( "selectedIndices : " + this.SelectedIndices + ", " );
+            serialized.Append( "selectedIndices : " + ( this.SelectedIndices == null ? "" : "[" + string.Join( ",", this.SelectedIndices ) + "]" ) + ", " );
             // The three brush values are serialized without a null check, so each must be set
             // before calling or a NullReferenceException is thrown.
             serialized.Append( "actualItemBackgroundColor : " + this.ActualItemBackgroundColor.Serialize() + ", " );
