@@ -188,6 +188,7 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
                 case ActualBorderColorPropertyName:
                 case ActualFocusTextColorPropertyName:
                 case ActualHoverTextColorPropertyName:
+                case ActualTextColorPropertyName:
                 case ActualElevationModePropertyName:
                 {
                     // These derived values already hold the resolved per-display-type result, so
