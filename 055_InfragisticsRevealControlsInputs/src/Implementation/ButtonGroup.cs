@@ -587,9 +587,15 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
                     UpdateDefaults(BaseTheme);
                     UpdateButtonGroupTheme();
                     break;
-                // A change to the style or to any colour override recomputes every Actual* value
+                // A change to the style or to any override recomputes every Actual* value
                 // from the overrides and the current defaults.
                 case DisplayTypePropertyName:
+                case ItemCornerRadiusPropertyName:
+                case ItemBorderWidthPropertyName:
+                case OutlinedItemCornerRadiusPropertyName:
+                case OutlinedItemBorderWidthPropertyName:
+                case FlatItemCornerRadiusPropertyName:
+                case FlatItemBorderWidthPropertyName:
                 case ItemBorderColorPropertyName:
                 case ItemDisabledBorderColorPropertyName:
                 case ItemBackgroundColorPropertyName:
@@ -629,7 +635,13 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
                     UpdateButtonGroupTheme();
                     break;
                 // The buttons receive these values by assignment in UpdateButtonGroup, not by
-                // binding, so a changed Actual* brush needs a repaint pass.
+                // binding, so a changed Actual* value needs a repaint pass.
+                case ActualItemCornerRadiusPropertyName:
+                case ActualItemBorderWidthPropertyName:
+                case ActualItemHoverBackgroundColorPropertyName:
+                case ActualItemHoverTextColorPropertyName:
+                case ActualSelectedItemHoverBackgroundColorPropertyName:
+                case ActualSelectedItemHoverTextColorPropertyName:
                 case ActualItemBorderColorPropertyName:
                 case ActualItemDisabledBorderColorPropertyName:
                 case ActualItemDisabledBackgroundColorPropertyName:
@@ -686,8 +698,9 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
         }
         /// <summary>
         /// Each Actual* value is the group-wide Item* override when it is set (not null, or not NaN
-        /// for doubles), otherwise the default for the current DisplayType and theme. For example,
-        /// with DisplayType Flat and ItemTextColor null, ActualItemTextColor becomes
+        /// for doubles), else the override for the current DisplayType when it is set, otherwise
+        /// the default for the current DisplayType and theme. For example, with DisplayType Flat
+        /// and both ItemTextColor and FlatItemTextColor null, ActualItemTextColor becomes
         /// DefaultFlatItemTextColor. A DisplayType other than Outlined or Flat leaves every Actual*
         /// value as it was.
         /// </summary>
@@ -696,38 +709,38 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
             switch (DisplayType)
             {
                 case ButtonGroupDisplayStyle.Outlined:
-                    // An Item* override takes precedence over the style default in both the
-                    // Outlined and the Flat branch.
-                    ActualItemCornerRadius = !double.IsNaN(ItemCornerRadius) ? ItemCornerRadius : DefaultOutlinedItemCornerRadius;
-                    ActualItemBackgroundColor = ItemBackgroundColor != null ? ItemBackgroundColor : DefaultOutlinedItemBackgroundColor;
-                    ActualItemDisabledBackgroundColor = ItemDisabledBackgroundColor != null ? ItemDisabledBackgroundColor : DefaultOutlinedItemDisabledBackgroundColor;
-                    ActualItemTextColor = ItemTextColor != null ? ItemTextColor : DefaultOutlinedItemTextColor;
-                    ActualItemDisabledTextColor = ItemDisabledTextColor != null ? ItemDisabledTextColor : DefaultOutlinedItemDisabledTextColor;
-                    ActualItemBorderColor = ItemBorderColor != null ? ItemBorderColor : DefaultOutlinedItemBorderColor;
-                    ActualItemDisabledBorderColor = ItemDisabledBorderColor != null ? ItemDisabledBorderColor : DefaultOutlinedItemDisabledBorderColor;
-                    ActualItemBorderWidth = !double.IsNaN(ItemBorderWidth) ? ItemBorderWidth : DefaultOutlinedItemBorderWidth;
-                    ActualSelectedItemBackgroundColor = SelectedItemBackgroundColor != null ? SelectedItemBackgroundColor : DefaultOutlinedSelectedItemBackgroundColor;
-                    ActualSelectedItemTextColor = SelectedItemTextColor != null ? SelectedItemTextColor : DefaultOutlinedSelectedItemTextColor;
-                    ActualItemHoverBackgroundColor = ItemHoverBackgroundColor != null ? ItemHoverBackgroundColor : DefaultOutlinedItemHoverBackgroundColor;
-                    ActualItemHoverTextColor = ItemHoverTextColor != null ? ItemHoverTextColor : DefaultOutlinedItemHoverTextColor;
-                    ActualSelectedItemHoverBackgroundColor = SelectedItemHoverBackgroundColor != null ? SelectedItemHoverBackgroundColor : DefaultOutlinedSelectedItemHoverBackgroundColor;
-                    ActualSelectedItemHoverTextColor = SelectedItemHoverTextColor != null ? SelectedItemHoverTextColor : DefaultOutlinedSelectedItemHoverTextColor;
+                    // An Item* override takes precedence over the Outlined* or Flat* override, as in
+                    // Button, and both over the style default.
+                    ActualItemCornerRadius = !double.IsNaN(ItemCornerRadius) ? ItemCornerRadius : !double.IsNaN(OutlinedItemCornerRadius) ? OutlinedItemCornerRadius : DefaultOutlinedItemCornerRadius;
+                    ActualItemBackgroundColor = ItemBackgroundColor != null ? ItemBackgroundColor : OutlinedItemBackgroundColor != null ? OutlinedItemBackgroundColor : DefaultOutlinedItemBackgroundColor;
+                    ActualItemDisabledBackgroundColor = ItemDisabledBackgroundColor != null ? ItemDisabledBackgroundColor : OutlinedItemDisabledBackgroundColor != null ? OutlinedItemDisabledBackgroundColor : DefaultOutlinedItemDisabledBackgroundColor;
+                    ActualItemTextColor = ItemTextColor != null ? ItemTextColor : OutlinedItemTextColor != null ? OutlinedItemTextColor : DefaultOutlinedItemTextColor;
+                    ActualItemDisabledTextColor = ItemDisabledTextColor != null ? ItemDisabledTextColor : OutlinedItemDisabledTextColor != null ? OutlinedItemDisabledTextColor : DefaultOutlinedItemDisabledTextColor;
+                    ActualItemBorderColor = ItemBorderColor != null ? ItemBorderColor : OutlinedItemBorderColor != null ? OutlinedItemBorderColor : DefaultOutlinedItemBorderColor;
+                    ActualItemDisabledBorderColor = ItemDisabledBorderColor != null ? ItemDisabledBorderColor : OutlinedItemDisabledBorderColor != null ? OutlinedItemDisabledBorderColor : DefaultOutlinedItemDisabledBorderColor;
+                    ActualItemBorderWidth = !double.IsNaN(ItemBorderWidth) ? ItemBorderWidth : !double.IsNaN(OutlinedItemBorderWidth) ? OutlinedItemBorderWidth : DefaultOutlinedItemBorderWidth;
+                    ActualSelectedItemBackgroundColor = SelectedItemBackgroundColor != null ? SelectedItemBackgroundColor : OutlinedSelectedItemBackgroundColor != null ? OutlinedSelectedItemBackgroundColor : DefaultOutlinedSelectedItemBackgroundColor;
+                    ActualSelectedItemTextColor = SelectedItemTextColor != null ? SelectedItemTextColor : OutlinedSelectedItemTextColor != null ? OutlinedSelectedItemTextColor : DefaultOutlinedSelectedItemTextColor;
+                    ActualItemHoverBackgroundColor = ItemHoverBackgroundColor != null ? ItemHoverBackgroundColor : OutlinedItemHoverBackgroundColor != null ? OutlinedItemHoverBackgroundColor : DefaultOutlinedItemHoverBackgroundColor;
+                    ActualItemHoverTextColor = ItemHoverTextColor != null ? ItemHoverTextColor : OutlinedItemHoverTextColor != null ? OutlinedItemHoverTextColor : DefaultOutlinedItemHoverTextColor;
+                    ActualSelectedItemHoverBackgroundColor = SelectedItemHoverBackgroundColor != null ? SelectedItemHoverBackgroundColor : OutlinedSelectedItemHoverBackgroundColor != null ? OutlinedSelectedItemHoverBackgroundColor : DefaultOutlinedSelectedItemHoverBackgroundColor;
+                    ActualSelectedItemHoverTextColor = SelectedItemHoverTextColor != null ? SelectedItemHoverTextColor : OutlinedSelectedItemHoverTextColor != null ? OutlinedSelectedItemHoverTextColor : DefaultOutlinedSelectedItemHoverTextColor;
                     break;
                 case ButtonGroupDisplayStyle.Flat:
-                    ActualItemCornerRadius = !double.IsNaN(ItemCornerRadius) ? ItemCornerRadius : DefaultFlatItemCornerRadius;
-                    ActualItemBackgroundColor = ItemBackgroundColor != null ? ItemBackgroundColor : DefaultFlatItemBackgroundColor;
-                    ActualItemDisabledBackgroundColor = ItemDisabledBackgroundColor != null ? ItemDisabledBackgroundColor : DefaultFlatItemDisabledBackgroundColor;
-                    ActualItemTextColor = ItemTextColor != null ? ItemTextColor : DefaultFlatItemTextColor;
-                    ActualItemDisabledTextColor = ItemDisabledTextColor != null ? ItemDisabledTextColor : DefaultFlatItemDisabledTextColor;
-                    ActualItemBorderColor = ItemBorderColor != null ? ItemBorderColor : DefaultFlatItemBorderColor;
-                    ActualItemDisabledBorderColor = ItemDisabledBorderColor != null ? ItemDisabledBorderColor : DefaultFlatItemDisabledBorderColor;
-                    ActualItemBorderWidth = !double.IsNaN(ItemBorderWidth) ? ItemBorderWidth : DefaultFlatItemBorderWidth;
-                    ActualSelectedItemBackgroundColor = SelectedItemBackgroundColor != null ? SelectedItemBackgroundColor : DefaultFlatSelectedItemBackgroundColor;
-                    ActualSelectedItemTextColor = SelectedItemTextColor != null ? SelectedItemTextColor : DefaultFlatSelectedItemTextColor;
-                    ActualItemHoverBackgroundColor = ItemHoverBackgroundColor != null ? ItemHoverBackgroundColor : DefaultFlatItemHoverBackgroundColor;
-                    ActualItemHoverTextColor = ItemHoverTextColor != null ? ItemHoverTextColor : DefaultFlatItemHoverTextColor;
-                    ActualSelectedItemHoverBackgroundColor = SelectedItemHoverBackgroundColor != null ? SelectedItemHoverBackgroundColor : DefaultFlatSelectedItemHoverBackgroundColor;
-                    ActualSelectedItemHoverTextColor = SelectedItemHoverTextColor != null ? SelectedItemHoverTextColor : DefaultFlatSelectedItemHoverTextColor;
+                    ActualItemCornerRadius = !double.IsNaN(ItemCornerRadius) ? ItemCornerRadius : !double.IsNaN(FlatItemCornerRadius) ? FlatItemCornerRadius : DefaultFlatItemCornerRadius;
+                    ActualItemBackgroundColor = ItemBackgroundColor != null ? ItemBackgroundColor : FlatItemBackgroundColor != null ? FlatItemBackgroundColor : DefaultFlatItemBackgroundColor;
+                    ActualItemDisabledBackgroundColor = ItemDisabledBackgroundColor != null ? ItemDisabledBackgroundColor : FlatItemDisabledBackgroundColor != null ? FlatItemDisabledBackgroundColor : DefaultFlatItemDisabledBackgroundColor;
+                    ActualItemTextColor = ItemTextColor != null ? ItemTextColor : FlatItemTextColor != null ? FlatItemTextColor : DefaultFlatItemTextColor;
+                    ActualItemDisabledTextColor = ItemDisabledTextColor != null ? ItemDisabledTextColor : FlatItemDisabledTextColor != null ? FlatItemDisabledTextColor : DefaultFlatItemDisabledTextColor;
+                    ActualItemBorderColor = ItemBorderColor != null ? ItemBorderColor : FlatItemBorderColor != null ? FlatItemBorderColor : DefaultFlatItemBorderColor;
+                    ActualItemDisabledBorderColor = ItemDisabledBorderColor != null ? ItemDisabledBorderColor : FlatItemDisabledBorderColor != null ? FlatItemDisabledBorderColor : DefaultFlatItemDisabledBorderColor;
+                    ActualItemBorderWidth = !double.IsNaN(ItemBorderWidth) ? ItemBorderWidth : !double.IsNaN(FlatItemBorderWidth) ? FlatItemBorderWidth : DefaultFlatItemBorderWidth;
+                    ActualSelectedItemBackgroundColor = SelectedItemBackgroundColor != null ? SelectedItemBackgroundColor : FlatSelectedItemBackgroundColor != null ? FlatSelectedItemBackgroundColor : DefaultFlatSelectedItemBackgroundColor;
+                    ActualSelectedItemTextColor = SelectedItemTextColor != null ? SelectedItemTextColor : FlatSelectedItemTextColor != null ? FlatSelectedItemTextColor : DefaultFlatSelectedItemTextColor;
+                    ActualItemHoverBackgroundColor = ItemHoverBackgroundColor != null ? ItemHoverBackgroundColor : FlatItemHoverBackgroundColor != null ? FlatItemHoverBackgroundColor : DefaultFlatItemHoverBackgroundColor;
+                    ActualItemHoverTextColor = ItemHoverTextColor != null ? ItemHoverTextColor : FlatItemHoverTextColor != null ? FlatItemHoverTextColor : DefaultFlatItemHoverTextColor;
+                    ActualSelectedItemHoverBackgroundColor = SelectedItemHoverBackgroundColor != null ? SelectedItemHoverBackgroundColor : FlatSelectedItemHoverBackgroundColor != null ? FlatSelectedItemHoverBackgroundColor : DefaultFlatSelectedItemHoverBackgroundColor;
+                    ActualSelectedItemHoverTextColor = SelectedItemHoverTextColor != null ? SelectedItemHoverTextColor : FlatSelectedItemHoverTextColor != null ? FlatSelectedItemHoverTextColor : DefaultFlatSelectedItemHoverTextColor;
                     break;
             }
         }
