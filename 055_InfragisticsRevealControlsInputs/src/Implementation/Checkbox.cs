@@ -1207,14 +1207,14 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
             // will not fire an event indicating that IsIndeterminate was changed to false.  So we are faking it
             // here because we know we are changing it from true to false.
             bool wasIndeterminate = false;
-            // From indeterminate, IsChecked is forced to true first so the inversion below always
-            // lands on false, whatever IsChecked held before. Worked trace: IsIndeterminate true
-            // and IsChecked false gives IsChecked true, then IsIndeterminate false, then IsChecked
-            // false. From a plain state, IsChecked simply flips.
+            // From indeterminate, IsChecked is forced to false first so the inversion below always
+            // lands on true, whatever IsChecked held before. Worked trace: IsIndeterminate true
+            // and IsChecked true gives IsChecked false, then IsIndeterminate false, then IsChecked
+            // true. From a plain state, IsChecked simply flips.
             if (IsIndeterminate)
             {
                 wasIndeterminate = true;
-                IsChecked = true;
+                IsChecked = false;
             }
 
             IsIndeterminate = false;
