@@ -161,12 +161,17 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
         /// </summary>
         public void OnContainerProvided(object container)
         {
-            // A null container unhooks the handlers from the previous container before the
-            // reference is replaced.
-            if (container == null)
+            // Any previous container loses its handlers and content before the reference is
+            // replaced.
+            if (this.Container != null)
+            {
                 UnhookEvents();
+                this.Container.Children.Remove(_content);
+            }
 
             this.Container = container as Grid;
+            if (this.Container == null)
+                return;
             _content = new ContentControl();
             this.Container.Children.Add(_content);
 
