@@ -57,6 +57,10 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
         }
         public void UpdateShiftPosition()
         {
+            if (Container == null)
+            {
+                return;
+            }
             var group = new TransformGroup();
             // A Border shift moves the container up by a quarter of its current height, so a
             // 40-pixel-high container gets Y = -10. Other shift types leave it in place.
