@@ -72,7 +72,7 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
         /// <summary>
         /// Handlers are attached only when the source changes, so calling this again with the same
         /// source does not subscribe twice. A null source unhooks the old one. Switching directly
-        /// to a new source leaves the old source's handlers attached.
+        /// to a new source removes the old source's handlers first.
         /// </summary>
         public void OnEventSourceChanged()
         {
@@ -92,6 +92,12 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
             FrameworkElement newSource = (FrameworkElement)this.Model.EventSource;
             if (this._source != newSource)
             {
+                if (this._source != null)
+                {
+                    this._source.PreviewMouseUp -= EventSource_Clicked;
+                    this._source.MouseEnter -= EventSource_MouseEnter;
+                    this._source.MouseLeave -= EventSource_MouseLeave;
+                }
                 this._source = newSource;
                 // PreviewMouseUp is a tunnelling event, so the ripple still starts even if a child
                 // marks the bubbling event as handled.
