@@ -50,6 +50,8 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
             if (container == null)
             {
                 this.UnhookEvents();
+                this.Container = null;
+                return;
             }
             this.Container = (Grid)container;
 
@@ -68,6 +70,10 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
 
         private void UnhookEvents()
         {
+            if (this.Container == null)
+            {
+                return;
+            }
             this.Container.MouseEnter -= _mouseEnter;
             this.Container.MouseLeave -= _mouseLeave;
         }
