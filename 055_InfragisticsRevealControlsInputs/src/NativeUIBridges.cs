@@ -542,12 +542,12 @@ namespace Infragistics.Reveal.Controls.Inputs
         }
 
         /// <summary>
-        /// Removes from this class's own child list, not from the list the PanelBridge helpers use.
+        /// Removes from this class's own child list and from the list the PanelBridge helpers use.
         /// </summary>
         public void RemoveChild(object target, NativeUIComponent child)
         {
             this.NativeChildren.Remove(child);
-            ((System.Windows.Controls.Canvas)target).Children.Remove((System.Windows.UIElement)child.NativeElement);
+            base.RemoveChild(target, child);
         }
 
         public override void RemoveHandler(object target, NativeUIComponent component, NativeUIBuiltInEvents ev, object handler)
