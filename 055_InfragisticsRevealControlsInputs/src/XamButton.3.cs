@@ -228,6 +228,9 @@ namespace Infragistics.Reveal.Controls.Inputs
         {
             base.OnApplyTemplate();
 
+            if (this.RootContent != null)
+                this.RootContent.Content = null;
+
             // The template must supply a ContentControl named PART_CONTENT. Any other element type
             // makes this cast throw.
             this.RootContent = (ContentControl)this.GetTemplateChild("PART_CONTENT");
