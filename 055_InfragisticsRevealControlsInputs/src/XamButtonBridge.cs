@@ -115,10 +115,10 @@ namespace Infragistics.Reveal.Controls.Inputs
                 case NativeUIBuiltInProperties.DisableFocus:
                     return ((XamButton)target).DisableHover;
                 case NativeUIBuiltInProperties.EnableFocus:
-                    // The value is negated, so EnableFocus reads true when the focus style is
-                    // turned off. SetValue negates it too, so a value written and read back comes
-                    // out the same.
-                    return !((XamButton)target).IsFocusStyleEnabled;
+                    // The value maps directly, so EnableFocus reads true when the focus style is
+                    // turned on. SetValue maps it the same way, so a value written and read back
+                    // comes out the same.
+                    return ((XamButton)target).IsFocusStyleEnabled;
                 case NativeUIBuiltInProperties.HoverBackgroundColor:
                     return ((XamButton)target).HoverBackgroundColor;
                 case NativeUIBuiltInProperties.Padding:
@@ -143,11 +143,12 @@ namespace Infragistics.Reveal.Controls.Inputs
         private object _content;
 
         /// <summary>
-        /// The base is never called here, so pointer and focus handlers added through this bridge
-        /// stay attached when they are removed through it.
+        /// The base is called first, so pointer and focus handlers added through this bridge
+        /// are detached when they are removed through it.
         /// </summary>
         public override void RemoveHandler(object target, NativeUIComponent component, NativeUIBuiltInEvents ev, object handler)
         {
+            base.RemoveHandler(target, component, ev, handler);
             switch (ev)
             {
                 case NativeUIBuiltInEvents.Clicked:
@@ -257,7 +258,7 @@ namespace Infragistics.Reveal.Controls.Inputs
                     ((XamButton)target).DisableHover = (bool)value;
                     break;
                 case NativeUIBuiltInProperties.EnableFocus:
-                    ((XamButton)target).IsFocusStyleEnabled = !(bool)value;
+                    ((XamButton)target).IsFocusStyleEnabled = (bool)value;
                     break;
                 case NativeUIBuiltInProperties.HoverBackgroundColor:
                     ((XamButton)target).HoverBackgroundColor = (System.Windows.Media.Brush)value;
