@@ -95,10 +95,11 @@ namespace Infragistics.Reveal.Controls.Inputs
 		private void UpdateIcon(XamIcon icon, object value)
 		{
 			// Clearing first keeps a previous icon's graphic from surviving the switch; DataURL is
-			// not cleared here.
+			// cleared here too.
 			icon.SVG = null;
 			icon.SVGPath = null;
 			icon.SVGPaths = null;
+			icon.DataURL = null;
 
 			string s = SvgIconRegistry.Instance.GetSvgPathString(_collectionName, _iconName);
 			if (s != null)
