@@ -343,7 +343,7 @@ namespace Infragistics.Reveal.Controls.Inputs
         /// </summary>
         private void OnImplementation_PropertyChangedImpl(object sender, PropertyChangedEventArgs e)
         {
-            if (e.PropertyName == _innerPropertyBeingSet)
+            if (_innerPropertyBeingSet != null && e.PropertyName == _innerPropertyBeingSet)
                 return;
 
             OnImplementation_PropertyChanged(e.PropertyName);
