@@ -444,7 +444,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                         if (this.OnCollapsed != null)
                             this.OnCollapsed(this, new OnCollapsedEventArgs());
                     }
-                });
+                }, TaskScheduler.FromCurrentSynchronizationContext());
             }
         }
 
