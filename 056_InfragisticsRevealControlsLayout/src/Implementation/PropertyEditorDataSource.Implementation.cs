@@ -297,6 +297,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                     segment = parts[0].Trim();
 
                     // For "0 as LineSeries", the type after "as" becomes the cast target.
+                    typeAfterCast = null;
                     if (segment.Contains("as"))
                     {
                         var index = segment.IndexOf("as");
