@@ -444,7 +444,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                     {
                         ((ComponentRenderer)oldValue).RemoveTargetPropertyUpdatingListener(TargetPropertyUpdating);
                     }
-                    if (oldValue != newValue)
+                    if (oldValue != newValue || oldValue != null)
                     {
                         // Makes the next edit register TargetPropertyUpdating with the new
                         // renderer.
@@ -2121,7 +2121,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                     item.PrimitiveValue = value;
                     DuringChange = wasDuringChange;
                 }
-                bool isChecked = (bool)value;
+                bool isChecked = value is bool && (bool)value;
                 chk.IsChecked = isChecked;
                 chk.Tag = item;
                 if (wasNew)
