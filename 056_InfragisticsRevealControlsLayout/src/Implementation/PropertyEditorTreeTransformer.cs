@@ -58,8 +58,8 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 currProperty = currProperty.Replace("]", "");
 
                 
-                // Index entries are comma separated. Only entries containing "as" are recorded, so
-                // a bare "[2]" adds nothing to indices and the loop further down does no work.
+                // Index entries are comma separated. Entries containing "as" also record a type
+                // override; a bare "[2]" records the index with no override.
                 foreach(var indexOverride in currProperty.Split(new char[]{','}))
                 {
                     if (indexOverride.Contains("as"))
@@ -74,6 +74,11 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                         // and currProperty becomes the last index seen.
                         currDescription = typeOverride;
                         currProperty = idx;
+                    }
+                    else
+                    {
+                        indices.Add(Int32.Parse(indexOverride.Trim()));
+                        typeOverrides.Add(null);
                     }
                     
                 }
@@ -112,15 +117,15 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                         List<object> array_elements = new List<object>();
                         // Grows the array to at least index+1 entries, filling gaps with empty
                         // nodes. Example: a 1-element array with index 3 gets three new nodes at
-                        // 1..3. Entries beyond the index are dropped from the rebuilt array.
-                        for (int i = 0; i <= currIndex; i++)
+                        // 1..3. Entries beyond the index are kept in the rebuilt array.
+                        for (int i = 0; i <= currIndex || (parent_array != null && i < parent_array.Length); i++)
                         {
                             if (parent_array != null && i < parent_array.Length)
                             {
                                 var obj = parent_array[i];
                                 // An existing node at the target index takes the override type, so
                                 // a later "as" retypes an item already created.
-                                if (obj is DescriptionTreeNode && i == currIndex)
+                                if (obj is DescriptionTreeNode && i == currIndex && typeOverride != null)
                                 {
                                     (obj as DescriptionTreeNode).Type = typeOverride;
                                 }
@@ -130,7 +135,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                             {
                                 // Passing isElement=true always yields a DescriptionTreeNode, even
                                 // for array-typed metadata, so every gap becomes a node.
-                                var empty_item = CreateEmptyItem(parentMeta, true, typeOverride);
+                                var empty_item = CreateEmptyItem(parentMeta, true, typeOverride ?? meta.CollectionElementType);
                                 if (empty_item != null)
                                 {
                                     array_elements.Add(empty_item);
@@ -144,8 +149,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                         moreElements.RemoveAt(0);
 
                         // Falls back to the collection's element type only when no override is
-                        // given. Every recorded index has one, though, because indices are only
-                        // added together with an override.
+                        // given, as with a bare index.
                         var newDescription = meta.CollectionElementType;
                         if (typeOverride != null)
                         {
