@@ -9,7 +9,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
 		/// </summary>
 		internal class ToolActionGroupHeader : ToolAction
 		{
-				internal override ToolAction CreateExternalObject()
+				internal override Infragistics.Reveal.Controls.Layouts.ToolAction CreateExternalObject()
 				{
 						var result = new Infragistics.Reveal.Controls.Layouts.ToolActionGroupHeader(this);
 						result.OnImplementation_PropertyChanged("");
