@@ -490,6 +490,9 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 _tooltip.IsHitTestVisible = true;
             else
                 _tooltip.IsHitTestVisible = false;
+            // An open requested before the popup existed is carried out now that it is here.
+            if (_needsOpen && !_tooltipConfigured)
+                ConfigureTooltip();
         }
 
         /// <summary>
@@ -527,7 +530,16 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 });
             }
             else
+            {
                 _tooltipPresenter = (TooltipTextPresenter)_tooltip.GetChildAt(0).Tag;
+                if (needsOpen)
+                {
+                    ExecutionContext.ExecuteDelayed(() =>
+                    {
+                        OpenPopup(pinnedOpen);
+                    }, 100);
+                }
+            }
             // These assignments run right after Init is called, not inside its callback, so they
             // apply to the presenter even before its root has been added to the popup.
             _tooltipPresenter.FontInfo = Owner.ActualCellTextStyle;
@@ -700,6 +712,9 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 if (_tooltip == null || !this.TooltipPresenterReady)
                 {
                     this._needsOpen = true;
+                    this._pinPopup = true;
+                    if (_tooltip != null && !_tooltipConfigured)
+                        ConfigureTooltip();
                     return;
                 }
                 OpenPopup();
