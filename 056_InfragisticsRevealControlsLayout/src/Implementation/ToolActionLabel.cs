@@ -68,10 +68,11 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
         }
         private void UpdateDrillDown(NativeUIContent content, NativeUIGrid panel, NativeUIIcon icon, ToolActionMeasurementContext context)
         {
-            // Layout is built only for content that is new or was last used by another action
-            // type; reused label content keeps its icon.
+            // Layout is built for content that is new, was last used by another action type, or
+            // has no icon yet; reused label content keeps its icon.
             if (content.Tag == null              // New content case
-                || (ToolActionType)content.Tag != this.ToolActionType)
+                || (ToolActionType)content.Tag != this.ToolActionType
+                || panel.ChildrenCount == 2)
             {
                 // The icon column is added only when the panel holds exactly two children, which
                 // keeps a second drill-down icon from being added.
@@ -145,6 +146,18 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                0 =>  The Border NativeUIGrid (panel)
                1 =>  The icon name
                */
+                if (panel.ChildrenCount == 2)
+                {
+                    NativeUIComponent.CreateComponent(
+                        this.Owner.View.GetUIContext(),
+                        NativeUIComponentBuiltInType.Icon, this.UseXPlat() ? NativeUIElementFactoryFlavor.XPlat : NativeUIElementFactoryFlavor.Native,
+                        (object icon) =>
+                    {
+                        this._drillDownIcon = (NativeUIIcon)icon;
+                        this.UpdateDrillDown(content, panel, _drillDownIcon, context);
+                    });
+                    return;
+                }
                 _drillDownIcon = (NativeUIIcon)panel.GetChildAt(2);
                 this.UpdateDrillDown(content, panel, _drillDownIcon, context);
             }
