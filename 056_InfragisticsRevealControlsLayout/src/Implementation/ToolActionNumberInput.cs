@@ -77,9 +77,8 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
         }
 
         /// <summary>
-        /// Returns NaN when no input is attached or the text does not parse, because TryParse
-        /// writes zero on failure only into the out variable, which it then overwrites, so a failed
-        /// parse yields 0, not NaN.
+        /// Returns NaN when no input is attached or the text does not parse; TryParse writes zero
+        /// into the out variable on failure, so that case is reset to NaN.
         /// </summary>
         internal double
         ResolveValue()
@@ -88,8 +87,8 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
 
             // TryParse uses the current culture, so "1,5" and "1.5" parse differently depending on
             // locale.
-            if (null != this._input)
-                Double.TryParse(this._input.Value, out value);
+            if (null != this._input && !Double.TryParse(this._input.Value, out value))
+                value = double.NaN;
 
             return value;
         }
@@ -204,11 +203,10 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 {
                     NativeUIInput typedInput = (NativeUIInput)input;
                     UpdateInput(content, panel, typedInput, args, context);
+                    // The tag is set only after the callback has run UpdateInput, so the first
+                    // update always applies the column and style setup.
+                    content.Tag = this.ToolActionType;
                 });
-                // The tag is set right after the create call, so it may be set before the callback
-                // runs UpdateInput; in that case UpdateInput sees a matching tag and skips the
-                // column and style setup.
-                content.Tag = this.ToolActionType;
             }
             else
             {
