@@ -476,6 +476,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 NativeUIComponent.CreateComponent(this.Owner.View.GetUIContext(), NativeUIComponentBuiltInType.Checkbox, this.GetFlavor(NativeUIComponentBuiltInType.Checkbox), (checkbox) =>
                 {
                     NativeUICheckbox typedCheckbox = (NativeUICheckbox)checkbox;
+                    content.Tag = null;
                     UpdateCheckbox(content, panel, typedCheckbox, args, context);
                 });
                 content.Tag = this.ToolActionType;
