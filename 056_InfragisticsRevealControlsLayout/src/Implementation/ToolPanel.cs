@@ -664,11 +664,11 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
 					{
 						if (!double.IsNaN(context.DesiredHeight))
 						{
-							desiredHeight = context.DesiredHeight;
+							desiredHeight = Math.Max(desiredHeight, context.DesiredHeight);
 						}
 						else
 						{
-							desiredHeight = this.ActualRowHeight;
+							desiredHeight = Math.Max(desiredHeight, this.ActualRowHeight);
 						}
 					}
 				}
