@@ -415,7 +415,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 // Root takes the current panel's size only when no drill-down or slide is pending,
                 // so this does not fight the resize animation.
                 if (!this._drillDownRequested &&
-                    this._animation.PlayState != KeyFrameAnimationPlayState.Running &&
+                    (this._animation == null || this._animation.PlayState != KeyFrameAnimationPlayState.Running) &&
                     this._currentPanelIndex == i)
                 {
                     this.Root.Width = size.Width;
