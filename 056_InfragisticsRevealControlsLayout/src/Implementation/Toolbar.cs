@@ -124,7 +124,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
 
 		void OnTargetActionsInvalid()
 		{
-			var target = (IToolbarTarget)Target;
+			var target = ActualTarget;
 			OnTargetChanged(target, target);
 		}
 
@@ -1194,6 +1194,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
 				case SubmenuBackgroundColorPropertyName:
 				case GroupHeaderBackgroundColorPropertyName:
 				case TextColorPropertyName:
+				case DisabledTextColorPropertyName:
 				case GroupHeaderTextColorPropertyName:
 				case SeparatorBackgroundColorPropertyName:
 				case HoverBackgroundColorPropertyName:
