@@ -281,7 +281,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
         /// </remarks>
         public Size GetDesiredSize()
         {
-            // The width is measured once and reused until Text changes. Root is null until the
+            // The width is measured once and reused until Text, FontInfo or Padding changes. Root is null until the
             // Init callback has run, so this must not be called before then.
             if (double.IsNaN(_cachedWidth))
             {
@@ -392,7 +392,9 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 || FontInfoPropertyName == propertyName
                 || TextColorPropertyName == propertyName)
             {
-                // Returning here keeps the cached width for these properties.
+                // Returning here keeps the cached width, except for FontInfo and Padding, which change the measured width.
+                if (FontInfoPropertyName == propertyName || PaddingPropertyName == propertyName)
+                    _cachedWidth = double.NaN;
                 ApplySettings();
                 return;
             }
@@ -400,7 +402,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
             // Reset the cached width when the Text changes
             if (TextPropertyName == propertyName)
             {
-                // Only a Text change clears the cached width, so the next GetDesiredSize measures
+                // A Text change clears the cached width, so the next GetDesiredSize measures
                 // again.
                 _cachedWidth = double.NaN;
                 ApplySettings();
