@@ -36,10 +36,9 @@ namespace Infragistics.Reveal.Controls.Layouts
         });
 
         /// <summary>
-        /// The default collection is created once, when the property is registered. Every instance
-        /// that never assigns its own collection shares that one object. WPF does not run the
-        /// changed callback for a metadata default, so the inner model is not handed this instance
-        /// by registration alone.
+        /// The default collection is created once, when the property is registered, and WPF does
+        /// not run the changed callback for a metadata default. The public constructor therefore
+        /// gives each instance its own collection, which also hands it to the inner model.
         /// </summary>
         public static readonly System.Windows.DependencyProperty ComplexValuesProperty = Infragistics.Reveal.DependencyPropertyUtilities.Register("ComplexValues", 
             typeof(PropertyEditorDescriptionObjectCollection), 
@@ -147,9 +146,8 @@ namespace Infragistics.Reveal.Controls.Layouts
         });
 
         /// <summary>
-        /// Like ComplexValues, the default collection here is a single instance shared by all
-        /// objects that do not set their own. The inner model only receives it when a value is
-        /// actually assigned.
+        /// Like ComplexValues, the public constructor gives each instance its own collection
+        /// instead of the shared registration default.
         /// </summary>
         public static readonly System.Windows.DependencyProperty PropertiesProperty = Infragistics.Reveal.DependencyPropertyUtilities.Register("Properties", 
             typeof(PropertyEditorPropertyDescriptionCollection), 
@@ -465,7 +463,10 @@ namespace Infragistics.Reveal.Controls.Layouts
         #region Constructors
 
         public PropertyEditorPropertyDescription() : this(new Infragistics.Reveal.Controls.Layouts.Implementation.PropertyEditorPropertyDescription()) 
-        {}
+        {
+            this.SetCurrentValue(ComplexValuesProperty, new PropertyEditorDescriptionObjectCollection());
+            this.SetCurrentValue(PropertiesProperty, new PropertyEditorPropertyDescriptionCollection());
+        }
 
         /// <summary>
         /// Links the inner model back to this wrapper before subscribing to its changes.
