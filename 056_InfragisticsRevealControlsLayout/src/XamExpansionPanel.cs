@@ -979,7 +979,7 @@ namespace Infragistics.Reveal.Controls.Layouts
             // copied straight back and fire the dependency property callback again. Names only
             // match exactly, so a different property changing during the same push still gets
             // through.
-            if (e.PropertyName == this._innerPropertyBeingSet)
+            if (this._innerPropertyBeingSet != null && e.PropertyName == this._innerPropertyBeingSet)
             {
                 return;
             }
