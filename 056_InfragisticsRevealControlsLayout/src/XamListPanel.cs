@@ -386,7 +386,7 @@ namespace Infragistics.Reveal.Controls.Layouts
             // Drops the echo of a change this control started through SetInnerProperty. The marker
             // must equal the name the panel raises, which is why the four cell font properties
             // pass "CellTextStyle" rather than their own names.
-            if (e.PropertyName == _innerPropertyBeingSet)
+            if (_innerPropertyBeingSet != null && e.PropertyName == _innerPropertyBeingSet)
             {
                 return;
             }
