@@ -357,8 +357,10 @@ namespace Infragistics.Reveal.Controls.Maps
         /// </summary>
         private void CancelPendingRequest()
         {
-            if (_pendingBingRequest != null)
-                _pendingBingRequest.Abort();
+            var pending = _pendingBingRequest;
+            _pendingBingRequest = null;
+            if (pending != null)
+                pending.Abort();
         }
 
         /// <summary>
@@ -440,6 +442,8 @@ namespace Infragistics.Reveal.Controls.Maps
             // This runs on a thread-pool thread. The request comes from AsyncState, not from the
             // field, because the field may already hold a newer request.
             var request = (HttpWebRequest)res.AsyncState;
+            if (request != _pendingBingRequest)
+                return;
             if (!request.HaveResponse)
             {
                 this.UpdateActualTilePathAndSubDomain("", null);
