@@ -131,8 +131,10 @@ namespace Infragistics.Reveal.Controls.Maps
         {
 			if (this.BackgroundTilingMode == MapBackgroundTilingMode.Auto && this.CachedIsHorizontalWrappingEnabled)
                 return MapBackgroundTilingMode.Wrapped;
-            else
+            else if (this.BackgroundTilingMode == MapBackgroundTilingMode.Auto)
                 return MapBackgroundTilingMode.NonWrapped;
+            else
+                return this.BackgroundTilingMode;
         }
 
 		private MapBackgroundTilingMode _cachedBackgroundTilingMode = MapBackgroundTilingMode.NonWrapped;
