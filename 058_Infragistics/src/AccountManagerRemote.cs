@@ -54,7 +54,7 @@ namespace Infragistics
                 }
 
                 // An OAuth account only reaches this point when embedded, and then nothing is
-                // saved and neither callback is called.
+                // saved and the error callback is called.
                 if(!(account is OAuthAccountMetadata))
                 {
                     var request = new CredentialsSaveAccountRequest(ContextId,
@@ -68,6 +68,10 @@ namespace Infragistics
                         },
                         (RequestBase r, CloudError e) => error(e));
                     _reqManager.ExecuteAndManage(request);
+                }
+                else
+                {
+                    error(new Infragistics.ReportPlus.DataLayer.ReportPlusError("Unable to save oauth account"));
                 }
             }
         }
