@@ -588,7 +588,7 @@ namespace Infragistics
                         {
                             _loadDataButton.IsHidden = false;
 
-                            if (IsOutputDataCompleted())
+                            if (IsOutputDataCompleted() && IsInputDataCompleted())
                             {
                                 _loadDataButton.Enable();
                             }
@@ -778,7 +778,7 @@ namespace Infragistics
                     // declared type.
                     if (GetModelDataType(item.MetadataField) == ReportPlus.DashboardModel.DashboardDataType.NUMBER)
                     {
-                        model.Parameters.SetDoubleValue(item.MetadataField.Name, (Double)item.ParamValue);
+                        model.Parameters.SetDoubleValue(item.MetadataField.Name, Convert.ToDouble(item.ParamValue));
                     }
                     else
                     {
