@@ -241,6 +241,10 @@ namespace Infragistics
 
         public void CellClicked(CPGridViewCellBase cell)
         {
+            if (cell is BigQueryMLNoModelsCells)
+            {
+                return;
+            }
             MetadataItem item = (MetadataItem) cell.Data;
             // The connect button is re-evaluated only when the selection actually changes.
             if (_modelId == null || !_modelId.Equals(item.Id))
