@@ -379,10 +379,11 @@ namespace Infragistics
                 w -= CurrentTheme.ScrollbarPadding;
 
                 // Markers map band starts linearly over the range; for example range 0 to 100,
-                // start 25 and w = 400 gives x = 100. A range with Min equal to Max divides by
-                // zero.
-                double thirdBandIndicatorPosition = (int)((secondBand.Min - _range.Min) / (_range.Max - _range.Min) * w);
-                double secondBandIndicatorPosition = (int)((thirdBand.Min - _range.Min) / (_range.Max - _range.Min) * w);
+                // start 25 and w = 400 gives x = 100. A range with Min equal to Max places both
+                // markers at the start.
+                double rangeSpan = _range.Max - _range.Min;
+                double thirdBandIndicatorPosition = rangeSpan != 0 ? (int)((secondBand.Min - _range.Min) / rangeSpan * w) : 0;
+                double secondBandIndicatorPosition = rangeSpan != 0 ? (int)((thirdBand.Min - _range.Min) / rangeSpan * w) : 0;
 
                 double gridPadding = w - BAND_INDICATOR_WIDTH;
 
