@@ -2592,7 +2592,9 @@ namespace Infragistics
 
                         var minValue = snapshot.minValue;
                         var maxValue = snapshot.maxValue;
-                        var percent = (mapping.ShapeValue - minValue) / (maxValue - minValue);
+                        // Equal min and max would divide by zero, so the first colour is used
+                        // instead.
+                        var percent = (maxValue == minValue) ? 0 : (mapping.ShapeValue - minValue) / (maxValue - minValue);
                         var r = (int)Math.Round(sr + (er - sr) * percent);
                         var g = (int)Math.Round(sg + (eg - sg) * percent);
                         var b = (int)Math.Round(sb + (eb - sb) * percent);
