@@ -345,7 +345,8 @@ namespace Infragistics
                 if (!_editExistingAccount)
                 {
                     // Generate a new account name if the default is already in use.
-                    RVCredentialsHelper.ValidateName(_accountMetadata.Name, _accounts);
+                    _accountMetadata.Name = RVCredentialsHelper.ValidateName(_accountMetadata.Name, _accounts);
+                    _accountNameHeader.Title = _accountMetadata.Name;
                 }
                 else
                 {
