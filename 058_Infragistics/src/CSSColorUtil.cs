@@ -8,8 +8,7 @@ using System.Text.RegularExpressions;
 
 /// <summary>
 /// Converts CSS color text and linear-gradient text to renderer brushes and back; parsing uses
-/// invariant culture for integers and rgba alpha, but gradient offsets and degree angles use the
-/// current culture.
+/// invariant culture for integers, rgba alpha, gradient offsets and degree angles.
 /// </summary>
 internal class CSSColorUtil
 {
@@ -295,7 +294,7 @@ internal static byte[] StringToRGBA(string str)
 			// keeping rgb, rgba and hsl calls whole despite their inner commas.
 			Regex gradientParamsRegex = new Regex(@"hsl\([\s\S]+?\)[\s\S]*?[,\)]|rgba?\([\s\S]+?\)[\s\S]*?[,\)]|[^\(\)]*?[,\)]", RegexOptions.IgnoreCase | RegexOptions.Multiline);
 			// Finds a trailing percentage such as " 50%", which marks an explicit stop offset.
-			Regex rightPartExpr = new Regex(@"\s*\d*%\s*$");
+			Regex rightPartExpr = new Regex(@"\s*[\d.]*%\s*$");
 			Regex trimStartExpr = new Regex(@"^\s\s*");
 			Regex trimEndExpr = new Regex(@"\s\s*$");
 			Regex trimLastCommaExpr = new Regex(@"[,\)]?$");
@@ -360,7 +359,7 @@ internal static byte[] StringToRGBA(string str)
 					stop.Color = StringToColor(tmpStr.Substring(0, temp));
 					// Skips the character at the match index, a whitespace before the percentage,
 					// and turns percent into a 0 to 1 fraction, e.g. "50%" gives 0.5.
-					stop.Offset = double.Parse(tmpStr.Substring(temp + 1).Replace("%", "")) / 100;
+					stop.Offset = ParseInvariantDouble(tmpStr.Substring(temp + 1).Replace("%", "")) / 100;
 				}
 				else
 				{
@@ -445,17 +444,17 @@ internal static byte[] StringToRGBA(string str)
 		/// </summary>
 		private static double AngleFromString(string value)
 		{
-			Regex rtExpr = new Regex(@"to\s*top\s*", RegexOptions.IgnoreCase);
-			Regex rteExpr = new Regex(@"to\s*right\s*top\s*", RegexOptions.IgnoreCase);
+			Regex rtExpr = new Regex(@"to\s*top(?!\s*(left|right))\s*", RegexOptions.IgnoreCase);
+			Regex rteExpr = new Regex(@"to\s*(right\s*top|top\s*right)\s*", RegexOptions.IgnoreCase);
 			Regex rExpr = new Regex(@"to\s*right\s*", RegexOptions.IgnoreCase);
-			Regex rbExpr = new Regex(@"to\s*right\s*bottom\s*", RegexOptions.IgnoreCase);
-			Regex bExpr = new Regex(@"to\s*bottom\s*", RegexOptions.IgnoreCase);
-			Regex lbExpr = new Regex(@"to\s*left\s*bottom\s*", RegexOptions.IgnoreCase);
+			Regex rbExpr = new Regex(@"to\s*(right\s*bottom|bottom\s*right)\s*", RegexOptions.IgnoreCase);
+			Regex bExpr = new Regex(@"to\s*bottom(?!\s*(left|right))\s*", RegexOptions.IgnoreCase);
+			Regex lbExpr = new Regex(@"to\s*(left\s*bottom|bottom\s*left)\s*", RegexOptions.IgnoreCase);
 			Regex lExpr = new Regex(@"to\s*left\s*", RegexOptions.IgnoreCase);
-			Regex ltExpr = new Regex(@"to\s*left\s*top\s*", RegexOptions.IgnoreCase);
+			Regex ltExpr = new Regex(@"to\s*(left\s*top|top\s*left)\s*", RegexOptions.IgnoreCase);
 
 			if (value.Contains("deg"))
-				return double.Parse(value.Replace("deg", ""));
+				return ParseInvariantDouble(value.Replace("deg", "").TrimEnd(','));
 			else if (rtExpr.IsMatch(value)) // to top
 				return 0;
 			else if (rteExpr.IsMatch(value)) // to right top
@@ -636,10 +635,10 @@ internal static byte[] StringToRGBA(string str)
 			if (double.IsNaN(end.X) || double.IsNaN(end.Y))
 				end = new RVPoint(0.5, 0);
 
-			// Subtracting pi turns the screen-space direction into the CSS angle convention, e.g.
-			// (0.5,1) to (0.5,0) gives minus 90 minus 180, wrapped to 90; a small rounding error
+			// Adding a quarter turn turns the screen-space direction into the CSS angle convention,
+			// e.g. (0.5,1) to (0.5,0) gives minus 90 plus 90, that is 0; a small rounding error
 			// can show here.
-			double angleInRadians = (Math.Atan2((end.Y - start.Y), (end.X - start.X)) - Math.PI);
+			double angleInRadians = (Math.Atan2((end.Y - start.Y), (end.X - start.X)) + Math.PI / 2);
 			return SimplifyAngle(angleInRadians * 180 / Math.PI);
 		}
 
