@@ -587,9 +587,9 @@ namespace Infragistics
                         AllowVerticalZoom = false;
                         AllowHorizontalZoom = true;
 
-                        // This test compares the mapped type, which at this point is already
-                        // StackedColumnChart, so it does not match CompositeChart.
-                        if (widgetType == VisualizationType.CompositeChart)
+                        // This test reads the original widget type, because the local type is
+                        // already mapped to StackedColumnChart at this point.
+                        if (this.WidgetWrapper.WidgetType == VisualizationType.CompositeChart)
                         {
                             UseSharedXAxis = true;
                             UseSharedYAxis = true;
@@ -624,8 +624,8 @@ namespace Infragistics
                                 columnParent = stackedParent;
                             }
 
-                            // In a composite chart the category x axis is left out here; only
-                            // non-composite stacked columns add it.
+                            // widgetType is already mapped here, so this test always holds: the
+                            // first series adds the shared x axis, in a composite chart too.
                             if (widgetType != VisualizationType.CompositeChart && hasCreatedXAxis)
                             {
                                 DataChart.AddAxis(DashboardChartType.StackedColumn, xAxis);
