@@ -131,8 +131,8 @@ namespace Infragistics
 							// is shown as the label instead.
 							String label = colIndex >= 0 ? this.WidgetWrapper.Data.Table.GetColumn(colIndex).Label : key;
 							if (label == null) label = key;
-							NumberFormattingSpec spec = DataTableResultHelper.ResolveNumberSpec(this.WidgetWrapper.Data.Table.GetColumn(colIndex));	
-							String value = BaseVisualization.GetFormattedNumberValue(DataTableResultHelper.GetCellValue(WidgetWrapper.Data, tooltipItem.index, colIndex), spec);
+							NumberFormattingSpec spec = colIndex >= 0 ? DataTableResultHelper.ResolveNumberSpec(this.WidgetWrapper.Data.Table.GetColumn(colIndex)) : null;	
+							String value = colIndex >= 0 ? BaseVisualization.GetFormattedNumberValue(DataTableResultHelper.GetCellValue(WidgetWrapper.Data, tooltipItem.index, colIndex), spec) : "";
 							int brush = tooltipItem.color;
 							if (this.CategoryAction != null)
 							{
