@@ -177,9 +177,10 @@ namespace Infragistics
             int columnCount = data.Table.ColumnCount;
 
             shapeKeyColumnIndex = 0;
+            valueStartColumnIndex = -1;
+            valueColumnCount = 0;
             // Column 0 is always the shape key; every further column is a value series. With one
-            // column the value count stays as before, so the no-data path below depends on it
-            // being zero.
+            // column the value count is zero, so the no-data path below is taken.
             if (columnCount >= 2)
             {
                 valueStartColumnIndex = 1;
