@@ -391,10 +391,9 @@ namespace Infragistics
                     }
                     else
                     {
-                        // For widget types without highlight support, the caller's original data
-                        // is passed back unchanged, possibly null, and the highlighted part is
-                        // null. The fetched result is discarded.
-                        successBlock.Invoke(originalData, null);
+                        // For widget types without highlight support, the fetched result is
+                        // passed back as the data, and the highlighted part is null.
+                        successBlock.Invoke(task.Result, null);
                     }
                 }
             }, TaskScheduler.FromCurrentSynchronizationContext());
