@@ -85,10 +85,10 @@ namespace Infragistics {
         public bool HoverTooltipsEnabled() { return false; }
         public bool IsDashboardLinkingEditorEnabled() { return false; }
         /// <summary>
-        /// Returns false even though this delegate is used for exporting; callers that test export
-        /// mode through it will see non-export behavior.
+        /// Returns true because this delegate is used for exporting; callers that test export
+        /// mode through it will see export behavior.
         /// </summary>
-        public bool IsInExportMode() { return false; }
+        public bool IsInExportMode() { return true; }
         public bool IsMinimizeEnabled() { return false; }
         public bool IsPreviewDataInEditorEnabled() { return false; }
         public bool IsTileProviderConfigured() { return false; }
