@@ -89,6 +89,7 @@ namespace Infragistics
                 },
                 error =>
                 {
+                    NativeThreadUtility.ExecuteOnMainThread(failedBlock);
                 });
         }
 
@@ -274,6 +275,8 @@ namespace Infragistics
 
                 return;
             }
+
+            _waitingDataForExportFormat = null;
 
             ProgressHelper.ShowProgress(
                 _layoutView,
