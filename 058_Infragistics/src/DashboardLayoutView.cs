@@ -997,7 +997,11 @@ namespace Infragistics
             {
                 _dashboard.ReplaceWidgetAt(index, widget);
                 ((WidgetWrapper)this._widgets[index]).Widget = widget;
-                this.GetWidgetView(widget).Refresh(false);
+                WidgetView widgetView = this.GetWidgetView(widget);
+                if (widgetView != null)
+                {
+                    widgetView.Refresh(false);
+                }
                 NotifyWidgetUpdated(widget);
             }
 
@@ -1800,7 +1804,7 @@ namespace Infragistics
         private void WidgetDataError(int index, ReportPlusError error)
         {
             this._errorWidgetCount++;
-            if (index < 0)
+            if (index < 0 || index >= this._widgets.Count)
             {
                 return;
             }
