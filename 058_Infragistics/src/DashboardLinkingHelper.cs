@@ -288,11 +288,10 @@ namespace Infragistics
                                     }
                                     else if (hCell.LevelUniqueName.Equals("_year"))
                                     {
-                                        // The year level uses the same one-month offset as the
-                                        // month level, so a year click yields January only, not a
-                                        // full year.
+                                        // The year level uses a one-year offset, so a year click
+                                        // yields the full year.
                                         selectedDateRange.From = NativeDateUtility.CreateUtcDateForMonth(1, 1, yearNumber);
-                                        selectedDateRange.To = NativeDateUtility.AddToUTCDate(NativeDateUtility.AddToUTCDate(selectedDateRange.From.Value, 0, 1, 0, 0, 0, 0), 0, 0, -1, 0, 0, 0);
+                                        selectedDateRange.To = NativeDateUtility.AddToUTCDate(NativeDateUtility.AddToUTCDate(selectedDateRange.From.Value, 1, 0, 0, 0, 0, 0), 0, 0, -1, 0, 0, 0);
                                     }
                                     else
                                     {
