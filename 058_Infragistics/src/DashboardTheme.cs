@@ -460,7 +460,7 @@ namespace Infragistics
             }
 
             // normalize the offset
-            while (offset >= count)
+            while (count > 0 && offset >= count)
             {
                 offset -= count;
             }
@@ -472,7 +472,7 @@ namespace Infragistics
             // Each full pass over the palette lowers opacity by percentChange. Example: 6 colors,
             // offset 2, index 9 gives equivalentIndex 11. That is one pass, so it lands on color
             // 5, and with percentChange 0.2 the opacity becomes 0.8.
-            while (equivalentIndex >= count)
+            while (count > 0 && equivalentIndex >= count)
             {
                 opacity -= percentChange;
                 equivalentIndex -= count;
