@@ -75,7 +75,8 @@ namespace Infragistics
 		}
 
 		/// <summary>
-		/// Always returns a theme. A null or unknown id falls back to DefaultThemeId, and each
+		/// Always returns a theme. A null or unknown id falls back to DefaultThemeId, or to this
+		/// manager's first theme when DefaultThemeId is not one of its own, and each
 		/// parsed theme is cached in _themes.
 		/// </summary>
 		public DashboardTheme GetTheme(string id)
@@ -87,7 +88,7 @@ namespace Infragistics
 			// _themeIds, so the list is checked again here.
 			if (id == null || !_themeIds.Contains(id))
 			{
-				id = DefaultThemeId;
+				id = _themeIds.Contains(DefaultThemeId) ? DefaultThemeId : (string)_themeIds[0];
 			}
 
 			if (!NativeDictionaryUtility.ContainsKey(_themes, id))
