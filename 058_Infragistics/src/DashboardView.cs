@@ -334,6 +334,7 @@ namespace Infragistics
             Animate(this.CurrentTheme.AnimationDuration, () => { TriggerSizeChanged(); }, null);
             TriggerSizeChanged(); // This has been added for to update  editor change of ds since animate is not currently called when edit changes
             ClearUndoRedo();
+            _lastSavedUndoRedoItem = null;
             UpdateUndoRedoButtons();
             if (Delegate != null)
             {
@@ -373,7 +374,9 @@ namespace Infragistics
                 // may edit it.
                 IsEditting = param.IsEditting || (_dashboard.Widgets.Count == 0 && CanEdit());
 
-                if (NativeDataLayerUtility.GetJsonKeysList(param.GlobalFiltersSelectedItems).Count > 0)
+                if (NativeDataLayerUtility.GetJsonKeysList(param.GlobalFiltersSelectedItems).Count > 0
+                    || NativeDataLayerUtility.GetJsonKeysList(param.GlobalDateFiltersRanges).Count > 0
+                    || NativeDataLayerUtility.GetJsonKeysList(param.GlobalFilters).Count > 0)
                 {
                     for (int i = 0; i < _dashboard.GlobalFilters.Count; i++)
                     {
@@ -907,6 +910,9 @@ namespace Infragistics
                 });
                 
             }, (error)=>{
+                NativeThreadUtility.ExecuteOnMainThread(()=>{
+                failedBlock();
+                });
             });
         }
 
@@ -1083,6 +1089,7 @@ namespace Infragistics
 
             CPList data = new CPList();
             bool hasUnretrievedDataForWidgets = false;
+            int pendingWidgetLoads = 0;
             for (int i = 0; i < _widgets.Count; i++)
             {
                 WidgetWrapper widgetWrapper = (WidgetWrapper)_widgets[i];
@@ -1102,6 +1109,7 @@ namespace Infragistics
                         clonedWrapper.PagingEnabled = false;
                         data.Add(clonedWrapper);
                         hasUnretrievedDataForWidgets = true;
+                        pendingWidgetLoads++;
                     }
                 }
             }
@@ -1119,11 +1127,16 @@ namespace Infragistics
                 {
                     ExecutionBlock dataRetrievedSuccessBlock = () =>
                     {
-                        ConvertAndCompleteExportExcel(data, false, null, null);
+                        pendingWidgetLoads--;
+                        if (pendingWidgetLoads == 0)
+                        {
+                            ConvertAndCompleteExportExcel(data, false, null, null);
+                        }
                     };
 
                     DataLayerErrorBlock errorBlock = (error) =>
                     {
+                        ProgressHelper.HideProgress(this, true);
                         HandleDataUpdateError(error);
                     };
 
@@ -1269,6 +1282,7 @@ namespace Infragistics
             {
                 return;
             }
+            _waitingDataForExportFormat = null;
 
             CreateEmbeddedDataDashboard((serializedDashboard) =>
             {
@@ -1320,6 +1334,7 @@ namespace Infragistics
                     RPExportDataObjectType.Excel : RPExportDataObjectType.Image;
                 IDataTable tab = type == RPExportDataObjectType.Excel ? GetExportableDataTable(widgetWrapper) : null;
                 widgetsData[i] = new RPExportDataObject(type, (string)widgetTitles[i], tab, NativeImageUtility.ConvertImageToBitmap(widgetExportImage), widgetWrapper.Widget.VisualizationSettings);
+                RemoveSubview(container);
             }
             FinishSlidesExport(widgetsData, fullDashboardCaptures, exportFormat, false);
         }
@@ -1348,6 +1363,7 @@ namespace Infragistics
                 return;
             }
 
+            _waitingDataForExportFormat = null;
             if (!isInternalExport)
             {
                 ProgressHelper.ShowProgress(this, NativeEMLocalizeUtil.Localize(EMLocalizationKeys.Exporting), null, true, true);
@@ -2160,7 +2176,8 @@ namespace Infragistics
             }
             if (_globalFiltersGrid != null)
             {
-                RemoveSubview(_globalFiltersGrid);
+                RemoveSubview(_globalFiltersContainer);
+                _globalFiltersContainer = null;
                 _globalFiltersGrid = null;
             }
             _widgets = new CPList();
