@@ -121,7 +121,7 @@ namespace Infragistics {
 
         public string GetUnavailableOAuthDsForWidget(Widget widget) {
             if (_missingDatasources != null && _missingDatasources.Count > 0) {
-                string ds = GetOAuthDsUnavailableForDatasourceItem(widget.DataSpec.DataSourceItem);
+                string ds = GetOAuthDsUnavailableForDatasourceItem(widget.DataSpec?.DataSourceItem);
                 if (ds != null) {
                     return ds;
                 }
