@@ -1295,8 +1295,8 @@ namespace Infragistics
                             columnName = GetTotalTooltipTitle();
                         }
 
-                        TableColumn srcColumn = WidgetWrapper.Data.Table.GetColumn(srcColumnIndex);
-                        NumberFormattingSpec spec = new NumberFormattingSpec((NumberFormattingSpec)(srcColumn.Formatting
+                        TableColumn srcColumn = srcColumnIndex >= 0 ? WidgetWrapper.Data.Table.GetColumn(srcColumnIndex) : null;
+                        NumberFormattingSpec spec = new NumberFormattingSpec((NumberFormattingSpec)(srcColumn?.Formatting
                             ?? (DashboardModelUtils.GetDefaultFormattingSpec(
                                 DashboardDataType.Number
                                 )
