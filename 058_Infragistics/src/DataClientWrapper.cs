@@ -17,7 +17,7 @@ namespace Infragistics {
         /// </summary>
         private IDataClient _innerDataClient;
         /// <summary>
-        /// May be null; CreateWidget checks for that, but GetFilterSchema calls it without a check.
+        /// May be null; CreateWidget and GetFilterSchema check for that.
         /// </summary>
         private DashboardViewDelegate _delegate;
 
@@ -81,7 +81,9 @@ namespace Infragistics {
 
                 // The delegate runs even when dataReady is null, so field adjustments happen
                 // whether or not anyone is listening.
-                _delegate.FieldsInitializing(fields, db, dsItem);
+                if (_delegate != null) {
+                    _delegate.FieldsInitializing(fields, db, dsItem);
+                }
 
                 // A null dataReady is allowed; the list is then dropped once the delegate has seen
                 // it.
