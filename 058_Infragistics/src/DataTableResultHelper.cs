@@ -1048,11 +1048,10 @@ namespace Infragistics
 					}
 					array2[i] = tableCell;
 				}
-				// Note that values is the source array. The merged array is only reflected in the
-				// cells.
+				// Note that values is the merged array, matching the cells.
 				return new DataColumn(dataColumn.name, dataColumn.label, dataColumn.type)
 				{
-					values = values,
+					values = array,
 					cells = array2
 				};
 			}
