@@ -90,6 +90,8 @@ namespace Infragistics
                 String owner = Uri.EscapeDataString(tokens[1]);
                 String apiKey = Uri.EscapeDataString(tokens[2]);
 
+                try
+                {
                 using (WebClient client = new System.Net.WebClient())
                 {
                     client.Headers.Add("Authorization", "Bearer <DATA_WORLD_API_TOKEN>");
@@ -140,6 +142,11 @@ namespace Infragistics
                     {
                         _handler(dsInfo);
                     });
+                }
+                }
+                catch (Exception ex)
+                {
+                    Console.Out.WriteLine("Dataset selection failed: " + ex.Message);
                 }
             }
         }
