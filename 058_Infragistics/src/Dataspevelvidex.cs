@@ -66,7 +66,7 @@ namespace Infragistics
             List<Field> fields = DashboardModelUtils.GetActiveFields((TabularDataSpec)dataSpec);
 
             int editorDataColumnCount = editorFilters.Count;
-            int widgetFiltersCount = widgetFilters.Count;
+            int widgetFiltersCount = widgetFilters == null ? 0 : widgetFilters.Count;
             CPList mergedFilters = new CPList();
 
             for (int i = 0; i < editorDataColumnCount; i++)
@@ -1374,11 +1374,9 @@ namespace Infragistics
             if (isDateDrillDown)
             {
                 string[] parts = CPStringUtility.SplitString(drillDownElement, new string[] { ".", "&" });
-                if (parts.Length > 1)
+                if (parts.Length > 2)
                 {
-                    // Reads parts[2] after checking only that there are more than one part. An
-                    // element that splits into exactly two parts throws IndexOutOfRangeException
-                    // here.
+                    // Reads parts[2] only when the element splits into at least three parts.
                     string part = parts[2];
                     // Fiscal-year elements become the localized fiscal-year text, with the digits
                     // after "FY" substituted in.
@@ -1470,10 +1468,9 @@ namespace Infragistics
             List<PostTransformation> trans = newWidget.PostTransformations;
             if (trans != null)
             {
-                // Removes index 0 without checking Count, so a clone holding an empty list throws
-                // ArgumentOutOfRangeException. Only the first transformation is removed. The
-                // widget that was passed in is never modified.
-                trans.RemoveAt(0);
+                // Removes every transformation from the clone. The widget that was passed in is
+                // never modified.
+                trans.Clear();
             }
             return newWidget;
         }
