@@ -90,10 +90,11 @@ namespace Infragistics
             this._filterCellInfo.ItemClickedAction = new ObjectBlock((obj) => { });
             this._filterCell.Button.IsHidden = true;
 
-            // This starts from a target without a field name such as "range" or "from".
+            // This starts from a target whose field name matches the current source: "from" for a
+            // parameter, "range" otherwise.
             // BindingSourceChanged replaces it once the user picks a source.
             Infragistics.ReportPlus.DashboardModel.DateGlobalFilterBindingTarget bindingTarget = new Infragistics.ReportPlus.DashboardModel.DateGlobalFilterBindingTarget();
-            bindingTarget.GlobalFilterFieldName = this.GetFilterName();
+            bindingTarget.GlobalFilterFieldName = this._binding.Source is Infragistics.ReportPlus.DashboardModel.ParameterBindingSource ? "from" : "range";
             bindingTarget.GlobalFilterId = this._dateFilter.Id;
             this._binding.Target = bindingTarget;
 
@@ -256,8 +257,9 @@ namespace Infragistics
                 }
                 this._fieldCellTo.Data = this._fieldCellToInfo;
                 this._fieldCellTo.IsHidden = false;
-                // Unlike the other targets, this one is given no GlobalFilterId.
+                // Like the other targets, this one is given the date filter's GlobalFilterId.
                 var from1To2Target = new Infragistics.ReportPlus.DashboardModel.DateGlobalFilterBindingTarget();
+                from1To2Target.GlobalFilterId = this._dateFilter.Id;
                 from1To2Target.GlobalFilterFieldName = "from";
                 this._binding.Target = from1To2Target;
                 this._filterCellInfo.DisplayNameLocalizationKey = EMLocalizationKeys.From;
