@@ -247,7 +247,7 @@ namespace Infragistics
         private void ApplyChanges() {
             // Only a custom rule takes its range from the calendars. Preset rules already wrote
             // their range into the filter when picked in ShowDateRulePicker.
-            if (FiltersUtility.Utility(ContextId).GetDateRuleTypeFromFilter(Snapshot.GetFilter()) == DashboardDateRuleType.CustomDate) {
+            if (FiltersUtility.Utility(ContextId).GetDateRuleTypeFromFilter(Snapshot.GetFilter()) == DashboardDateRuleType.CustomDate && Snapshot.dateRange != null) {
                 FiltersUtility.Utility(ContextId).SetDateRangeToFilter(Snapshot.GetFilter(), Snapshot.dateRange.From, Snapshot.dateRange.To);
             }
             if(ApplyFiltersBlock != null) {
@@ -300,7 +300,7 @@ namespace Infragistics
                 // Index 0 shows From and index 1 shows To.
                 _fromDatePicker.IsHidden = _tabPageIndex == 1;
                 _toDatePicker.IsHidden = _tabPageIndex == 0;
-                double calendarHeight = Math.Min(_calendarHeight, top + hitSize + CurrentTheme.Padding10);
+                double calendarHeight = Math.Min(_calendarHeight, h - (top + hitSize + CurrentTheme.Padding10));
                 MeasureView(_fromDatePicker, (w / 2) - (_calendarWidth) / 2, top, _calendarWidth, calendarHeight);
                 MeasureView(_toDatePicker, (w / 2) - (_calendarWidth) / 2, top, _calendarWidth, calendarHeight);
             } else {
