@@ -179,12 +179,12 @@ namespace Infragistics
         /// <returns>True if the data is in the quicktime format.</returns>
         private static bool IsMov(byte[] file)
         {
-            if (file.Length < 4)
+            if (file.Length < 8)
                 return false;
 
-            // The box type is matched at the very start of the data.
-            return IsMarkerPresent(MovHeaderMoov, file) || IsMarkerPresent(MovHeaderFree, file) || IsMarkerPresent(MovHeaderMdat, file) ||
-                   IsMarkerPresent(MovHeaderWide, file) || IsMarkerPresent(MovHeaderPnot, file) || IsMarkerPresent(MovHeaderSkip, file);
+            // The box type is matched at offset 4, after the 4-byte box size.
+            return IsMarkerPresent(MovHeaderMoov, file, 4) || IsMarkerPresent(MovHeaderFree, file, 4) || IsMarkerPresent(MovHeaderMdat, file, 4) ||
+                   IsMarkerPresent(MovHeaderWide, file, 4) || IsMarkerPresent(MovHeaderPnot, file, 4) || IsMarkerPresent(MovHeaderSkip, file, 4);
         }
         /// <summary>
         /// Determines whether the given data contains the given marker starting at the specified offset.
@@ -226,10 +226,10 @@ namespace Infragistics
                 }
             }
 
-            // Only the first 512 bytes are inspected; any control byte, including tab or newline,
-            // makes the data not text, and empty data counts as text.
+            // Only the first 512 bytes are inspected; any control byte other than tab, newline or
+            // carriage return makes the data not text, and empty data counts as text.
             file = file.Take(512).ToArray();
-            return file.All(b => b >= 32);
+            return file.All(b => b >= 32 || b == 9 || b == 10 || b == 13);
         }
     }
 }
