@@ -24,8 +24,8 @@ namespace Infragistics
         #region Initialization
 
         /// <summary>
-        /// The checked state is given once at construction; later toggles are reported to the
-        /// notification delegate and are not written back into this field.
+        /// The checked state is given at construction; later toggles are written back into this
+        /// field and reported to the notification delegate.
         /// </summary>
         public ExcelMetadataBrowserCell(string contextId, string identifier, string setupDescription, 
             string title, string subTitle, string providerKey, string resourceProvider, bool firstRowHasTitles,
@@ -83,6 +83,7 @@ namespace Infragistics
         {
             // Only Checked counts as true; any other state, including an indeterminate one, is
             // sent as false.
+            _firstRowHasTitles = isSelected == CPCheckedState.Checked;
             NotificationDelegate.ActionOccurred(RPExcelMetadataBrowserViewController.FirstRowHasTitlesParameter, isSelected == CPCheckedState.Checked);
         }
 
@@ -93,8 +94,8 @@ namespace Infragistics
         /// <returns>the state of the selection</returns>
         public CPCheckedState IsCellChecked(CPGridViewItemCheckBoxCell cell)
         {
-            // Always gives the value from construction, so when the cell is drawn again the box
-            // returns to that state, even after the user has toggled it.
+            // Gives the stored value, so when the cell is drawn again the box keeps the state the
+            // user last set.
             if (_firstRowHasTitles)
                 return CPCheckedState.Checked;
             else return CPCheckedState.NotChecked;
