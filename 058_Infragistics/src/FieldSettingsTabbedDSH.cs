@@ -202,6 +202,22 @@ namespace Infragistics
 			{
 				id = "stringWithShift";
 			}
+			else if (item.DisplayType == RPEditorSettingsDisplayValueType.TextInputPassword)
+			{
+				id = "textInputPassword";
+			}
+			else if (item.DisplayType == RPEditorSettingsDisplayValueType.Action)
+			{
+				id = "action";
+			}
+			else if (item.DisplayType == RPEditorSettingsDisplayValueType.Button)
+			{
+				id = "button";
+			}
+			else if (item.DisplayType == RPEditorSettingsDisplayValueType.NumericWithSelection)
+			{
+				id = "numericWithSelection";
+			}
 			else if (item.DisplayType == RPEditorSettingsDisplayValueType.Spacer)
 			{
 				var spacerCell = gridView.DequeueReusableCellWithIdentifier("empty");
@@ -221,9 +237,8 @@ namespace Infragistics
 			if (cell == null)
 			{
 				// This chain has branches for TextInputPassword, Action, Button and
-				// NumericWithSelection. Those types have no id branch above, so they arrive here
-				// with id "icon". If the "icon" pool is empty, they get their own cell class. If
-				// it is not empty, they get whatever cell was last queued under "icon".
+				// NumericWithSelection. Each of those types has its own id above, so a reused
+				// cell for them always has the class built here.
 				if (item.DisplayType == RPEditorSettingsDisplayValueType.None)
 				{
 					//empty row
