@@ -283,9 +283,12 @@ namespace Infragistics
         {
             if (bindingSource is FieldBindingSource)
             {
-                // fieldName must exist in the spec. The returned field is used without a null
-                // check.
+                // A fieldName that is no longer in the spec gets no icon.
                 Field f = FiltersUtility.GetFieldForNameFromSpec(dataSpec, fieldName);
+                if (f == null)
+                {
+                    return null;
+                }
                 return FiltersUtility.Utility(ContextId).GetIconForDataType(f.FieldType);
             }
             if (isDateFilter)
