@@ -165,7 +165,7 @@ namespace Infragistics
                 
             // The selection is processed separately from the unselected items, so this method may be
             // called before the data is available. In that case, just return an empty list.
-            if (Snapshot.selectedFilterValues == null && Snapshot.values == null)
+            if (Snapshot.selectedFilterValues == null || Snapshot.values == null)
                 return retVal;
 
             UpdateApplyButtonState();
