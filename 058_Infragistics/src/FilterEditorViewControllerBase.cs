@@ -180,8 +180,8 @@ namespace Infragistics
 
             ProgressHelper.HideProgress(View, false);
 
-            // Embedded hosts always take the file-not-found path, whatever the real error code. An
-            // error message never reaches the generic label there.
+            // Embedded hosts get FILE_ACCESS_REQUEST, which no branch below matches, so they always
+            // show the generic error label, as WidgetView does for embedded errors.
             ReportPlusErrorCode code = SdkUtility.IsEmbedded() ? ReportPlusErrorCode.FILE_ACCESS_REQUEST : error.ErrorCode;
             if (code == ReportPlusErrorCode.ERROR_NO_DATA_DS ||
                 code == ReportPlusErrorCode.ERROR_DATA_SOURCE_DISABLED)
