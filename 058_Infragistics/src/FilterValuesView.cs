@@ -45,8 +45,8 @@ namespace Infragistics
             filterInfo.filterField = filterField;
             filterInfo.SetFilter(filterField.Filter);
 
-            // This loader fills the passed snapshot asynchronously. Errors are ignored, so on
-            // failure snapshotDataReady is never called.
+            // This loader fills the passed snapshot asynchronously. On failure the values view
+            // that started the load (vc) is told that loading failed.
             return new FilterValuesView(contextId, filterInfo, delegate (object vc, object snap) {
                 FiltersUtility.Utility(contextId).GetFilterFieldValues(widget, dashboard, filterField.FieldName, false, delegate (object values) {
 
@@ -71,6 +71,7 @@ namespace Infragistics
                     }
 
                 }, delegate (ReportPlusError err) {
+                    ((SelectFilterValuesView)vc).DataLoadingFailed(err);
                                 
                 });
             });
