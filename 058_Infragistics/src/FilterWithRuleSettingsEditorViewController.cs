@@ -211,13 +211,12 @@ namespace Infragistics
                 {
                     Snapshot.dateRange = new DateRange();
                 }
-                // The From cell stores the snapshot range on the TimeFilter as is. The To cell
-                // stores a local copy from GetLocalDateRange, so the two edits do not set
-                // CustomTimeRange the same way.
+                // Like the To cell, the From cell stores a local copy from GetLocalDateRange on
+                // the TimeFilter.
                 Snapshot.dateRange.From = (DateTime)obj;
                 if (Snapshot.GetFilter() is TimeFilter)
                 {
-                    ((TimeFilter)Snapshot.GetFilter()).CustomTimeRange = Snapshot.dateRange;
+                    ((TimeFilter)Snapshot.GetFilter()).CustomTimeRange = NativeDataLayerUtility.GetLocalDateRange(Snapshot.dateRange);
                 }
             });
             _toTimeCell = new RPEditorSettingsTimeEntryCell(ContextId, null, NativeEMLocalizeUtil.Localize(EMLocalizationKeys.To), defaultEndTime, delegate(Object obj)
