@@ -55,6 +55,7 @@ namespace Infragistics
                 // Like the filter cell above, this one is only used to measure the add button's
                 // width.
                 _tempMeasureAddCell = new RPEditorAddDashboardFilterCell(dataClientFactory, contextId, "temp", null, dbDelegate); ;
+                _tempMeasureAddCell.Data = NativeEMLocalizeUtil.Localize(EMLocalizationKeys.AddGlobalFilter);
             }
             else
             {
