@@ -142,11 +142,12 @@ namespace Infragistics
 
 		/// <summary>
 		/// Builds four tooltip rows (open, high, low, close) for each item, with spacers kept as
-		/// they are. Returns null when the input is not a list or the list is empty.
+		/// they are. Returns null when the input is not a list, the list is empty, or no price
+		/// column was found (all indexes -1).
 		/// </summary>
 		protected override CPList ExtractCategoryToolTipInfo(object tooltipsObject) 
 		{
-			if (tooltipsObject is CPList) {
+			if (tooltipsObject is CPList && this.OpenColumnIndex > -1) {
 				CPList tooltipItems = (CPList) tooltipsObject;
 				if (tooltipItems.Count > 0)
 				{
@@ -252,7 +253,7 @@ namespace Infragistics
 			{
 				// Dates are always read from column 0, whatever label column is in use.
 				object[] columnDates = DataTableResultHelper.GetCellsForColumnAtIndex (data, 0);
-				NumberFormattingSpec numberSpec = DataTableResultHelper.ResolveNumberSpec (this.WidgetWrapper.Data.Table.GetColumn (this.OpenColumnIndex));
+				NumberFormattingSpec numberSpec = (this.OpenColumnIndex > -1) ? DataTableResultHelper.ResolveNumberSpec (this.WidgetWrapper.Data.Table.GetColumn (this.OpenColumnIndex)) : null;
 				this.AddFinancialSeries (open, high, low, close, columnDates, labels,
 										Theme.CFHiColor, Theme.CFLowColor,
 										numberSpec,
