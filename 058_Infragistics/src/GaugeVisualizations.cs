@@ -211,9 +211,9 @@ namespace Infragistics
             if (this.WidgetWrapper.HighlightedData != null)
             {
                 MinMaxRange minMaxHighlightR = DataTableResultHelper.FindMinMaxWithBounds(this.WidgetWrapper.HighlightedData, Settings.Minimum, Settings.Maximum, colIndex);
-                // Only the minimum is widened to fit the highlighted data. The highlighted maximum
-                // is ignored.
+                // The minimum and maximum are widened to fit the highlighted data.
                 minMaxRange.Min = minMaxHighlightR.Min < minMaxRange.Min ? minMaxHighlightR.Min : minMaxRange.Min;
+                minMaxRange.Max = minMaxHighlightR.Max > minMaxRange.Max ? minMaxHighlightR.Max : minMaxRange.Max;
             }
 
 
