@@ -595,6 +595,7 @@ namespace Infragistics
             }
             if (snapshot != null)
                 this.Snapshot.originalIndex = snapshot.originalIndex;
+            this._displayFieldSet = false;
             // Rebuilds the connected widgets view and re-derives the filter fields from the new
             // snapshot.
             this.CreateSettingsVVelviDex(this.FilterDelegate, this.EditorDelegate);
