@@ -701,9 +701,15 @@ namespace Infragistics
 						delegate( Object o )
 						{
 							// When nothing was selected, the widgets were already notified
-							// synchronously below, so this completion does nothing.
+							// synchronously below, so this completion only clears the cascade flags.
 							if ( !waitForData )
+							{
+								for ( int i = 0; i < toUpdateSnapshots.Count; ++i )
+								{
+									( (FilterInfoSnapshot)toUpdateSnapshots[i] ).isProcessingCascade = false;
+								}
 								return;
+							}
 							if ( _progressRelativeView != null )
 								ProgressHelper.HideProgress( _progressRelativeView, false );
 							// taskCancelled is captured by the progress cancel block. After a
