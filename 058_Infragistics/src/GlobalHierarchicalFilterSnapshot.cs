@@ -195,7 +195,7 @@ namespace Infragistics
       var pathCount = hValue.Path.Count;
       for (var i = 0; i <= pathCount; i++)
       {
-        var currentFVal = (GlobalFilterValue)(i < pathCount ? hValue.Path[i] : filterValue);
+        var currentFVal = (GlobalFilterValue)(i < pathCount ? hValue.Path[i] : (object)hValue);
         var nextLevel = this.FindUniqueNameInNode(level, currentFVal);
         if (nextLevel == null)
         {
