@@ -398,8 +398,8 @@ namespace Infragistics {
             // The buttons are laid out right to left from the right edge, each one moving
             // maxRightX left by its width plus padding.
             double maxRightX = w - _endButton.GetCalculatedWidth() - CurrentTheme.Padding3;
-            double xButtonLocation = h - _endButton.GetCalculatedHeight() / 2;
-            double xPageLocation = h - _pageOfPage.GetCalculatedHeight() / 2;
+            double xButtonLocation = (h - _endButton.GetCalculatedHeight()) / 2;
+            double xPageLocation = (h - _pageOfPage.GetCalculatedHeight()) / 2;
             MeasureView(_topBorder, 0, 0, w, NativeUIUtility.Utility().Densify(2));
             MeasureView(_endButton, maxRightX, xButtonLocation, _endButton.GetCalculatedWidth(), _endButton.GetCalculatedHeight());
             maxRightX -= _nextButton.GetCalculatedWidth() + CurrentTheme.Padding3;
