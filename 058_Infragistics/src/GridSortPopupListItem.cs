@@ -75,12 +75,13 @@ namespace Infragistics {
 
             GridSortPopupItem data = (GridSortPopupItem) item;
 
-            // The sort icon is built once from the first item's data. For later items only Disable
-            // is reapplied, so its sort state is not updated.
-            if (_sortIcon == null){
-                _sortIcon = new GridSortIconView(ContextId, data.FontColor, data.SortingInfo, data.NumOfSorts, true, data.IsClearSort);
-                AddSubview(_sortIcon);
+            // The sort icon is rebuilt from each item's data, because a reused cell may have shown
+            // a different sort item before.
+            if (_sortIcon != null){
+                RemoveSubview(_sortIcon);
             }
+            _sortIcon = new GridSortIconView(ContextId, data.FontColor, data.SortingInfo, data.NumOfSorts, true, data.IsClearSort);
+            AddSubview(_sortIcon);
 
             _sortIcon.Disable();
 
