@@ -86,6 +86,8 @@ namespace Infragistics
             // hierarchy column. Every sort whose column index is not found among the current
             // columns is then dropped.
             CPList colIndeciesWithSortInfo = new CPList();
+            CPList foundSortInfos = new CPList();
+            CPList foundColumnIndexes = new CPList();
             for (int ii = 0; ii < data.Table.ColumnCount; ii++)
             {
                 TableColumn column = DataTableResultHelper.GetColumnAtIndex(data, ii);
@@ -98,8 +100,9 @@ namespace Infragistics
                 GridColumnSortInfo columnSortInfo = GetSortInfoByColumnName(column.Name, indexFallback);
                 if (columnSortInfo != null)
                 {
-                    // update old sort info for this column with the right col index
                     colIndeciesWithSortInfo.Add(columnSortInfo.ColumnIndex);
+                    foundSortInfos.Add(columnSortInfo);
+                    foundColumnIndexes.Add(ii);
                 }
             }
 
@@ -126,6 +129,13 @@ namespace Infragistics
                         ii--;
                     }
                 }
+            }
+
+            // update old sort infos with the right col index, only now because the lookups and
+            // removals above go by the old indexes
+            for (int ii = 0; ii < foundSortInfos.Count; ii++)
+            {
+                ((GridColumnSortInfo)foundSortInfos[ii]).ColumnIndex = (int)foundColumnIndexes[ii];
             }
         }
 
