@@ -141,6 +141,10 @@ namespace Infragistics
         {
             base.ToggleNoData(hasData);
             _indicator.IsHidden = !hasData;
+            if (!hasData)
+            {
+                _grid.IsHidden = true;
+            }
         }
 
         protected override void ReloadData()
@@ -291,7 +295,7 @@ namespace Infragistics
             double prevValue = prevValueColumn[row];
             // Relative change, for example current 120 against previous 100 gives (120 - 100) /
             // 100 = 0.2. A zero on either side gives NaN.
-            double variation = (prevValue == 0 || currentValue == 0 ? double.NaN : (currentValue - prevValue) / prevValue);
+            double variation = (prevValue == 0 || currentValue == 0 ? double.NaN : (currentValue - prevValue) / Math.Abs(prevValue));
 
             GaugeShape shape = GetShape(currentValue, prevValue);
             // A current value equal to the previous one counts as an increase for coloring, while
