@@ -318,6 +318,8 @@ namespace Infragistics
       else
       {
         // Cancelling the latest datasource request
+        _throttleTimer.Stop();
+        _isRequestQueued = false;
         this.CancelPreviewDataRequest();
         _isUpdatingModel = false;
 
@@ -468,8 +470,10 @@ namespace Infragistics
       },
       (e) =>
       {
-        // _isUpdatingModel is not reset here, so further changes stay queued until a load
-        // succeeds.
+        // The busy flag is cleared so later changes can start a new load.
+        this._currentLoadPreviewDataTask = null;
+        _isUpdatingModel = false;
+        _isRequestQueued = false;
         this.ErrorReceived();
       },
       NativeNullableUtility.WrapInt(max));
