@@ -339,7 +339,7 @@ namespace Infragistics
         public void JsonChildrenLoaded(CPList children)
         {
             JsonAdvancedSelectorTreeCell cell = GetExpandingCell();
-            JSONTreeNode node = (JSONTreeNode)cell.Data;
+            JSONTreeNode node = cell != null ? (JSONTreeNode)cell.Data : (JSONTreeNode)_flattenedData[_expandingRowIndex];
             // Read from the field set by RowExpansionChanged; the grid must not have moved that
             // cell in the meantime.
             int rowIndex = _expandingRowIndex;
@@ -364,7 +364,14 @@ namespace Infragistics
             LoadGrid();
             // The animation height is the count of newly visible rows, for example 3 children, one
             // of them expanded with 2 loaded children, gives 5.
-            cell.ReadyToAnimate(numChildren);
+            if (cell != null)
+            {
+                cell.ReadyToAnimate(numChildren);
+            }
+            else
+            {
+                _grid.UpdateData(true);
+            }
         }
         private void JsonChildLoadError()
         {
