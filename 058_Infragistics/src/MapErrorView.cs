@@ -21,6 +21,9 @@ namespace Infragistics
 		private CPLabel _titleLabel;
 		private CPGridViewItemCell _subtitleActionButton;
 		private PathIconView _icon;
+		private string _text;
+		private string _shortText;
+		private string _actionText;
 
 		//**********************************
 		// initializer
@@ -84,6 +87,7 @@ namespace Infragistics
         private void ShowFullModeTooltip(double w, double h)
         {
             var tooltip = DuplicateEmptyState();
+            tooltip.SetText(_text, _shortText, _actionText);
             var id = CPPopupManager.ShowContentPopup(this, this, tooltip, NativeUIUtility.Utility().Densify(300), NativeUIUtility.Utility().Densify(200));
             // notify the popup of its containing popup id
             tooltip.SetPopupId(id);
@@ -189,6 +193,9 @@ namespace Infragistics
         /// </summary>
         public void SetText(string text, string shortText, string actionText)
 		{
+            _text = text;
+            _shortText = shortText;
+            _actionText = actionText;
             _shortTitleLabel.SetText(shortText);
 			_titleLabel.SetText(text);
             Disable();
