@@ -537,7 +537,10 @@ namespace Infragistics
                 _instance = null;
                 _status = InitializationState.Uninitialized;
                 _whenReadyQueue.Clear();
-                _englishToLocaleDictionary.Clear();
+                if (_englishToLocaleDictionary != null)
+                {
+                    _englishToLocaleDictionary.Clear();
+                }
             }));
         }
 
@@ -576,20 +579,20 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Static counter shared by every WhenCoordinateLookupReady call. Overlapping calls reset
-        /// it for each other.
-        /// </summary>
-        private static int _downloadsPending;
-
-        /// <summary>
         /// action runs once, when the last lookup file is available. If there are no lookup files,
-        /// the counter starts at 0 and is never decremented, so action never runs.
+        /// action runs at once.
         /// </summary>
         public static void WhenCoordinateLookupReady(ExecutionBlock action)
         {
             ExecutionBlock block = new ExecutionBlock(() =>
             {
-                _downloadsPending = MapFileDataStore.Instance.CoordinateLookupFiles.Count;
+                CPList lookupFiles = MapFileDataStore.Instance.CoordinateLookupFiles;
+                int downloadsPending = lookupFiles == null ? 0 : lookupFiles.Count;
+                if (downloadsPending == 0)
+                {
+                    action();
+                    return;
+                }
                 for (int i = 0; i < MapFileDataStore.Instance.CoordinateLookupFiles.Count; i++)
                 {
                     MapCoordinateLookupFileInfo localFileInfo = ((MapCoordinateLookupFileInfo)MapFileDataStore.Instance.CoordinateLookupFiles[i]);
@@ -597,9 +600,9 @@ namespace Infragistics
                     {
                         localFileInfo.WhenLocalFileAvailable(new ExecutionBlock(() =>
                         {
-                            _downloadsPending--;
+                            downloadsPending--;
 
-                            if (_downloadsPending == 0)
+                            if (downloadsPending == 0)
                             {
                                 action();
                             }
