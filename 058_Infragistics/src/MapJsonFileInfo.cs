@@ -89,6 +89,7 @@ namespace Infragistics
             }).
             SetErrorHandler((CloudError cloudError) =>
                 {
+                    OnLocalFileAvailable();
                 }).
                 BuildAndExecute();
         }
