@@ -71,6 +71,7 @@ namespace Infragistics
 			cpjsonobject.SetValueForKey("seriesName", SeriesName);
 			cpjsonobject.SetValueForKey("valueFormatted", ValueFormatted);
 			cpjsonobject.SetValueForKey("valueLabel", ValueLabel);
+			cpjsonobject.SetValueForKey("radiusFormatted", RadiusFormatted);
 			cpjsonobject.SetValueForKey("radiusLabel", RadiusLabel);
 			cpjsonobject.SetValueForKey("valueAndRadiusAreSame", ValueAndRadiusAreSame);
 			cpjsonobject.SetValueForKey("colorIndex", ColorIndex);
