@@ -298,6 +298,7 @@ namespace Infragistics
                         // The scale goes on its own row below the color legend, unless there is no
                         // colorization.
                         y += (maxHeight + this.legendSmallPadding * 2);
+                        x = 0;
                     }
                     string titleString = this.legendSizeScaleTitle + ":";
                     NativeSize measurement = NativeUtility.Utility().MeasureTextIgnoreBaseline(titleString, this.fontName, this.densifiedLegendFontSize);
