@@ -27,6 +27,8 @@ namespace Infragistics
 
         protected bool _progressOnRefreshCell;
 
+        private object _lastUpdateDate;
+
         public bool EnableFilter { get; set; }
 
         public abstract MetadataBrowserCellBase GetMetadataBrowserCell();
@@ -123,6 +125,7 @@ namespace Infragistics
 
         public void SetLastUpdateDate(object date)
         {
+            _lastUpdateDate = date;
             if (_descriptionCell != null)
             {
                 _descriptionCell.SetLastUpdateDate(date);
@@ -182,6 +185,10 @@ namespace Infragistics
 				descriptionCell.NotificationDelegate = this._notificationDelegate;
 				_descriptionCell = descriptionCell;
                 ProgressOnRefreshCell(_progressOnRefreshCell);
+                if (_lastUpdateDate != null)
+                {
+                    _descriptionCell.SetLastUpdateDate(_lastUpdateDate);
+                }
 
 				return _descriptionCell;
 			}
@@ -202,7 +209,7 @@ namespace Infragistics
 		/// </summary>
 		public override object ResolveDataObjectForRow(CPCellPath path)
 		{
-			CPCellPath newPath = new CPCellPath(path.RowIndex, path.SectionIndex + 1, path.ColumnIndex);
+			CPCellPath newPath = new CPCellPath(path.RowIndex, path.SectionIndex - 1, path.ColumnIndex);
 			return base.ResolveDataObjectForRow(newPath);
 		}
 
