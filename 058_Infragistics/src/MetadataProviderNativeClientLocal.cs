@@ -89,14 +89,18 @@ namespace Infragistics
             request.Context.ApplicationContextId = _contextId;
 
             // Runs synchronously. An error goes to the error callback through the provided block,
-            // but the success handler below is still queued afterwards with whatever item came
-            // back.
+            // and the success handler below is then not queued.
+            var failed = false;
             var item = MetadataProvider.GetFromResource(Context, request, error => 
             {
+                failed = true;
                 ExecuteOnMainThread(errorHandler, error);
             });
 
-            ExecuteOnMainThread(handler, item);
+            if (!failed)
+            {
+                ExecuteOnMainThread(handler, item);
+            }
 
             // The work is already done, so the returned handle has nothing to cancel.
             return new TaskHandle();
