@@ -98,6 +98,9 @@ namespace Infragistics
         {
             bool dsFound = false;
             ProviderReportPlus providerToUpsert = null;
+            ProviderGenericOAuth associated = null;
+            ProviderGenericOAuth disassociated = null;
+            string associatedIdent = null;
             this.Lock(delegate () {
                 ProviderGenericOAuth newOAuthProvider = this.GetOAuthProviderInternal(contextId, accountId);
                 // An unknown account leaves dsFound false, which reports an error after the lock
@@ -125,6 +128,9 @@ namespace Infragistics
                 // These changes are made on copies parsed from the stored JSON, so the local list
                 // changes only through the server round trip.
                 newOAuthProvider.AssociateDataSourceId(ident);
+                associated = newOAuthProvider;
+                disassociated = oldOAuthProvider;
+                associatedIdent = ident;
                 providerToUpsert.Identifier = this.GetOrCreateReportPlusProvider(contextId).Identifier;
                 providerToUpsert.OAuthProviders = new CPList();
                 ProviderGenericOAuth oauthToUpser = new ProviderGenericOAuth();
@@ -147,7 +153,23 @@ namespace Infragistics
             }
             if (providerToUpsert != null)
             {
-                this.UpsertProvider(contextId, providerToUpsert, completed, new ExecutionBlock(delegate () {
+                this.UpsertProvider(contextId, providerToUpsert, new ExecutionBlock(delegate () {
+                    this.Lock(delegate () {
+                        this.UpdateStoredOAuthProvider(contextId, associated.Identifier, delegate (ProviderGenericOAuth item) {
+                            item.AssociateDataSourceId(associatedIdent);
+                        });
+                        if (disassociated != null)
+                        {
+                            this.UpdateStoredOAuthProvider(contextId, disassociated.Identifier, delegate (ProviderGenericOAuth item) {
+                                item.RemoveDataSourceAssociation(associatedIdent);
+                            });
+                        }
+                    });
+                    if (completed != null)
+                    {
+                        completed();
+                    }
+                }), new ExecutionBlock(delegate () {
                     errorBlock(new ReportPlusError("Unable to update account association"));
                 }));
                 return;
@@ -298,9 +320,8 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Sends the data source id list of the linked account without this data source. The lookup
-        /// result is read without a null check, so with no linked account this throws before any
-        /// request is sent.
+        /// Sends the data source id list of the linked account without this data source. With no
+        /// linked account, nothing is sent and success is called.
         /// </summary>
         public void DeleteAssociation(string contextId, BaseDataSource dataSource, ExecutionBlock success,
                 ObjectBlock error)
@@ -309,10 +330,12 @@ namespace Infragistics
             this.Lock(delegate () {
                 string ident = DashboardModelUtils.GetNonCanonicalUniqueDataSourceIdentifier(dataSource);
                 ProviderGenericOAuth oauthWithAssociation = this.GetOAuthProviderForDataSourceInternal(contextId, dataSource);
-                if (oauthWithAssociation != null)
+                if (oauthWithAssociation == null)
                 {
-                    oauthWithAssociation.RemoveDataSourceAssociation(ident);
+                    providerToUpsert = null;
+                    return;
                 }
+                oauthWithAssociation.RemoveDataSourceAssociation(ident);
                 providerToUpsert.Identifier = this.GetOrCreateReportPlusProvider(contextId).Identifier;
                 providerToUpsert.OAuthProviders = new CPList();
                 ProviderGenericOAuth oauthToUpsert = new ProviderGenericOAuth();
@@ -320,6 +343,14 @@ namespace Infragistics
                 oauthToUpsert.AssociatedDataSourceIds = oauthWithAssociation.AssociatedDataSourceIds;
                 providerToUpsert.OAuthProviders.Add(oauthToUpsert.JSONObject);
             });
+            if (providerToUpsert == null)
+            {
+                if (success != null)
+                {
+                    success();
+                }
+                return;
+            }
             this.UpsertProvider(contextId, providerToUpsert, success, new ExecutionBlock(delegate () {
                 error(new ReportPlusError("Couldn't delete account association."));
             }));
@@ -344,6 +375,26 @@ namespace Infragistics
         }
 
         /// <summary>
+        /// Applies a change to the stored entry with the given identifier. The caller holds the lock.
+        /// </summary>
+        private void UpdateStoredOAuthProvider(string contextId, string identifier, Action<ProviderGenericOAuth> update)
+        {
+            var reportPlusProvider = this.GetOrCreateReportPlusProvider(contextId);
+            for (int i = 0; i < reportPlusProvider.OAuthProviders.Count; i++)
+            {
+                Dictionary<string, object> json = (Dictionary<string, object>)reportPlusProvider.OAuthProviders[i];
+                ProviderGenericOAuth item = new ProviderGenericOAuth(contextId, new CPJSONObject(json));
+                if (item.Identifier == identifier)
+                {
+                    update(item);
+                    reportPlusProvider.OAuthProviders.RemoveAt(i);
+                    reportPlusProvider.OAuthProviders.Add(item.JSONObject);
+                    return;
+                }
+            }
+        }
+
+        /// <summary>
         /// Saves a refreshed token on the server. Only a failure is logged; no callback is made.
         /// </summary>
         public void UpdateTokenState(GenericOAuthTokenState tokenState)
@@ -355,6 +406,7 @@ namespace Infragistics
                 _logger.Error("UpdateTokenState: no contextId in TokenState");
             }
             ProviderReportPlus providerToUpsert = null;
+            string updatedIdentifier = null;
             this.Lock(delegate () {
                 // GetOAuthProvider takes the same lock again while it is already held, so this
                 // relies on the lock being re-entrant for one thread.
@@ -364,6 +416,7 @@ namespace Infragistics
                     // The upsert sends the account's full JSON, not a partial update, so token
                     // fields replace the stored ones.
                     oauth.UpdateWithGenericOAuthTokenState(tokenState);
+                    updatedIdentifier = oauth.Identifier;
                     var reportPlusProvider = this.GetOrCreateReportPlusProvider(contextId);
                     providerToUpsert = new ProviderReportPlus();
                     providerToUpsert.Identifier = reportPlusProvider.Identifier;
@@ -373,7 +426,13 @@ namespace Infragistics
             });
             if (providerToUpsert != null)
             {
-                this.UpsertProvider(contextId, providerToUpsert, null, new ExecutionBlock(delegate () {
+                this.UpsertProvider(contextId, providerToUpsert, new ExecutionBlock(delegate () {
+                    this.Lock(delegate () {
+                        this.UpdateStoredOAuthProvider(contextId, updatedIdentifier, delegate (ProviderGenericOAuth item) {
+                            item.UpdateWithGenericOAuthTokenState(tokenState);
+                        });
+                    });
+                }), new ExecutionBlock(delegate () {
                     _logger.Error("Error saving refreshed token for account: " + tokenState.RelatedAccountId);
                 }));
             }
