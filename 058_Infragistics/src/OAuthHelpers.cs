@@ -664,7 +664,7 @@ namespace Infragistics
 			base.SizeChanged(w, h);
 			// The subtitle is placed using the height from CalculateSizeToFit, so that must run
 			// before SizeChanged.
-			MeasureView(_subtitle, 0, 0, w - _mediumPadding * 2, _iconSize, CurrentTheme.RestOpacity);
+			MeasureView(_subtitle, 0, 0, w - _mediumPadding * 2, _subtitleH, CurrentTheme.RestOpacity);
 
 			var _yBot = _subtitleH + _mediumPadding;
 
