@@ -136,9 +136,8 @@ namespace Infragistics
             tooltip.valueLabel = itemData.Label;
 			tooltip.valueFormatted = ChartsUtility.LabelForValue(itemData.Value, ValueFormatMKFormatting, ValueFormatNegativeMode, ValueFormatType, 
                                                                  ValueFormatFractionDigits, ValueFormatShowGroupingSeparator, ValueFormatCurrencySymbol, ValueFormatLocale);
-			// The share is taken against the DataInfo total, which is built from every value,
-			// negatives included.
-			double percentageVal = itemData.Value / ((Infragistics.DataInfo)itemData.ExtraData).value1.total;
+			// The share is taken against PieTotal, the sum of the non-negative values shown as slices.
+			double percentageVal = itemData.Value / PieTotal;
 			tooltip.percentage = ChartsUtility.LabelForValue(percentageVal, ValueFormatMKFormatting, ValueFormatNegativeMode, FormatSettingsNumberType.Percentage, 
 				1, ValueFormatShowGroupingSeparator, ValueFormatCurrencySymbol, ValueFormatLocale);
             tooltip.legendText = itemData.Title;
