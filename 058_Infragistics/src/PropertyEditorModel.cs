@@ -57,6 +57,16 @@ namespace Infragistics
 					// no valid values any more, get them dynamically when the dependencies are resolved
 					if (desc.HasDynamicValidValues)
 						desc.ValidValues = null;
+					else
+					{
+						var values = new CPList();
+						foreach (var validValue in desc.ValidValues)
+						{
+							object value = (validValue.Label != null) ? validValue.Label : validValue.Value;
+							values.Add(value);
+						}
+						dropdownProp.Values = values;
+					}
 
 					prop = dropdownProp;
 				}
