@@ -373,7 +373,8 @@ namespace Infragistics
 					}, (error) =>
 					{
 						// On a selected-paths error FilterDataReady is never called for this
-						// result, so only the selected-paths count is removed here.
+						// result, so the data count is removed here along with the selected-paths count.
+						FilterDataRequestCounter--;
 						this.FilterSelectedPathsError(error);
 						
 						if(continuation != null) continuation(null);
