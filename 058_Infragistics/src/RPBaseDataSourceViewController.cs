@@ -156,10 +156,10 @@ namespace Infragistics
         {
             if (!this._isEditing)
             {
-                // A new source only takes the suggested name while the user has typed one or the
+                // A new source only takes the suggested name while the user has not typed one or the
                 // name is still null or empty; when editing, the existing name is never replaced
                 // here.
-                if (this._descriptionChanged || this._dataSource.Description == null || this._dataSource.Description == "")
+                if (!this._descriptionChanged || this._dataSource.Description == null || this._dataSource.Description == "")
                 {
                     this._dataSource.Description = description;
                     this._grid.UpdateData(true);
@@ -394,6 +394,7 @@ namespace Infragistics
                         // delivers the result.
                         return;
                     }
+                    successHandler(root);
                 }
                 else if ((m is MetadataItem))
                 {

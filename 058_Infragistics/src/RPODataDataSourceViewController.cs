@@ -36,7 +36,6 @@ namespace Infragistics
                     // Query text after "?" is removed before the suffix test.
                     string providerType = NativeStringUtility.Split (urlComponents [size - 1], "?")[0];
                     if (NativeStringUtility.EndsWith (providerType, ".svc")) {
-                        this._descriptionChanged = true;
                         this.UpdateDescription (providerType);
                         change = true;
                     }

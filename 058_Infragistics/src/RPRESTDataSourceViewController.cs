@@ -786,7 +786,6 @@ namespace Infragistics
 					if (temp.Length > 0)
 					{
 						string[] splittedFileName = NativeStringUtility.Split(temp, "?");
-						_descriptionChanged = true;
 						UpdateDescription(splittedFileName[0]);
 						didSetDescription = true;
 					}

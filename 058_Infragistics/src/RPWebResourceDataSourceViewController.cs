@@ -70,7 +70,6 @@ namespace Infragistics
                     if (fileName.Length > 0)
                     {
                         var nameParts = NativeStringUtility.Split(fileName, "?");
-                        _descriptionChanged = true;
                         UpdateDescription(nameParts[0]);
                         updateGrid = true;
                     }
