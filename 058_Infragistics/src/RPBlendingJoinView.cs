@@ -527,31 +527,16 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Removes the first condition whose left side equals "[FieldName]"; matching uses the
-        /// bracketed form without alias.
+        /// Removes the row, then rebuilds the join conditions and validity from the rows left.
         /// </summary>
         private void JoinRowDeleted(RPBlendingJoinFieldRow row)
         {
             row.Unload();
 
-            if (row.SourceField != null && row.TargetField != null)
-            {
-                for (int i = 0; i < _additionalTable.JoinConditions.Count; i++)
-                {
-                    JoinCondition condition = _additionalTable.JoinConditions[i];
-
-                    string sourceFieldName = "[" + row.SourceField.FieldName + "]";
-
-                    if (sourceFieldName.Equals(condition.LeftFieldName))
-                    {
-                        _additionalTable.JoinConditions.Remove(condition);
-                        break;
-                    }
-                }
-            }
-
             _joinsViewContent.RemoveSubview(row.Native);
             _joinFields.Remove(row);
+
+            JoinRowModified();
 
             // The add button reappears only if every remaining row is valid.
             _addJoinRowButton.IsHidden = false;
@@ -564,7 +549,6 @@ namespace Infragistics
                 }
             }
 
-            JoinModified();
             this.TriggerSizeChanged();
         }
 
