@@ -14,7 +14,6 @@ namespace Infragistics
 public class RPBlendingPreviewView : CPViewBase {
 
     private GridVisualization _gridViz;
-    private IDashboardDocument _dash;
     private Infragistics.ReportPlus.DashboardModel.Widget _widget;
     /// <summary>
     /// Row cap for the preview query; the blending view's subtitle text shows this number.
@@ -50,7 +49,6 @@ public class RPBlendingPreviewView : CPViewBase {
             Infragistics.ReportPlus.DashboardModel.Widget widget
     ) {
 
-        _dash = dash.CloneDashboard();
         _widget = (Infragistics.ReportPlus.DashboardModel.Widget)widget.Clone();
 
         ProgressHelper.ShowProgress(_gridViz);
@@ -83,7 +81,7 @@ public class RPBlendingPreviewView : CPViewBase {
 
         blendPreviewDash.AddWidget(_widget);
 
-        WidgetWrapper widgetWrapper = new WidgetWrapper(this.ContextId, _widget, _dash);
+        WidgetWrapper widgetWrapper = new WidgetWrapper(this.ContextId, _widget, blendPreviewDash);
         // The load is capped at MAX_ROWS; success or failure both hide the progress indicator.
         this.DataClientFactory.DataClient(widgetWrapper).LoadDataForWidget(widgetWrapper, () => {
             this.DataLoaded(widgetWrapper);
