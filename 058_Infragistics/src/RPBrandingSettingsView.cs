@@ -60,8 +60,12 @@ namespace Infragistics
             AddSubview(_companyItem);
 
             _brandingList = new CPList();
-            // Only the custom branding info is in the list, at index 0, so lookups by
-            // BRANDING_CUSTOM (3) would fall outside it.
+            // Only the custom branding info is in the list; empty placeholders keep it at
+            // index BRANDING_CUSTOM (3).
+            for (int i = 0; i < BRANDING_CUSTOM; i++)
+            {
+                _brandingList.Add(null);
+            }
             _brandingList.Add(brandingInfo);
 
             _customCell = new RPExportBrandingCell(ContextId, "custom", NativeEMLocalizeUtil.Localize(EMLocalizationKeys.Custom), brandingInfo, new ObjectBlock((object o) =>
@@ -70,10 +74,10 @@ namespace Infragistics
                   RVBrandingInfo.Instance(ContextId).CustomBrandingInfo = newInfo;
                   _dashboardData.Color = newInfo.BrandingColor;
                   _dashboardData.Logo = NativeImageUtility.ConvertImageToBitmap(newInfo.BrandingLogo);
-                  // The callback receives the previous selection, because _selectedBranding is
-                  // updated only afterwards.
-                  _brandingChangedBlock(_selectedBranding);
+                  // The callback receives the custom selection, because _selectedBranding is
+                  // updated first.
                   _selectedBranding = BRANDING_CUSTOM;
+                  _brandingChangedBlock(_selectedBranding);
                   UpdateBrandingCheckedStates();
                   TriggerSizeChanged();
               }));
