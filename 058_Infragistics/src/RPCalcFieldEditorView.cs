@@ -144,9 +144,9 @@ namespace Infragistics
             if (IsEdit)
             {
                 _editName = _editField.FieldName;
-                // This constructor removes by FieldLabel while the other uses Identifier.
+                // This constructor removes by FieldName while the other uses Identifier.
                 // CleanPreCalcSchema compares against the schema entry Name.
-                CleanPreCalcSchema(_editField.FieldLabel);
+                CleanPreCalcSchema(_editField.FieldName);
             }
 
             _fieldCreatedBlock = fieldCreatedBlock;
@@ -733,11 +733,15 @@ namespace Infragistics
             else
             {
                 // In XMLA, only measure wrappers produce a spec. Any other wrapper leaves spec
-                // null, and that null is still passed to AddColumn.
+                // null, and nothing is added.
                 if (field is RPEditorXMLAMeasureFieldWrapper)
                 {
                     spec = new MeasureColumnSpec(_postSection.SectionId, ((RPEditorXMLAMeasureFieldWrapper)field).XmlaMeasure);
                 }
+            }
+            if (spec == null)
+            {
+                return;
             }
             _vizDataSpec.AddColumn(_postSection.SectionId, spec);
             _postFields.Add(spec);
@@ -872,9 +876,8 @@ namespace Infragistics
             else
             {
                 // Reached only when the text lacks a "{" or a "}". The caret goes to the end, and
-                // the stored start becomes length minus one. With an empty text that is -1, and a
-                // later Substring(0, -1) in FieldFunctionSelected would throw.
-                _selectionStartIndex = _textbox.GetText()?.Length-1?? 0;
+                // the stored start becomes the text length.
+                _selectionStartIndex = _textbox.GetText()?.Length ?? 0;
                 _selectionLength = 0;
                 _textbox.MoveCaretToTheEnd();
             }
