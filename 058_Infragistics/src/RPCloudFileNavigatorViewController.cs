@@ -558,7 +558,11 @@ namespace Infragistics
 
 		private void OpenHelp()
 		{
-			if (Provider.Provider == CloudProviderType.Box)
+			if (Provider == null)
+			{
+                RVUtility.Utility(ContextId).OpenHelpUrl(RVHelpConstants.NewDataSource);
+			}
+			else if (Provider.Provider == CloudProviderType.Box)
 			{
                 RVUtility.Utility(ContextId).OpenHelpUrl(RVHelpConstants.Box);
 			}
