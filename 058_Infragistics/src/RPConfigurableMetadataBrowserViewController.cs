@@ -236,6 +236,7 @@ namespace Infragistics
                 // Writes the backing field directly, skipping the Done toggle. Opening a preview
                 // therefore changes the selection without enabling Done. Only a confirmed preview
                 // goes through the property below.
+                Infragistics.ReportPlus.DataLayer.Api.DataSourceItemMetadata previousSelection = _selectedDataSourceItemMetadata;
                 _selectedDataSourceItemMetadata = data;
 
                 RPPreviewDataViewController previewScreen = new RPPreviewDataViewController(dataClientFactory, ContextId, data, ResourceSource, PreviewTitle, PreviewTitleIcon, false,
@@ -249,6 +250,10 @@ namespace Infragistics
                             {
                                 SelectedDataSourceItemMetadata = data;
                                 _grid.UpdateData();
+                            }
+                            else
+                            {
+                                _selectedDataSourceItemMetadata = previousSelection;
                             }
 
                         });
