@@ -229,8 +229,12 @@ namespace Infragistics
 
         protected void EnsureSchema()
         {
-            // A widget without a data spec goes to LoadSchema, where DataSpec is dereferenced.
-            if (_widget.Widget.DataSpec == null || _widget.Widget.DataSpec.IsXmla)
+            // A widget without a data spec has no schema to load.
+            if (_widget.Widget.DataSpec == null)
+            {
+                return;
+            }
+            if (_widget.Widget.DataSpec.IsXmla)
             {
                 LoadSchema();
             }
