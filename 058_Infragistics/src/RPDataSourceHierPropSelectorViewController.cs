@@ -210,8 +210,11 @@ namespace Infragistics
         public virtual void DoneButtonPressed()
         {
             // When a duplicate is found, the alert is shown and nothing completes, so the user
-            // stays on this screen.
-            if (!IsDuplicatedDataSource(_dataSource))
+            // stays on this screen. The check runs on a copy holding the selection, so _dataSource
+            // is left unchanged.
+            var ds = new Infragistics.ReportPlus.DashboardModel.DataSource(_dataSource.ToJson());
+            CopyProperties(SelectedMetadataItem, ds);
+            if (!IsDuplicatedDataSource(ds))
             {
                 MetadataBrowserItem item = new MetadataBrowserItem();
                 item.DataSource = _dataSource;
