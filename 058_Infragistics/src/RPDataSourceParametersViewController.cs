@@ -222,9 +222,14 @@ namespace Infragistics
                         ValueDescriptor vd = pd.ValidValue(value);
                         info.DisplayString = vd != null ? vd.Label : "(?)";
                     }
+                    else if (value is CPList)
+                    {
+                        CPList list = (CPList)value;
+                        info.DisplayString = list.Count > 1 ? NativeEMLocalizeUtil.Localize(EMLocalizationKeys.ReportingMultipleValues) : list.Count == 1 ? Convert.ToString(list[0]) : null;
+                    }
                     else
                     {
-                        info.DisplayString = (String)value;
+                        info.DisplayString = Convert.ToString(value);
                     }
                 }
 
@@ -359,12 +364,13 @@ namespace Infragistics
             {
                 ShowInitLoadingProgress();
             }
+            Boolean fetchStarted = false;
 
             for (Int32 i = 0; i < ReportParameters.Count; i++)
             {
                 PropertyDescriptor pd = (PropertyDescriptor)ReportParameters[i];
-                // Progress is hidden here only if the last parameter has no dependencies.
-                // Otherwise a fetch callback hides it.
+                // Progress is hidden here if the last parameter has no dependencies.
+                // Otherwise a fetch callback, or the check after the loop, hides it.
                 if (pd.Dependencies == null)
                 {
                     if (i == ReportParameters.Count - 1)
@@ -390,6 +396,7 @@ namespace Infragistics
                 // A set, readyCount is 1 of 2 and nothing is fetched.
                 if (readyCount == dependencyCount)
                 {
+                    fetchStarted = true;
                     this.MetadataClient.GetParameterValues(this.MetadataItem.DataSource, this.MetadataItem.DataSourceItem, pd.Name, new CPList(), new ObjectBlock(rp =>
                     {
                         ProgressHelper.HideProgress(this.View, false);
@@ -404,6 +411,11 @@ namespace Infragistics
                         }
                     }));
                 }
+            }
+
+            if (!fetchStarted)
+            {
+                ProgressHelper.HideProgress(this.View, false);
             }
         }
 
@@ -471,7 +483,12 @@ namespace Infragistics
             }
             else if (this._multiSelectionLookup.ContainsKey(opd.Name))
             {
-                selected = (Boolean)((CPDictionary)this._multiSelectionLookup[opd.Name])[displayName];
+                CPDictionary lookup = (CPDictionary)this._multiSelectionLookup[opd.Name];
+                if (!lookup.ContainsKey(displayName))
+                {
+                    lookup[displayName] = false;
+                }
+                selected = (Boolean)lookup[displayName];
             }
             else
             {
@@ -495,7 +512,7 @@ namespace Infragistics
                     CPPopupListItem item = (CPPopupListItem)items[i];
                     // When editing, the lookup is seeded from the stored value, which is assumed
                     // to be a list of names.
-                    if (_isEditing)
+                    if (_isEditing && this.MetadataItem.DataSourceItem.Parameters.GetObjectValue(pd.Name) is CPList)
                     {
                         CPList selectedParameters = (CPList)this.MetadataItem.DataSourceItem.Parameters.GetObjectValue(pd.Name);
                         for (Int32 j = 0; j < selectedParameters.Count; j++)
