@@ -10,6 +10,10 @@ namespace Infragistics {
 
         CPIconLabelButton _actionButton;
 
+        CPIconLabelButton _clickHandlerButton;
+
+        ExecutionBlock _actionButtonAction;
+
         public RPDatasourceCell(string contextId,
                                 string identifier,
                                 RPDatasourceCellDataBase cellData)
@@ -71,12 +75,17 @@ namespace Infragistics {
                 _actionButton.SetIcon(icon);
             }
 
+            _actionButtonAction = action;
+
 			// Add the handler.
-			_actionButton.AddClickHandler(delegate(double x, double y) {
-                if (null != action) {
-                    action();
-                }
-            });
+			if (_clickHandlerButton != _actionButton) {
+                _clickHandlerButton = _actionButton;
+                _actionButton.AddClickHandler(delegate(double x, double y) {
+                    if (null != _actionButtonAction) {
+                        _actionButtonAction();
+                    }
+                });
+            }
         }
 
         /// <summary>
@@ -118,11 +127,14 @@ namespace Infragistics {
             this.SetOverflowVisiblity(cellData.OverflowIcon != null);
             SetOverflowIcon(cellData.OverflowIcon);
             OverFlowButton.IsFocusable = false;
-            // When the data has no overflow block, the action set earlier is kept, which by
-            // default is the popup.
+            // When the data has no overflow block, the action falls back to the popup.
             if (null != cellData.OverflowClickedBlock) {
                 OverflowClickedAction = new ObjectBlock(delegate(object o) {
                     cellData.OverflowClickedBlock();
+                });
+            } else {
+                OverflowClickedAction = new ObjectBlock(delegate(object p) {
+                    ShowPopup(OverFlowButton);
                 });
             }
 

@@ -35,8 +35,8 @@ namespace Infragistics
 
             if ( data.ClickBlock != null )
             {
-                // The overflow action is replaced only when a block exists, so a previous row's
-                // action can remain on a reused cell.
+                // The overflow action is replaced only when a block exists; otherwise the one
+                // base.DataSet set for this row is kept.
                 this.OverflowClickedAction = data.ClickBlock;
             }
         }
