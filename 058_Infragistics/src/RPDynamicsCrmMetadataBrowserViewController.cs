@@ -209,9 +209,13 @@ namespace Infragistics
 						var selectOrganization = (string) MetadataItem.DataSource.Properties.GetObjectValue(EngineConstants.OrgPropertyName);
 						if (selectOrganization == null) {
 							// With no organisation stored on the source, the first returned one is
-							// used, which needs a non-empty list. It is matched against item Id
-							// even though the fallback value is a display name.
-							selectOrganization = ((MetadataItem)organizationMetadata[0]).DisplayName;
+							// used; an empty list only hides the progress indicator. It is matched
+							// against item Id, so the fallback value is the item's Id.
+							if (organizationMetadata.Count == 0) {
+								ProgressHelper.HideProgress(View);
+								return;
+							}
+							selectOrganization = ((MetadataItem)organizationMetadata[0]).Id;
 					}
 						for (var index = 0; index < organizationMetadata.Count; index++) {
 							var item = (MetadataItem)organizationMetadata [index];
