@@ -198,6 +198,7 @@ namespace Infragistics
 
                 // A default filter is created only when the field has none, so an existing filter
                 // is reused. Date snapshots start as a DateRule filter.
+                bool filterCreated = spc.Filter == null;
                 if (spc.Filter == null)
                 {
                     spc.Filter = DashboardModelUtils.CreateDefaultFilter(spc);
@@ -209,7 +210,8 @@ namespace Infragistics
                 }
 
                 // The undo and redo pair is registered before the quick filter is added below.
-                // Undo removes the quick filter, clears the field's filter and drops the snapshot.
+                // Undo removes the quick filter, clears the field's filter if it was created here
+                // and drops the snapshot.
                 // Redo adds back the same filterRef and snapshot instances.
                 if (_widgetEditorDelegate != null)
                 {
@@ -221,7 +223,7 @@ namespace Infragistics
 
                         Field fieldSpec = FiltersUtility.GetFieldForNameFromSpec(dSpec, filterRef.FieldName);
 
-                        if (fieldSpec != null)
+                        if (fieldSpec != null && filterCreated)
                             fieldSpec.Filter = null;
 
                         FiltersUtility.Utility(ContextId).RemoveSnapshot(snapshot, _filtersInEditModeDelegate.GetSnapshotList());
