@@ -628,9 +628,10 @@ namespace Infragistics
                 Settings.ZoomScaleHorizontal = ((ChartVisualizationSettings)settings).ZoomScaleHorizontal;
                 Settings.ZoomScaleVertical = ((ChartVisualizationSettings)settings).ZoomScaleVertical;
 
-                // This always uses the horizontal scale, even for Bar and StackedBar, which
-                // SetupZoomLevelSlider maps from the vertical scale.
-                var payload = (1 - Settings.ZoomScaleHorizontal) / (((SLIDER_MAX - RVDataChart.ZOOM_MIN_LEVEL * 100) / 100));
+                // Bar and StackedBar use the vertical scale, as SetupZoomLevelSlider does. Every
+                // other type uses the horizontal one.
+                var zoomScale = (Settings.ChartType == DashboardChartType.Bar || Settings.ChartType == DashboardChartType.StackedBar) ? Settings.ZoomScaleVertical : Settings.ZoomScaleHorizontal;
+                var payload = (1 - zoomScale) / (((SLIDER_MAX - RVDataChart.ZOOM_MIN_LEVEL * 100) / 100));
                 _zoomLevelSliderSetting.DisplayNumeric = payload * (SLIDER_MAX);
                 
                 RefreshView();
