@@ -521,6 +521,14 @@ namespace Infragistics
 				_title = oldName;
 			}
 
+			if (isNew || isUpdate)
+			{
+				// The rebuild marks the checked row again by URL and title, as the first build does.
+				_selectedIndex = -1;
+				_dsh.Data = ResolveGridItems();
+				_gridView.UpdateData(true);
+			}
+
 			if(_visualizationLoaded != null)
 			{
 				_visualizationLoaded (_url, _title);
