@@ -92,7 +92,7 @@ namespace Infragistics
                     return 1;
                 }
 
-                return base.NumberOfItemsInLeftContentArea;
+                return base.NumberOfItemsInRightContentArea;
             }
         }
 
