@@ -61,11 +61,13 @@ namespace Infragistics
                 _extraButton = new CPIconButton(ContextId, 
                                                 SizingGuide.ButtonStyleName, 
                                                 CPIconButtonStyle.Plain);
-                // The handler invokes ExtraButtonClickedAction directly, so a click before that
-                // field is assigned throws.
+                // The handler invokes ExtraButtonClickedAction only when that field is assigned.
                 _extraButton.AddClickHandler((x, y) =>
                 {
-                    ExtraButtonClickedAction(); 
+                    if (ExtraButtonClickedAction != null)
+                    {
+                        ExtraButtonClickedAction();
+                    }
                 });
                 ContentContainer.AddSubview(_extraButton);
             }
