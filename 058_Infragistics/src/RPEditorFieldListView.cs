@@ -289,7 +289,7 @@ namespace Infragistics
                     // This rebases the index from the joined-table range into the service-table
                     // range.
                     tableIndex = tableIndex - tabularDataSpec.AdditionalTables.Count;
-                    if (tabularDataSpec.ServiceAdditionalTables != null && tableIndex < tabularDataSpec.ServiceAdditionalTables.Count && tabularDataSpec.ServiceAdditionalTables.Count > 0)
+                    if (tabularDataSpec.ServiceAdditionalTables != null && tableIndex >= 0 && tableIndex < tabularDataSpec.ServiceAdditionalTables.Count && tabularDataSpec.ServiceAdditionalTables.Count > 0)
                     {
                         Infragistics.ReportPlus.DashboardModel.ServiceAdditionalTable table = tabularDataSpec.ServiceAdditionalTables[tableIndex];
                         string title = GetSectionTitleForServiceAdditionalTable(table);
@@ -329,9 +329,13 @@ namespace Infragistics
 
                 if (fieldsSectionLength > 0)
                 {
-                    if (headerCell.Data != null)
+                    if (headerCell.Data is Infragistics.ReportPlus.DashboardModel.AdditionalTable)
                     {
                         tableNamePrefix = ((Infragistics.ReportPlus.DashboardModel.AdditionalTable)headerCell.Data).DataSpec.DataSourceItem.Title + " ";
+                    }
+                    else if (headerCell.Data is Infragistics.ReportPlus.DashboardModel.ServiceAdditionalTable)
+                    {
+                        tableNamePrefix = GetProviderForServiceTable((ServiceAdditionalTable)headerCell.Data) + " ";
                     }
                     else
                     {
@@ -640,7 +644,7 @@ namespace Infragistics
                             null
                             );
                     }
-                    else if (ufm.OnlySameDatasourceBlendingSupport)
+                    else if (ufm != null && ufm.OnlySameDatasourceBlendingSupport)
                     {
                         ret = false;
                         CPPopupManager.Alert(view,
@@ -1972,7 +1976,7 @@ namespace Infragistics
                                 BaseColumnSpec ts = (BaseColumnSpec)columns[i1];
                                 // Every column whose label equals the field name is removed, not
                                 // just the first one.
-                                if (ts.Label.Equals(assumedField.FieldName))
+                                if (ts.Label != null && ts.Label.Equals(assumedField.FieldName))
                                 {
                                     int removeIndex = vizSpec.RemoveColumn(ts.Location, ts.Identifier);
                                     // A negative index means the plain removal found nothing. For
