@@ -42,6 +42,7 @@ namespace Infragistics
 		{
 			CPPopupManager.Ask(View, NativeEMLocalizeUtil.Localize(EMLocalizationKeys.AskToClose), null, NativeEMLocalizeUtil.Localize(EMLocalizationKeys.Yes), NativeEMLocalizeUtil.Localize(EMLocalizationKeys.No), CurrentTheme.ErrorColor.Native, null, delegate(Object o)
 			{
+				WidgetProxy.Widget.VisualizationDataSpec = _originalVisSpec;
 				Close();
 			}, null);
 		}
@@ -309,7 +310,8 @@ namespace Infragistics
 			}
 			
 			_numericFixedValue = new CPNumericTextView(ContextId, true);
-			_numericFixedValue.SetValue(0);
+			double fixedValue = ((FixedLineFixedValue)GetFixedLineWithIdentifier(_field.Identifier)).Value;
+			_numericFixedValue.SetValue(double.IsNaN(fixedValue) ? 0 : fixedValue);
 			_numericFixedValue.SetHintText(NativeEMLocalizeUtil.Localize(EMLocalizationKeys.FixedLinesEnterValue));
 			// The same block runs on focus loss and on Enter, so the value is committed either
 			// way.
@@ -772,6 +774,7 @@ namespace Infragistics
 			if(editData != null && editData is VisualizationDataSpec)
 			{
 				_updatedVisSpec = (VisualizationDataSpec) editData;
+				WidgetProxy.Widget.VisualizationDataSpec = _updatedVisSpec;
 			}
 
 			if (_editorDelegate != null)
