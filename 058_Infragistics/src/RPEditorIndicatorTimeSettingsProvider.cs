@@ -94,24 +94,24 @@ namespace Infragistics
 
                 case DashboardIndicatorVisualizationType.MonthOverMonth:
                 {
-                    string currentMonthYear = GetQuarterText(date) + " " + DateUtility.GetStringForLocalDate(date, "yyyy");
-                    DateTime currentTimePeriodLastDate = DateUtility.AddToDate(date, -1, 0, 0, 0, 0);
-                    string lastTimePeriodText = GetQuarterText(currentTimePeriodLastDate) + " " + DateUtility.GetStringForLocalDate(currentTimePeriodLastDate, "yyyy");
+                    string currentMonthYear = DateUtility.GetStringForLocalDate(date, "MMM yyyy");
+                    DateTime currentTimePeriodLastDate = DateUtility.AddToDate(date, 0, -1, 0, 0, 0);
+                    string lastTimePeriodText = DateUtility.GetStringForLocalDate(currentTimePeriodLastDate, "MMM yyyy");
                     return GetVersusDescription(currentMonthYear, lastTimePeriodText);
                 }
 
                 case DashboardIndicatorVisualizationType.WeekOverWeek:
                 {
-                    DateTime currentTimePeriodLastDate = DateUtility.AddToDate(date, -1, 0, 0, 0, 0);
-                    return GetVersusDescription(DateUtility.GetStringForLocalDate(date, "MMM yyyy"),
-                                                DateUtility.GetStringForLocalDate(currentTimePeriodLastDate, "MMM yyyy"));
+                    DateTime currentTimePeriodLastDate = DateUtility.AddToDate(date, 0, 0, -7, 0, 0);
+                    return GetVersusDescription(DateUtility.GetStringForLocalDate(date, "MMM dd, yyyy"),
+                                                DateUtility.GetStringForLocalDate(currentTimePeriodLastDate, "MMM dd, yyyy"));
                 }
 
                 case DashboardIndicatorVisualizationType.DayOverDay:
                 {
-                    DateTime currentTimePeriodLastDate = DateUtility.AddToDate(date, 0, -1, 0, 0, 0);
-                    return GetVersusDescription(DateUtility.GetStringForLocalDate(date, "MMM yyyy"),
-                                                DateUtility.GetStringForLocalDate(currentTimePeriodLastDate, "MMM yyyy"));
+                    DateTime currentTimePeriodLastDate = DateUtility.AddToDate(date, 0, 0, -1, 0, 0);
+                    return GetVersusDescription(DateUtility.GetStringForLocalDate(date, "MMM dd, yyyy"),
+                                                DateUtility.GetStringForLocalDate(currentTimePeriodLastDate, "MMM dd, yyyy"));
                 }
             }
 
@@ -131,7 +131,7 @@ namespace Infragistics
 
         private string GetQuarterText(DateTime date)
         {
-            int quarter = (DateUtility.GetMonthForDate(date) / 4) + 1;
+            int quarter = ((DateUtility.GetMonthForDate(date) - 1) / 3) + 1;
             // The localized quarter template must contain "{0}". It is replaced with the quarter
             // number; without the placeholder, no number appears.
             return NativeStringUtility.Replace(NativeEMLocalizeUtil.Localize(EMLocalizationKeys.IndicatorVisualizationQuarter), "{0}", NativeStringUtility.ConvertNumberToString(quarter));
