@@ -221,9 +221,9 @@ namespace Infragistics
                 for (int i = 0; i < dataFilters.Count; i++)
                 {
                     BaseColumnSpec colSpec = (BaseColumnSpec)dataFilters[i];
-                    // The spec is found by its Label when the snapshot came from a column spec,
+                    // The spec is found by its Identifier when the snapshot came from a column spec,
                     // otherwise by the field wrapper's name. Only the first match is removed.
-                    String ident = snapshot.colSpec != null ? snapshot.colSpec.Label : snapshot.fieldWrapper.Name;
+                    String ident = snapshot.colSpec != null ? snapshot.colSpec.Identifier : snapshot.fieldWrapper.Name;
                     if (colSpec.Identifier.Equals(ident))
                     {
                         removedFilter = colSpec;
