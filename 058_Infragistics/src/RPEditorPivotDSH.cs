@@ -233,13 +233,13 @@ namespace Infragistics
             {
                 if (((VisualizationEditorSectionInfo)this._fieldSections[i]).SectionId == sectionId)
                 {
-                    sectionIndex = i;
+                    sectionIndex = this._mapSection != -1 ? i + 1 : i;
                     break;
                 }
             }
 
-            // Unknown section ids are treated as not supporting hierarchy. The loop index is used
-            // as a grid section with no map offset added.
+            // Unknown section ids are treated as not supporting hierarchy. The loop index is turned
+            // into a grid section by adding the map offset.
             return sectionIndex >= 0 ? this.SectionSupportsHierarchy(sectionIndex) : false;
         }
 
