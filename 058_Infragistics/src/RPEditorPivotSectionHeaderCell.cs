@@ -312,9 +312,9 @@ namespace Infragistics
             this.AddSubview(_dropDownButton);
         }
 
-        // Once the drop-down exists, a null section is allowed; it hides the drop-down and clears
-        // the keyboard action.
-        if (section != null)
+        // Once the drop-down exists, a null section or one with no types is allowed; it hides the
+        // drop-down and clears the keyboard action.
+        if (section != null && section.SectionTypes != null)
         {
             this._dropDownButton.SetText(NativeEMLocalizeUtil.Localize(section.SectionLocalizationKey).ToUpper());
 
