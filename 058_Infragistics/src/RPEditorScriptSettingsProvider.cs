@@ -160,22 +160,17 @@ namespace Infragistics
         static string InjectColumnsIntoScript(string language, IDataTableResult result, string script)
         {
             string codeBlock = "";
-            var codeBlockStarted = false;
             int i = 0;
             var defaultScript = GetDefaultScript(language, result);
             var lines = NativeStringUtility.Split(script, "\n");
             for (var j = 0; j < lines.Length; j++)
             {
                 var l = lines[j];
-                var isCommentLine = NativeStringUtility.StartsWith(l, "#");
+                var isCommentLine = NativeStringUtility.StartsWith(l, "#") || l.Trim().Length == 0;
                 var length = l.Length;
-                // The first non-comment line only marks that code has begun; the cut happens at
-                // the next line, so that first code line is dropped along with the comments.
-                if (!codeBlockStarted && !isCommentLine)
-                {
-                    codeBlockStarted = true;
-                }
-                else if (codeBlockStarted || !isCommentLine)
+                // Blank lines count with the leading comments; the cut happens at the first
+                // non-comment line, so the code is kept from that line on.
+                if (!isCommentLine)
                 {
                     codeBlock = NativeStringUtility.Substring(script, i, script.Length - i);
                    break;
