@@ -61,11 +61,15 @@ namespace Infragistics
                 this.SetButtonIcon(info.DisplayIcon);
             }
             this.TextLabel.IsHidden = true;
-            // The button is only ever disabled here and never re-enabled, so a reused cell keeps a
-            // disabled button.
+            // A disabled item disables the button; otherwise the hit-area and editability rule is
+            // reapplied so a reused cell does not keep a disabled button.
             if (info.IsDisabled)
             {
                 this._leftButton.Disable();
+            }
+            else
+            {
+                this.LeftButtonHitArea = this.LeftButtonHitArea;
             }
             this._leftButton.Update();
             // Replaced on each data set so the click action always refers to the current item
