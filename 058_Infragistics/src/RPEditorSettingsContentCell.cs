@@ -34,9 +34,9 @@ namespace Infragistics
 
         public override void ElementGotFocus()
         {
-            // Unlike ElementLostFocus, there is no null check here, so focus must not arrive
-            // before DataSet has attached content.
-            if (_content.OverridesFocus())
+            // As in ElementLostFocus, focus falls back to the base when DataSet has not
+            // attached content.
+            if (_content != null && _content.OverridesFocus())
             {
                 _content.ElementGotFocus();
             }
