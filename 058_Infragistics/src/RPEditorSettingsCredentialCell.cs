@@ -95,6 +95,7 @@ namespace Infragistics
             base.DataSet();
             RPEditorSettingsInfo info = (RPEditorSettingsInfo)this.Data;
             this._isDropDown = info.DisplayDropDown;
+            this._providerSubLabel.SetText("");
             if (info.Account != null)
             {
                 AccountMetadata accountMetadata = info.Account;
