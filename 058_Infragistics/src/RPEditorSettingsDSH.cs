@@ -224,9 +224,7 @@ namespace Infragistics
 
 		/// <summary>
 		/// The reuse identifier must match the cell class that is built. Types with no identifier
-		/// of their own, such as Action, Button, TextInputPassword and NumericWithSelection, share
-		/// "icon". Because of that, a reused "icon" cell may be a different class than this row's
-		/// type would build.
+		/// of their own share "icon", and for those a new cell is always an RPEditorSettingsIconCell.
 		/// </summary>
 		public override CPGridViewCellBase GetCell(CPGridView gridView, CPCellPath path)
 		{
@@ -341,6 +339,22 @@ namespace Infragistics
 			else if (item.DisplayType == RPEditorSettingsDisplayValueType.StringWithShift)
 			{
 				cellId = "stringWithShift";
+			}
+			else if (item.DisplayType == RPEditorSettingsDisplayValueType.Action)
+			{
+				cellId = "action";
+			}
+			else if (item.DisplayType == RPEditorSettingsDisplayValueType.Button)
+			{
+				cellId = "button";
+			}
+			else if (item.DisplayType == RPEditorSettingsDisplayValueType.TextInputPassword)
+			{
+				cellId = "textInputPassword";
+			}
+			else if (item.DisplayType == RPEditorSettingsDisplayValueType.NumericWithSelection)
+			{
+				cellId = "numericWithSelection";
 			}
 			else if (item.DisplayType == RPEditorSettingsDisplayValueType.Spacer)
 			{
