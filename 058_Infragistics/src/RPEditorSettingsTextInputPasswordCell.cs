@@ -108,9 +108,11 @@ namespace Infragistics {
 			CPTextViewManager.Register(_textbox, TextInputGrouping);
 
 			RPEditorSettingsInfo info = (RPEditorSettingsInfo)Data;
-			// Clears a text-changed handler left from earlier data on a reused cell. Unlike the
-			// plain cell, the box text is not set from the info here.
+			// Clears a text-changed handler left from earlier data on a reused cell, then fills
+			// the box from the info.
 			_textbox.RegisterTextChanged(null);
+			_oldUrl = info.DisplayString ?? "";
+			_textbox.SetText(_oldUrl);
 
 			if (info.DisplayStringColor != 0) {
 				_textbox.SetTextColor(info.DisplayStringColor.ConvertIntToNativeColor());
