@@ -174,9 +174,10 @@ namespace Infragistics
                 var linkTitleKey = NativeEMLocalizeUtil.Localize(EMLocalizationKeys.Links);
                 if (DashboardLinkingHelper.HasDashboardLink(WidgetProxy.Widget))
                 {
-                    // Adding another link is allowed only while the trigger is DashboardLoaded.
+                    // Adding another link is allowed only while the trigger is OnClick, which
+                    // resource data specs always use.
                     // The section header's plus button is enabled or disabled from this flag.
-                    _canAddLink = WidgetProxy.Widget.ActionsModel.Trigger == DashboardActionTriggerType.DashboardLoaded;
+                    _canAddLink = WidgetProxy.Widget.ActionsModel.Trigger == DashboardActionTriggerType.OnClick || WidgetProxy.Widget.DataSpec is ResourceDataSpec;
                     // The editor works on a clone, so edits made in the link dialog do not touch
                     // the widget's ActionsModel until UpdateActionModel commits them with an undo
                     // entry.
