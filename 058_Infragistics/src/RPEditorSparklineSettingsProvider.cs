@@ -174,16 +174,16 @@ namespace Infragistics
             var currentAggregation = GetCurrentDateAggregation();
 
             var fieldType = GetCurrentFieldType();
-            // The choices depend on the field type. DateTime offers Day, Month and Week. Time
-            // offers Year and Quarter. Date offers all five. Any other type gives an empty popup.
-            if (fieldType == DashboardDataType.DateTime || fieldType == DashboardDataType.Date)
+            // The choices depend on the field type. DateTime and Date offer all five. Time
+            // offers Day, Month and Week. Any other type gives an empty popup.
+            if (fieldType == DashboardDataType.DateTime || fieldType == DashboardDataType.Date || fieldType == DashboardDataType.Time)
             {
                 lst.Add(CreateDateAggregationListItem(DashboardDateAggregationType.Day, action, currentAggregation, cell.CurrentHeight));
                 lst.Add(CreateDateAggregationListItem(DashboardDateAggregationType.Month, action, currentAggregation, cell.CurrentHeight));
                 lst.Add(CreateDateAggregationListItem(DashboardDateAggregationType.Week, action, currentAggregation, cell.CurrentHeight));
             }
 
-            if (fieldType == DashboardDataType.Date || fieldType == DashboardDataType.Time)
+            if (fieldType == DashboardDataType.Date || fieldType == DashboardDataType.DateTime)
             {
                 lst.Add(CreateDateAggregationListItem(DashboardDateAggregationType.Year, action, currentAggregation, cell.CurrentHeight));
                 lst.Add(CreateDateAggregationListItem(DashboardDateAggregationType.Quarter, action, currentAggregation, cell.CurrentHeight));
