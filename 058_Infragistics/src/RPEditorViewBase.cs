@@ -160,7 +160,7 @@ namespace Infragistics
 
 
             /*Edit - */
-            if (bdj.ShowEditDataSource())
+            if (bdj == null || bdj.ShowEditDataSource())
             {
                 list.Add(new CPPopupListItem(this.ContextId, EMIcons.Icons().GetEditIcon(), NativeEMLocalizeUtil.Localize(EMLocalizationKeys.Edit), null, o =>
                 {
