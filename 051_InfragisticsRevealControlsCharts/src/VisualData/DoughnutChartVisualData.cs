@@ -1,4 +1,5 @@
 using System.Runtime.CompilerServices;
+using System.Globalization;
 using System;
 using System.Text;
 
@@ -69,7 +70,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("width: ");
-                str.AppendLine(this.Width.ToString());
+                str.AppendLine(this.Width.ToString(CultureInfo.InvariantCulture));
             }
 
             if (!Double.IsNaN(this.Height))
@@ -80,7 +81,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("height: ");
-                str.AppendLine(this.Height.ToString());
+                str.AppendLine(this.Height.ToString(CultureInfo.InvariantCulture));
             }
 
             if (!Double.IsNaN(this.HoleRadius))
@@ -91,10 +92,10 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.Append("holeRadius: ");
-                str.AppendLine(this.HoleRadius.ToString());
+                str.AppendLine(this.HoleRadius.ToString(CultureInfo.InvariantCulture));
             }
 
-            // The viewport members print with current-culture number formatting.
+            // The viewport members print with invariant-culture number formatting.
             if (this.Viewport != null)
             {
                 if (first)
@@ -103,7 +104,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
                     str.Append(", ");
 
                 str.AppendLine("viewport: {");
-                str.Append("left: " + this.Viewport.Left + ", top: " + this.Viewport.Top + ", width: " + this.Viewport.Width + ", height: " + this.Viewport.Height);
+                str.Append("left: " + this.Viewport.Left.ToString(CultureInfo.InvariantCulture) + ", top: " + this.Viewport.Top.ToString(CultureInfo.InvariantCulture) + ", width: " + this.Viewport.Width.ToString(CultureInfo.InvariantCulture) + ", height: " + this.Viewport.Height.ToString(CultureInfo.InvariantCulture));
                 str.AppendLine("}");
             }
 
@@ -130,7 +131,7 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
             if (!first)
                 str.Append(", ");
 
-            str.Append("dipScalingRatio: " + this.DipScalingRatio.ToString());
+            str.Append("dipScalingRatio: " + this.DipScalingRatio.ToString(CultureInfo.InvariantCulture));
 
             str.AppendLine("}");
             return str.ToString();
