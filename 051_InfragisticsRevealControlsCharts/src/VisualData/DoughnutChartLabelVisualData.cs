@@ -1,4 +1,5 @@
 using System.Runtime.CompilerServices;
+using System.Globalization;
 
 namespace Infragistics.Reveal.Controls.Charts.VisualData
 {
@@ -46,8 +47,8 @@ namespace Infragistics.Reveal.Controls.Charts.VisualData
 			// single quotes.
 			result += this.LabelValue == null ? string.Empty : this.LabelValue;
 
-			result += "', labelSize: { width: " + this.LabelSize.Width + ", height: " + this.LabelSize.Height + "}" +
-					  ", labelPosition: { x: " + this.LabelPosition.X + ", y: " + this.LabelPosition.Y + "}}";
+			result += "', labelSize: { width: " + this.LabelSize.Width.ToString(CultureInfo.InvariantCulture) + ", height: " + this.LabelSize.Height.ToString(CultureInfo.InvariantCulture) + "}" +
+					  ", labelPosition: { x: " + this.LabelPosition.X.ToString(CultureInfo.InvariantCulture) + ", y: " + this.LabelPosition.Y.ToString(CultureInfo.InvariantCulture) + "}}";
 
 			return result;
 		}
