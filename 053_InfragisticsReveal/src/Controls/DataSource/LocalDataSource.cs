@@ -182,7 +182,7 @@ namespace Infragistics.Reveal.Controls.DataSource
 
 		/// <summary>
 		/// Copies engine-side changes into the matching dependency properties. Any other name is
-		/// ignored; this handler never updates the two lookup flags.
+		/// ignored.
 		/// </summary>
 		private void _LocalDataSourceImplementation_PropertyChanged(object sender, PropertyChangedEventArgs args)
 		{
@@ -202,6 +202,12 @@ namespace Infragistics.Reveal.Controls.DataSource
 					break;
 				case "ItemsSource":
 					ItemsSource = _LocalDataSourceImplementation.ItemsSource;
+					break;
+				case "IsItemIndexLookupSupported":
+					SetValue(IsItemIndexLookupSupportedProperty, _LocalDataSourceImplementation.IsItemIndexLookupSupported);
+					break;
+				case "IsKeyIndexLookupSupported":
+					SetValue(IsKeyIndexLookupSupportedProperty, _LocalDataSourceImplementation.IsKeyIndexLookupSupported);
 					break;
 				default:
 					break;
