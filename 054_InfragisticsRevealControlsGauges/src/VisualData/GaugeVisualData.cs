@@ -328,8 +328,8 @@ namespace Infragistics.Reveal.Controls.Gauges.VisualData
             else
                 strBuilder.Append(", ");
             strBuilder.Append("viewport: {");            
-            // Fails if Viewport is null. Numbers use current-culture formatting.
-            strBuilder.Append(string.Format("left: {0}, top: {1}, width: {2}, height: {3}", Viewport.Left, Viewport.Top, Viewport.Width, Viewport.Height));
+            // Fails if Viewport is null.
+            strBuilder.Append(string.Format(System.Globalization.CultureInfo.InvariantCulture, "left: {0}, top: {1}, width: {2}, height: {3}", Viewport.Left, Viewport.Top, Viewport.Width, Viewport.Height));
             strBuilder.AppendLine("}");
 
             // Unlike the linear base, this ends with a line break, so a trailing-brace cut like
