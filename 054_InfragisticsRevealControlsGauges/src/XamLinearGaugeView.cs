@@ -433,9 +433,9 @@ namespace Infragistics.Reveal.Controls.Gauges
 
             bool updateContent = content != null && this.ToolTipContext.Item != null;
 
-            // Content and DataContext are pushed only when the Popup is closed with something to
-            // show, or when the item changed. This avoids the resize loop described above.
-            if ((needsDataContext && updateContent) || needsOpen)
+            // Content and DataContext are pushed only when there is something to show and the
+            // Popup is closed or the item changed. This avoids the resize loop described above.
+            if ((needsDataContext || needsOpen) && updateContent)
             {
                 this.ToolTipPopup.DataContext = this.ToolTipContext;
                 this.UpdateToolTipContent(toolTipControl, this.ToolTipContext, _tooltipType);
