@@ -22,7 +22,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
         /// </summary>
         private NativeUIIcon _drillDownIcon; 
         /// <inheritdoc />
-        internal override ToolAction CreateExternalObject()
+        internal override Layouts.ToolAction CreateExternalObject()
         {
             var tool = new Layouts.ToolActionLabel(this);
             tool.OnImplementation_PropertyChanged();
