@@ -77,7 +77,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
         private bool _waitingForComponents = false;
 
         /// <inheritdoc />
-        internal override ToolAction CreateExternalObject()
+        internal override Layouts.ToolAction CreateExternalObject()
         {
             var tool = new Layouts.ToolActionIconMenu(this);
             tool.OnImplementation_PropertyChanged();
