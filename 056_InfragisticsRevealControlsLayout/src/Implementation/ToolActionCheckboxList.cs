@@ -40,7 +40,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
 				private string[] _primaryKey = null;
 				internal const string SelectedKeysPropertyName = "SelectedKeys";
 
-				internal override ToolAction CreateExternalObject()
+				internal override Infragistics.Reveal.Controls.Layouts.ToolAction CreateExternalObject()
 				{
 								var result = new Infragistics.Reveal.Controls.Layouts.ToolActionCheckboxList(this);
 								result.OnImplementation_PropertyChanged("");
