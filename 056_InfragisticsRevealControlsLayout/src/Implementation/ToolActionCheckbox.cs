@@ -428,7 +428,9 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 NativeUIComponent.CreateComponent(this.Owner.View.GetUIContext(), NativeUIComponentBuiltInType.Checkbox, this.GetFlavor(NativeUIComponentBuiltInType.Checkbox), (checkbox) =>
                 {
                     var cb = (NativeUICheckbox)checkbox;
+                    content.Tag = null;
                     this.UpdateCheckbox(content, panel, cb, args, context);
+                    content.Tag = this.ToolActionType;
                 });
 
                 // Tagged before the creation callback runs, so a later update of this row goes
