@@ -394,7 +394,9 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
 												NativeUIComponent.CreateComponent(Owner.View.GetUIContext(), NativeUIComponentBuiltInType.CheckboxList, GetFlavor(NativeUIComponentBuiltInType.CheckboxList), (object checkboxListObj) =>
 												{
 																var checkboxList = (NativeUICheckboxList)checkboxListObj;
+																content.Tag = null;
 																UpdateCheckboxList(content, panel, checkboxList, args, context);
+																content.Tag = ToolActionType;
 												});
 
 												// The tag is set right after the creation request,
