@@ -132,7 +132,9 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
 										NativeUIComponent.CreateComponent(Owner.View.GetUIContext(), NativeUIComponentBuiltInType.IconButton, UseXPlat() ? NativeUIElementFactoryFlavor.XamDesktop : NativeUIElementFactoryFlavor.XamCSharp, (icon) =>
 										{
 												var button = (NativeUIButton)icon;
+												content.Tag = null;
 												UpdateBackButton(content, panel, button, context);
+												content.Tag = ToolActionType;
 										});
 								}
 
