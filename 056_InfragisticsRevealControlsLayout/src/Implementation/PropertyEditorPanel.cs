@@ -1947,8 +1947,8 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
         /// <summary>
         /// Turns a bracket segment such as "A as X, B as Y]" into ["A", "B"]. For each
         /// comma-separated entry containing "as", the name is the trimmed text before the first
-        /// "as". Entries without "as" add nothing, so a bracket that holds only an index yields an
-        /// empty list. A segment without ']' comes back as a one-element list.
+        /// "as". An entry without "as", such as a bare index, is kept whole, trimmed. A segment
+        /// without ']' comes back as a one-element list.
         /// </summary>
         private List<string> RemovePathCast(string pathPart)
         {
@@ -1963,6 +1963,10 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                         int index = part.IndexOf("as");
                         string name = part.Substring(0, index).Trim();
                         result.Add(name);
+                    }
+                    else
+                    {
+                        result.Add(part.Trim());
                     }
                 }
                 return result;
