@@ -44,7 +44,8 @@ namespace Infragistics
                 {
                     // Only new accounts have their name checked against existing ones; an edited
                     // account may keep its own name.
-                    RVCredentialsHelper.ValidateName(_accountMetadata.Name, _accounts);
+                    _accountMetadata.Name = RVCredentialsHelper.ValidateName(_accountMetadata.Name, _accounts);
+                    _accountNameHeader.Title = _accountMetadata.Name;
                 }
 
                 initialSessionToken = awsAccountMetadata.SessionToken;
