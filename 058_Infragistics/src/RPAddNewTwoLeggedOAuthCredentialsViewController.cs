@@ -41,7 +41,8 @@ namespace Infragistics
                 {
                     // Name validation runs only when adding, because an edited account already
                     // owns its name in _accounts.
-                    RVCredentialsHelper.ValidateName(_accountMetadata.Name, _accounts);
+                    _accountMetadata.Name = RVCredentialsHelper.ValidateName(_accountMetadata.Name, _accounts);
+                    _accountNameHeader.Title = _accountMetadata.Name;
                 }
                 else
                 {
