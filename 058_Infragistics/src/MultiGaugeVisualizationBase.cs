@@ -497,13 +497,14 @@ namespace Infragistics
 
                 w = w - CurrentTheme.ScrollbarPadding;
 
-                // set the indicator view positions
-                double secondIndicatorPosition = (int)(((secondRange.Min - _range.Min) / (_range.Max - _range.Min)) * w);
+                // set the indicator view positions; a range with Min equal to Max places them at the start
+                double rangeSpan = _range.Max - _range.Min;
+                double secondIndicatorPosition = rangeSpan != 0 ? (int)(((secondRange.Min - _range.Min) / rangeSpan) * w) : 0;
 
                 // anti-aliasing fix
                 secondIndicatorPosition += (int)(12 * NativeUtility.Utility().GetScreenDensity());
 
-                double thirdIndicatorPosition = (int)(((thirdRange.Min - _range.Min) / (_range.Max - _range.Min)) * w);
+                double thirdIndicatorPosition = rangeSpan != 0 ? (int)(((thirdRange.Min - _range.Min) / rangeSpan) * w) : 0;
 
                 // anti-aliasing fix
                 thirdIndicatorPosition += (int)(4 * NativeUtility.Utility().GetScreenDensity());
