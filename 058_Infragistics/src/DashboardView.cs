@@ -2395,8 +2395,9 @@ namespace Infragistics
         private void WidgetDataError(int index, ReportPlusError error)
         {
             _errorWidgetCount++;
-            // A negative index still counts as an error but touches no wrapper.
-            if (index < 0)
+            // A negative index, or one past a deleted widget, still counts as an error but
+            // touches no wrapper.
+            if (index < 0 || index >= _widgets.Count)
             {
                 return;
             }
@@ -3967,7 +3968,11 @@ namespace Infragistics
                 // between the two widget objects captured in WidgetTitleChanged.
                 _dashboard.ReplaceWidgetAt(index, widget);
                 ((WidgetWrapper)_widgets[index]).Widget = widget;
-                GetWidgetView(widget).Refresh(false);
+                WidgetView widgetView = GetWidgetView(widget);
+                if (widgetView != null)
+                {
+                    widgetView.Refresh(false);
+                }
                 NotifyWidgetUpdated(widget);
             }
         }
