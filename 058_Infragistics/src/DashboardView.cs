@@ -4092,7 +4092,7 @@ namespace Infragistics
             // first unavailable data source id, or null.
             if (_missingDatasources != null && _missingDatasources.Count > 0)
             {
-                string dsId = GetOAuthDsUnavailableForDatasourceItem(widget.DataSpec.DataSourceItem);
+                string dsId = GetOAuthDsUnavailableForDatasourceItem(widget.DataSpec?.DataSourceItem);
                 if (dsId != null)
                 {
                     return dsId;
