@@ -10,6 +10,7 @@ namespace Infragistics
 	public class FunnelVisualization : SliceVisualizationBase
 	{
 		RVFunnelChartNative _funnelChart;
+		double _total;
 
 
 		// Init
@@ -94,10 +95,9 @@ namespace Infragistics
 			tooltip.valueLabel = itemData.Label;
 			tooltip.valueFormatted = ChartsUtility.LabelForValue(itemData.Value, ValueFormatMKFormatting, ValueFormatNegativeMode, ValueFormatType, 
                                                                  ValueFormatFractionDigits, ValueFormatShowGroupingSeparator, ValueFormatCurrencySymbol, ValueFormatLocale);
-			// The share is taken against the total stored in the DataInfo built from all the
-			// values, negatives included, so it can differ from the total used for the slice
+			// The share is taken against the total of the non-negative values, as for the slice
 			// labels.
-			double percentageVal = itemData.Value / ((Infragistics.DataInfo)itemData.ExtraData).value1.total;
+			double percentageVal = itemData.Value / _total;
 			tooltip.percentage = ChartsUtility.LabelForValue(percentageVal, ValueFormatMKFormatting, ValueFormatNegativeMode, FormatSettingsNumberType.Percentage, 
 				1, ValueFormatShowGroupingSeparator, ValueFormatCurrencySymbol, ValueFormatLocale);
 			tooltip.legendText = itemData.Title;
@@ -110,7 +110,7 @@ namespace Infragistics
 			{
 				// When a highlight exists, the regular tooltip takes the highlighted slice colour.
 				tooltip.color = _funnelChart.GetSliceHighlightedColorForIndex(itemData.Index);
-				double highlightedPercentageVal = itemData.HighlightedValue / ((DataInfo)itemData.ExtraData).value1.total;
+				double highlightedPercentageVal = itemData.HighlightedValue / _total;
 				highlightedTooltip.percentage = ChartsUtility.LabelForValue(highlightedPercentageVal, ValueFormatMKFormatting, ValueFormatNegativeMode, FormatSettingsNumberType.Percentage,
 	 				1, ValueFormatShowGroupingSeparator, ValueFormatCurrencySymbol, ValueFormatLocale);
 				highlightedTooltip.valueFormatted = ChartsUtility.LabelForValue(itemData.HighlightedValue, ValueFormatMKFormatting, ValueFormatNegativeMode, ValueFormatType, 
@@ -169,6 +169,7 @@ namespace Infragistics
 
 				total += itemValue;
 			}
+			_total = total;
 			// With a zero total no items are built; this also keeps value / total from dividing by
 			// zero.
 			if (total > 0.0)
