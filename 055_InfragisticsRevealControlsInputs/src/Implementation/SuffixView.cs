@@ -80,6 +80,10 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
 
         public void UpdateShiftPosition()
         {
+            if (this.Container == null)
+            {
+                return;
+            }
             var transform = new TransformGroup();
             // Border shift moves the container up by a quarter of its height. For example, an
             // ActualHeight of 40 gives Y = -10. The value depends on ActualHeight, so it is 0
