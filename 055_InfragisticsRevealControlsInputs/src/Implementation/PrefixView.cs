@@ -29,12 +29,14 @@ namespace Infragistics.Reveal.Controls.Inputs.Implementation
         private Grid Container { get; set; }
         public void OnContainerProvided(object container)
         {
-            // A null container tears down the view. Container must already have been provided, or
-            // this path dereferences null.
+            // A null container tears down the view, if one was provided before.
             if (container == null)
             {
-                UnhookEvents();
-                Container.SizeChanged -= _containerSizeChanged;
+                if (Container != null)
+                {
+                    UnhookEvents();
+                    Container.SizeChanged -= _containerSizeChanged;
+                }
                 return;
             }
             Container = (Grid)container;
