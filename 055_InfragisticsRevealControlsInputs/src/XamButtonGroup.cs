@@ -2742,6 +2742,9 @@ namespace Infragistics.Reveal.Controls.Inputs
 		{
 			base.OnApplyTemplate();
 
+			if (this.RootContent != null)
+				this.RootContent.Content = null;
+
 			// The template must define a ContentControl named PART_CONTENT. If the part is missing
 			// or of another type, the "as" cast yields null.
 			this.RootContent = this.GetTemplateChild("PART_CONTENT") as ContentControl;
