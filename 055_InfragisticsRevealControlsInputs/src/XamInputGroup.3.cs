@@ -178,6 +178,8 @@ namespace Infragistics.Reveal.Controls.Inputs
 		public override void OnApplyTemplate()
 		{
 			base.OnApplyTemplate();
+			if (this.RootContent != null)
+				this.RootContent.Content = null;
 			// The cast throws if the template has no PART_CONTENT or it is not a ContentControl,
 			// and the next line then throws on null.
 			this.RootContent = (ContentControl)this.GetTemplateChild("PART_CONTENT");
