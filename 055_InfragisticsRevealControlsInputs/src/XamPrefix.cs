@@ -247,6 +247,8 @@ namespace Infragistics.Reveal.Controls.Inputs
         public override void OnApplyTemplate()
         {
             base.OnApplyTemplate();
+            if (RootContent != null)
+                RootContent.Content = null;
             // The template must contain a ContentControl named PART_CONTENT; if it is missing or
             // of another type, RootContent is null and the next line throws.
             this.RootContent = GetTemplateChild("PART_CONTENT") as ContentControl;
