@@ -239,6 +239,8 @@ namespace Infragistics.Reveal.Controls.Inputs
         public override void OnApplyTemplate()
         {
             base.OnApplyTemplate();
+            if (RootContent != null)
+                RootContent.Content = null;
             // PART_CONTENT must be a ContentControl in the template, or RootContent is null and
             // the next line throws.
             this.RootContent = GetTemplateChild("PART_CONTENT") as ContentControl;
