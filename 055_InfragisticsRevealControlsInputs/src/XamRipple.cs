@@ -506,6 +506,8 @@ namespace Infragistics.Reveal.Controls.Inputs
         public override void OnApplyTemplate()
         {
             base.OnApplyTemplate();
+            if (RootContent != null)
+                RootContent.Content = null;
             // The template must provide a ContentControl named PART_CONTENT; if it does not,
             // RootContent is null and setting its Content throws.
             this.RootContent = GetTemplateChild("PART_CONTENT") as ContentControl;
