@@ -156,13 +156,11 @@ namespace Infragistics
 		{
 			CPList data = new CPList();
 
-			if( _snapshot.selectedFilterValues == null && _snapshot.values == null)
+			if( _snapshot.selectedFilterValues == null || _snapshot.values == null)
 			{
 				return data;
 			}
 
-			// If one of the two lists is null but not the other, the count below can still throw.
-			// The guard above only covers the case where both are null.
 			int num = _snapshot.showSelectedItemsOnly ? _snapshot.selectedFilterValues.Count : _snapshot.values.Count;
 			for( int i=0; i< num; ++i)
 			{
