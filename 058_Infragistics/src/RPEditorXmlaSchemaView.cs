@@ -894,6 +894,13 @@ namespace Infragistics
                     ExpansionDataReady(rowIndex, true, isMeasure);
                 }, (error) =>
                 {
+                    if (clickedCell != null)
+                    {
+                        // The row did not expand, so the arrow is turned back as well.
+                        clickedCell.ToggleExpansionButton();
+                        clickedCell.IsLoading = false;
+                    }
+                    _expandingRowIndex = -1;
                     ProgressHelper.HideProgress(this, false);
                 });
             }
