@@ -149,6 +149,9 @@ namespace Infragistics
                             // have come back, successfully or not.
                             GetNamedRanges(metadataItem);
                         }
+
+                        if (list.Count == 0)
+                            LoadData();
                     }
                 }), new ObjectBlock(err =>
                 {
@@ -181,9 +184,13 @@ namespace Infragistics
         /// </summary>
         private void GetNamedRanges(DataSourceItemMetadata sheet)
         {
+            CPDictionary namedRangesForLoad = _namedRanges;
             MetadataClient.GetChildren(ResourceSource, sheet,
                 new ObjectBlock(sheetItems =>
                 {
+                    if (IsRequestCancelled() || namedRangesForLoad != _namedRanges)
+                        return;
+
                     CPList items = (CPList)sheetItems;
                     CPList selected = new CPList();
 
@@ -206,6 +213,9 @@ namespace Infragistics
                         LoadData();
                 }), new ObjectBlock(err =>
                 {
+                    if (IsRequestCancelled() || namedRangesForLoad != _namedRanges)
+                        return;
+
                     // A failed request counts as a sheet with no named ranges, so one failure does
                     // not keep the grid from loading.
                     _namedRanges[sheet.Id] = new CPList();
