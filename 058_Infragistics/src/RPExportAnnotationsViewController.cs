@@ -297,6 +297,11 @@ namespace Infragistics
                 index = Math.Max(0, index - 1);
                 RPExportItemInfo itemInfo = (RPExportItemInfo)Dsh.Data[index];
                 itemInfo.IsSelected = true;
+                SelectedSlideIndex = index;
+            }
+            else if (index < SelectedSlideIndex)
+            {
+                SelectedSlideIndex--;
             }
 
             InvalidateSlideData();
