@@ -67,6 +67,7 @@ namespace Infragistics
             {
                 // The grid is rebuilt every time the popup opens, so the popup shows the current
                 // _info values.
+                _addingNewBrand = false;
                 CreateBrandingLogoColorGrid();
 
                 CPContentPopupManager popupManager = new CPContentPopupManager(
@@ -93,6 +94,8 @@ namespace Infragistics
         public void NewCustomBrand(CPViewBase relativeView)
         {
             _addingNewBrand = true;
+            _newLogo = null;
+            _newLogoName = null;
             // The new colour starts from the existing brand colour, so confirming without a change
             // keeps that colour.
             _newColor = _info.BrandingColor;
@@ -109,6 +112,7 @@ namespace Infragistics
                 }
 
                 _info.BrandingColor = _newColor;
+                _addingNewBrand = false;
                 _colorIcon.SetIconColor(NativeColorUtility.ConvertIntToNativeColor(_info.BrandingColor));
                 ((CPContentPopupManager)CPPopupManager.Manager(ContextId).GetPopupManagerById(_popupId)).Pop();
                 _customBrandChanged.Invoke(_info);
