@@ -300,7 +300,8 @@ namespace Infragistics
             ProgressHelper.ShowProgress(View);
 			// Saves or shares the current image, annotated or not, as PNG under the entered screen
 			// title.
-			NativeUIUtility.Utility().SaveOrShareFile(_exportButton, _exportImage, _exportScreenTitle, ".png", ExportUtility.DefaultSdkExportPath, success, failure, cancel);
+			string exportTitle = _showExportLabelButton ? _exportLabelName.TextView.GetText() : _exportScreenTitle;
+			NativeUIUtility.Utility().SaveOrShareFile(_exportButton, _exportImage, exportTitle, ".png", ExportUtility.DefaultSdkExportPath, success, failure, cancel);
 		}
 
 		protected virtual string ShowAnnotationEditor(CPAnnotationView anotationsEditor)
