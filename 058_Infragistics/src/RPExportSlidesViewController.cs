@@ -296,6 +296,12 @@ namespace Infragistics
             // Preserve data
             var data = _dsh != null ? _dsh.Data : CreateSlideData();          
 
+            SaveEditingSlide();
+            if (_editingSlideData != null)
+            {
+                _editingSlideData.IsSelected = false;
+            }
+
             // The first slide is reselected after each rebuild. An empty list leaves nothing
             // selected.
             if (data != null && data.Count > 0)
