@@ -212,6 +212,7 @@ namespace Infragistics
                     // keeps the capture taken at selection, so revert can go back to it.
                     _exportImage = NativeImageUtility.GetImageFromImageData((BitmapSource)result);
                     _imageView.SetImage(_exportImage);
+                    _revertButton.IsHidden = !CanRevertAnnotation;
                     UpdateSelectedThumbnail();
                     CPPopupManager.Manager(ContextId).ClosePopup(_annotationPopupId);
                 });
@@ -332,10 +333,13 @@ namespace Infragistics
             _slideDescriptionLabel.SetText(itemInfo.Subtitle);
             // Table slides cannot be annotated.
             _annotateButton.IsHidden = itemInfo.Type == RPExportDataObjectType.Table;
-            _revertButton.IsHidden = true;
+            if (_exportImage != itemInfo.Capture || _originalExportImage == null)
+            {
+                _revertButton.IsHidden = true;
+                // The image as selected becomes the revert target for this slide.
+                _originalExportImage = itemInfo.Capture;
+            }
             _exportImage = itemInfo.Capture;
-            // The image as selected becomes the revert target for this slide.
-            _originalExportImage = _exportImage;
             // A value of 0 or less makes LayoutContent fall back to the ratio of the capture
             // constants.
             _exportImageAspectRatio = itemInfo.DataObj.CaptureImageAspectRatio;
