@@ -125,7 +125,7 @@ namespace Infragistics
             // binds keep the user's choice.
             if (SelectedMetadataItem == null && selected)
             {
-                SelectedMetadataItem = MetadataItem;
+                SelectedMetadataItem = item;
             }
             cell.TextLabel.SetText(item.DisplayName);
             cell.SetSelected(selected);
