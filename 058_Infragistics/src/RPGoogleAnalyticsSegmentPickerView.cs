@@ -138,14 +138,15 @@ namespace Infragistics {
 		}
 
 		/// <summary>
-		/// Shows the full list unfiltered until a tab is chosen; SearchChanged depends on
-		/// TabChanged having set _filteredSegmentsList first.
+		/// Shows the full list unfiltered until a tab is chosen; SearchChanged filters that
+		/// full list until TabChanged sets _filteredSegmentsList.
 		/// </summary>
 		public void LoadSegments()
 		{
 			// Grid view
 			_dsh.InvalidateData();
 			_dsh.Data = _segmentsList;
+			_filteredSegmentsList = _segmentsList;
 			_dsh.AlwaysDisplaySectionHeaders = false;
 			_gridView.SetDataSource(_dsh);
 			_gridView.UpdateData();
