@@ -176,7 +176,7 @@ namespace Infragistics
             
             // if I don't have selected item and one was selected before return it
             if (SelectedMetadataItem == null && selected) {
-                SelectedMetadataItem = MetadataItem;
+                SelectedMetadataItem = metadataItem;
             }
 
             cell.TextLabel.SetText(metadataItem.DisplayName);
