@@ -183,6 +183,7 @@ namespace Infragistics
             }
 
             _currentConnectionMode = value;
+            _currentSidService = null;
             _dataSource.Properties.RemoveKey(EngineConstants.ServicePropertyName);
             _dataSource.Properties.RemoveKey(EngineConstants.SidPropertyName);
 
