@@ -177,6 +177,7 @@ namespace Infragistics
             {
                 string _previewPopupId = null;
                 DataSourceItemMetadata data = (DataSourceItemMetadata) o;
+                DataSourceItemMetadata previousSelection = _selectedDataSourceItemMetadata;
                 // Writes the field directly so the done button is left alone until the preview
                 // confirms.
                 _selectedDataSourceItemMetadata = data;
@@ -191,6 +192,10 @@ namespace Infragistics
                         SelectedDataSourceItemMetadata = data;
                         _grid.UpdateData(true);
                     } 
+                    else
+                    {
+                        _selectedDataSourceItemMetadata = previousSelection;
+                    }
                 }),null);
                 _previewPopupId = CPPopupManager.ShowModalDialog(View, previewViewController, false);
             }));
