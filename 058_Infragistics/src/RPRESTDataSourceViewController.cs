@@ -74,13 +74,13 @@ namespace Infragistics
 				var headers = (CPList)_dataSource.Properties.GetObjectValue (HeadersPropertyName);
 				for (var i = 0; i < headers.Count; i++)
 				{
-					// Each stored header is one "key=value" string. An entry that does not split
-					// into exactly two parts is dropped, so a value containing "=" (for example
-					// "a=b=c") is lost on load.
-					var splitArr = NativeStringUtility.Split ((string)headers[i], "=");
-					if (splitArr.Length == 2)
+					// Each stored header is one "key=value" string, split at the first "=" so the
+					// value may itself contain "=". An entry with no "=" is dropped.
+					var storedHeader = (string)headers[i];
+					var splitIndex = storedHeader.IndexOf ('=');
+					if (splitIndex >= 0)
 					{
-						_headerItems.Add (new CPKeyedObject (splitArr [0], splitArr [1]));
+						_headerItems.Add (new CPKeyedObject (storedHeader.Substring (0, splitIndex), storedHeader.Substring (splitIndex + 1)));
 					}
 				}
 			}
@@ -325,7 +325,8 @@ namespace Infragistics
 
 		void SetBodyAndContentTypeToDataSource ()
 		{
-			_body = _bodyContentView.GetBodyText ();
+			if (_body != null)
+				_body = _bodyContentView.GetBodyText ();
 			// A GET request never sends a body. An empty body is treated the same way, so both the
 			// body and its content type are removed from the data source.
 			if (_method == GetMethod || CPStringUtility.IsNullOrEmpty (_body)) 
