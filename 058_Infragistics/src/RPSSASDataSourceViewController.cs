@@ -41,7 +41,7 @@ namespace Infragistics
                 if (_currentConnectionMode == HTTP && _dataSource.Properties.ContainsKey(EngineConstants.UrlPropertyName))
                 {
                     var url = (String)_dataSource.Properties.GetObjectValue(EngineConstants.UrlPropertyName);
-                    _isValidURL = NativeStringUtility.IsValidUrl(url);
+                    _isValidURL = NativeStringUtility.IsValidUrl(url) || AzureAnalysisServicesProviderModel.IsAzureURL(url);
                 }
             }
             else
