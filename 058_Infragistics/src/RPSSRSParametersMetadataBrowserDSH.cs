@@ -205,7 +205,7 @@ namespace Infragistics
         public override bool DisplayHeaderForSection(CPGridView gridView, int section)
         {
             // Section 2 always shows a header, even when its preview row has no cell; only section
-            // 1 sets header text.
+            // 1 has header text.
             return (section == 1 && this.ReportContainsParameters) || section == 2;
         }
 
@@ -226,6 +226,10 @@ namespace Infragistics
             if (section == 1)
             {
                 cell.SetSectionText(NativeEMLocalizeUtil.Localize(EMLocalizationKeys.Parameters));
+            }
+            else
+            {
+                cell.SetSectionText(string.Empty);
             }
 
             return cell;
