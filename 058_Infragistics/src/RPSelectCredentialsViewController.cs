@@ -405,8 +405,8 @@ namespace Infragistics
         /// <summary>
         /// Reloads the accounts every time the view appears, including after returning from an add
         /// or edit screen, and DeleteAccount also calls this to refresh. The progress is hidden
-        /// only after the provider metadata arrives. When that metadata request fails, the progress
-        /// is left showing.
+        /// only after the provider metadata arrives. When either request fails, the progress is
+        /// hidden and an alert is shown.
         /// </summary>
         public override void ViewDidAppear(bool animated)
         {
@@ -431,9 +431,11 @@ namespace Infragistics
                 }, e =>
                 {
                     //failed to get metadata from service
+                    HideProgress();
+                    ShowMessageForModelError(null);
                 });
                 
-            }));
+            }, () => HideProgress()));
         }
 
         /// <summary>
@@ -814,7 +816,7 @@ namespace Infragistics
                     return true;
                 };
                 dataList.Add(new CPPopupListItem(ContextId, (PathIcon)null, 0,
-                    NativeEMLocalizeUtil.Localize(EMLocalizationKeys.AwsCredential), false, null, twoLeggedOAuthAct));
+                    NativeEMLocalizeUtil.Localize(EMLocalizationKeys.OAuthCredential), false, null, twoLeggedOAuthAct));
             }
 
             // When the provider allows only one account type, that type's action runs directly and
