@@ -53,7 +53,11 @@ namespace Infragistics
 			}
 			else
 			{
+				_dash = null;
+				_dynamicThumbnail.SetModel(null, null);
+				SetButtonText(NativeEMLocalizeUtil.Localize(EMLocalizationKeys.SelectDashboard));
 				RightButton.RestOpacity = CurrentTheme.DisabledOpacity;
+				LayoutCell();
 			}
 
 		}
