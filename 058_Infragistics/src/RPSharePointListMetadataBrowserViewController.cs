@@ -72,9 +72,9 @@ namespace Infragistics
                 }
 
                 this.DataItems = (CPList)items;
-                // With no saved view the first returned view is preselected; an empty list here
-                // would fail on index 0.
-                if (_selectedView == null && DataItems != null)
+                // With no saved view the first returned view is preselected; an empty list leaves
+                // no view selected.
+                if (_selectedView == null && DataItems != null && ((List<Object>)this.DataItems).Count > 0)
                 {
                     _selectedView = (String)((ValueDescriptor)((List<Object>)this.DataItems)[0]).Value;
                 }
