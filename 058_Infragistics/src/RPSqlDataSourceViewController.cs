@@ -147,6 +147,7 @@ namespace Infragistics
 
         protected virtual void GetDatabases()
         {
+            _progressCancelled = false;
             ShowProgress(NativeEMLocalizeUtil.Localize( GetDbLoadingLocalizationKey() ), new ExecutionBlock(()=>
             {
                 CancelRequest();
