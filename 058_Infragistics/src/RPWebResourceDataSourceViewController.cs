@@ -15,10 +15,12 @@ namespace Infragistics
         protected override void DoneButtonPressed()
         {
             //Setting Property result type
-            if ((_resultType == null || _resultType.Equals(NativeEMLocalizeUtil.Localize(EMLocalizationKeys.AutoDetect)))
-                && _dataSource.Properties.ContainsKey(EngineConstants.ResultTypePropertyName))
+            if (_resultType == null || _resultType.Equals(NativeEMLocalizeUtil.Localize(EMLocalizationKeys.AutoDetect)))
             {
-                _dataSource.Properties.RemoveKey(EngineConstants.ResultTypePropertyName);
+                if (_dataSource.Properties.ContainsKey(EngineConstants.ResultTypePropertyName))
+                {
+                    _dataSource.Properties.RemoveKey(EngineConstants.ResultTypePropertyName);
+                }
             }
             else 
             {
