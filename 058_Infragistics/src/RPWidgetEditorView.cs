@@ -588,7 +588,7 @@ namespace Infragistics
 					this._leftArea.BringToFront();
 				}
 
-				if(this.WidgetProxy.Widget.DataSpec.IsXmla)
+				if(this.IsXmla())
 				{
 					leftAreaW += this.CurrentTheme.SmallHitSize;
 				}
