@@ -33,6 +33,7 @@ namespace Infragistics
 				var success = new CancellableObjectBlock((o) =>
 				{
 					_addingOAuth = false;
+					_addingTwoLeggedOAuth = false;
 					UpdateGrid();
 
 					return true;
@@ -45,6 +46,7 @@ namespace Infragistics
 				var success = new CancellableObjectBlock((o) =>
 				{
 					_addingOAuth = true;
+					_addingTwoLeggedOAuth = false;
 					UpdateGrid();
 
 					return true;
@@ -56,6 +58,7 @@ namespace Infragistics
 			{
 				var success = new CancellableObjectBlock((o) =>
 				{
+					_addingOAuth = false;
 					_addingTwoLeggedOAuth = true;
 					UpdateGrid();
 
