@@ -830,7 +830,7 @@ namespace Infragistics
             // On edit, the Id is carried over so the account manager can replace the stored entry.
             // The old name is kept so the uniqueness check can detect a rename. On add, both are
             // null.
-            string name = _editExistingAccount ? _accountMetadata.Name : null;
+            string name = _editExistingAccount ? _previousAccountName : null;
             string id = _editExistingAccount ? _accountMetadata.Id : null;
             
             if (IsOAuthAccount())
