@@ -85,11 +85,12 @@ namespace Infragistics
             return _financialSeries.YAxis;        
         }
         /// <summary>
-        /// The colour argument is not used here; the outline simply follows the series' current
+        /// The colour is applied through the base setter; the outline then follows the series'
         /// brush.
         /// </summary>
         public override void SetBrush(int color)
         {
+            base.SetBrush(color);
             _financialSeries.Outline = _financialSeries.Brush;        
         }
         public void SetCloseMemberPath(string memberPath)
