@@ -22,7 +22,7 @@ namespace Infragistics
 
         /// <summary>
         /// Wraps an existing native series as it stands, without re-applying defaults. Any other
-        /// object leaves the field null, so the setup call in the else branch dereferences null.
+        /// object gets a fresh native series with the default setup instead.
         /// </summary>
         public RVDataChartRadialLineSeries( string contextId,  object series) : base(contextId)
         {
@@ -32,14 +32,14 @@ namespace Infragistics
             }
             else
             {
+                _radialLineSeries = new RadialLineSeries();
                 SetupNativeElement(null);
             }
 
         }
 
         /// <summary>
-        /// The same object GetSeriesElement returns; it is null when the wrapping constructor got a
-        /// non-RadialLineSeries.
+        /// The same object GetSeriesElement returns.
         /// </summary>
         public object GetNativeElement()
         {
