@@ -17,8 +17,8 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Wraps an existing native series without re-applying defaults; any other object leaves
-        /// the field null before setup runs.
+        /// Wraps an existing native series without re-applying defaults; any other object gets
+        /// a new native series with defaults applied.
         /// </summary>
         public RVDataChartRangeAreaSeries(string contextId, object areaSeries) : base(contextId)
         {
@@ -28,7 +28,8 @@ namespace Infragistics
             }
             else
             {
-                SetupNativeElement(null);
+                _areaSeries = new RangeAreaSeries();
+                SetupNativeElement(_areaSeries);
             }
 
         }
