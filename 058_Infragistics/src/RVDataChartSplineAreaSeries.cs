@@ -18,8 +18,8 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Wraps an existing native series without applying defaults; a wrong type leaves the field
-        /// null before setup runs.
+        /// Wraps an existing native series without applying defaults; a wrong type creates a new
+        /// series before setup runs.
         /// </summary>
         public RVDataChartSplineAreaSeries(string contextId, object splineAreaSeries) : base(contextId)
         {
@@ -29,6 +29,7 @@ namespace Infragistics
             }
             else
             {
+                _splineArea = new SplineAreaSeries();
                 SetupNativeElement(null);
             }
 
