@@ -25,7 +25,8 @@ namespace Infragistics
 				this._stackedBarSeries = (Infragistics.Reveal.Controls.Charts.StackedBarSeries) stackedBarSeries;
 				return;
 			}
-			this.SetupNativeElement(null);
+			this._stackedBarSeries = new Infragistics.Reveal.Controls.Charts.StackedBarSeries();
+			this.SetupNativeElement(this._stackedBarSeries);
 		}
 
 		public object GetNativeElement()
