@@ -25,7 +25,8 @@ namespace Infragistics
 				this._stepLine = (Infragistics.Reveal.Controls.Charts.StepLineSeries) stepLine;
 				return;
 			}
-			this.SetupNativeElement(null);
+			this._stepLine = new Infragistics.Reveal.Controls.Charts.StepLineSeries();
+			this.SetupNativeElement(this._stepLine);
 		}
 
 		public object GetNativeElement()
