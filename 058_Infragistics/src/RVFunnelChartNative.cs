@@ -380,11 +380,10 @@ namespace Infragistics
             {
                 AddBrush((Color)_brushesLookup[NativeStringUtility.ToString(i)], e.Index != i);
             }
-            // Entering reports through the hover delegate; the enter delegate is stored but never
-            // invoked here.
-            if (_hoverBlock != null)
+            // Entering reports through the enter delegate.
+            if (_enterBlock != null)
             {
-                _hoverBlock(x, y);
+                _enterBlock(x, y);
             }
         }
 
