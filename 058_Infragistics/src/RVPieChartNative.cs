@@ -355,6 +355,7 @@ namespace Infragistics
                     // This will throw if the index is beyond the colours given to SetBrushes.
                     _enterColor = (Color)_brushesLookup[NativeStringUtility.ToString(index)];
                 }
+                _enterBlock?.Invoke(e.ChartPosition.X, e.ChartPosition.Y);
             }
             double x = e.ChartPosition.X;
             double y = e.ChartPosition.Y;
