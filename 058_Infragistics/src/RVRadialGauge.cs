@@ -113,8 +113,7 @@ namespace Infragistics
 			List<Object> list = (List<Object>)argObject;
 			String text = (String)list[0];
 			double num = (double)list[1];
-			if (this._formatting ==
-			null)
+			if (!(this._formatting is NumberFormattingSpec))
 			{
 				// The width is measured even for unformatted text so the longest-label value
 				// covers every label drawn.
