@@ -98,9 +98,9 @@ namespace Infragistics
 
             bool isSelected = IsMetadataItemSelected(item);
             // Restores the selection when a cell for an already selected item is bound before any
-            // click. This assigns the screen's original MetadataItem rather than the bound item.
+            // click. This assigns the bound item.
             if ((SelectedMetadataItem == null) && (isSelected))
-                SelectedMetadataItem = this.MetadataItem;
+                SelectedMetadataItem = item;
 
             cell.TextLabel.SetText(item.DisplayName);
             cell.SetSelected(isSelected);
