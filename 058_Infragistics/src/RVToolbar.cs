@@ -1579,7 +1579,7 @@ namespace Infragistics
 		#region GetMultiPathSVGFromCache
 		public string[] GetMultiPathSVGFromCache(string iconCollection, string iconName)
 		{
-			var retVal = this.InvokeMethod("getMultiPathSVGFromCache", null, new object[] { iconCollection, iconName }, new string[] { "string", "string" }, "Void");
+			var retVal = this.InvokeMethod("getMultiPathSVGFromCache", null, new object[] { iconCollection, iconName }, new string[] { "string", "string" }, "stringArray");
 			return (string[])retVal;
 		}
 		#endregion //GetMultiPathSVGFromCache
