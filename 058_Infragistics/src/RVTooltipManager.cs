@@ -121,9 +121,8 @@ namespace Infragistics
             {
                 Pinned = false;
                 base.MovePopup(x, y, x, y, CPPopupPosition.PopupPositionBottom);
-                // The popup pins when either axis moved less than the minimal threshold, not only
-                // when both did.
-                if (Math.Abs(PreviousX - x) < utility.Densify(X_MINIMAL_MOVEMENT_THRESHOLD) || Math.Abs(PreviousY - y) < utility.Densify(Y_MINIMAL_MOVEMENT_THRESHOLD))
+                // The popup pins only when both axes moved less than the minimal threshold.
+                if (Math.Abs(PreviousX - x) < utility.Densify(X_MINIMAL_MOVEMENT_THRESHOLD) && Math.Abs(PreviousY - y) < utility.Densify(Y_MINIMAL_MOVEMENT_THRESHOLD))
                 {
                     Pinned = true;
                 }
