@@ -49,9 +49,9 @@ namespace Infragistics
         {
             get
             {
-                // Sets are not checked here, so an object that holds only set metadata still
-                // counts as empty.
-                return _dimensions.Count == 0 && _hierarchies.Count == 0 && _levels.Count == 0 && _measures.Count == 0 && _folders.Count == 0 && _groups.Count == 0;
+                // Sets are checked here too, so an object that holds only set metadata does not
+                // count as empty.
+                return _dimensions.Count == 0 && _hierarchies.Count == 0 && _levels.Count == 0 && _sets.Count == 0 && _measures.Count == 0 && _folders.Count == 0 && _groups.Count == 0;
             }
         }
 
