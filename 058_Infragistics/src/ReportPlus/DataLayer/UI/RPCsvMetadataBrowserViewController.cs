@@ -201,8 +201,7 @@ namespace Infragistics.ReportPlus.DataLayer.UI
 
         protected override BaseDataSourceItem GetSelectedDataSourceItem()
         {
-            // Only non-null choices are written, so "Auto" leaves any value already on the item
-            // unchanged.
+            // Non-null choices are written, and "Auto" clears any value already on the item.
             CPList keys = NativeDictionaryUtility.GetKeys(_parameterValues);
             for (int i = 0; i < keys.Count; i ++)
             {
@@ -211,6 +210,10 @@ namespace Infragistics.ReportPlus.DataLayer.UI
                 if (value != null)
                 {
                     MetadataItem.DataSourceItem.Parameters.SetObjectValue(key, value);
+                }
+                else
+                {
+                    MetadataItem.DataSourceItem.Parameters.RemoveKey(key);
                 }
             }
             return MetadataItem.DataSourceItem;
