@@ -54,10 +54,9 @@ namespace Infragistics
 
 
         /// <summary>
-        /// Overrides the whole base handling, so an "error" reply is not sent to the error
-        /// callback; it just returns a missing "value".
+        /// An "error" reply goes through the base handling; otherwise returns "value".
         /// </summary>
-        public override object ProcessJSONResponse(CPJSONObject response)
+        protected override object ProcessJSONSuccessfulResponse(CPJSONObject response)
         {
             return response.ResolveObjectForKey("value");
         }
