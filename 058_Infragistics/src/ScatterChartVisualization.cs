@@ -251,7 +251,7 @@ namespace Infragistics
 
                     // The category row is left out when the category is also the label column,
                     // because the tooltip header already shows it.
-                    if (spec.Category != null && _categoryLabelList.Count > 0 && spec.Category.Identifier != DataTableResultHelper.GetColumnAtIndex(WidgetWrapper.Data, GetLabelColumnIndex()).Name) //skip this if the category is also the label column
+                    if (spec.Category != null && tooltipInfo.seriesIndex < _categoryLabelList.Count && spec.Category.Identifier != DataTableResultHelper.GetColumnAtIndex(WidgetWrapper.Data, GetLabelColumnIndex()).Name) //skip this if the category is also the label column
                         newTooltipInfo.Add(new TooltipPopupItem(base.ContextId, _categoryLabel, (string)_categoryLabelList[tooltipInfo.seriesIndex],
                             ResolveBrushForSeriesIndex(tooltipInfo.seriesIndex), null, null, true));
 
