@@ -451,11 +451,15 @@ namespace Infragistics
                 }
             }
 
+            if (nearestItem == null)
+            {
+                return null;
+            }
+
             // add nearest item to index list and make sure all other series logic is applied so that only that segment is selected
             idx.Add(nearestItem);
 
-            // If no item was found (no eligible series or all empty), nearestItem is still null
-            // here and this line throws.
+            // An item was found here, since an empty search has already returned null above.
             ShowScatterCrosshairLayer(new RVDataChartBubbleSeries(this.ContextId, nearestObj), nearestItem.Color);
 
             return idx;
