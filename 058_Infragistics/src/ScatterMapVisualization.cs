@@ -182,6 +182,13 @@ namespace Infragistics
                 this.Map.ResetMap();
                 MapColorizationType colorType = VisualizationHelper.GetMapColorizationType(scatterSettings.ColorizationMode);
                 int columnResultIndex = 0;
+                this.geoLocationColumnIndex =
+                    this.radiusColumnIndex =
+                    this.latColumnIndex =
+                    this.lngColumnIndex =
+                    this.labelColumnIndex =
+                    this.valueColumnIndex =
+                    this.categoryColumnIndex = -1;
 
                 // Column positions follow the order the data spec emits them: location columns
                 // first, then label, then colour value or category, then radius. Each optional
