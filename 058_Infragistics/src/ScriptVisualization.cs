@@ -142,8 +142,9 @@ namespace Infragistics
             }
             else
             {
-                // A new error view is created on every failed reload; an earlier one is not
+                // A new error view is created on every failed reload; an earlier one is
                 // removed first.
+                RemoveErrorStateView();
                 _errorStateView = new RPButtonErrorStateView(ContextId, CPPopupPosition.Bottom);
                 String messageKey = Settings.Language.Equals("R") ?
                     EMLocalizationKeys.RNotFound :
