@@ -115,14 +115,16 @@ namespace Infragistics
 			AddSubview(_fixedTopRow);
 
 			//filter values grid
-			ProgressHelper.ShowProgress( this);
 			// If the snapshot is already loaded, or there is no loader, rows are built at once.
 			// Otherwise loadDataBlock is expected to call DataReady or DataLoadingFailed later.
-			// The progress indicator is still shown in the synchronous case.
+			// The progress indicator is shown only in the asynchronous case.
 			if( _snapshot.isLoaded || loadDataBlock == null)
 				_dsh.Data = CreateData();
 			else
+			{
+				ProgressHelper.ShowProgress( this);
 				loadDataBlock(this, _snapshot);
+			}
 		}
 
 		/// Updates layout
