@@ -104,8 +104,8 @@ namespace Infragistics
                 maxLongitude = Math.Max(maxLongitude, recordBound.Right);
             }
 
-            double retWidth = maxLongitude - minLongitude;
-            double retHeight = maxLatitude - minLatitude;
+            double retWidth = Math.Max(0, maxLongitude - minLongitude);
+            double retHeight = Math.Max(0, maxLatitude - minLatitude);
             return new Rect(minLongitude, minLatitude, retWidth, retHeight);
         }
 
