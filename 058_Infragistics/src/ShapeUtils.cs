@@ -268,8 +268,8 @@ namespace Infragistics
                 minLongitude = Math.Min(minLongitude, point.X);
                 maxLongitude = Math.Max(maxLongitude, point.X);
             }
-            minLatitude = Math.Max(minLatitude, MinLatitude);
-            maxLatitude = Math.Min(maxLatitude, MaxLatitude);
+            minLatitude = Math.Min(Math.Max(minLatitude, MinLatitude), MaxLatitude);
+            maxLatitude = Math.Max(Math.Min(maxLatitude, MaxLatitude), MinLatitude);
             minLongitude = Math.Max(minLongitude, MinLongitude);
             maxLongitude = Math.Min(maxLongitude, MaxLongitude);
 
@@ -304,8 +304,8 @@ namespace Infragistics
                     maxLongitude = Math.Max(maxLongitude, point.X);
                 }
             }
-            minLatitude = Math.Max(minLatitude, MinLatitude);
-            maxLatitude = Math.Min(maxLatitude, MaxLatitude);
+            minLatitude = Math.Min(Math.Max(minLatitude, MinLatitude), MaxLatitude);
+            maxLatitude = Math.Max(Math.Min(maxLatitude, MaxLatitude), MinLatitude);
             minLongitude = Math.Max(minLongitude, MinLongitude);
             maxLongitude = Math.Min(maxLongitude, MaxLongitude);
 
@@ -337,6 +337,8 @@ namespace Infragistics
                     minLongitude = Math.Min(minLongitude, point.X);
                     maxLongitude = Math.Max(maxLongitude, point.X);
                 }
+                if (shape.Count == 0)
+                    continue;
                 double retWidth = maxLongitude - minLongitude;
                 double retHeight = maxLatitude - minLatitude;
                 Rect rect = new Rect(minLongitude, minLatitude, retWidth, retHeight);
