@@ -563,6 +563,7 @@ namespace Infragistics
 
 			_titleTextBox.SetText(title);
 
+			MarkLayoutNeeded();
 			UpdateHeaderButtons();
 		}
 		void TitleUpdated()
