@@ -290,7 +290,10 @@ namespace Infragistics
                 System.Windows.Media.Color clr = NativeColorUtility.ConvertIntToNativeColor(val);
 
                 // Assumes labels[i] is a string or null; any other label type throws here.
-                val = NativeColorUtility.ConvertNativeColorToInt(this.WidgetWrapper.WidgetDelegate.GetColorForSeries(widget, clr, columnName, (string)labels[i]));
+                if (this.WidgetWrapper.WidgetDelegate != null)
+                {
+                    val = NativeColorUtility.ConvertNativeColorToInt(this.WidgetWrapper.WidgetDelegate.GetColorForSeries(widget, clr, columnName, (string)labels[i]));
+                }
                 colors.Add(NativeColorUtility.ConvertIntToNativeColor(val));
 
             }
