@@ -16,11 +16,24 @@ internal class Snapshot
 
 		public string Serialize()
 		{
-			// Only backslashes and quotes are escaped; backslashes go first so the escapes added
+			// Backslashes, quotes and control characters are escaped; backslashes go first so the escapes added
 			// for quotes are not doubled.
-			var escaped = Json.Replace("\\", "\\\\").Replace("\"", "\\\"");
+			var escaped = EscapeControl(Json.Replace("\\", "\\\\").Replace("\"", "\\\""));
 			var sb = new StringBuilder();
 			sb.Append("{ \"type\": " + Type + ", \"span\": " + Span.TotalSeconds.ToString(CultureInfo.InvariantCulture) +", \"json\": \"" + escaped + "\" }");
+			return sb.ToString();
+		}
+
+		private static string EscapeControl(string s)
+		{
+			var sb = new StringBuilder(s.Length);
+			foreach (var c in s)
+			{
+				if (c < ' ')
+					sb.Append("\\u").Append(((int)c).ToString("x4", CultureInfo.InvariantCulture));
+				else
+					sb.Append(c);
+			}
 			return sb.ToString();
 		}
 	}
