@@ -39,9 +39,9 @@ namespace Infragistics
             // Edits go to a clone so the original snapshot can still be passed to the apply block
             // for comparison.
             this.Snapshot = snapshot.Clone();
-            // The filter is taken from the original snapshot, so range edits made below also reach
-            // that snapshot's filter object.
-            this._filter = (TimeFilter)snapshot.GetFilter();
+            // The filter is taken from the clone, so range edits made below leave the original
+            // snapshot's filter object untouched.
+            this._filter = (TimeFilter)this.Snapshot.GetFilter();
 
             // Grid
             _grid = new CPGridView(this.ContextId);
