@@ -46,12 +46,16 @@ namespace Infragistics
             this._valueLabel.SetText(popupItem.FormattedValue);
             this._valueLabel.SetTextAlignment(TextAlignment.Left);
             this._valueLabel.SetFont(this.CurrentTheme.FontSizeSecondary, popupItem.UseBoldFont ? this.CurrentTheme.BoldFont : this.Font);
-            // When the sub-value is empty, SubTextLabel is not reset here, so it can keep text
-            // from an earlier item. Layout hides the label based on its text length.
+            // When the sub-value is empty, SubTextLabel is cleared so it keeps no text from an
+            // earlier item. Layout hides the label based on its text length.
             if (!CPStringUtility.IsNullOrEmpty(popupItem.SubValue))
             {
                 this.SubTextLabel.SetText(popupItem.SubValue);
                 this.SubTextLabel.SetTextAlignment(TextAlignment.Right);
+            }
+            else
+            {
+                this.SubTextLabel.SetText(String.Empty);
             }
 
             // A linked title is drawn in the accent colour to show it can be clicked. This matches
