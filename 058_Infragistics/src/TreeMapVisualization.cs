@@ -341,9 +341,8 @@ namespace Infragistics
 
         private bool MinimumSettingsAvailable(TreeMapVisualizationSettings settings)
         {
-            // A missing data spec counts as enough settings; only a present but empty spec blocks
-            // rendering.
-            return this.WidgetWrapper.Widget.VisualizationDataSpec == null || !this.WidgetWrapper.Widget.VisualizationDataSpec.IsEmpty;
+            // A missing or empty data spec blocks rendering.
+            return this.WidgetWrapper.Widget.VisualizationDataSpec != null && !this.WidgetWrapper.Widget.VisualizationDataSpec.IsEmpty;
         }
 
         private bool TreeMapDataHasMinimumSettingsAvailable(CPList treeMapData)
