@@ -61,11 +61,12 @@ namespace Infragistics
         bool _hasIcon;
         bool _hasCloseButton;
         bool _hasAction;
+        bool _actionHandlerAdded;
 
         /// <summary>
         /// A null icon leaves the left area empty, and an empty or null actionText hides the action
-        /// button. Each call with a non-null secondaryTextAction adds another click handler to the
-        /// same button, but every handler invokes the current _actionBlock.
+        /// button. The first call with a non-null secondaryTextAction adds the click handler to the
+        /// button once, and that handler invokes the current _actionBlock.
         /// </summary>
         public void Show(PathIcon icon, string text, string actionText, ObjectBlock secondaryTextAction, bool allowClose, ExecutionBlock closeAction)
         {
@@ -77,8 +78,9 @@ namespace Infragistics
             _hasAction = !CPStringUtility.IsNullOrEmpty(actionText);
             _actionButton.SetText(actionText);
             _actionBlock = secondaryTextAction;
-            if (secondaryTextAction != null)
+            if (secondaryTextAction != null && !_actionHandlerAdded)
             {
+                _actionHandlerAdded = true;
                 // The handler reads _actionBlock at click time rather than capturing
                 // secondaryTextAction, so later Show calls retarget it.
                 _actionButton.AddClickHandler((x, y) =>
