@@ -288,13 +288,17 @@ namespace Infragistics
                 }
             }
 
-            // From here on, this list is the caller's own CPList instance rather than a copy.
+            // From here on, this list is the caller's own CPList instance (or an empty list for null) rather than a copy.
             // Later title edits and crumb clicks modify it.
-            _breadcrumbValues = labelParts;
+            _breadcrumbValues = labelParts != null ? labelParts : new CPList();
 
             // Remove old breadcrumbs views
             if (_breadcrumbValues.Count < _breadCrumbs.Count)
             {
+                for (int i = _breadcrumbValues.Count; i < _breadCrumbs.Count; i++)
+                {
+                    RemoveSubview((CPIconLabelButton)_breadCrumbs[i]);
+                }
                 _breadCrumbs.RemoveRange(_breadcrumbValues.Count, _breadCrumbs.Count - _breadcrumbValues.Count);
             }
 
