@@ -342,7 +342,10 @@ namespace Infragistics
             }
             else
             {
-                _viz.ClearAdornments(false);
+                if (_viz != null)
+                {
+                    _viz.ClearAdornments(false);
+                }
                 _background.SetBorderWidth(0);
                 _background.SetBorderColor(ColorUtility.CreateNativeColor(0, 0, 0, 0));
                 _interactionBlockingView.IsHidden = false;
@@ -1379,7 +1382,9 @@ namespace Infragistics
             updatedWrapper.InitialVisualizationSettings = _widget.InitialVisualizationSettings;      
             if (addUndoRedo)
             {
-                AddUndoRedoForEdit(_widget, null, updatedWrapper);
+                WidgetWrapper oldWidget = _widget.Clone();
+                oldWidget.SetWidget((Widget)_widget.Widget.Clone());
+                AddUndoRedoForEdit(oldWidget, null, updatedWrapper);
             }
             _widget.Copy(updatedWrapper);            
             if (_quickFiltersGrid != null)
@@ -1470,7 +1475,7 @@ namespace Infragistics
                 // first.
                 if (_widget.InitialWidgetType != VisualizationType.Pivot)
                 {
-                    var rawDataConfiguration = FeaturesDelegate.GetChartTypeConfigurations(VisualizationType.Grid, null);
+                    var rawDataConfiguration = FeaturesDelegate != null ? FeaturesDelegate.GetChartTypeConfigurations(VisualizationType.Grid, null) : null;
                     items.Add(new RPPopupListItem(rawDataConfiguration, ContextId, VizIcons.Icons().GetGridVisualizationIcon(ContextId, false), ColorUtility.CreateColor(255, 187, 187, 187), null, VisualizationType.RawData == _widget.WidgetType, CPPopupListItemSelectionMode.Radio, VisualizationHelper.UniqueIdentifier(VisualizationType.RawData), new CancellableObjectBlock(vizType =>
                     {
                         var newVisualizationType = VisualizationHelper.ResolveTypeWithUID((String)vizType);
@@ -1487,7 +1492,7 @@ namespace Infragistics
                 for (var i = 0; i < visualizationItems.Count; i++)
                 {
                     var type = VisualizationHelper.ResolveTypeWithUID((string)visualizationItems[i]);
-                    var chartTypeConfiguration = FeaturesDelegate.GetChartTypeConfigurations(type, null);
+                    var chartTypeConfiguration = FeaturesDelegate != null ? FeaturesDelegate.GetChartTypeConfigurations(type, null) : null;
                     items.Add(new RPPopupListItem(chartTypeConfiguration, ContextId, VisualizationHelper.ResolveVisualizationIcon(ContextId, type), -1, null, type == _widget.WidgetType, CPPopupListItemSelectionMode.Radio, VisualizationHelper.UniqueIdentifier(type), new CancellableObjectBlock(vizType =>
                     {
                         var newVisualizationType = VisualizationHelper.ResolveTypeWithUID((String)vizType);
@@ -2547,7 +2552,10 @@ namespace Infragistics
         {
             base.EditModeChanged();
             _header.IsEditMode = IsEditMode;
-            _viz.IsInEditMode = IsEditMode;
+            if (_viz != null)
+            {
+                _viz.IsInEditMode = IsEditMode;
+            }
             _interactionBlockingView.IsEditMode = IsEditMode;
             _interactionBlockingView.CanHideOnMouseEnter = !IsEditMode && !_hasMaximizeLink;
             LayoutContent();
