@@ -150,7 +150,7 @@ namespace Infragistics
             : base(contextId, key, ds, dsItem, schemaVersion, element.UniqueName, success, error)
         {
             var jdic = _json.JSONObject;
-            JsonUtility.SaveObject(jdic, "item", element);
+            JsonUtility.SaveJsonObject(jdic, "item", element);
         }
         public override string ResolveAction()
         {
