@@ -247,8 +247,8 @@ namespace Infragistics
             // Inertial deltas only pan; zoom is applied only while fingers are down.
             if (!e.IsInertial && deltaMag != 1)
             {
-                if (!(ZoomLevel == MinimumZoomLevel && deltaMag < 0 ||
-                     ZoomLevel == MaximumZoomLevel && deltaMag > 0))
+                if (!(ZoomLevel == MinimumZoomLevel && deltaMag < 1 ||
+                     ZoomLevel == MaximumZoomLevel && deltaMag > 1))
                 {
                     // A scale factor is never negative, so this always picks the manipulation
                     // origin.
@@ -477,8 +477,8 @@ namespace Infragistics
                 // viewport.
                 rect.Width = newValue.Width / this._lastValidZoomLevel;
                 rect.Height = newValue.Height / this._lastValidZoomLevel;
-                rect.X -= (rect.Width - this.WindowRect.Width) / 2 / this._lastValidZoomLevel;
-                rect.Y -= (rect.Height - this.WindowRect.Height) / 2 / this._lastValidZoomLevel;
+                rect.X -= (rect.Width - this.WindowRect.Width) / 2;
+                rect.Y -= (rect.Height - this.WindowRect.Height) / 2;
                 this.WindowRect = rect;
             }
         }
