@@ -35,8 +35,12 @@ namespace Reveal.Sdk.Data
                 var token = cts.Token;
                 task.ContinueWith(t =>
                 {
-                    // If the provider task faulted, reading Result throws inside the continuation,
-                    // so neither handler is called.
+                    // If the provider task faulted, the failure is reported through errorHandler.
+                    if (t.IsFaulted)
+                    {
+                        errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                        return;
+                    }
                     var res = t.Result;
                     ContinueGetIterator(res, handler, errorHandler);
                 }, token);
@@ -94,6 +98,11 @@ namespace Reveal.Sdk.Data
                 var token = cts.Token;
                 task.ContinueWith(t =>
                 {
+                    if (t.IsFaulted)
+                    {
+                        errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                        return;
+                    }
                     var res = t.Result;
                     ContinueGetSchema(res, handler, errorHandler);
                 }, token);
