@@ -19,7 +19,7 @@ namespace Reveal.Sdk
         {
             // Properties are fetched once and sorted by name, so each row's values line up with
             // the columns GetSchema returns for the same type.
-            IEnumerable<PropertyInfo> properties = GetProperties(typeof(T));
+            IEnumerable<PropertyInfo> properties = GetProperties(typeof(T)).Where(HasSchemaType);
             foreach (T record in data)
             {
                 // The row is a lazy projection; property getters run only when the caller
@@ -68,7 +68,7 @@ namespace Reveal.Sdk
                 // supported property and admit an unsupported one.
                 RVSchemaColumnAttribute attr = prop.GetCustomAttribute<RVSchemaColumnAttribute>();
                 // A property with no inferred type and no attribute type is left out of the schema
-                // entirely, but GetData still emits its value.
+                // entirely, and GetData leaves out its value too.
                 if (type == null && (attr == null || attr.Type == null))
                 {
                     continue;
@@ -87,6 +87,17 @@ namespace Reveal.Sdk
             }
 
             return ret;
+        }
+
+        private static bool HasSchemaType(PropertyInfo prop)
+        {
+            // Mirrors the type inference in GetSchema, so rows carry only schema columns.
+            Type t = Nullable.GetUnderlyingType(prop.PropertyType) ?? prop.PropertyType;
+            RVSchemaColumnAttribute attr = prop.GetCustomAttribute<RVSchemaColumnAttribute>();
+            return (attr != null && attr.Type != null) ||
+                t == typeof(double) || t == typeof(float) || t == typeof(decimal) ||
+                t == typeof(int) || t == typeof(long) || t == typeof(DateTime) ||
+                t == typeof(TimeSpan) || t == typeof(string);
         }
 
         private static IEnumerable<PropertyInfo> GetProperties(Type type)
