@@ -90,11 +90,11 @@ namespace Reveal.Sdk
 
             _authenticationProvider.ResolveCredentialsAsync(sdkDataSource).ContinueWith(t =>
             {
-                // A failed resolution is reported through the error handler; otherwise the handler
+                // A failed or cancelled resolution is reported through the error handler; otherwise the handler
                 // always runs, even when the mapped result is null.
-                if (t.IsFaulted)
+                if (t.IsFaulted || t.IsCanceled)
                 {
-                    errorHandler.Invoke(ReportPlusError.CreateError(t.Exception));
+                    errorHandler.Invoke(ReportPlusError.CreateError((Exception)t.Exception ?? new OperationCanceledException()));
                 }
                 else
                 {
