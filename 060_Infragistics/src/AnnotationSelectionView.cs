@@ -216,14 +216,14 @@ namespace Infragistics
 		{
 			double deltaX = x - _startDragX;
 			double deltaY = y - _startDragY;
-			double maxX = _parentWidth - _frameW;
+			double maxX = _parentWidth - _startFrameW;
 			double minX = 0.0;
-			double newX = _frameX;
+			double newX = _startFrameX;
 			double newW = _startFrameW + deltaX;
 			if (_currentLocation == AnnotationResizeHandleLocation.TopLeft || _currentLocation == AnnotationResizeHandleLocation.Left || _currentLocation == AnnotationResizeHandleLocation.BottomLeft || _currentLocation == AnnotationResizeHandleLocation.None)
 			{
 				newX += deltaX;
-				newW = _frameW - deltaX;
+				newW = _startFrameW - deltaX;
 				if (_currentLocation != AnnotationResizeHandleLocation.None)
 				{
 					// When resizing from the left the right edge stays fixed, so the clamp limit
@@ -244,14 +244,14 @@ namespace Infragistics
 				// Keeps the right edge inside the parent.
 				newW = System.Math.Min(_parentWidth - clampedX, newW);
 			}
-			double maxY = _parentHeight - _frameH;
+			double maxY = _parentHeight - _startFrameH;
 			double minY = 0.0;
-			double newY = _frameY;
+			double newY = _startFrameY;
 			double newH = _startFrameH + deltaY;
 			if (_currentLocation == AnnotationResizeHandleLocation.TopLeft || _currentLocation == AnnotationResizeHandleLocation.Top || _currentLocation == AnnotationResizeHandleLocation.TopRight || _currentLocation == AnnotationResizeHandleLocation.None)
 			{
 				newY += deltaY;
-				newH = _frameH - deltaY;
+				newH = _startFrameH - deltaY;
 				if (_currentLocation != AnnotationResizeHandleLocation.None)
 				{
 					maxY += deltaY;
