@@ -157,6 +157,7 @@ namespace Infragistics
             }
 
             // Shape related actions
+            double shapeRightEdge = isLargeScreen ? xOffset : w - spacing;
             xOffset = spacing;
             // The shape buttons always start again at the left edge. On large screens they share
             // the single row with every action button. No check keeps them from overlapping the
@@ -182,6 +183,28 @@ namespace Infragistics
                 // Unlike the action loops, no spacing is added here, so consecutive shape buttons
                 // touch each other.
                 xOffset += buttonWidth;
+            }
+
+            xOffset = shapeRightEdge;
+            for (int i = _shapeRightButtons.Count - 1; i >= 0; i--)
+            {
+                var button = (CPIconButton)_shapeRightButtons[i];
+                if (button.IsHidden)
+                    continue;
+
+                button.CalculateSizeToFit();
+                buttonWidth = button.GetCalculatedWidth();
+                buttonHeight = button.GetCalculatedHeight();
+
+                double yOffset = (toolbarHeight / 2.0) - (buttonHeight / 2.0);
+                if (!isLargeScreen)
+                {
+                    yOffset += toolbarHeight;
+                }
+
+                xOffset -= buttonWidth;
+
+                this.MeasureView(button, xOffset, yOffset, buttonWidth, buttonHeight, 1.0);
             }
         }
 
