@@ -819,8 +819,8 @@ namespace Infragistics
         {
             CPPopupSliderItem slider = new CPPopupSliderItem(ContextId, (double)_minFontSize, (double)_maxFontSize, (double)_canvasView.CurrentFontSize, 1, "fontSizeSlider", _iconPlus, _iconMinus);
 
-            // These are fields, not locals. The undo closures read them when they run, so a later
-            // slider session that overwrites them also changes what an earlier undo entry
+            // These are fields, not locals. The undo closures get copies taken when the popup
+            // closes, so a later slider session does not change what an earlier undo entry
             // restores.
             _oldFontSize = _canvasView.CurrentFontSize;
             _newFontSize = _oldFontSize;
@@ -842,11 +842,13 @@ namespace Infragistics
 
                 if (_oldFontSize != _newFontSize)
                 {
+                    float oldFontSize = _oldFontSize;
+                    float newFontSize = _newFontSize;
                     _canvasView.AddUndoRedoAction(() => {
-                        _canvasView.CurrentFontSize = _oldFontSize;
+                        _canvasView.CurrentFontSize = oldFontSize;
                         _canvasView.UpdateAnnotation(selectedAnnotation);
                     }, () => {
-                        _canvasView.CurrentFontSize = _newFontSize;
+                        _canvasView.CurrentFontSize = newFontSize;
                         _canvasView.UpdateAnnotation(selectedAnnotation);
                     });
                 }
@@ -899,11 +901,13 @@ namespace Infragistics
             CPPopupManager.ShowList(_strokeThicknessButton, null, items, CPPopupPosition.Auto, GetStrokeLabel(), () => {
                 CPAnnotationBase selectedAnnotation = _canvasView.GetSelectedAnnotation();
                 if(_oldStrokeThickness != _newStrokeThickness) {
+                    int oldStrokeThickness = _oldStrokeThickness;
+                    int newStrokeThickness = _newStrokeThickness;
                     _canvasView.AddUndoRedoAction(()=> {
-                        _canvasView.CurrentStrokeThickness = _oldStrokeThickness;
+                        _canvasView.CurrentStrokeThickness = oldStrokeThickness;
                         _canvasView.UpdateAnnotation(selectedAnnotation);
                     }, ()=> {
-                        _canvasView.CurrentStrokeThickness = _newStrokeThickness;
+                        _canvasView.CurrentStrokeThickness = newStrokeThickness;
                         _canvasView.UpdateAnnotation(selectedAnnotation);
                     });
                 }
@@ -933,11 +937,13 @@ namespace Infragistics
             CPPopupManager.ShowList(_opacityButton, null, items, CPPopupPosition.Auto, _stringOpacity, () => {
                 CPAnnotationBase selectedAnnotation = _canvasView.GetSelectedAnnotation();
                 if (_oldOpacity != _newOpacity) {
+                    double oldOpacity = _oldOpacity;
+                    double newOpacity = _newOpacity;
                     _canvasView.AddUndoRedoAction(() => {
-                        _canvasView.CurrentFillOpacity = _oldOpacity;
+                        _canvasView.CurrentFillOpacity = oldOpacity;
                         _canvasView.UpdateAnnotation(selectedAnnotation);
                     }, () => {
-                        _canvasView.CurrentFillOpacity = _newOpacity;
+                        _canvasView.CurrentFillOpacity = newOpacity;
                         _canvasView.UpdateAnnotation(selectedAnnotation);
                     });
                 }
