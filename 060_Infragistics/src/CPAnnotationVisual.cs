@@ -25,7 +25,7 @@ namespace Infragistics
 
         }
 
-        public override void Draw(System.CanvasContext canvas, double w, double h, object info)
+        public override void Draw(CanvasContext canvas, double w, double h, object info)
 
         {
 
