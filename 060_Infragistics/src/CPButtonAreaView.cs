@@ -198,7 +198,7 @@ namespace Infragistics
 				CPList all = new CPList();
 				ArrayUtility.AddToCPReadOnlyList(all, _leftButtons);
 				ArrayUtility.AddToCPReadOnlyList(all, _centerButtons);
-				if (_centerStretchButton != null)
+				if (_centerStretchButton != null && !_centerButtons.Contains(_centerStretchButton))
 				{
 					all.Add(_centerStretchButton);
 				}
