@@ -37,7 +37,7 @@ namespace Infragistics
 			// still updated.
 			if (!HideShadow)
 			{
-				MeasureView(_circle, 0, 0, w, h/2);
+				MeasureView(_circle, 0, 0, w, h);
 			}
 			_circle.SetCornerRadius(w / 2);
 
