@@ -240,8 +240,8 @@ namespace Infragistics
         /// <summary>
         /// CurrentMonth is switched at once, before any frame is drawn, so DrawYears and any reader
         /// of CurrentMonth already see the target month while the animation is still running. The
-        /// new snapshot keeps the current display mode, disabled days and height scale, so only the
-        /// month content changes during the transition.
+        /// new snapshot keeps the current display mode, disabled days, min/max dates, height scale and
+        /// horizontal padding, so only the month content changes during the transition.
         /// </summary>
         void AnimateToMonth(int month, int year)
         {
@@ -256,6 +256,9 @@ namespace Infragistics
             _to.DisplayMode = _from.DisplayMode;
             _to.DisabledDays = _from.DisabledDays;
             _to.HeightScale = HeightScale;
+            _to.MinDate = _from.MinDate;
+            _to.MaxDate = _from.MaxDate;
+            _to.HorizontalPadding = _horizontalPadding;
 
             _to.Update(CurrentMonth, this, CurrentWidth, CurrentHeight);
 
