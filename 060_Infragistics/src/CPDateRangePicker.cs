@@ -58,6 +58,11 @@ namespace Infragistics
                         _calendar.SetMinMaxRange(null, null);    // null clears min/max
                         OnModeChanged(_modeSelectorDueDate, _modeSelectorStartDate);
                     }
+
+                    if (_buttonArea == null)
+                    {
+                        ExecuteAction(_startDate, _dueDate);
+                    }
                 }),
                 clearButtonIcon);
 
@@ -84,6 +89,11 @@ namespace Infragistics
                     {
                         _calendar.SetMinMaxRange(null, null);    // null clears min/max
                         OnModeChanged(_modeSelectorStartDate, _modeSelectorDueDate);
+                    }
+
+                    if (_buttonArea == null)
+                    {
+                        ExecuteAction(_startDate, _dueDate);
                     }
                 }),
                 clearButtonIcon);
