@@ -176,7 +176,7 @@ namespace Infragistics
             MeasureView(_label, x, y, labelW, labelH, 1.0);
             y = y + labelH + Padding;
 
-            double backgroundHeight = h - y;
+            double backgroundHeight = h - y - NativeUIUtility.Utility().Densify(CPDateRangePickerModeIndicator.DEFAULT_HEIGHT_NORMALIZED);
 
             double opacity;
             // Opacity is full when active, rest when a date is set, and disabled when the box is
