@@ -181,11 +181,17 @@ namespace Infragistics
         public double CustomSideMargin { get; set; }
 
         /// <summary>
-        /// _dsh must already be set, either by the helper constructor or by SetData, before the
-        /// first size change happens.
+        /// _dsh is set by the helper constructor or by SetData; if neither has run before the
+        /// first size change, it is resolved here.
         /// </summary>
         public override void SizeChanged(double w, double h)
         {
+            if (_dsh == null)
+            {
+                _dsh = ResolveDSH();
+                _gridView.SetDataSource(_dsh);
+            }
+
             double marginForSides = CalculateSizeMargin(w);
 
             double width = w;
