@@ -18,6 +18,7 @@ namespace Infragistics
         private CPLabel _minorLabel;
         private CPLabel _hintLabel;
         private ExecutionBlock _action;
+        private ObjectBlock _addAction;
         private double _iconSizePercent;
         private double _maxIconSize;
         private double _iconOpacity;
@@ -144,8 +145,8 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Reuses a single button, but each call adds another click handler without removing
-        /// earlier ones. After two calls, one click runs both actions. The action must be non-null.
+        /// Reuses a single button and a single click handler. Each call replaces the action that a
+        /// click runs. The action must be non-null.
         /// </summary>
         public void SetAddAction(PathIcon addIcon, String text, ObjectBlock action)
         {
@@ -172,10 +173,14 @@ namespace Infragistics
 
             _addButton.Update();
 
-            _addButton.AddClickHandler(new PointExecutionBlock((x, y) =>
+            if (_addAction == null)
             {
-                action.Invoke(_addButton);
-            }));
+                _addButton.AddClickHandler(new PointExecutionBlock((x, y) =>
+                {
+                    _addAction.Invoke(_addButton);
+                }));
+            }
+            _addAction = action;
 
             _addButton.IsHidden = false;
             UIUtility.SetAccessibilityName(_addButton, text);
