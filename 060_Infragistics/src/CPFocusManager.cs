@@ -112,7 +112,8 @@ namespace Infragistics {
         /// </summary>
         CPList GetSectionKeyboardCommands(string sectionId)
         {
-            CPList retVal = GetSectionById(sectionId).SectionContainer.GetSupportedKeyCommands();
+            CPSectionContainer sectionContainer = GetSectionById(sectionId).SectionContainer;
+            CPList retVal = sectionContainer != null ? sectionContainer.GetSupportedKeyCommands() : new CPList();
             if (_focusableElements.ContainsKey(sectionId)) {
                 CPList elements = (CPList)_focusableElements[sectionId];
                 for (int i = 0; i < elements.Count; i++) {
@@ -202,7 +203,7 @@ namespace Infragistics {
                 CPList retVal = this.GetFocusedTextbox().GetSupportedKeyCommands(isTopMostManager);
                 if (!isTopMostManager) {
                     if (retVal == null || retVal.Count == 0) {
-                        this.GetFocusedTextbox().GetSupportedKeyCommands();
+                        retVal = this.GetFocusedTextbox().GetSupportedKeyCommands();
                     }
                 }
                 return retVal;
@@ -334,7 +335,7 @@ namespace Infragistics {
                                 }
                             }
                         }
-                        else if (item is DynamicFocusableContainer && element != null) {
+                        else if (item is DynamicFocusableContainer && element is CPViewBase) {
                             DynamicFocusableContainer container = (DynamicFocusableContainer)item;
                             CPViewBase view1 = (CPViewBase)container;
                             CPViewBase view2 = (CPViewBase)element;
@@ -682,8 +683,10 @@ namespace Infragistics {
                 CPSection nextSection = this.GetPrevSection();
                 if (nextSection != null) {
                     CurrentSection = nextSection;
-                    System.Collections.Generic.List<object> elemList = (System.Collections.Generic.List<object>)_focusableElements[CurrentSection.SectionId];
-                    newFocusElement = (FocusableElement)elemList[elemList.Count - 1];
+                    System.Collections.Generic.List<object> elemList = _focusableElements.ContainsKey(CurrentSection.SectionId) ? (System.Collections.Generic.List<object>)_focusableElements[CurrentSection.SectionId] : null;
+                    if (elemList != null && elemList.Count > 0) {
+                        newFocusElement = (FocusableElement)elemList[elemList.Count - 1];
+                    }
                 }
             }
             else {
@@ -811,15 +814,18 @@ namespace Infragistics {
                     FocusableElement focusable = (FocusableElement)arr[i];
                     bool alive = focusable.IsAlive;
                     FocusableElementDelegate viewOrElem = focusable.GetElement();
-                    // Removes the first entry that is dead or matches element, then stops. This
-                    // keeps the loop from reading the list after it has changed.
+                    // Removes dead entries on the way and the first entry that matches element,
+                    // then stops. The index steps back after a dead entry so none is skipped.
                     if (!alive || (viewOrElem != null && viewOrElem == element)) {
                         if (index < 0 && viewOrElem == assignedFocus) {
                             index = i;
                         }
                         arr.Remove(focusable);
                         //try to only find element once
-                        break;
+                        if (alive) {
+                            break;
+                        }
+                        i--;
                     }
                 }
                 CPList focusableElements = null;
