@@ -105,16 +105,14 @@ namespace Infragistics
             return w;
         }
         /// <summary>
-        /// Adds the bar width and chevron height to the main height, the same as the width sum,
-        /// even though the parts sit side by side.
+        /// Takes the taller of the main button and the chevron, since the parts sit side by side.
         /// </summary>
         public override double GetCalculatedHeight()
         {
             double h = _mainButton.GetCalculatedHeight();
             if (!_splitButton.IsHidden)
             {
-                h += _splitBarWidth;
-                h += _splitButton.GetCalculatedHeight();
+                h = System.Math.Max(h, _splitButton.GetCalculatedHeight());
             }
             return h;
         }
