@@ -249,11 +249,9 @@ namespace Infragistics
                     double newHeight = RowHeightListener(index, SectionIndex);
                     if (newHeight != -1)
                     {
-                        var prevHeight = GetRowHeight(index);
-                        TotalHeight -= prevHeight;
-                        TotalHeight += newHeight;
-                        SetRowHeight(index, newHeight);
-                        return newHeight - prevHeight;
+                        var diff = SetRowHeight(index, newHeight);
+                        TotalHeight += diff;
+                        return diff;
                     }
                 }
             }
@@ -382,6 +380,7 @@ namespace Infragistics
             // This requires SetRowHeights to have run already, because it uses _rowHeightBuckets
             // without a null check.
             var rowIndex = NumberOfRows;
+            var prevLastFullHeight = rowIndex > 0 ? GetFullRowHeight(rowIndex - 1) : 0;
 
             NumberOfRows++;
 
@@ -415,11 +414,20 @@ namespace Infragistics
                 _bucketHeights = ArrayUtility.AddToArray(GetFullRowHeight(rowIndex), _bucketHeights);
             }
 
+            var lastDiff = 0D;
+            if (rowIndex > 0)
+            {
+                // The former last row may now count its separator and spacing.
+                lastDiff = GetFullRowHeight(rowIndex - 1) - prevLastFullHeight;
+                _bucketHeights[GetBucketForRowIndex(rowIndex - 1)] += lastDiff;
+                TotalHeight += lastDiff;
+            }
+
             rowHeight = GetFullRowHeight(rowIndex);
 
             TotalHeight += rowHeight;
 
-            return rowHeight;
+            return rowHeight + lastDiff;
         }
 
         public double UpdateRowAtIndex(int index)
@@ -427,11 +435,8 @@ namespace Infragistics
             if (RowHeightListener != null)
             {
                 var newHeight = RowHeightListener(index, SectionIndex);
-                var prevRowHeight = GetRowHeight(index);
-                // The shift is based on bare row heights, while SetRowHeight's returned change of
-                // full height is ignored here.
-                var shift = newHeight - prevRowHeight;
-                SetRowHeight(index, newHeight);
+                // The shift is SetRowHeight's returned change of full height.
+                var shift = SetRowHeight(index, newHeight);
 
                 TotalHeight += shift;
 
