@@ -446,7 +446,7 @@ namespace Infragistics  { //CPGridView
 			if (CurrentWidth == 0 || CurrentHeight == 0)
 			{
 				// set layout to be skipped, so that we know to layout when we actually have some dimensions
-				_layoutSkipped = layoutChanged;
+				_layoutSkipped = _layoutSkipped || layoutChanged;
 				return false;
 			}
 			// if layout was skipped then we need to update it now since we have something we can layout with
@@ -831,7 +831,7 @@ namespace Infragistics  { //CPGridView
 						finished();
 					}
 				  }));
-				if (t != 0)
+				if (t != 0 && _scrollTimer != null)
 				{
 					_isScrollingToBottom = true;
 				}
@@ -1872,7 +1872,7 @@ namespace Infragistics  { //CPGridView
 			}
 			if (mappedTo != from)
 			{
-				_engine.MoveSection(this, from, to);
+				_engine.MoveSection(this, from, mappedTo);
 			}
 		}
 
@@ -2437,6 +2437,7 @@ namespace Infragistics  { //CPGridView
 					}
 					else
 					{
+						EnsureFocusCellPath();
 						MoveFocusCellUp();
 					}
 				}));
@@ -2540,7 +2541,7 @@ namespace Infragistics  { //CPGridView
 				}
 				// With more than one column, Tab moves right through cells. movedToPrevSection
 				// stops Shift+Tab from being bound a second time.
-				if ((_engine.Columns.Count > 1 && _engine.Sections.Count > 0) && capturesTabFocus)
+				if ((_engine.Columns.Count > 1 && _engine.Sections.Count > 0) && capturesTabFocus && !gridViewCapturedTab)
 				{
 					ret.Add(new CPKeyCommand(new CPKeyCombo(Key.Tab),  new CPKeyboardCommandBlock((k) => {
 						EnsureFocusCellPath();
