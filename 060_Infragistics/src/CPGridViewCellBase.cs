@@ -1330,10 +1330,12 @@ namespace Infragistics
             CPGridView grid = GridView;
             if (_autoScrollHelper == null)
             {
-                _autoScrollHelper = new CPAutoScrollHelper(grid);
+                _autoScrollHelper = new CPAutoScrollHelper(this.AutoScrollView);
             }
 
-            return _autoScrollHelper.CheckForHorizontalAutoScroll(pointInGridX, grid.ResolveTotalFixedLeftColumnWidth(), grid.ResolveTotalFixedRightColumnWidth(), new LayoutNumberBlock((double x) => { UpdateScrollXWhileAutoScroll(x); }));
+            double fixedLeft = grid != null ? grid.ResolveTotalFixedLeftColumnWidth() : 0;
+            double fixedRight = grid != null ? grid.ResolveTotalFixedRightColumnWidth() : 0;
+            return _autoScrollHelper.CheckForHorizontalAutoScroll(pointInGridX, fixedLeft, fixedRight, new LayoutNumberBlock((double x) => { UpdateScrollXWhileAutoScroll(x); }));
         }
 
         /// <summary>
