@@ -506,7 +506,7 @@ public class CPGridViewDatasourceHelper
         if (FixedLeftColumnDefinitions.Count > colIndex) {
             colDef = (CPGridViewColumnDefinition)FixedLeftColumnDefinitions[colIndex];
         } else if (_fixedLeftColumnDefs.Count + Columns.Count > colIndex) {
-            colDef = (CPGridViewColumnDefinition)ColumnDefinitions[colIndex - FixedLeftColumnDefinitions.Count];
+            colDef = (CPGridViewColumnDefinition)Columns[colIndex - FixedLeftColumnDefinitions.Count];
         } else {
             colDef = (CPGridViewColumnDefinition)FixedRightColumnDefinitions[colIndex - FixedLeftColumnDefinitions.Count - Columns.Count];
         }
