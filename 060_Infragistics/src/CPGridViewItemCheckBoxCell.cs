@@ -364,7 +364,7 @@ namespace Infragistics
 
         protected override void LayoutRightContentArea(int index, double x, CPItemLayoutGuide guide)
         {
-            if (_checkBoxHasTitle)
+            if (_checkBoxHasTitle && index == CheckBoxLayoutIndex)
             {
                 _checkBox.CalculateSizeToFit();
                 var checkBoxWidth = _checkBox.GetCalculatedWidth();
