@@ -194,7 +194,7 @@ namespace Infragistics
                 // width is capped instead of using its full measured width.
                 if ( ( labelNeededWidth + horzPadding + minlabelInset ) >= w )
                 {
-                    labelNeededWidth = ( w - horzPadding) + minlabelInset;
+                    labelNeededWidth = ( w - horzPadding) - minlabelInset;
                 }
 
                 double buttonRoom = w - ( labelNeededWidth + ( horzPadding * 2 ) );
