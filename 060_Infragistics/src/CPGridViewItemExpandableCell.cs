@@ -278,6 +278,7 @@ namespace Infragistics
             {
                 // Custom icons are swapped rather than rotated, so any leftover rotation is reset.
                 _expansionIndicator.SetRotation(0f, false);
+                UpdateExpansionState( false );
             }
         }
 
