@@ -127,6 +127,7 @@ namespace Infragistics
             {
                 iconView.IconColor = ColorUtility.ConvertToNative( color );
             }
+            _isDirty = true;
         }
 
         public void SetIconDesaturatePercent( System.Double percent )
