@@ -792,7 +792,7 @@ namespace Infragistics
 			// Scrollable columns are hidden under the fixed left columns, so the visible range
 			// starts right of them. _fixedLeftColumnTotalWidth already includes ContentOffsetLeft
 			// and the leading spacing.
-			var left = xOffset + this._fixedLeftColumnTotalWidth + gridView.ContentOffsetLeft;
+			var left = xOffset + this._fixedLeftColumnTotalWidth;
 			var right = xOffset + viewWidth;
 
 			var colStart = -1;
@@ -1289,12 +1289,12 @@ namespace Infragistics
 
 				// Section offsets are rebuilt in sequence because a height change in one section
 				// shifts every section after it. Section 0 keeps its offset, and the gridView's
-				// SectionSpacing is not added here.
+				// SectionSpacing is added between sections.
 				for (int i = 1; i < this.Sections.Count; i++)
 				{
 					// the content offset is the important part, we need to layout things correctly
 					CPGridSectionInfo info = (CPGridSectionInfo)this.Sections[i - 1];
-					((CPGridSectionInfo)this.Sections[i]).Offset = info.Offset + info.TotalHeight;
+					((CPGridSectionInfo)this.Sections[i]).Offset = info.Offset + info.TotalHeight + gridView.SectionSpacing;
 				}
 
 				var before = gridView.GetContentOffsetY();
