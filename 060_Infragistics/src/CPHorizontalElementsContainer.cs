@@ -74,8 +74,6 @@ namespace Infragistics
         /// </summary>
         private void MoveFocusLeft()
         {
-            // _elements is only created once a subview is added, so calling this on an empty
-            // container throws.
             for (var i = _currentFocusedIndex - 1; i >= 0; i--)
             {
                 var element = (CPViewBase)_elements[i];
@@ -97,7 +95,7 @@ namespace Infragistics
 
         private void MoveFocusRight()
         {
-            for (var i = _currentFocusedIndex + 1; i < _elements.Count; i++)
+            for (var i = _currentFocusedIndex + 1; _elements != null && i < _elements.Count; i++)
             {
                 var element = (CPViewBase)_elements[i];
                 if (IsElementFocusable(element))
@@ -145,7 +143,7 @@ namespace Infragistics
             }
             else
             {
-                _currentFocusedIndex = _elements.Count;
+                _currentFocusedIndex = _elements == null ? 0 : _elements.Count;
                 MoveFocusLeft();
             }
         }
@@ -163,8 +161,8 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Only the element reference is updated here; _currentFocusedIndex keeps its old value, so
-        /// the next arrow move counts from that old index.
+        /// The element reference and _currentFocusedIndex are both updated here, so the next arrow
+        /// move counts from the manually focused element.
         /// </summary>
         public void ElementInContainerGotManualFocus(CPViewBase element)
         {
@@ -172,6 +170,7 @@ namespace Infragistics
             {
                 if (element == _elements[i])
                 {
+                    _currentFocusedIndex = i;
                     _currentFocusedElement = element;
                     break;
                 }
