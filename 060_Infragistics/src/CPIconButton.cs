@@ -179,9 +179,7 @@ namespace Infragistics
 			}
 			else
 			{
-				_customIconView.Unload();
 				RemoveSubview(_customIconView);
-				_customIconView = null;
 			}
 
 			// Reapplies the last icon set with SetIcon to the new icon view.
@@ -405,7 +403,8 @@ namespace Infragistics
 		public void SetDropDownIcon(PathIcon icon)
 		{
 			EnsureDropDown();
-			_dropDown.SetIcon(icon);
+			if (_dropDown != null)
+				_dropDown.SetIcon(icon);
 		}
 
 		protected PathIconView DropDown
