@@ -110,7 +110,7 @@ namespace Infragistics
         protected CPLabel CreateLabel()
         {
             CPLabel lbl = new CPLabel(ContextId);            
-            lbl.SetTextColor(GetColor());
+            lbl.SetTextColor(_overrideLabelColor != null ? _overrideLabelColor.Native : GetColor());
             lbl.SetFont(ResolveFontSize(), ResolveFont());
             lbl.SetTextClipping(true);
             this.AddSubview(lbl);            
@@ -206,8 +206,11 @@ namespace Infragistics
 		public void SetOverrideLabelColor(CPThemeColor color)
         {
             _overrideLabelColor = color;
-            // Needs the label to exist, so call SetText with non-empty text first.
-            _label.SetTextColor(_overrideLabelColor.Native);
+            // Applied now if the label exists, otherwise when the label is created.
+            if (_label != null)
+            {
+                _label.SetTextColor(_overrideLabelColor.Native);
+            }
         }
 
         /// <summary>
