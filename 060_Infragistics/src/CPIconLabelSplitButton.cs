@@ -245,7 +245,7 @@ namespace Infragistics
                 // vertically.
                 double th = _leftButton.GetCalculatedHeight();
                 double tty = (h / 2) - (th / 2);
-                _leftClippingContainer.MeasureView(_leftButton, 0, tty, w, th, 1);
+                _leftClippingContainer.MeasureView(_leftButton, 0, 0, w, th, 1);
                 MeasureView(_leftClippingContainer, 0, tty, w, th, 1);
             }
 
