@@ -511,10 +511,9 @@ namespace Infragistics
                 double cc = (c - ccInset * 2); 
                 _imageClipView.MeasureView(_imageInsetView, c / 2 - cc / 2, c / 2 - cc / 2, cc, cc, 1.0);
 
-                // ccsWidth is c×c, not c. For c=40 the image view is measured 1600 wide and
-                // centred, so it extends well beyond the clipped inset.
+                // The image view is measured c square and centred within the clipped inset.
                 double ccs = c; //default inset image size
-                double ccsWidth = ccs * c;
+                double ccsWidth = ccs;
 
                 _imageInsetView.MeasureView(_imageView, cc / 2 - ccsWidth / 2, cc / 2 - ccs / 2, ccsWidth, ccs, 1.0);
             }
