@@ -33,9 +33,8 @@ namespace Infragistics
 			_contentView.AddContentView(view);
 
 			this._contentView.SetCornerRadius(this.CurrentTheme.IslandCornerRadius);
-            // This background overrides the one set just after construction, so the card shows the
-            // app background color.
-            this._contentView.SetBackgroundColor(this.CurrentTheme.AppBackgroundColor.Native);
+            // The card keeps the item background color set just after construction.
+            this._contentView.SetBackgroundColor(this.CurrentTheme.ItemBackgroundColor.Native);
             this.AddSubview(_contentView);
         }
 
