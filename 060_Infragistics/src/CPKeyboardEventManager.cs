@@ -206,7 +206,7 @@ namespace Infragistics
 
         public void ProcessKeyDown(KeyEventArgs e)
         {
-            CPKeyCombo combo = new CPKeyCombo(e.Key);
+            CPKeyCombo combo = new CPKeyCombo(e.Key == Key.System ? e.SystemKey : e.Key);
             // Modifier state is read live from Keyboard rather than from the event, so left and
             // right keys count the same.
             combo.IsCtrlDown = Keyboard.IsKeyDown(Key.LeftCtrl) || Keyboard.IsKeyDown(Key.RightCtrl);
