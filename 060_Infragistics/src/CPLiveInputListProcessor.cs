@@ -74,6 +74,7 @@ namespace Infragistics
                 _popupId = CPPopupManager.ShowList(this.Editor, null, list, CPPopupPosition.Above, null, NativeUIUtility.Utility().Densify(300), this.Editor.CurrentWidth, null);
                 if (_popupId != null)
                 {
+                    this.MarkCaptureActive();
                     CPPopupManager.Manager(this.ContextId).SubscribeToBeNotifiedWhenPopupCloses(_popupId, new ExecutionBlock(() => { this.PopupClosed(); }));
                 }
             }
@@ -195,6 +196,7 @@ namespace Infragistics
             // Moving the cursor back before the start of the search cancels the capture.
             if (cursorPosition < _startCursorPos)
             {
+                _bestMatch = null;
                 this.CancelCapture();
                 return;
             }
@@ -233,6 +235,7 @@ namespace Infragistics
                 // this usually happens when a "return" is in between a search
                 if (cursorPosition > end)
                 {
+                    _bestMatch = null;
                     this.CancelCapture();
                     return;
                 }
