@@ -368,18 +368,32 @@ namespace Infragistics
 
         private void MoveBack()
         {
+            int prevIndex = GetPrevIndex(_currentSelectedIndex);
+
+            if (prevIndex < 0)
+            {
+                return;
+            }
+
             ClearCurrentFocusElement();
 
-            _currentSelectedIndex = GetPrevIndex(_currentSelectedIndex);
+            _currentSelectedIndex = prevIndex;
 
             GiveCurrentFocusElementFocus();
         }
 
         private void MoveForward()
         {
+            int nextIndex = GetNextIndex(_currentSelectedIndex);
+
+            if (nextIndex < 0)
+            {
+                return;
+            }
+
             ClearCurrentFocusElement();
 
-            _currentSelectedIndex = GetNextIndex(_currentSelectedIndex);
+            _currentSelectedIndex = nextIndex;
 
             GiveCurrentFocusElementFocus();
         }
