@@ -411,7 +411,7 @@ namespace Infragistics
 
                 calcW = Math.Min(maxWidth, calcW);
 
-                MeasureView(_titleView, leftPlacement + (((maxWidth / 2) / 2) - calcW / 2), h / 2 - calcH / 2, calcW, calcH, 1);
+                MeasureView(_titleView, leftPlacement + ((maxWidth / 2) - calcW / 2), h / 2 - calcH / 2, calcW, calcH, 1);
             }
             else
             {
