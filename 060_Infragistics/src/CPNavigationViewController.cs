@@ -490,6 +490,7 @@ namespace Infragistics
 					MeasureView(prevVc.View, 0, barHeight, w, h, 1);
 					
 					prevVc.ViewDidAppear(animated);
+					vc.ViewDidDisappear(animated);
 					RemoveVC(vc);
 					TopViewControllerChanged();
 				}
