@@ -176,10 +176,10 @@ namespace Infragistics
 				var numString = NativeStringUtility.ConvertNumberToString(NativeNullableUtility.UnwrapDouble(value));
 
 				// Padding example: 7 with a minimum of 3 digits becomes "007"; a negative value
-				// gets zeros in front of the sign.
+				// gets zeros after the sign.
 				while (numString.Length < _minDigits)
 				{
-					numString = "0" + numString;
+					numString = numString.StartsWith("-") ? "-0" + numString.Substring(1) : "0" + numString;
 				}
 
 				SetText(numString);
@@ -217,7 +217,7 @@ namespace Infragistics
 				{
 					while (text.Length < _minDigits)
 					{
-						text = "0" + text;
+						text = text.StartsWith("-") ? "-0" + text.Substring(1) : "0" + text;
 					}
 						SetText(text);
 				}
