@@ -181,7 +181,7 @@ namespace Infragistics
                     w2 = _button.GetCalculatedWidth();
                     // Centers the button within the area that starts at x and is w wide; for
                     // example, x 0, w 200 and a button 80 wide give x 60.
-                    x = (w + x - w2) / 2;
+                    x = x + (w - w2) / 2;
                 }
                 ContentContainer.MeasureView(_button, x, h / 2 - h2 / 2, w2, h2);
             }
