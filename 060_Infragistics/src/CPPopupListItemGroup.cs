@@ -192,9 +192,9 @@ namespace Infragistics
             var count = _buttons.Count;
             for (int i = 0; i < count; ++i)
             {
-                // Adding count before the modulo keeps the index from going negative; for example,
+                // Adding count between two modulos keeps the index from going negative; for example,
                 // index 0 of 4 goes to 3.
-                var index = ((_focusIndex - (i + 1)) + count) % count;
+                var index = (((_focusIndex - (i + 1)) % count) + count) % count;
                 if (!((CPIconButton)_buttons[index]).IsDisabled())
                 {
                     _focusIndex = index;
