@@ -150,13 +150,13 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Pops one drill-down level from the top popup. A single open popup is never touched, so
-        /// the bottom level stays in place.
+        /// Pops one drill-down level from the topmost stacked popup, and only if that popup is
+        /// itself local.
         /// </summary>
         private void Pop()
         {
-            //Don't pop the root
-            if (_popupStack != null && _popupStack.Count > 1)
+            // Also works with a single open popup; the local manager never pops its root level.
+            if (_popupStack != null && _popupStack.Count > 0)
             {
                 int idx = _popupStack.Count - 1;
                 var container = (CPPopupContainerView) _popupStack[idx];
