@@ -177,7 +177,7 @@ namespace Infragistics
 		{
 			CPList keyCommands = base.GetSupportedKeyCommands ();
 			if (_closeAction != null || _hasCancelButton) {
-				keyCommands.Add (new CPKeyCommand(CPKeyCombo.Close, (CPKeyCombo k) => {this.Close();}));
+				keyCommands.Add (new CPKeyCommand(CPKeyCombo.Close, (CPKeyCombo k) => {if (_closeAction != null) this.Close(); else this.Cancel();}));
 			}
 			
 			if (_confirmAction != null) {
