@@ -29,6 +29,9 @@ namespace Infragistics
             _textbox.SupportsHoverBackground = false;
             _textbox.SetCornerRadius(0);
             _textbox.SetText(text);
+            if (!CPStringUtility.IsNullOrEmpty(_textbox.GetText())) {
+                _button.Enable();
+            }
             _textbox.SetHintText(hintText);
             _textbox.EnsureStates();
             _textbox.RegisterGotFocus(() => {
