@@ -122,12 +122,12 @@ namespace Infragistics
 		}
 		/// <summary>
 		/// Sizes the button to fit before reading its size, so the minimum width reflects the
-		/// current button guide. The result allows for one button only.
+		/// current button guide. The result allows for all four buttons side by side.
 		/// </summary>
 		public override double CalculateMinimumWidth()
 		{
 			_boldFormatButton.CalculateSizeToFit();
-			return _boldFormatButton.SizingGuide.Size + CurrentTheme.IndentSpacing * 2;
+			return _boldFormatButton.SizingGuide.Size * 4 + CurrentTheme.IndentSpacing * 2;
 		}
 	}
 }
