@@ -80,9 +80,9 @@ public class CPRichTextView : CPTextView
 				int textLength = text.Length;
 				foreach (CPRichTextFormattingBlock richTextFormattingBlock in _richTextFormattingBlocks!)
 				{
-					// Only blocks that end before the last character are measured, which keeps
+					// Only blocks that end within the text are measured, which keeps
 					// SetFontWeight and SetFontStyle inside the text length.
-					if (richTextFormattingBlock.Offset + richTextFormattingBlock.Length < textLength)
+					if (richTextFormattingBlock.Offset + richTextFormattingBlock.Length <= textLength)
 					{
 						CPList? formats = richTextFormattingBlock.Formats;
 						if (formats is not null && formats.Count > 0)
