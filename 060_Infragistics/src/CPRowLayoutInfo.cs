@@ -381,6 +381,7 @@ namespace Infragistics
             var nri = this.GetNextRowIndex(rowId);
             if (nri >= 0)
             {
+                this.EnsureLayoutStructure();
                 // An index equal to Count means there is no following row, so one must be
                 // inserted.
                 if (nri != this.RowIds.Count)
