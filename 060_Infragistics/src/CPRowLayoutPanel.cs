@@ -772,9 +772,9 @@ namespace Infragistics
             }
             
             _dragCurrentlyOverAdorner = adorningLocation;
-            // Only the adorner under the pointer stays visible. None hides all but the left one,
-            // which is otherwise hidden through HideAdornmentElements or its own branch.
-            if (_dragCurrentlyOverAdorner == CPRowLayoutAdornerLocation.None)
+            // Only the adorner under the pointer stays visible. With none under it, the shown
+            // targets stay as they are (and the adorners may not exist yet).
+            if (_dragCurrentlyOverAdorner == CPRowLayoutAdornerLocation.Left)
             {
                 _topAdorment.IsHidden = true;
                 _rightAdorment.IsHidden = true;
