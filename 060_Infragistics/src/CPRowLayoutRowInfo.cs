@@ -72,9 +72,8 @@ namespace Infragistics
             // lines come out 4 and 3 rather than 6 and 1.
             if (itemWidth < minItemWidth)
             {
-                // If width is below minItemWidth this yields zero items per line, and the
-                // following division produces an infinite internal row count.
-                _numberOfItemsPerRow = (int)Math.Floor(width / minItemWidth);
+                // If width is below minItemWidth at least one item is still placed per line.
+                _numberOfItemsPerRow = Math.Max(1, (int)Math.Floor(width / minItemWidth));
                 _numberOfInternalRows = (int)Math.Ceiling(itemCount / (double)_numberOfItemsPerRow);
                 _numberOfItemsPerRow = (int)Math.Ceiling(itemCount / (double)_numberOfInternalRows);
             }
