@@ -52,6 +52,7 @@ namespace Infragistics
             // Stores the grab point as a distance from the thumb's leading edge in parent
             // coordinates, so the thumb does not jump to the pointer.
             _startMoveLocation = _isVerticalOrientation ? ((double)local_coords.Y - CurrentY) : ((double)local_coords.X - CurrentX);
+            ThumbLocation = _isVerticalOrientation ? CurrentY : CurrentX;
             return true;
         }
 
