@@ -78,6 +78,10 @@ namespace Infragistics
 
         public void Show(CPViewBase view, String title)
         {
+            // A running hide is finished first, so its completion cannot hide the panel or detach
+            // the new child later.
+            this.EnsurePreviousAnimationStopped();
+
             // if we are showing, make visible
             IsHidden = false;
             _titleLabel.SetText(title);
@@ -114,9 +118,12 @@ namespace Infragistics
                     LayoutViews(CurrentWidth, 0, CurrentWidth, CurrentHeight, 0);
                 }), new ExecutionBoolBlock((bool b) =>
                 {
-                    // The completion hides the panel and detaches the child whatever the finish
-                    // flag says.
-                    CompleteHiding();
+                    // The completion hides the panel and detaches the child only when the
+                    // animation finished.
+                    if (b)
+                    {
+                        CompleteHiding();
+                    }
                 }));
             }
             else
