@@ -394,7 +394,7 @@ namespace Infragistics
 					this.MeasureView(view, ix, iy, viewW, viewH, 0.0);
 					continue;
 				}
-				if (ix > x && ix + viewW > width)
+				if (ix > x && ix + viewW > x + width)
 				{
 					iy += viewH + vSp;
 					ix = x;
@@ -424,7 +424,7 @@ namespace Infragistics
 				view.CalculateSizeToFit(width);
 				double viewW = view.GetCalculatedWidth();
 				double viewH = view.GetCalculatedHeight();
-				if (ix > x && ix + viewW > width)
+				if (ix > x && ix + viewW > x + width)
 				{
 					iy += vSp + curLineH;
 					curLineH = 0;
