@@ -325,8 +325,16 @@ namespace Infragistics {
             this.RemoveSubview(wrapper);
             _tabAreaContainer.RemoveSubview(label);
 
+            CPList tabButtons = (CPList)_buttonsForTabs[index];
+            for (int i = 0; i < tabButtons.Count; i++) {
+                this.RemoveSubview(((CPTabButton)tabButtons[i]).Button);
+            }
+            _buttonsForTabs.RemoveAt(index);
+
             if (_currentPage == index) {
                 _currentPage = 0;
+            } else if (_currentPage > index) {
+                _currentPage--;
             }
         }
 
