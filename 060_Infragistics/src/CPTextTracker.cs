@@ -71,7 +71,7 @@ namespace Infragistics
         {
             _wordProcessor.Clear();
             _text = text;
-            _lastText = text;
+            _lastText = "";
             _cursorPos = cursorPos;
             _selectionLength = selectionLength;
             TextAdded(0, _text, false);
