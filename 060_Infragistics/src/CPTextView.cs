@@ -503,10 +503,11 @@ namespace Infragistics
                 _gotFocusBlock();
             }
 
-            if (!GetIsReadOnly())
+            var focusManager = CPKeyboardEventManager.Manager(ContextId).GetCurrentFocusManager();
+            if (!GetIsReadOnly() && focusManager != null)
             {
-                CPKeyboardEventManager.Manager(ContextId).GetCurrentFocusManager().SetCurrentActiveElement(this, false);
-                _focusTextboxRegId = CPKeyboardEventManager.Manager(ContextId).GetCurrentFocusManager().RegisterFocusedTextbox(this);
+                focusManager.SetCurrentActiveElement(this, false);
+                _focusTextboxRegId = focusManager.RegisterFocusedTextbox(this);
             }
 
             GotFocus();
