@@ -308,7 +308,7 @@ namespace Infragistics
         {
             get
             {
-                return ResolveLevelInterativeColorSet(ToolbarColorSet, "tbcsi");
+                return ResolveLevelInterativeColorSet(ToolbarOverrideColor, "tbcsi");
             }
         }
 
