@@ -148,7 +148,7 @@ namespace Infragistics
 			{
 				UnregisterItems(_items);
 
-				_items.Clear();
+				_items = new CPList();
 				_itemViews.Clear();
 			}
 
@@ -291,6 +291,7 @@ namespace Infragistics
                                     var previousView = (CPViewBase)_itemViews[previousIcon.Key];
                                     removedWidth -= previousView.GetCalculatedWidth() + _padding;
 								}
+                                j = countBeforeAdd;
                                 
 	                            if (removedWidth <= 0)
 	                            {
