@@ -10,6 +10,7 @@ namespace Infragistics
         double _opacityState1;
         double _opacityState2;
         int _currentIndex;
+        bool _isTyping;
 
         public CPTypingIndicator(string contextId) : base(contextId)
         {
@@ -47,18 +48,28 @@ namespace Infragistics
             Animate(0.2, new ExecutionBlock(delegate
             {
                 TriggerSizeChanged();
-            }), new ExecutionBoolBlock(delegate
+            }), new ExecutionBoolBlock(delegate (bool finished)
             {
-                AnimateTypng();
+                if (finished && _isTyping)
+                    AnimateTypng();
             }));
         }
 
         public void SetIsTyping(bool isTyping)
         {
             if (isTyping)
-                AnimateTypng();
+            {
+                if (!_isTyping)
+                {
+                    _isTyping = true;
+                    AnimateTypng();
+                }
+            }
             else
+            {
+                _isTyping = false;
                 StopAnimation(false);
+            }
         }
 
         public override void SizeChanged(double w, double h)
