@@ -68,11 +68,11 @@ namespace Infragistics
 			// video gives 10.
 			_slider.maxValue = 20;
 			_slider.minValue = 0;
-			// The slider value is passed to SetPosition on the 0..20 scale, and returning true
-			// accepts the change.
+			// The slider value is scaled from 0..20 to a 0..1 fraction for SetPosition, and
+			// returning true accepts the change.
 			_slider.valueChanged = new CancellableObjectBlock((object val) =>
 			{
-				return SliderUpdated((float)val);
+				return SliderUpdated((float)(double)val);
 			});
 			AddSubview(_slider);
 
@@ -152,7 +152,7 @@ namespace Infragistics
 
         private bool SliderUpdated(float val)
         {
-	        _player.SetPosition(val);
+	        _player.SetPosition(val / _slider.maxValue);
 	        return true;
         }
 
