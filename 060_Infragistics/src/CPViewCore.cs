@@ -177,13 +177,13 @@ namespace Infragistics
             // Listeners never see a zero or negative size.
             if (_prevH > 0 && _prevW > 0)
             {
-                // The count is taken before the loop. A listener that adds a block affects only
-                // the next notification, but one that removes a block can push the index out of
-                // range.
-                var countBlocks = _sizeChangedBlocks.Count;
+                // The blocks are copied before the loop, so a listener that adds or removes a
+                // block affects only the next notification.
+                CPList blockCopy = ArrayUtility.CopyCPList(_sizeChangedBlocks);
+                var countBlocks = blockCopy.Count;
                 for (int o = 0; o < countBlocks; o++)
                 {
-                    ((SizeChangeBlock)_sizeChangedBlocks[o])(_prevW, _prevH);
+                    ((SizeChangeBlock)blockCopy[o])(_prevW, _prevH);
                 }
             }
         }
@@ -428,15 +428,16 @@ namespace Infragistics
 
             LayoutChildren(1, false);
 
+            // The flag is cleared before the completion runs, so an Animate started from it keeps
+            // its own flag.
+            _isAnimatingView = false;
+
             if (_finishAnimationBlock != null)
             {
                 var block = _finishAnimationBlock;
                 _finishAnimationBlock = null;
                 block(true);
             }
-
-            // The flag is cleared only after the completion has run.
-            _isAnimatingView = false;
         }
 
         public void MeasureView(UIElement elem, double x, double y, double w, double h)
