@@ -233,9 +233,9 @@ namespace Infragistics
                     {
                         end = count - 1;
                     }
-                    else if (floorVal > 0 && floorVal != Math.Ceiling(calc))
+                    else if (floorVal > 0)
                     {
-                        // When the rows don't fit exactly, one row is dropped and the leftover is
+                        // One row is dropped so end becomes a row index, and any leftover is
                         // spread into the remaining rows' height.
                         double leftOver = calc - floorVal;
                         double extra = (itemHeight * leftOver)/end;
@@ -289,7 +289,7 @@ namespace Infragistics
 
                     // Pages are scroll stops, one per column, except the last numAcross-1 columns
                     // are already visible from the final stop.
-                    _numberOfPages = totalPages - (numAcross - 1);
+                    _numberOfPages = Math.Max(1, totalPages - (numAcross - 1));
 
                     PageChanged(ResolvePageForScrollPos(GetContentOffsetX()));
 
