@@ -117,7 +117,10 @@ namespace Infragistics
                     dc.Close();
                 }
                 // Render visual to bitmap
-                RenderTargetBitmap renderTargetBitmap = new RenderTargetBitmap((int)(drawingVisual.Drawing.Bounds.Right), (int)(drawingVisual.Drawing.Bounds.Bottom), 96, 96, PixelFormats.Pbgra32);
+                Rect bounds = drawingVisual.Drawing != null ? drawingVisual.Drawing.Bounds : Rect.Empty;
+                int pixelWidth = (bounds.IsEmpty || bounds.Right < 1) ? (int)Math.Ceiling(width) : (int)bounds.Right;
+                int pixelHeight = (bounds.IsEmpty || bounds.Bottom < 1) ? (int)Math.Ceiling(height) : (int)bounds.Bottom;
+                RenderTargetBitmap renderTargetBitmap = new RenderTargetBitmap(pixelWidth, pixelHeight, 96, 96, PixelFormats.Pbgra32);
                 renderTargetBitmap.Render(drawingVisual);
                 return renderTargetBitmap;
             }
@@ -319,7 +322,7 @@ namespace Infragistics
         }
         public void DrawRoundedRect(CanvasContext context, float x, float y, float w, float h, float r, int fillColor, int strokeColor, float strokeWidth)
         {
-            RectangleGeometry rect = new RectangleGeometry(new Rect(x, y, w, h), r, r);
+            RectangleGeometry rect = new RectangleGeometry(new Rect(x, y, Math.Max(0, w), Math.Max(0, h)), r, r);
             FillShape(rect, context, fillColor, strokeColor, strokeWidth, CPStrokeCap.Butt, CPStrokeJoin.Miter);
         }
         public virtual void DrawCustomShape(CanvasContext context, float x1, float y1, float x2, float y2, float x3, float y3, float x4, float y4, int fillColor, int strokeColor, float strokeWidth)
@@ -876,7 +879,7 @@ namespace Infragistics
             }
             else
             {
-                DrawSlice(context, corner1X, corner1Y, diameter, diameter, 0, 358, innerExtent, outerExtent, fillColor, strokeColor, 0);
+                DrawSlice(context, corner1X, corner1Y, diameter, diameter, 0, 359.9f, innerExtent, outerExtent, fillColor, strokeColor, strokeWidth);
             }
         }
         #endregion
