@@ -104,8 +104,8 @@ namespace Infragistics
 			}
 			if (_isVertical)
 			{
-				MeasureView(_trackBarMin, _trackStart , _thumbSize / 2, _trackThickness, _thumbCenterY - _thumbSize / 2, ResolveOpacity(1, true));
-				MeasureView(_trackBarMax, _trackStart, _thumbCenterY, _trackThickness, _trackSize - _thumbCenterY + _thumbSize / 2, ResolveOpacity(1, true));
+				MeasureView(_trackBarMax, _trackStart , _thumbSize / 2, _trackThickness, _thumbCenterY - _thumbSize / 2, ResolveOpacity(1, true));
+				MeasureView(_trackBarMin, _trackStart, _thumbCenterY, _trackThickness, _trackSize - _thumbCenterY + _thumbSize / 2, ResolveOpacity(1, true));
 				MeasureView(_thumb, _thumbCenterX - _thumbSize / 2, _thumbCenterY - _thumbSize / 2, _thumbSize, _thumbSize, ResolveOpacity(1, true));
 				// The disabled thumb always has full opacity behind the faded thumb, so the track
 				// does not show through it.
