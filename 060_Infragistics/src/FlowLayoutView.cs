@@ -825,7 +825,7 @@ namespace Infragistics
                 double hy = (double)(y + h - (handleSize / 2) - borderOffset);
                 double vy = (double)(y + (h / 2) - (handleSize / 2) - borderOffset);
                 double ux = (double)(x + (w / 2) - (handleSize / 2) - borderOffset);
-                if (_canResizerDrag)
+                if (_canResizerResize)
                 {
                     LayoutHandle(_resizeHandleRight, hx, vy, handleSize, _activeResizeHandleLocation == FlowLayoutResizeHandleLocation.Right);
                     LayoutHandle(_resizeHandleBottom, ux, hy, handleSize, _activeResizeHandleLocation == FlowLayoutResizeHandleLocation.Bottom);
