@@ -1601,7 +1601,7 @@ namespace Infragistics
 				// The name field has room for 260 chars including the terminator. After reading n
 				// chars plus the null, 259 - n remain. For a 10-char name, 249 more are skipped.
 				// For the wide form, ReadBytes counts bytes, not chars.
-				binaryReader.ReadBytes(259 - stringBuilder.Length);
+				binaryReader.ReadBytes((259 - stringBuilder.Length) * (unicode ? 2 : 1));
 			}
 			return filenames;
 		}
