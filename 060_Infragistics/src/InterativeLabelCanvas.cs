@@ -109,19 +109,19 @@ namespace Infragistics
         }
 
         /// <summary>
-        /// Hit-tests the words from the last SetText, using bounds set by the last Calculate. The
+        /// Hit-tests the words laid out by the last Calculate, using the bounds it set. The
         /// first word containing the point wins, and a plain word there gives null without checking
         /// any later word.
         /// </summary>
         public InteractionTrigger ResolveWordForLocation(double x, double y)
         {
-            if (_wordList != null)
+            if (_renderWordList != null)
             {
-                int count = _wordList.Count;
+                int count = _renderWordList.Count;
 
                 for (int i = 0; i < count; i++)
                 {
-                    WordRenderInfo word = (WordRenderInfo)_wordList[i];
+                    WordRenderInfo word = (WordRenderInfo)_renderWordList[i];
 
                     if (x >= word.X && x <= word.X + word.W && y >= word.Y && y <= word.Y + word.H)
                     {
@@ -174,7 +174,7 @@ namespace Infragistics
                     }
                     renderWord.Index = triggerIndex;
                     _wordList.Add(renderWord);
-                    renderWord.TriggerIndex = triggerIndex;
+                    renderWord.TriggerIndex = Math.Min(triggerIndex, _triggers.Count - 1);
                     // Any text around the marker, such as punctuation, becomes a separate plain
                     // word placed after the trigger word, whatever side of the marker it was on.
                     string newWord = NativeStringUtility.Replace(word, "%@", "");
@@ -335,9 +335,9 @@ namespace Infragistics
                 float spaceW = MeasuredTextWidth;
 
                 int wCount = _wordList.Count;
-                // Holds one entry per line. With wrapping each line holds at least one character,
-                // so characters + 1 is an upper bound on the number of lines.
-                float[] lineWidths = new float[WordWrap? _characterCount + 1 : (wCount * 2) + 1];
+                // Holds one entry per line. Each laid-out word closes at most two lines, so twice
+                // the laid-out word count + 1 is an upper bound on the number of lines.
+                float[] lineWidths;
 
                 int lineCount = 0;
 
@@ -407,6 +407,7 @@ namespace Infragistics
                
 
                 wCount = _renderWordList.Count;
+                lineWidths = new float[(wCount * 2) + 1];
                 for (int i = 0; i < wCount; i++)
                 {
                     WordRenderInfo word = (WordRenderInfo)_renderWordList[i];
@@ -423,6 +424,7 @@ namespace Infragistics
 
                     if (!countWidth)
                     {
+                        word.LineNumber = lineCount;
                         lineWidth += word.W;
                         continue;
                     }
