@@ -421,6 +421,8 @@ namespace Infragistics
                             paraJson = null;
                             // A span never continues across a paragraph boundary.
                             currentSpanInlines = null;
+                            currentSpanType = null;
+                            currentSpanData = null;
 						}
 
 						if (paraJson == null)
