@@ -85,6 +85,7 @@ namespace Infragistics {
 		
 		public void SetLabelText(string labelText) {
 			this._labelText = labelText;
+			this._label.SetText(this._labelText);
 		}
 		
 		
