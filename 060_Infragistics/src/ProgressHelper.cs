@@ -152,10 +152,13 @@ namespace Infragistics {
 								&& (currentParent.CurrentHeight > 0))))) {
 						// The fade measures the container at full size with opacity 0 over 0.45
 						// seconds, and removal waits for the completion callback.
+						CPViewBase fadingContainer = this._progressContainer;
 						currentParent.Animate(0.45, new ExecutionBlock(() => {
-									currentParent.MeasureView(this._progressContainer, 0, 0, currentParent.CurrentWidth, currentParent.CurrentHeight, 0);
+									currentParent.MeasureView(fadingContainer, 0, 0, currentParent.CurrentWidth, currentParent.CurrentHeight, 0);
 								}), new ExecutionBoolBlock((finished) => {
-									this.FinishHide();
+									if ((this._progressContainer == fadingContainer)) {
+										this.FinishHide();
+									}
 								}));
 					}
 					else {
