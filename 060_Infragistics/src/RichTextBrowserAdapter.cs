@@ -1,6 +1,7 @@
 using CefSharp;
 using Core.NetStandard.Collections;
 using System;
+using System.Globalization;
 using System.IO;
 using System.Text;
 using System.Windows;
@@ -631,6 +632,12 @@ namespace Infragistics
                 return;
             }
 
+            Uri uri;
+            if (!Uri.TryCreate(href.Trim(), UriKind.Absolute, out uri))
+            {
+                href = Uri.UriSchemeHttp + "://" + href.Trim();
+            }
+
             UIUtility.Utility(ContextId).OpenUrl(href);
         }
 
@@ -644,7 +651,7 @@ namespace Infragistics
             Uri uri;
             if (!Uri.TryCreate(href.Trim(), UriKind.Absolute, out uri))
             {
-                // Links without a scheme (e.g. "www.example.com") are passed on as they are.
+                // Links without a scheme (e.g. "www.example.com") are opened as http links.
                 return true;
             }
 
@@ -1344,7 +1351,7 @@ namespace Infragistics
                 return;
             }
 
-            Execute("editor.scrollTo(" + x.ToString() + "," + y.ToString() + ")");
+            Execute("editor.scrollTo(" + x.ToString(CultureInfo.InvariantCulture) + "," + y.ToString(CultureInfo.InvariantCulture) + ")");
         }
 
         internal void Unload()
@@ -1358,7 +1365,7 @@ namespace Infragistics
             double x = (double)pt.X;
             double y = (double)pt.Y;
 
-            Execute("editor.click(" + x.ToString() + "," + y.ToString() + ");");
+            Execute("editor.click(" + x.ToString(CultureInfo.InvariantCulture) + "," + y.ToString(CultureInfo.InvariantCulture) + ");");
         }
 
         internal void BringSelectionIntoView()
