@@ -1,5 +1,6 @@
 using System;
 using System.Text;
+using System.Globalization;
 using Core.NetStandard;
 using System.Windows;
 
@@ -111,12 +112,12 @@ namespace Infragistics
             if (image.LayoutWidth > 0)
             {
                 double width = NativeUIUtility.Utility().Dedensify(image.LayoutWidth);
-                style = BuildStyle(style, "width", width.ToString() + "px");
+                style = BuildStyle(style, "width", width.ToString(CultureInfo.InvariantCulture) + "px");
             }
             if (image.LayoutHeight > 0)
             {
                 double height = NativeUIUtility.Utility().Dedensify(image.LayoutHeight);
-                style = BuildStyle(style, "height", height.ToString() + "px");
+                style = BuildStyle(style, "height", height.ToString(CultureInfo.InvariantCulture) + "px");
             }
 
             AppendStyle(style);
