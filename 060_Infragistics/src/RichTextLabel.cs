@@ -480,11 +480,13 @@ namespace Infragistics
         /// <param name="font"></param>
         public void SetFont(float fontSize, FontFamily font)
         {
-            // Only the document is marked dirty here; the measure cache is not, so the new font
-            // affects sizes only once something else forces a remeasure.
+            // Both the document and the measure cache are marked dirty so the new font is
+            // rebuilt and remeasured on the next pass.
             _isDocumentDirty = true;
+            _isMeasureDirty = true;
             _fontSize = fontSize;
             _font = font;
+            this.MarkSizeDirty();
         }
         #endregion // SetFont
 
