@@ -58,6 +58,7 @@ namespace Infragistics
             {
                 // Swaps in the new object of the same name so the new themes take effect at once.
                 _theme = GetThemeForName(_theme.Name);
+                EnsureThemeHasMarketingColors();
                 NotifyThemeChanged(ContextId);
             }
         }
