@@ -371,7 +371,7 @@ namespace Infragistics
 
             // Checked once, when the command list is built. Backspace is not taken over while a
             // text box has focus.
-            if (BackspaceCausesPop && NavigationController.ViewControllers.Count > 1 && !CPKeyboardEventManager.Manager(ContextId).GetCurrentFocusManager().HasFocusedTextBox)
+            if (BackspaceCausesPop && NavigationController != null && NavigationController.ViewControllers.Count > 1 && (CPKeyboardEventManager.Manager(ContextId).GetCurrentFocusManager() == null || !CPKeyboardEventManager.Manager(ContextId).GetCurrentFocusManager().HasFocusedTextBox))
             {
                 supported.Add( new CPKeyCommand( new CPKeyCombo( "Go Back", System.Windows.Input.Key.Back ), k =>
                 {
