@@ -357,7 +357,7 @@ namespace Infragistics
             var headerHeight = titleHeight + t.Padding20;
             var contentHeight = h - headerHeight;
 
-            _contentContainer.MeasureView(_contentContainer, 0, headerHeight, w, contentHeight);
+            RootContainer.MeasureView(_contentContainer, 0, headerHeight, w, contentHeight);
 
             // The content is laid out in the content container's local coordinates, so its origin
             // is 0,0 and not headerHeight.
