@@ -25,7 +25,8 @@ namespace Infragistics
 				this._stackedColumn = (Infragistics.Reveal.Controls.Charts.StackedColumnSeries) stackedColumnSeries;
 				return;
 			}
-			this.SetupNativeElement(null);
+			this._stackedColumn = new Infragistics.Reveal.Controls.Charts.StackedColumnSeries();
+			this.SetupNativeElement(this._stackedColumn);
 		}
 
 		public object GetNativeElement()
