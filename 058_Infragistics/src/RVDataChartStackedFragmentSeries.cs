@@ -25,7 +25,8 @@ namespace Infragistics
 				this._stackedFragment = (Infragistics.Reveal.Controls.Charts.StackedFragmentSeries) stackedFragmentSeries;
 				return;
 			}
-			this.SetupNativeElement(null);
+			this._stackedFragment = new Infragistics.Reveal.Controls.Charts.StackedFragmentSeries();
+			this.SetupNativeElement(this._stackedFragment);
 		}
 
 		public object GetNativeElement()
