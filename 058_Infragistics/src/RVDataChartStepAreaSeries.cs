@@ -27,7 +27,8 @@ namespace Infragistics
 				this._stepArea = (Infragistics.Reveal.Controls.Charts.StepAreaSeries) stepAreaSeries;
 				return;
 			}
-			this.SetupNativeElement(null);
+			this._stepArea = new Infragistics.Reveal.Controls.Charts.StepAreaSeries();
+			this.SetupNativeElement(this._stepArea);
 		}
 
 		public object GetNativeElement()
