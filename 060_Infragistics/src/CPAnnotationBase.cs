@@ -126,11 +126,11 @@ namespace Infragistics
 
         }
 
-        public virtual void Draw(System.CanvasContext canvas, double w, double h, object info)
+        public virtual void Draw(CanvasContext canvas, double w, double h, object info)
         {
         }
 
-        public virtual void ExportAnnotationToCanvas(System.CanvasContext canvas, double w, double h, object info)
+        public virtual void ExportAnnotationToCanvas(CanvasContext canvas, double w, double h, object info)
 
         {
 
