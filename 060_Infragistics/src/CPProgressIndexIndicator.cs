@@ -78,7 +78,7 @@ namespace Infragistics
         /// <param name="w"></param>
         /// <param name="h"></param>
         /// <param name="info"></param>
-        public override void Draw(Infragistics.System.CanvasContext canvas, double w, double h, object info)
+        public override void Draw(CanvasContext canvas, double w, double h, object info)
         {
             base.Draw(canvas, w, h, info);
 
