@@ -594,9 +594,10 @@ namespace Infragistics {
             }
 
             // only register as txt editor if enabled (readonly is displayed as disabled)
-            if (!GetIsReadOnly()) {
-                CPKeyboardEventManager.Manager(ContextId).GetCurrentFocusManager().SetCurrentActiveElement(this, false);
-                _focusTextboxRegId = CPKeyboardEventManager.Manager(ContextId).GetCurrentFocusManager().RegisterFocusedTextbox(this);
+            var focusManager = CPKeyboardEventManager.Manager(ContextId).GetCurrentFocusManager();
+            if (!GetIsReadOnly() && focusManager != null) {
+                focusManager.SetCurrentActiveElement(this, false);
+                _focusTextboxRegId = focusManager.RegisterFocusedTextbox(this);
             }
         }
 
