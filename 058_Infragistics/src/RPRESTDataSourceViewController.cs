@@ -365,12 +365,11 @@ namespace Infragistics
 		protected override void DoneButtonPressed ()
 		{
 
-			// An empty result type or "auto detect" removes the property only when it already
-			// exists. When it is absent, the else branch writes the auto-detect text or null as
-			// the value.
-			if ((_resultType == null || _resultType.Equals (NativeEMLocalizeUtil.Localize (EMLocalizationKeys.AutoDetect))) && _dataSource.Properties.ContainsKey (EngineConstants.ResultTypePropertyName))
-				_dataSource.Properties.RemoveKey (EngineConstants.ResultTypePropertyName);
-			else
+			// An empty result type or "auto detect" removes the property, if it exists.
+			if (_resultType == null || _resultType.Equals (NativeEMLocalizeUtil.Localize (EMLocalizationKeys.AutoDetect))) {
+				if (_dataSource.Properties.ContainsKey (EngineConstants.ResultTypePropertyName))
+					_dataSource.Properties.RemoveKey (EngineConstants.ResultTypePropertyName);
+			} else
 				_dataSource.Properties.SetObjectValue (EngineConstants.ResultTypePropertyName, _resultType);
 
 
