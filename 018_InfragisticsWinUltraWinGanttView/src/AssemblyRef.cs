@@ -14,18 +14,18 @@ namespace Infragistics.Win.UltraWinGanttView
 		/// .resources name, or string lookups at run time find nothing.
 		/// </summary>
 		public const string BaseResourceName = "Infragistics.Win.UltraWinGanttView.strings";
-		internal const string AssemblyPrefix = "Fensarix";
+		internal const string AssemblyPrefix = "Infragistics4";
 
 		
 		/// <summary>
 		/// Full strong name, so the design-time assembly resolves only when version, culture and
 		/// public key token all match exactly.
 		/// </summary>
-		public const string Design = "Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb";
+		public const string Design = "Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb";
 
-		internal const string BinderAssemblyName = "Fensarix.Win.UltraWinGanttView.v23.2";
-		internal const string AssemblyName = "Fensarix.Win.UltraWinGanttView.v23.2";
-		internal const string AssemblyProduct = "Fensarix.Win.UltraWinGanttView";
+		internal const string BinderAssemblyName = "Infragistics4.Win.UltraWinGanttView.v23.2";
+		internal const string AssemblyName = "Infragistics4.Win.UltraWinGanttView.v23.2";
+		internal const string AssemblyProduct = "Infragistics4.Win.UltraWinGanttView";
 		internal const string AssemblyDescriptionBase = "Infragistics UltraGanttView Control class library";
 		
 		internal const string Configuration = "Release";

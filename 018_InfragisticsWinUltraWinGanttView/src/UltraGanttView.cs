@@ -31,7 +31,7 @@ namespace Infragistics.Win.UltraWinGanttView
     /// <summary>
     /// Displays a Gantt chart representing project tasks and resources.
     /// </summary>
-    [Designer("Infragistics.Win.Design.GanttView.UltraGanttViewDesigner, Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb")]
+    [Designer("Infragistics.Win.Design.GanttView.UltraGanttViewDesigner, Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb")]
     [LicenseProvider(typeof(UltraLicenseProvider))]
     [UltraLicense("UltraGanttView")]
     [LocalizedDescription("UltraGanttView_Description")]

@@ -28,7 +28,7 @@ namespace Infragistics.Win.UltraWinGanttView
 	[ToolboxBitmap( typeof( UltraGanttView ), "ToolboxBitmaps.CLR2.UltraGanttViewPrintDocument.png" )]
 	[LicenseProvider( typeof( UltraLicenseProvider ) )]
 	[UltraLicense( "UltraGanttViewPrintDocument" )]
-	[Designer( "Infragistics.Win.UltraWinGanttView.UltraGanttViewPrintDocumentDesigner, Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb" )]
+	[Designer( "Infragistics.Win.UltraWinGanttView.UltraGanttViewPrintDocumentDesigner, Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb" )]
 	[LocalizedDescription("LD_UltraGanttViewPrintDocument")]
 	public class UltraGanttViewPrintDocument
 		: UltraPrintDocument, IUltraLicensedComponent, IUltraSchedulePrintDocument

@@ -2,7 +2,7 @@ using System.Security.Permissions;
 
 /// <summary>
 /// All members are constants, copied into code that uses them at compile time. AssemblyName is
-/// built from AssemblyProduct, giving "Fensarix.Win.UltraWinCalcManager.v23.2.FormulaBuilder".
+/// built from AssemblyProduct, giving "Infragistics4.Win.UltraWinCalcManager.v23.2.FormulaBuilder".
 /// </summary>
 internal class AssemblyRef
 {
@@ -10,13 +10,13 @@ internal class AssemblyRef
     public const string BaseResourceName = "Infragistics.Win.UltraWinCalcManager.FormulaBuilder.strings";
 
     // AssemblyPrefix
-    private const string AssemblyPrefix = "Fensarix";
+    private const string AssemblyPrefix = "Infragistics4";
 
     // AssemblyName
     internal const string AssemblyName = AssemblyProduct + ".v23.2" + ".FormulaBuilder";
 
     // AssemblyProduct
-    internal const string AssemblyProduct = "Fensarix.Win" + ".UltraWinCalcManager";
+    internal const string AssemblyProduct = "Infragistics4.Win" + ".UltraWinCalcManager";
 
     // AssemblyDescriptionBase
     internal const string AssemblyDescriptionBase = "Infragistics UltraCalcManager component designer library";

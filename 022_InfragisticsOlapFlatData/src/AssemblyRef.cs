@@ -10,9 +10,9 @@ class AssemblyRef
 	public const string BaseResourceName								= "Infragistics.Olap.Core.strings";
 
 	#region AssemblyXXX Constants
-	internal const string AssemblyPrefix								= "Fensarix";
-	internal const string AssemblyName									= "Fensarix.Olap.DataSource.Flat.v23.2";
-	internal const string AssemblyProduct								= "Fensarix.Olap.DataSource.Flat";
+	internal const string AssemblyPrefix								= "Infragistics4";
+	internal const string AssemblyName									= "Infragistics4.Olap.DataSource.Flat.v23.2";
+	internal const string AssemblyProduct								= "Infragistics4.Olap.DataSource.Flat";
 	internal const string AssemblyDescriptionBase						= "Infragistics OLAP DataSource.Flat class library";
 	internal const string Configuration									= "Release";
 	/// <summary>

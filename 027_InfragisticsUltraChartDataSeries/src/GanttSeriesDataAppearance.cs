@@ -19,7 +19,7 @@ namespace Infragistics.UltraChart.Data.Series
 		/// <summary>
 		/// Binds the start time values for the data points to this column.
 		/// </summary>
-		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesDateTimeDataColumnEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
+		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesDateTimeDataColumnEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
 		#endregion
 		public string StartTimeColumn
 		{
@@ -44,7 +44,7 @@ namespace Infragistics.UltraChart.Data.Series
 		/// <summary>
 		/// Binds the end time values for the data points to this column.
 		/// </summary>
-		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesDateTimeDataColumnEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
+		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesDateTimeDataColumnEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
 		#endregion
 		public string EndTimeColumn
 		{
@@ -69,7 +69,7 @@ namespace Infragistics.UltraChart.Data.Series
 		/// <summary>
 		/// Binds the time entry IDs for the data points to this column.
 		/// </summary>
-		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesInt32DataColumnEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
+		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesInt32DataColumnEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
 		#endregion
 		public string TimeEntryIDColumn
 		{
@@ -94,7 +94,7 @@ namespace Infragistics.UltraChart.Data.Series
 		/// <summary>
 		/// Binds the linked time entry IDs for the data points to this column.
 		/// </summary>
-		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesInt32DataColumnEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
+		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesInt32DataColumnEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
 		#endregion
 		public string LinkToIDColumn
 		{
@@ -119,7 +119,7 @@ namespace Infragistics.UltraChart.Data.Series
 		/// <summary>
 		/// Binds the percent complete values for the data points to this column.
 		/// </summary>
-		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesNumericDataColumnEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
+		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesNumericDataColumnEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
 		#endregion
 		public string PercentCompleteColumn
 		{
@@ -144,7 +144,7 @@ namespace Infragistics.UltraChart.Data.Series
 		/// <summary>
 		/// Binds the owner values for the data points to this column.
 		/// </summary>
-		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesStringDataColumnEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
+		[System.ComponentModel.Editor("Infragistics.UltraChart.Resources.Editor.SeriesStringDataColumnEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
 		#endregion
 		public string OwnerColumn
 		{

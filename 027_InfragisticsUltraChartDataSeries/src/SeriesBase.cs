@@ -21,7 +21,7 @@ namespace Infragistics.UltraChart.Data.Series
 	/// <summary>
 	/// Abstract ISeries implementation.
 	/// </summary>
-	[Editor("Infragistics.UltraChart.Resources.Editor.DataPointCollectionEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
+	[Editor("Infragistics.UltraChart.Resources.Editor.DataPointCollectionEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(System.Drawing.Design.UITypeEditor))]
 	[TypeConverterAttribute(typeof(Infragistics.UltraChart.Resources.Editor.ChartCollectionObjectConverter))]
 	public abstract class SeriesBase : ISeries, ICloneable, IProvideChartComponent
 	{				
@@ -272,7 +272,7 @@ namespace Infragistics.UltraChart.Data.Series
 		[DesignerSerializationVisibility(DesignerSerializationVisibility.Content)]
 		[PersistenceMode(PersistenceMode.InnerProperty)]
 		[LocalizedDescription("SR_20053_32")]
-		[Editor("Infragistics.UltraChart.Resources.Editor.PaintElementCollectionEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(UITypeEditor))]
+		[Editor("Infragistics.UltraChart.Resources.Editor.PaintElementCollectionEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(UITypeEditor))]
 		public virtual PaintElementCollection PEs 
 		{
 			get 

@@ -39,7 +39,7 @@ namespace Infragistics.UltraChart.Data.Series
 		/// A list of all columns bound to a Data Series - appears in property grid in design time and can be accessed in code. If ValueXColumn is converted
 		/// to string, this list appears. The user can select name of the column he wants to use as value from this list. <br />
 		/// </remarks>
-		[Editor("Infragistics.UltraChart.Resources.Editor.SeriesNumericDataColumnEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", 
+		[Editor("Infragistics.UltraChart.Resources.Editor.SeriesNumericDataColumnEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", 
 			typeof(System.Drawing.Design.UITypeEditor))]
 		public string ValueXColumn
 		{
@@ -63,7 +63,7 @@ namespace Infragistics.UltraChart.Data.Series
 		/// Specifies the name of the column, bound to Data Series, to be used as value for axis Y.
 		/// </summary>
 		/// <remarks>This property is used to specify a data column, which will supply the value for the Y coordinate.</remarks>
-		[Editor("Infragistics.UltraChart.Resources.Editor.SeriesNumericDataColumnEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", 
+		[Editor("Infragistics.UltraChart.Resources.Editor.SeriesNumericDataColumnEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", 
 			typeof(System.Drawing.Design.UITypeEditor))]
 		public string ValueYColumn
 		{
@@ -85,7 +85,7 @@ namespace Infragistics.UltraChart.Data.Series
 		/// Specifies the name of the column, bound to Data Series, to be used as value for axis Z.
 		/// </summary>
 		/// <remarks>This property is used to specify a data column, which will supply the value for the Z coordinate.</remarks>
-		[Editor("Infragistics.UltraChart.Resources.Editor.SeriesNumericDataColumnEditor, Fensarix.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", 
+		[Editor("Infragistics.UltraChart.Resources.Editor.SeriesNumericDataColumnEditor, Infragistics4.Win.UltraChart.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", 
 			typeof(System.Drawing.Design.UITypeEditor))]
 		public string ValueZColumn
 		{

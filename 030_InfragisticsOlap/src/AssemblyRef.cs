@@ -13,17 +13,17 @@ namespace Infragistics.Olap
         /// <summary>
         /// The prefix of this dll.
         /// </summary>
-        internal const string AssemblyPrefix = "Fensarix";
+        internal const string AssemblyPrefix = "Infragistics4";
 
         /// <summary>
         /// The name of this assembly.
         /// </summary>
-        internal const string AssemblyName = "Fensarix.Olap.Core.v23.2";
+        internal const string AssemblyName = "Infragistics4.Olap.Core.v23.2";
 
         /// <summary>
         /// The product of this assembly used in VS splash.
         /// </summary>
-        internal const string AssemblyProduct = "Fensarix.Olap.Core";
+        internal const string AssemblyProduct = "Infragistics4.Olap.Core";
 
         /// <summary>
         /// The description of the assembly without the license check.

@@ -6,12 +6,12 @@ using System;
 /// </summary>
 internal class AssemblyRef
 {
-	internal const string AssemblyName = "Fensarix.Win.UltraWinPivotGrid.v23.2";
+	internal const string AssemblyName = "Infragistics4.Win.UltraWinPivotGrid.v23.2";
 
-	internal const string BinderAssemblyName = "Fensarix.Win.UltraWinPivotGrid.v23.2";
+	internal const string BinderAssemblyName = "Infragistics4.Win.UltraWinPivotGrid.v23.2";
 
-	internal const string AssemblyPrefix = "Fensarix";
-	internal const string AssemblyProduct = "Fensarix.Win.UltraWinPivotGrid";
+	internal const string AssemblyPrefix = "Infragistics4";
+	internal const string AssemblyProduct = "Infragistics4.Win.UltraWinPivotGrid";
 	internal const string AssemblyDescriptionBase = "Infragistics UltraPivotGrid Control class library";
 	internal const string Configuration = "Release";
 
@@ -21,6 +21,6 @@ internal class AssemblyRef
 	/// Fully qualified name of the design-time assembly, resolved by name at design time; the
 	/// version and token must match the deployed assembly exactly.
 	/// </summary>
-	public const string Design = "Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb";
+	public const string Design = "Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb";
 	public const string BaseResourceName = "Infragistics.Win.UltraWinPivotGrid.strings";
 }

@@ -2540,7 +2540,7 @@ namespace Infragistics.Win.UltraWinPivotGrid
         /// <summary>
 		/// Gets or sets a OlapDataSource controlling data contained in UltraPivotGrid.
 		/// </summary>
-        [Editor("Infragistics.Win.Design.WinPivotGrid.OlapDataSourceEditor, Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb",
+        [Editor("Infragistics.Win.Design.WinPivotGrid.OlapDataSourceEditor, Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb",
                 typeof(System.Drawing.Design.UITypeEditor))]
 		[TypeConverter(typeof(OlapDataSourceTypeConverter))]
 		[DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)]

@@ -74,7 +74,7 @@ namespace Infragistics.Win.DataVisualization
         /// objects and then set this property to use the specific axis you created 
         /// to display the series.</remarks>
         [TypeConverter(typeof(AxisConverter))]
-        [Editor("Infragistics.Win.DataVisualization.Design.AxisEditor, Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(UITypeEditor))]
+        [Editor("Infragistics.Win.DataVisualization.Design.AxisEditor, Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(UITypeEditor))]
         [LocalizedCategory("LC_Behavior")]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [LocalizedDescription("LD_FinancialSeries_P_XAxis")]
@@ -138,7 +138,7 @@ namespace Infragistics.Win.DataVisualization
         /// objects and then set this property to use the specific axis you created 
         /// to display the series.</remarks>
         [TypeConverter(typeof(AxisConverter))]
-        [Editor("Infragistics.Win.DataVisualization.Design.AxisEditor, Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(UITypeEditor))]
+        [Editor("Infragistics.Win.DataVisualization.Design.AxisEditor, Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(UITypeEditor))]
         [LocalizedCategory("LC_Behavior")]
         [DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
         [LocalizedDescription("LD_FinancialSeries_P_YAxis")]

@@ -15,7 +15,7 @@ namespace Infragistics.Win.DataVisualization
 
 	[LocalizedDescription("UltraDataLegend_Description")]
     [ToolboxBitmap(typeof(UltraDataLegend), "ToolboxBitmaps.CLR4.UltraLegend.png")]
-    [Designer("Infragistics.Win.DataVisualization.DataChart.Design.UltraDataLegendDesigner, Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(IDesigner))]
+    [Designer("Infragistics.Win.DataVisualization.DataChart.Design.UltraDataLegendDesigner, Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(IDesigner))]
     [DefaultProperty("Target")]
     [System.ComponentModel.ToolboxItem(true)]
 

@@ -13,7 +13,7 @@ namespace Infragistics.Win.DataVisualization
 	/// This is a pie chart that can be configured with settings for transition effects, its axes’ range values, the representation and appearance of its visual elements, and settings related to its underlying data source.
 	/// </summary>
     [ToolboxBitmap(typeof(UltraPieChart), "ToolboxBitmaps.CLR4.UltraPieChart.png")]
-    [Designer("Infragistics.Win.DataVisualization.Design.DVBaseControlDesigner, Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb")]
+    [Designer("Infragistics.Win.DataVisualization.Design.DVBaseControlDesigner, Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb")]
     [ToolboxItem(true)]
     [DefaultProperty("DataSource")]
     [DefaultEvent("SliceClick")]

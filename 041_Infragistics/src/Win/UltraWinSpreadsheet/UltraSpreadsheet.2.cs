@@ -22,7 +22,7 @@ namespace Infragistics.Win.UltraWinSpreadsheet {
     [Infragistics.Win.DataVisualization.UltraLicense("UltraSpreadsheet")]
     [LocalSR.LocalizedDescription("LD_UltraSpreadsheet_Description")]
     [ToolboxBitmap(typeof(UltraSpreadsheet), "ToolboxBitmaps.CLR2.UltraSpreadsheet.png")]
-    [Designer("Infragistics.Win.Design.Spreadsheet.UltraSpreadsheetDesigner, Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(IDesigner))]
+    [Designer("Infragistics.Win.Design.Spreadsheet.UltraSpreadsheetDesigner, Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(IDesigner))]
     public partial class UltraSpreadsheet : UltraControlBase, IWidgetExternalObject, Infragistics.Win.DataVisualization.IUltraLicensedComponent, IGestureConsumer, ISpreadsheetView, ISupportInitialize, IImageListProvider, IIMEHostControl
     {
         #region Base Class Overrides

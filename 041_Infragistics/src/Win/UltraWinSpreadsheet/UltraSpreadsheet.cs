@@ -24,7 +24,7 @@ namespace Infragistics.Win.UltraWinSpreadsheet
     [UltraLicense("UltraSpreadsheet")]
     [LocalSR.LocalizedDescription("LD_UltraSpreadsheet_Description")]
     [ToolboxBitmap(typeof(Infragistics.Win.UltraWinSpreadsheet.UltraSpreadsheet), "ToolboxBitmaps.CLR2.UltraSpreadsheet.png")]
-    [Designer("Infragistics.Win.Design.Spreadsheet.UltraSpreadsheetDesigner, Fensarix.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(IDesigner))]
+    [Designer("Infragistics.Win.Design.Spreadsheet.UltraSpreadsheetDesigner, Infragistics4.Win.v23.2.Design, Version=23.2.20232.131, Culture=neutral, PublicKeyToken=7dd5c3163f2cd0cb", typeof(IDesigner))]
     public partial class UltraSpreadsheet : UltraControlBase, Infragistics.Portable.Runtime.IWidgetExternalObject, Infragistics.Win.DataVisualization.IUltraLicensedComponent, Infragistics.Win.Touch.IGestureConsumer, Infragistics.Controls.Grids.Core.ISpreadsheetView, ISupportInitialize, IImageListProvider, IIMEHostControl
     {
         #region Member Variables
