@@ -3,7 +3,7 @@
 /// </summary>
 internal class AssemblyRef
 {
-    internal const string AssemblyName = "LordeDex.Controls.Charts.XamSurfaceChart3D.v23.2";
+    internal const string AssemblyName = "InfragisticsWPF4.Controls.Charts.XamSurfaceChart3D.v23.2";
     internal const string AssemblyProduct = "Infragistics Ultimate";
     internal const string AssemblyDescriptionBase = "DataChart Component for WPF";
 }

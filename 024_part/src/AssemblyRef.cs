@@ -4,7 +4,7 @@
 /// </summary>
 internal class AssemblyRef 
 {
-    internal const string AssemblyName = "LordeDex.Controls.Charts.XamFinancialChart.v23.2";
+    internal const string AssemblyName = "InfragisticsWPF4.Controls.Charts.XamFinancialChart.v23.2";
     internal const string AssemblyProduct = "Infragistics Ultimate";
     internal const string AssemblyDescriptionBase = "FinancialChart Component for WPF";
     /// <summary>

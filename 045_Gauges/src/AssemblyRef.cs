@@ -1,6 +1,6 @@
 internal class AssemblyRef
 {
-	internal const string AssemblyName = "LordeDex.Controls.Gauges.v23.2";
+	internal const string AssemblyName = "InfragisticsWPF4.Controls.Gauges.v23.2";
 	internal const string AssemblyProduct = "Infragistics Ultimate";
 	internal const string AssemblyDescriptionBase = "Gauge Components for WPF";
 	/// <summary>
