@@ -158,7 +158,7 @@ namespace SqlServer.Tests
         [Fact]
         public void InventoryValuationQuerySumsQuantitiesAndCosts()
         {
-            var sql = CData("001_WelvoVex/src/FInventoryBackdated.4.vb").First(q => q.Contains("'All Whse' AS Whs") && !q.Contains("SiteId"));
+            var sql = CData("001_WelvoVex/src/FInventoryBackdated.ValuationWorker.vb").First(q => q.Contains("'All Whse' AS Whs") && !q.Contains("SiteId"));
             using (var c = Open("VALUATION"))
             {
                 Exec(c, @"INSERT INTO PART (ID, DESCRIPTION, STOCK_UM) VALUES ('A', 'Gear', 'EA'), ('B', 'Shaft', 'EA');
