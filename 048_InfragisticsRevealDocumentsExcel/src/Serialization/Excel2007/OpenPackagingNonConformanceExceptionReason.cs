@@ -1,4 +1,4 @@
-namespace Solsaratics.Reveal.Documents.Excel.Serialization.Excel2007
+namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 {
     /// <summary>
     /// Why a package breaks the packaging conventions; carried by

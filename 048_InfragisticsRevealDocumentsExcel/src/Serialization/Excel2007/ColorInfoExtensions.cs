@@ -1,10 +1,10 @@
 using System.Windows.Media;
-using Solsaratics.Reveal.Documents.OfficeOpenXml.Core;
-using Solsaratics.Reveal.Documents.OfficeOpenXml.Core.PartManagers;
-using Solsaratics.Reveal.Documents.OfficeOpenXml.Excel.NamespaceDefinitions;
+using Infragistics.Reveal.Documents.OfficeOpenXml.Core;
+using Infragistics.Reveal.Documents.OfficeOpenXml.Core.PartManagers;
+using Infragistics.Reveal.Documents.OfficeOpenXml.Excel.NamespaceDefinitions;
 using System.Text;
 
-namespace Solsaratics.Reveal.Documents.Excel.Serialization.Excel2007
+namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 {
     internal static class ColorInfoExtensions
     {

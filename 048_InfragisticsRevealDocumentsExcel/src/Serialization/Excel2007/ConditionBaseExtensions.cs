@@ -1,6 +1,6 @@
-using Solsaratics.Reveal.Documents.Excel.ConditionalFormatting;
+using Infragistics.Reveal.Documents.Excel.ConditionalFormatting;
 
-namespace Solsaratics.Reveal.Documents.Excel.Serialization.Excel2007
+namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 {
     internal static class ConditionBaseExtensions
     {

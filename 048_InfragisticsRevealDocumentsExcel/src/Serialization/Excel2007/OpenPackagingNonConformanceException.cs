@@ -1,7 +1,7 @@
 using System;
-using Solsaratics.Reveal.Documents.Core.Packaging;
+using Infragistics.Reveal.Documents.Core.Packaging;
 
-namespace Solsaratics.Reveal.Documents.Excel.Serialization.Excel2007
+namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 {
     /// <summary>
     /// Raised for a package that breaks the packaging conventions. Reason says which convention,
