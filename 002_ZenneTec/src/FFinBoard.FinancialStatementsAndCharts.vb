@@ -259,7 +259,7 @@ Partial Public Class FFinBoard
                 ' The active tab must hold a UC_CustomTree named "oUC_Tree1". If it does not,
                 ' TryCast gives Nothing, reading CUSTOM_TREE throws, and the Catch below shows the
                 ' message.
-                Dim oTREE As MyTree = CType(TryCast(Me.TAB_CONTROL.ActiveTab.TabPage.Controls("oUC_Tree1"), UC_CustomTree).CUSTOM_TREE, MyTree)
+                Dim oTREE As MyTree = TryCast(Me.TAB_CONTROL.ActiveTab.TabPage.Controls("oUC_Tree1"), UC_CustomTree).CUSTOM_TREE
 
                 PRINT_TREE(oTREE)
             End If

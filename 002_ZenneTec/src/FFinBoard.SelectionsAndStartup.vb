@@ -204,7 +204,7 @@ Partial Public Class FFinBoard
         Try
             Dim CurrentAbsoluteTree As UC_CustomTree = TryCast(TAB_CONTROL.ActiveTab.TabPage.Controls("oUC_Tree1"), UC_CustomTree)
 
-            If CType(CurrentAbsoluteTree.CUSTOM_TREE, MyTree).TreeType = MyTree.TreeTypeEnum.TrialBalanceTree Then
+            If CurrentAbsoluteTree.CUSTOM_TREE.TreeType = MyTree.TreeTypeEnum.TrialBalanceTree Then
                 CHK_SHOW_BUDGET.Enabled = False
                 CMBO_BUDGET.Enabled = False
             Else

@@ -98,7 +98,7 @@ Partial Public Class FReportBuilder
 
             Dim oPoint As New System.Drawing.Point(e.X, e.Y)
 
-            Dim oElement As UIElement = DirectCast(oTree.UIElement, UIElement).ElementFromPoint(oPoint)
+            Dim oElement As UIElement = oTree.UIElement.ElementFromPoint(oPoint)
             If oElement IsNot Nothing Then
 
                 Dim oTreeNodeCell As UltraTreeNodeCell = TryCast(oElement.GetContext(GetType(UltraTreeNodeCell)), UltraTreeNodeCell)
@@ -128,7 +128,7 @@ Partial Public Class FReportBuilder
             Dim oPoint As New System.Drawing.Point(e.X, e.Y)
 
 
-            Dim oElement As UIElement = DirectCast(oTree.UIElement, UIElement).ElementFromPoint(oPoint)
+            Dim oElement As UIElement = oTree.UIElement.ElementFromPoint(oPoint)
             If oElement IsNot Nothing Then
 
                 Dim oTreeNodeCell As UltraTreeNodeCell = TryCast(oElement.GetContext(GetType(UltraTreeNodeCell)), UltraTreeNodeCell)
@@ -377,7 +377,7 @@ Partial Public Class FReportBuilder
         Try
             ' A tab key not listed here leaves the toolbar as it was. Refresh stays visible on
             ' both tabs.
-            Dim SelectedTab As String = CStr(UltraTabControl1.SelectedTab.Key.ToString)
+            Dim SelectedTab As String = UltraTabControl1.SelectedTab.Key
             Select Case SelectedTab
                 Case "TAB_REPORT_BUILDER"
                     ultraToolbarsManager1.Tools("Not used in Reports").SharedProps.Visible = False

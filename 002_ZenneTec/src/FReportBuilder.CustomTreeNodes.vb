@@ -57,17 +57,17 @@ Partial Public Class FReportBuilder
         Try
             ' A new tree is only started when the custom tree is empty, so the Clear below never
             ' discards work.
-            If CType(TREE_CUSTOM, MyTree).Nodes.Count > 0 Then
+            If TREE_CUSTOM.Nodes.Count > 0 Then
                 MsgBox("Please save your current work and/or clear the tree.", MsgBoxStyle.Exclamation, "TORSATRA365")
                 Exit Sub
             End If
 
-            CType(TREE_CUSTOM, MyTree).Nodes.Clear()
-            CType(TREE_CUSTOM, MyTree).TreeType = oTREE_TYPE
+            TREE_CUSTOM.Nodes.Clear()
+            TREE_CUSTOM.TreeType = oTREE_TYPE
 
             Dim oNEW_NODE As New MyTreeNode
             With oNEW_NODE
-                CType(TREE_CUSTOM, MyTree).Nodes.Add(oNEW_NODE)
+                TREE_CUSTOM.Nodes.Add(oNEW_NODE)
 
                 Select Case oTREE_TYPE
                     Case MyTree.TreeTypeEnum.IncomeStatementTree
@@ -102,7 +102,7 @@ Partial Public Class FReportBuilder
         Try
             If TREE_COA.SelectedNodes.Count = 0 Then Exit Sub
 
-            If CType(TREE_CUSTOM, MyTree).ActiveNode Is Nothing Then
+            If TREE_CUSTOM.ActiveNode Is Nothing Then
                 MsgBox(
                     "Please select a node in the Account tree on the right where you want to add the selected accounts.",
                     MsgBoxStyle.Information, "TORSATRA365")
@@ -111,7 +111,7 @@ Partial Public Class FReportBuilder
                 ' An account group root accepts accounts only while an account group tree is being
                 ' edited. Account nodes (E, R, A, Q, L) never take children. Custom groups and
                 ' report roots fall through and accept the accounts.
-                Select Case TryCast(CType(TREE_CUSTOM, MyTree).ActiveNode, MyTreeNode).NodeType
+                Select Case TryCast(TREE_CUSTOM.ActiveNode, MyTreeNode).NodeType
                     Case MyTreeNode.NodeTypeEnum.RootAccountGroup
                         If TREE_CUSTOM.TreeType <> MyTree.TreeTypeEnum.AccountGroupTree Then
                             MsgBox(
@@ -131,7 +131,7 @@ Partial Public Class FReportBuilder
 
             '' verify that the account is compatible with the report type. For example, a balance sheet can not have other than types A,Q or L
             For Each odNode As MyTreeNode In TREE_COA.SelectedNodes
-                If CType(TREE_CUSTOM, MyTree).TreeType = MyTree.TreeTypeEnum.IncomeStatementTree AndAlso
+                If TREE_CUSTOM.TreeType = MyTree.TreeTypeEnum.IncomeStatementTree AndAlso
                    Not (odNode.NodeType = MyTreeNode.NodeTypeEnum.E Or odNode.NodeType = MyTreeNode.NodeTypeEnum.R) _
                 Then
                     MsgBox(
@@ -141,7 +141,7 @@ Partial Public Class FReportBuilder
                     Exit Sub
                 End If
 
-                If CType(TREE_CUSTOM, MyTree).TreeType = MyTree.TreeTypeEnum.BalanceSheetTree AndAlso
+                If TREE_CUSTOM.TreeType = MyTree.TreeTypeEnum.BalanceSheetTree AndAlso
                     (odNode.NodeType = MyTreeNode.NodeTypeEnum.E Or odNode.NodeType = MyTreeNode.NodeTypeEnum.R) _
                 Then
                     MsgBox(
@@ -163,7 +163,7 @@ Partial Public Class FReportBuilder
                     ' The copy keeps the chart-of-accounts key, so adding an account that is
                     ' already in the report throws "Key already exists". Nodes copied before the
                     ' duplicate stay in the tree.
-                    CType(TREE_CUSTOM, MyTree).ActiveNode.Nodes.Add(oNEW_NODE)
+                    TREE_CUSTOM.ActiveNode.Nodes.Add(oNEW_NODE)
                     .Cells("oTEXT").Value = oNODE.Cells("oTEXT").Value
                     .NodeType = oNODE.NodeType
                     ' E and L accounts subtract, while R, A and Q add. Any other type keeps the
@@ -181,7 +181,7 @@ Partial Public Class FReportBuilder
                             .NodeSign = MyTreeNode.NodeSignEnum.Subtract
                     End Select
                     oFinBoardHelper.AddInfoToNode(oNEW_NODE)
-                    CType(TREE_CUSTOM, MyTree).ActiveNode.Expanded = True
+                    TREE_CUSTOM.ActiveNode.Expanded = True
                 End With
             Next
 
@@ -203,9 +203,9 @@ Partial Public Class FReportBuilder
     Private Sub FLAG_ACCOUNT_AS_BASE_VERT_ANALYSIS()
         Try
             ' Exactly one node must be selected; with none selected, nothing changes.
-            If CType(TREE_CUSTOM, MyTree).SelectedNodes.Count = 0 Then Exit Sub
+            If TREE_CUSTOM.SelectedNodes.Count = 0 Then Exit Sub
 
-            If CType(TREE_CUSTOM, MyTree).SelectedNodes.Count > 1 Then
+            If TREE_CUSTOM.SelectedNodes.Count > 1 Then
                 MsgBox("Please select only 1 account and try again.",
                        MsgBoxStyle.Information, "TORSATRA")
                 Exit Sub
@@ -213,15 +213,15 @@ Partial Public Class FReportBuilder
 
             ' The base account is stored both in the form fields and in the tree's report object.
             ' The save copies it from the tree's report object.
-            oBaseAccId = CType(TREE_CUSTOM, MyTree).SelectedNodes(0).Key
-            oBaseAccDesc = CStr(CType(TREE_CUSTOM, MyTree).SelectedNodes(0).Cells("oTEXT").Value)
+            oBaseAccId = TREE_CUSTOM.SelectedNodes(0).Key
+            oBaseAccDesc = CStr(TREE_CUSTOM.SelectedNodes(0).Cells("oTEXT").Value)
 
 
-            CType(TREE_CUSTOM, MyTree).oTorsatraFinancialReport.VerticalAnalysisBaseAccId =
-                    CType(TREE_CUSTOM, MyTree).SelectedNodes(0).Key
+            TREE_CUSTOM.oTorsatraFinancialReport.VerticalAnalysisBaseAccId =
+                    TREE_CUSTOM.SelectedNodes(0).Key
 
-            CType(TREE_CUSTOM, MyTree).oTorsatraFinancialReport.VerticalAnalysisBaseAccDesc =
-                CStr(CType(TREE_CUSTOM, MyTree).SelectedNodes(0).Cells("oTEXT").Value)
+            TREE_CUSTOM.oTorsatraFinancialReport.VerticalAnalysisBaseAccDesc =
+                CStr(TREE_CUSTOM.SelectedNodes(0).Cells("oTEXT").Value)
 
             TB_BASE_ACC.Text = oBaseAccDesc
 
@@ -239,7 +239,7 @@ Partial Public Class FReportBuilder
     Private Sub REMOVE_NODE_FROM_CUSTOM_TREE()
         Try
             Dim oNODES_TO_DELETE As New List(Of MyTreeNode)
-            For Each oNODE As MyTreeNode In CType(TREE_CUSTOM, MyTree).SelectedNodes
+            For Each oNODE As MyTreeNode In TREE_CUSTOM.SelectedNodes
                 oNODES_TO_DELETE.Add(oNODE)
             Next
 
@@ -257,19 +257,19 @@ Partial Public Class FReportBuilder
         Try
             Dim oCOLUMN As UltraTreeNodeColumn
 
-            oCOLUMN = CType(TREE_CUSTOM, MyTree).ActiveNode.DataColumnSetResolved.Columns("oTEXT")
-            CType(TREE_CUSTOM, MyTree).ActiveNode.BringCellIntoView(oCOLUMN)
-            CType(TREE_CUSTOM, MyTree).ActiveNode.ActivateCell(oCOLUMN)
+            oCOLUMN = TREE_CUSTOM.ActiveNode.DataColumnSetResolved.Columns("oTEXT")
+            TREE_CUSTOM.ActiveNode.BringCellIntoView(oCOLUMN)
+            TREE_CUSTOM.ActiveNode.ActivateCell(oCOLUMN)
             ' Cell edit is allowed on the node before BeginCellEdit, which would not start an edit
             ' otherwise.
-            CType(TREE_CUSTOM, MyTree).ActiveNode.AllowCellEdit = Infragistics.Win.UltraWinTree.AllowCellEdit.Full
-            CType(TREE_CUSTOM, MyTree).ActiveNode.BeginCellEdit(oCOLUMN)
+            TREE_CUSTOM.ActiveNode.AllowCellEdit = Infragistics.Win.UltraWinTree.AllowCellEdit.Full
+            TREE_CUSTOM.ActiveNode.BeginCellEdit(oCOLUMN)
 
-            CType(TREE_CUSTOM, MyTree).ActiveNode.Cells(oCOLUMN).Appearance.BackColor = Color.Purple
-            CType(TREE_CUSTOM, MyTree).ActiveNode.Cells(oCOLUMN).Appearance.ForeColor = Color.White
-            CType(TREE_CUSTOM, MyTree).ActiveNode.Cells(oCOLUMN).Appearance.FontData.Bold =
+            TREE_CUSTOM.ActiveNode.Cells(oCOLUMN).Appearance.BackColor = Color.Purple
+            TREE_CUSTOM.ActiveNode.Cells(oCOLUMN).Appearance.ForeColor = Color.White
+            TREE_CUSTOM.ActiveNode.Cells(oCOLUMN).Appearance.FontData.Bold =
                                                     DefaultableBoolean.True
-            CType(TREE_CUSTOM, MyTree).ActiveNode.Cells(oCOLUMN).Appearance.FontData.SizeInPoints = 14
+            TREE_CUSTOM.ActiveNode.Cells(oCOLUMN).Appearance.FontData.SizeInPoints = 14
 
         Catch ex As Exception
             MsgBox("Error while editing tree node" & vbNewLine & ex.Message,
@@ -281,8 +281,8 @@ Partial Public Class FReportBuilder
         Try
             ' Blank lines belong only to balance sheets and income statements, not to account
             ' group trees.
-            If CType(TREE_CUSTOM, MyTree).TreeType <> MyTree.TreeTypeEnum.BalanceSheetTree AndAlso _
-               CType(TREE_CUSTOM, MyTree).TreeType <> MyTree.TreeTypeEnum.IncomeStatementTree _
+            If TREE_CUSTOM.TreeType <> MyTree.TreeTypeEnum.BalanceSheetTree AndAlso _
+               TREE_CUSTOM.TreeType <> MyTree.TreeTypeEnum.IncomeStatementTree _
             Then
 
                 MsgBox("Empty lines can only be added within custom reports.",
@@ -290,7 +290,7 @@ Partial Public Class FReportBuilder
                 Exit Sub
             End If
 
-            If CType(TREE_CUSTOM, MyTree).ActiveNode Is Nothing Then
+            If TREE_CUSTOM.ActiveNode Is Nothing Then
                 MsgBox(
                     "Please select a node in the Account tree on the right where you want to add the selected accounts.",
                     MsgBoxStyle.Information, "TORSATRA365")
@@ -298,11 +298,11 @@ Partial Public Class FReportBuilder
             Else
 
                 ' The active node must be a custom group or a report root.
-                If TryCast(CType(TREE_CUSTOM, MyTree).ActiveNode, MyTreeNode).NodeType <> _
+                If TryCast(TREE_CUSTOM.ActiveNode, MyTreeNode).NodeType <> _
                         MyTreeNode.NodeTypeEnum.RootCustomGroup AndAlso _
-                   TryCast(CType(TREE_CUSTOM, MyTree).ActiveNode, MyTreeNode).NodeType <> _
+                   TryCast(TREE_CUSTOM.ActiveNode, MyTreeNode).NodeType <> _
                         MyTreeNode.NodeTypeEnum.RootBalanceSheet AndAlso _
-                   TryCast(CType(TREE_CUSTOM, MyTree).ActiveNode, MyTreeNode).NodeType <> _
+                   TryCast(TREE_CUSTOM.ActiveNode, MyTreeNode).NodeType <> _
                         MyTreeNode.NodeTypeEnum.RootIncomeStatement _
                    Then
                     MsgBox("Empty lines can only be added below a custom group.",
@@ -321,10 +321,10 @@ Partial Public Class FReportBuilder
 
                 ' The blank line goes in as a sibling of the active group, under that group's
                 ' parent. Only when the active node is the root does it go inside the active node.
-                If Not IsNothing(CType(TREE_CUSTOM, MyTree).ActiveNode.Parent) Then
-                    CType(TREE_CUSTOM, MyTree).ActiveNode.Parent.Nodes.Add(oNEW_NODE)
+                If Not IsNothing(TREE_CUSTOM.ActiveNode.Parent) Then
+                    TREE_CUSTOM.ActiveNode.Parent.Nodes.Add(oNEW_NODE)
                 Else
-                    CType(TREE_CUSTOM, MyTree).ActiveNode.Nodes.Add(oNEW_NODE)
+                    TREE_CUSTOM.ActiveNode.Nodes.Add(oNEW_NODE)
                 End If
 
                 .NodeType = MyTreeNode.NodeTypeEnum.Blank
@@ -340,10 +340,10 @@ Partial Public Class FReportBuilder
     ''' </summary>
     Private Sub MOVE_NODE_UP_OR_DOWN(oDIRECTION As String)
         Try
-            If CType(TREE_CUSTOM, MyTree).ActiveNode Is Nothing Then
+            If TREE_CUSTOM.ActiveNode Is Nothing Then
                 Exit Sub
             Else
-                Dim oACTIVE_NODE As UltraTreeNode = CType(TREE_CUSTOM, MyTree).ActiveNode
+                Dim oACTIVE_NODE As UltraTreeNode = TREE_CUSTOM.ActiveNode
                 If oDIRECTION = "UP" Then
                     oACTIVE_NODE.Reposition(oACTIVE_NODE, Infragistics.Win.UltraWinTree.NodePosition.Previous)
                 Else
@@ -351,7 +351,7 @@ Partial Public Class FReportBuilder
                 End If
 
                 ' The moved node is made active again so repeated moves keep acting on it.
-                CType(TREE_CUSTOM, MyTree).ActiveNode = oACTIVE_NODE
+                TREE_CUSTOM.ActiveNode = oACTIVE_NODE
             End If
 
         Catch ex As Exception
@@ -380,22 +380,22 @@ Partial Public Class FReportBuilder
         Try
             TREE_CUSTOM.EndUpdate()
 
-            If CType(TREE_CUSTOM, MyTree).Nodes.Count = 0 Then
+            If TREE_CUSTOM.Nodes.Count = 0 Then
                 MsgBox("Nothing to save...", MsgBoxStyle.Information, "TORSATRA365")
                 Exit Sub
             End If
 
             ' Passing False commits a pending cell edit instead of cancelling it, so a title or
             ' text still being typed is included in the save.
-            If Not IsNothing(CType(TREE_CUSTOM, MyTree).ActiveNode) Then CType(TREE_CUSTOM, MyTree).ActiveNode.EndCellEdit(
+            If Not IsNothing(TREE_CUSTOM.ActiveNode) Then TREE_CUSTOM.ActiveNode.EndCellEdit(
                 False)
 
-            If CType(TREE_CUSTOM, MyTree).TreeType = MyTree.TreeTypeEnum.AccountGroupTree Then
+            If TREE_CUSTOM.TreeType = MyTree.TreeTypeEnum.AccountGroupTree Then
                 SAVE_ACCOUNT_GROUPS()
             Else
                 ' GetNodeCount(True) counts descendants too, so a count below 2 means the tree
                 ' holds only its root.
-                If CType(TREE_CUSTOM, MyTree).GetNodeCount(True) < 2 Then
+                If TREE_CUSTOM.GetNodeCount(True) < 2 Then
                     MsgBox("Please add groups or accounts to the report before saving it. ",
                            MsgBoxStyle.Information, "TORSATRA365")
                     Exit Sub
@@ -414,15 +414,15 @@ Partial Public Class FReportBuilder
         Try
             '' Assign id to the report properly
 
-            If CType(TREE_CUSTOM, MyTree).Nodes(0).Key = "" Then
+            If TREE_CUSTOM.Nodes(0).Key = "" Then
                 ' A new report has an empty root key and gets the next report id here. A loaded
                 ' report keeps its key, so saving replaces it in the list instead of adding a
                 ' copy.
-                CType(TREE_CUSTOM, MyTree).Nodes(0).Key = oTorsatraFinancialReportList.NextReportId()
+                TREE_CUSTOM.Nodes(0).Key = oTorsatraFinancialReportList.NextReportId()
             End If
 
             ' Only DBNull is rejected here; an empty string passes as a report name.
-            If IsDBNull(CType(TREE_CUSTOM, MyTree).Nodes(0).Cells("oTEXT").Value) Then
+            If IsDBNull(TREE_CUSTOM.Nodes(0).Cells("oTEXT").Value) Then
 
                 MsgBox("Please Enter a Report Name", MsgBoxStyle.Information, "TORSATRA365")
                 Exit Sub
@@ -435,11 +435,11 @@ Partial Public Class FReportBuilder
 
             Dim oTorsatraFinancialReport As New BravoBex.FinBoard.TorsatraFinancialReport()
             oTorsatraFinancialReport.ReportId = oNODE.Key
-            oTorsatraFinancialReport.Title = CStr(CType(TREE_CUSTOM, MyTree).Nodes(0).Cells("oTEXT").Value)
+            oTorsatraFinancialReport.Title = CStr(TREE_CUSTOM.Nodes(0).Cells("oTEXT").Value)
             oTorsatraFinancialReport.ReportTypeStr = oFinBoardHelper.NodeTypeToString(oNODE)
-            oTorsatraFinancialReport.VerticalAnalysisBaseAccId = CType(TREE_CUSTOM, MyTree).oTorsatraFinancialReport.VerticalAnalysisBaseAccId
+            oTorsatraFinancialReport.VerticalAnalysisBaseAccId = TREE_CUSTOM.oTorsatraFinancialReport.VerticalAnalysisBaseAccId
             oTorsatraFinancialReport.VerticalAnalysisBaseAccDesc =
-                CType(TREE_CUSTOM, MyTree).oTorsatraFinancialReport.VerticalAnalysisBaseAccDesc
+                TREE_CUSTOM.oTorsatraFinancialReport.VerticalAnalysisBaseAccDesc
             oTorsatraFinancialReport.LastModifiedBy = USUARIO
             oTorsatraFinancialReport.LastModified = Now
 
@@ -501,20 +501,20 @@ Partial Public Class FReportBuilder
         Try
             Dim oNEW_NODE As New MyTreeNode
             With oNEW_NODE
-                CType(TREE_CUSTOM, MyTree).ActiveNode.Selected = True
-                CType(TREE_CUSTOM, MyTree).ActiveNode.Expanded = True
+                TREE_CUSTOM.ActiveNode.Selected = True
+                TREE_CUSTOM.ActiveNode.Expanded = True
                 ' Every new group gets this same fixed key, and editing the text cell does not
                 ' change it. So a second new group collides and is reported by the "Key already
                 ' exists" check below.
                 .Key = "New Custom Group"
-                CType(TREE_CUSTOM, MyTree).ActiveNode.Nodes.Add(oNEW_NODE)
+                TREE_CUSTOM.ActiveNode.Nodes.Add(oNEW_NODE)
                 .Cells("oTEXT").Value = "New Custom Group"
                 .NodeType = MyTreeNode.NodeTypeEnum.RootCustomGroup
                 .NodeSign = MyTreeNode.NodeSignEnum.Add
                 .Description = "New Custom Group"
                 ' The new group becomes active, so the next accounts or groups are added inside
                 ' it.
-                CType(TREE_CUSTOM, MyTree).ActiveNode = oNEW_NODE
+                TREE_CUSTOM.ActiveNode = oNEW_NODE
             End With
         Catch ex As Exception
             If ex.Message.Contains("Key already exists, Key") Then
