@@ -81,7 +81,7 @@ Public Class FAuditPlus
                 If Not IsNothing(DGV_AUDITS.ActiveRow.Cells("Explanation").Value) AndAlso Not IsDBNull(DGV_AUDITS.ActiveRow.Cells("Explanation").Value) Then
 
                     Dim IsHtml As String = DGV_AUDITS.ActiveRow.Cells("Explanation").Value
-                    Dim Bytearray() As Byte = System.Text.Encoding.ASCII.GetBytes(IsHtml.ToCharArray)
+                    Dim Bytearray() As Byte = System.Text.Encoding.UTF8.GetBytes(IsHtml.ToCharArray)
                     Dim GETResults As New MemoryStream(Bytearray)
 
                     If Bytearray.Length > 0 AndAlso GETResults.ToArray()(0) = 60 Then
@@ -123,7 +123,7 @@ Public Class FAuditPlus
                 Next
             Else
 
-                For Each oDGV_row In DGV_AUDITS.Rows
+                For Each oDGV_row In DGV_AUDITS.Rows.GetAllNonGroupByRows
                     oDGV_row.Cells("FLAG_MASS_RUN").Value = False
                 Next
             End If
@@ -573,15 +573,18 @@ ORDER BY [Rcvd Date]        ")).Value
             oDataTAble.CaseSensitive = False
 
             Dim oSQLConn As New Data.SqlClient.SqlConnection
+            Try
+                oSQLConn.ConnectionString = Me.oCSTRING_SYSADM
+                oSQLConn.Open()
 
-            oSQLConn.ConnectionString = Me.oCSTRING_SYSADM
-            oSQLConn.Open()
-
-            Dim Sdap As New SqlClient.SqlDataAdapter(oQuery, oSQLConn)
-            Sdap.Fill(oDataTAble)
+                Dim Sdap As New SqlClient.SqlDataAdapter(oQuery, oSQLConn)
+                Sdap.Fill(oDataTAble)
 
 
-            oSQLConn.Close()
+                oSQLConn.Close()
+            Finally
+                oSQLConn.Dispose()
+            End Try
             oSQLConn = Nothing
 
             Dim oDV As New DataView(Me.DsAuditPlus.AUDITS) With {
@@ -614,6 +617,7 @@ ORDER BY [Rcvd Date]        ")).Value
 
         Try
             Dim oAUDITS = From A In DsAuditPlus.AUDITS
+                          Where Not A.IsFLAG_MASS_RUNNull AndAlso A.FLAG_MASS_RUN
                           Select A.AUDIT_NAME, A.AUDIT_QUERY, A.AUDIT_NO
                           Order By AUDIT_NO
 

@@ -216,6 +216,8 @@ namespace Infragistics.Win.UltraWinGrid
 
         /// <summary>The data rows (not group-by rows) that pass the filters and are not hidden.</summary>
         public UltraGridRow[] GetFilteredInNonGroupByRows() { return dataRows.Where(r => !r.Hidden).ToArray(); }
+        /// <summary>The data rows (not group-by rows), hidden and filtered-out ones included.</summary>
+        public UltraGridRow[] GetAllNonGroupByRows() { return dataRows.ToArray(); }
         public int FilteredInNonGroupByRowCount { get { return dataRows.Count(r => !r.Hidden); } }
 
         public SummaryValuesCollection SummaryValues
