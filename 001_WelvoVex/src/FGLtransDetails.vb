@@ -275,6 +275,7 @@ GROUP BY Q.Account,
          Q.Description,
          Q.UoM,
          Q.FUNCTIONAL_CURRENCY_ID,
+         Q.SITE_ID,
          Z.QTY
 
              ]]></s>.Value
