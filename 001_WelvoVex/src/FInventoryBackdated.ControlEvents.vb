@@ -153,8 +153,9 @@ Partial Public Class FInventoryBackdated
     '           DRILL DOWN TO SHOW INVENTORY TRANSACTIONS OR FIFO DIAGRAMS
     '===========================================================================================
     Private Sub DGV_INVENTORY_ClickCell(sender As Object, e As Infragistics.Win.UltraWinGrid.ClickCellEventArgs) Handles DGV_INVENTORY.ClickCell
+        Dim FtransDetails As FtransDetails = Nothing
         Try
-            Dim FtransDetails = New FtransDetails
+            FtransDetails = New FtransDetails
             Select Case e.Cell.Column.Key
                 Case "TotCost", "CalcValByWhsWhenFIFObyPart"
                     ' Under standard costing ("S"), drill-down is refused when the cost comes from
@@ -183,6 +184,8 @@ Partial Public Class FInventoryBackdated
             End Select
         Catch ex As Exception
             MsgBox("Error while gathering Inventory Transaction Details " + vbCrLf + ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+        Finally
+            If FtransDetails IsNot Nothing Then FtransDetails.Dispose()
         End Try
     End Sub
 
