@@ -340,6 +340,7 @@ WHERE     (STATUS = 'A')
             End If
         Catch ex As Exception
             MsgBox("Error while gathering Visual costing configuration..." & vbCrLf & ex.Message, MsgBoxStyle.Critical)
+            Throw
         End Try
     End Sub
 
