@@ -668,9 +668,9 @@ ORDER BY Part, Whs, Loc, SiteId
                     ' the loop, so there is no division by zero.
                     BGW_INV_VALUATION.ReportProgress(CInt(i / oCount * 100), "Calculating Inv Balances " & i & " of " & oCount)
                     oPart = DsInventory.T_INV_BACKDATED(i).Part
-                    ' SiteId is read only when oDB_VERSION is above 709. Otherwise oSiteId keeps
+                    ' SiteId is read only when oDB_VERSION is 709 or above. Otherwise oSiteId keeps
                     ' its initial "" for every row.
-                    If oDB_VERSION > 709 Then
+                    If oDB_VERSION >= 709 Then
                         oSiteId = DsInventory.T_INV_BACKDATED(i).SiteId
                     End If
                     DsInventory.T_INV_BACKDATED(i).InventoryBalance =
