@@ -66,7 +66,7 @@ Partial Public Class FInventoryBackdated
             System.Threading.Thread.Sleep(500)
             Dim oPartCount, o As Integer
             Dim oAVG_COST As Decimal
-            Dim oPrgo As Integer = 1
+            Dim oPrgo As Integer = 0
             Dim oDV As DataView = New DataView(DsInventory.T_INV_BACKDATED)
             Dim olpn = From R In DsInventory.T_INV_BACKDATED Group R By oPART = R.Part
                    Into TQ = Sum(R.TotQty),
@@ -344,7 +344,7 @@ ORDER BY Part
                     Lbl_now_doing.Text = "Calculating consumption record " & x & " of " & y
                     oPART = DsInventory.T_INV_BACKDATED(x).Part
                     oSITE = DsInventory.T_INV_BACKDATED(x).SiteId
-                    oDv.RowFilter = "Part ='" & oPART.Replace("'", "''") & "' and SITE_ID= '" & oSITE & "'"
+                    oDv.RowFilter = "Part ='" & oPART.Replace("'", "''") & "' and SITE_ID= '" & oSITE.Replace("'", "''") & "'"
 
                     If oDv.Count > 0 Then
                         DsInventory.T_INV_BACKDATED(x).QtyConsumed = -oDv(0)("TotQty")
