@@ -123,7 +123,7 @@ ORDER BY D.Account
                     oCmd.CommandTimeout = 1200
                     oCmd.Parameters.Add("@oPOSTING_DATE", SqlDbType.DateTime)
                     oCmd.Parameters("@oPOSTING_DATE").Value = oPostingDate
-                    If (oDB_VERSION > 709) Then
+                    If (oDB_VERSION >= 709) Then
                         If ChkSelectMultipleSites.Checked Then
                             Dim oSites = SplitSiteList(oSelectedSitesCSV)
                             Dim oSiteParamNames As New System.Collections.Generic.List(Of String)
@@ -249,7 +249,7 @@ ORDER BY D.Account
                     Dim oSiteIDColumn As DataColumn = New DataColumn()
                     oSiteIDColumn.DataType = Type.GetType("System.String")
                     oSiteIDColumn.ColumnName = "SiteId"
-                    oSiteIDColumn.DefaultValue = "-"
+                    oSiteIDColumn.DefaultValue = ""
                     DtOtherPostingDate.Columns.Add(oSiteIDColumn)
                 End If
 
@@ -259,7 +259,7 @@ ORDER BY D.Account
                     DsInventory.INV_BALANCE_BY_GL(i).TotalOtherPostingDate = CDec(DtOtherPostingDate.Select(oFilter)(0)("Total"))
                 End If
 
-                S = DsInventory.INV_BALANCE_BY_GL(i).SiteId
+                S = sSiteId
                 DsInventory.INV_BALANCE_BY_GL(i).GLBalanceOtherPostingDate = FINHELPERCommon.GetAccountBalanceValue(oAccId, otherPostingdate, S, oFunctionalCurrencyId, oEntityId)
 
 
