@@ -121,10 +121,9 @@ Partial Public Class FInventoryBackdated
                                       "Use the remove filter buttom above the grid to clear the filter and see all parts.", "TORSATRA365",
                                       MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If Msg = Windows.Forms.DialogResult.Yes Then
-                ' Contains " " matches a space anywhere in the Part, so the filtered grid can show
-                ' more parts than the list above. Each Yes adds another condition to the existing
-                ' ones.
-                DGV_INVENTORY.DisplayLayout.Bands(0).ColumnFilters("Part").FilterConditions.Add(FilterComparisionOperator.Contains, " ")
+                ' EndsWith " " matches a trailing space in the Part, the same parts listed above.
+                ' Each Yes adds another condition to the existing ones.
+                DGV_INVENTORY.DisplayLayout.Bands(0).ColumnFilters("Part").FilterConditions.Add(FilterComparisionOperator.EndsWith, " ")
             End If
         Catch ex As Exception
             ' A null Part or any other failure in the query ends up here.
@@ -147,8 +146,8 @@ Partial Public Class FInventoryBackdated
         'This sub adjusts the following columns that may be shown or hidden depending on the way user chooses to display the data
 
         Dim oColumnsList As String() = New String() {"TotTrxs", "MinTotUnitCost", "AvgTotUnitCost", "MaxTotUnitCost", "StdDevTotUnitCost", "MinMaxDifF"}
-        ' One Appearance instance is created per call and shared by all six columns. A change made
-        ' through one column's CellAppearance applies to all of them.
+        ' One Appearance instance is created per call and shared by the stats columns; TotTrxs gets
+        ' its own copy. A change made through a shared CellAppearance applies to all of them.
         Dim oAppearanceTextAlignRight As New Infragistics.Win.Appearance
 
         With oAppearanceTextAlignRight
@@ -173,7 +172,7 @@ Partial Public Class FInventoryBackdated
                             ' Positions 2001 to 2006 keep the stats columns after the regular
                             ' columns, in this order.
                             DGV_INVENTORY.DisplayLayout.Bands(0).Columns(oColumn).Header.VisiblePosition = 2001
-                            DGV_INVENTORY.DisplayLayout.Bands(0).Columns(oColumn).CellAppearance.ForeColor = Drawing.Color.DarkBlue
+                            DGV_INVENTORY.DisplayLayout.Bands(0).Columns(oColumn).CellAppearance = New Infragistics.Win.Appearance With {.BackColor = Drawing.Color.LightGray, .ForeColor = Drawing.Color.DarkBlue, .TextHAlignAsString = "Right"}
                         Case "MinTotUnitCost"
                             DGV_INVENTORY.DisplayLayout.Bands(0).Columns(oColumn).Format = "C2"
                             DGV_INVENTORY.DisplayLayout.Bands(0).Columns(oColumn).Header.Caption = "Min Unit Cost"
@@ -305,15 +304,16 @@ Partial Public Class FInventoryBackdated
                 .UC_Gauge_Big.oRED_MAX = oDATABASE_INV_RED_MAX
                 .UC_Gauge_Big.oDIVISOR = oDIVISOR_FOR_GAUGE_VALUE
                 ' This needs a "COST_SUMMARY" summary on the grid. If it is missing or cannot be
-                ' converted, the empty catch swallows the error and the dialog is never shown.
+                ' converted, the catch shows the message and the dialog is never shown.
                 .UC_Gauge_Big.oINVENTORY_ACTUAL = CDec(DGV_INVENTORY.Rows.SummaryValues("COST_SUMMARY").Value)
                 .LBL_CURRENT_INVENTORY.Text = "Current Inventory as of: " & MAXDATE & " --> " & Lbl_Tot_Inventory.Text
                 .UC_Gauge_Big.REFRESH_GAUGE()
             End With
 
             oFBig_Inventory_Gauge.ShowDialog()
+            oFBig_Inventory_Gauge.Dispose()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
