@@ -386,9 +386,11 @@ Public Class FLabels
                 Dim data As String = DGV_LABELS_GENERATOR.ActiveRow.Cells("DATA_FOR_GENERATING_BARCODE_IMAGE").Value                'The data which should be barcoded
                 SfBarcode1.Text = data
 
-                Dim img As System.Drawing.Image = SfBarcode1.ToImage()
-                Dim imageStream As New MemoryStream()
-                img.Save(imageStream, Drawing.Imaging.ImageFormat.Png)
+                Dim imageBytes As Byte()
+                Using img As System.Drawing.Image = SfBarcode1.ToImage(), imageStream As New MemoryStream()
+                    img.Save(imageStream, Drawing.Imaging.ImageFormat.Png)
+                    imageBytes = imageStream.ToArray()
+                End Using
 
                 If inf_DS.Tables(0).Columns.Contains("BARCODE_IMAGE") Then
                     ' Any BARCODE_IMAGE column returned by the query is replaced by a byte-array
@@ -404,7 +406,7 @@ Public Class FLabels
 
                 ' Only the first result row gets the image. An empty result throws here, and the
                 ' Catch reports it.
-                inf_DS.Tables(0)(0)("BARCODE_IMAGE") = imageStream.ToArray()
+                inf_DS.Tables(0)(0)("BARCODE_IMAGE") = imageBytes
             End If
             ' Cleared first so the report holds a single DataSet1 source.
             ReportViewer1.LocalReport.DataSources.Clear()
