@@ -68,10 +68,11 @@ Partial Public Class FLaborTickets
                 'now add all the definitions and labels to the grid DGV_LABOR_ANALYSIS
                 Dim oFIELD_NAME As String
                 If DsLaborTickets.DGV_LT_FIELDS_DEF.Count > 0 Then
-                    ' Each FIELD_NAME must match a column key in band 0. An unknown key throws,
-                    ' the empty Catch ends the loop, and later rows are not applied.
+                    ' Each FIELD_NAME should match a column key in band 0. An unknown key is
+                    ' skipped, and later rows are still applied.
                     For i = 0 To DsLaborTickets.DGV_LT_FIELDS_DEF.Count - 1
                         oFIELD_NAME = DsLaborTickets.DGV_LT_FIELDS_DEF.Item(i).FIELD_NAME
+                        If Not DGV_LABOR_ANALYSIS.DisplayLayout.Bands(0).Columns.Exists(oFIELD_NAME) Then Continue For
 
                         ' The typed FIELD_LABEL property throws on DBNull, so the raw item is
                         ' checked first. A null label leaves the current caption in place.
@@ -89,7 +90,7 @@ Partial Public Class FLaborTickets
             End If
             'else, do nothing.
         Catch Ex As Exception
-
+            MsgBox(Ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
         End Try
     End Sub
 
@@ -286,10 +287,11 @@ Partial Public Class FLaborTickets
 
                 ' The renderer is chosen by its position in the list, so this depends on the order
                 ' ListRenderingExtensions returns.
-                ReportViewer1.ExportDialog(ReportViewer1.LocalReport.ListRenderingExtensions()(3), "", saveFileDialog1.FileName)
+                If ReportViewer1.ExportDialog(ReportViewer1.LocalReport.ListRenderingExtensions()(3), "", saveFileDialog1.FileName) = DialogResult.OK Then
 
-                ' OPEN THE FILE
-                System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                    ' OPEN THE FILE
+                    System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                End If
             End If
         Catch ex As Exception
             MsgBox("Error while exporting to PDF" & vbNewLine &
