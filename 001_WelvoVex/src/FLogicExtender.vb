@@ -115,21 +115,27 @@ Public Class FLogicExtender
         Case "Backward Tree"
           ' The tree control is created only to read its root column set. Internal columns listed
           ' in oHiddenFields are not offered as lookups.
-          Dim oTree = New UC_BackwardTree().TREE
-          Dim oHiddenFields = {"NodeType", "NodeTypeStr", "VisibleText", "IsTraceablePart", "IsCoProduct", "CO_LINE_NO_STG", "Id", "ParentId", "oLevel"}
-          For Each oColumn In oTree.ColumnSettings.RootColumnSet.Columns
-            If oHiddenFields.Contains(oColumn.Key) = False Then
-              Me.DGV_LOGIC_DEF.DisplayLayout.ValueLists("LookUpColumnNameList").ValueListItems.Add(oColumn.Key, oColumn.Key)
-            End If
-          Next
+          Using oTreeControl As New UC_BackwardTree()
+            Dim oTree = oTreeControl.TREE
+            Dim oHiddenFields = {"NodeType", "NodeTypeStr", "VisibleText", "IsTraceablePart", "IsCoProduct", "CO_LINE_NO_STG", "Id", "ParentId", "oLevel"}
+            For Each oColumn In oTree.ColumnSettings.RootColumnSet.Columns
+              If oHiddenFields.Contains(oColumn.Key) = False Then
+                Me.DGV_LOGIC_DEF.DisplayLayout.ValueLists("LookUpColumnNameList").ValueListItems.Add(oColumn.Key, oColumn.Key)
+              End If
+            Next
+          End Using
         Case "Forward Tree"
-          Dim oTree = New FTraceTree().TREE_FORWARD
-          Dim oHiddenFields = {"NodeTypeStr", "oWO_DESIRED_QTY", "oWO_RECEIVED_QTY", "oWO_STATUS", "oPartDescription", "oDate", "oQty", "oTraceQty", "oTrx_Description", "oOrderInfo"}
-          For Each oColumn In oTree.ColumnSettings.RootColumnSet.Columns
-            If oHiddenFields.Contains(oColumn.Key) = False Then
-              Me.DGV_LOGIC_DEF.DisplayLayout.ValueLists("LookUpColumnNameList").ValueListItems.Add(oColumn.Key, oColumn.Key)
-            End If
-          Next
+          Using oTreeForm As New FTraceTree()
+            Dim oTree = oTreeForm.TREE_FORWARD
+            Dim oHiddenFields = {"NodeTypeStr", "oWO_DESIRED_QTY", "oWO_RECEIVED_QTY", "oWO_STATUS", "oPartDescription", "oDate", "oQty", "oTraceQty", "oTrx_Description", "oOrderInfo"}
+            For Each oColumn In oTree.ColumnSettings.RootColumnSet.Columns
+              If oHiddenFields.Contains(oColumn.Key) = False Then
+                Me.DGV_LOGIC_DEF.DisplayLayout.ValueLists("LookUpColumnNameList").ValueListItems.Add(oColumn.Key, oColumn.Key)
+              End If
+            Next
+          End Using
+        Case ""
+          ' A row with no module yet offers no columns.
         Case Else
           MsgBox("Logic Extender Not implemented for the selected module.", MsgBoxStyle.Information)
       End Select
