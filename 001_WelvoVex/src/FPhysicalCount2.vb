@@ -330,7 +330,7 @@ Public Class FPhysicalCount2
             oPhysCountSheet.LastUpdatedDate = Now()
             oPhysCountSheet.UserId = USUARIO
             ' The sheet takes a single warehouse, from the first filtered row. The transfer sends
-            ' this value for every line.
+            ' this value only for lines that have no warehouse of their own.
             oPhysCountSheet.WarehouseId = rows(0).Cells("WAREHOUSE_ID").Value
 
             Dim oLine As CountSheetLine
@@ -357,6 +357,10 @@ Public Class FPhysicalCount2
 
             ' SAVE TO XML FILE
             SharedXmlSerializerUtility.SaveToXml(Of PhysicalCountSheet)(oPhysCountSheet.CountSheetFileCompleteFileNameWithPath, oPhysCountSheet)
+
+            If UltraTabControl1.Tabs.Exists(IO.Path.GetFileNameWithoutExtension(oPhysCountSheet.CountSheetFileCompleteFileNameWithPath)) Then
+                UltraTabControl1.Tabs.Remove(UltraTabControl1.Tabs.Item(IO.Path.GetFileNameWithoutExtension(oPhysCountSheet.CountSheetFileCompleteFileNameWithPath)))
+            End If
 
             Dim oTabCountSheet As New Infragistics.Win.UltraWinTabControl.UltraTab With {
                 .AllowClosing = Infragistics.Win.DefaultableBoolean.True,
@@ -451,9 +455,13 @@ Public Class FPhysicalCount2
                 ' again on the same sheet resends only lines that failed or were never sent.
                 If String.IsNullOrWhiteSpace(oPhysicalCountSheet.Lines(i).UpdatedToTag) OrElse oPhysicalCountSheet.Lines(i).UpdatedToTag <> "Ok" Then
                     oPhysCountId = oPhysicalCountSheet.PhysCountId
-                    ' Every line is sent with the sheet-level WarehouseId, not the line's own
-                    ' WarehouseId.
-                    oWhse = oPhysicalCountSheet.WarehouseId
+                    ' Every line is sent with its own WarehouseId, or the sheet-level WarehouseId
+                    ' when the line has none.
+                    If String.IsNullOrWhiteSpace(oPhysicalCountSheet.Lines(i).WarehouseId) Then
+                        oWhse = oPhysicalCountSheet.WarehouseId
+                    Else
+                        oWhse = oPhysicalCountSheet.Lines(i).WarehouseId
+                    End If
                     oLocId = oPhysicalCountSheet.Lines(i).LocationId
                     oPartId = oPhysicalCountSheet.Lines(i).PartId
                     If String.IsNullOrWhiteSpace(oPhysicalCountSheet.Lines(i).TraceId) Then
