@@ -41,9 +41,9 @@ Public Class FPrincipal
             Else
             End If
 
-            ' CurrentDirectory is the process working directory, not the executable folder, so the
-            ' HTML file is resolved relative to wherever the app was started from.
-            Dim oPath = System.IO.Path.Combine(System.Environment.CurrentDirectory, "Webview2\TorsatraAppDefaultPage.html")
+            ' BaseDirectory is the executable folder, so the HTML file is resolved the same way
+            ' wherever the app was started from.
+            Dim oPath = System.IO.Path.Combine(System.AppDomain.CurrentDomain.BaseDirectory, "Webview2\TorsatraAppDefaultPage.html")
             ' MdiParent is set before Show so the page opens inside the main window rather than as
             ' a separate top-level window.
             oFWebBrowser = New TorroRo.FWebBrowser With {
