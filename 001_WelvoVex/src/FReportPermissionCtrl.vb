@@ -54,6 +54,7 @@ Public Class FReportPermissionCtrl
             If e.Cell.Column.Key <> "ReportName" Then Exit Sub
             ' DataValue is the full file path and DisplayText is the name without extension, so
             ' picking "Sales" stores the path of Sales.rpt in the hidden ReportPath column.
+            If e.Cell.ValueListResolved.SelectedItemIndex < 0 Then Exit Sub
             e.Cell.Row.Cells("ReportPath").Value = e.Cell.Row.Cells("ReportName").ValueListResolved.GetValue(e.Cell.ValueListResolved.SelectedItemIndex)
         Catch ex As Exception
             MsgBox("Error while selecting report " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
