@@ -135,10 +135,12 @@ Public Class FSettings
 
                 dv.RowFilter = "SETTING_NAME = 'ENABLE_PERMMSION_CTROL'"
                 If dv.Count > 0 Then
-                    ' Only "Y", in any case, checks the box. Any other value, or a missing row,
-                    ' leaves the box as it was.
+                    ' Only "Y", in any case, checks the box. Any other value unchecks it, and a
+                    ' missing row leaves the box as it was.
                     If dv(0).Item("SETTING_VALUE").ToString.ToUpper = "Y" Then
                         CHK_ENABLE_PERMMSION_CTROL.Checked = True
+                    Else
+                        CHK_ENABLE_PERMMSION_CTROL.Checked = False
                     End If
                 End If
 
@@ -154,6 +156,7 @@ Public Class FSettings
 
                 ' The grid is bound to a view over the same table, so grid edits go into
                 ' DsConfig.CONFIG, which SAVE_CONFIG_FILE writes.
+                dv.Sort = "SETTING_ORDER"
                 DGV_CONFIG.DataSource = dv
 
             Else
@@ -256,8 +259,8 @@ Public Class FSettings
 
             oDVConfig.RowFilter = "SETTING_NAME = 'DATABASE_NAMES'"
             If oDVConfig.Count > 0 AndAlso oDVConfig(0).Item("SETTING_VALUE").ToString.Length > 0 Then
-                ' Names are split on commas and used as written. For example, "DEMO,TEST" tests
-                ' two databases, while "DEMO, TEST" makes the second name " TEST".
+                ' Names are split on commas and each is trimmed before use. For example, both
+                ' "DEMO,TEST" and "DEMO, TEST" test the two databases DEMO and TEST.
                 oDATABASE_NAMES_ARRAY = oDVConfig(0).Item("SETTING_VALUE").ToString.Split(",")
             Else
                 MsgBox("The Database Name is missing",
@@ -286,7 +289,7 @@ Public Class FSettings
             oMsgForuser = "SQL Server Name: " & oServerName & vbNewLine & vbNewLine
 
             For Each foundDB In oDATABASE_NAMES_ARRAY
-                oCurrentDB = foundDB
+                oCurrentDB = foundDB.ToString.Trim()
                 Dim oBuilder As New SqlClient.SqlConnectionStringBuilder()
                 oBuilder.DataSource = oServerName
                 oBuilder.InitialCatalog = oCurrentDB
