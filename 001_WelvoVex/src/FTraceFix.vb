@@ -64,9 +64,11 @@ Public Class FTraceFix
 
     Private Sub DGV_SUMMARY_AfterRowActivate(sender As Object, e As EventArgs) Handles DGV_TRACE_FIX_SUMMARY.AfterRowActivate
         Try
-            ' With no explanation, the text box keeps the previous row's text.
+            ' With no explanation, the text box is cleared.
             If Not IsNothing(DGV_TRACE_FIX_SUMMARY.ActiveRow.Cells("FixExplanation").Value) Then
                 tbExplanation.Text = DGV_TRACE_FIX_SUMMARY.ActiveRow.Cells("FixExplanation").Value
+            Else
+                tbExplanation.Text = ""
             End If
 
             ' Shows the test's last results with its name and record count as the caption; any
