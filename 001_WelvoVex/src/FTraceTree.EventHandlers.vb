@@ -98,11 +98,11 @@ Partial Public Class FTraceTree
         ' converted, the fields filled so far keep their new text and the rest keep the previous
         ' node's values.
         Try
-            TB_PART1.Text = e.TreeNode.Cells.Item("PART_ID").Value & " - " & e.TreeNode.Cells.Item("oPartDescription").Value
+            TB_PART1.Text = e.TreeNode.Cells.Item("PART_ID").Value & " - " & CellText(e.TreeNode.Cells.Item("oPartDescription").Value)
 
-            TB_DATE.Text = e.TreeNode.Cells.Item("oDATE").Value
+            TB_DATE.Text = CellText(e.TreeNode.Cells.Item("oDATE").Value)
             TB_TRACE.Text = e.TreeNode.Cells.Item("TRACE_ID").Value
-            TB_QTY.Text = e.TreeNode.Cells.Item("oQty").Value
+            TB_QTY.Text = CellText(e.TreeNode.Cells.Item("oQty").Value)
             TB_TRX_DESC.Text = e.TreeNode.Cells.Item("oTrx_Description").Value
             TB_PART_PROD_CODE.Text = e.TreeNode.Cells.Item("PRODUCT_CODE").Value
             ' ToUpper makes this match case-insensitive.
@@ -130,6 +130,11 @@ Partial Public Class FTraceTree
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Function CellText(value As Object) As String
+        If value Is Nothing OrElse IsDBNull(value) Then Return ""
+        Return CStr(value)
+    End Function
     Private Sub TB_PART_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TB_PART.KeyPress
         Try
             ' Enter, character code 13, starts the search. Handled stops further processing of the
