@@ -349,8 +349,9 @@ Partial Public Class FTraceTree
                         oXPACK_TYPE = oSinglepath
                         CopyFile(oTARGET_FOLDER, oXPACK_TYPE)
 
-                        ' The test is a case-insensitive suffix match on the source path.
-                        If oXPACK_TYPE.ToUpper.EndsWith("PDF") = True Then
+                        ' The test is a case-insensitive suffix match on the source path, and the
+                        ' file must exist.
+                        If oXPACK_TYPE.ToUpper.EndsWith("PDF") = True AndAlso IO.File.Exists(oXPACK_TYPE) Then
                             ' Keeps the first-seen order of distinct source paths; that is the
                             ' order the PDFs are merged in.
                             If Not ListOfPdfDocs.Contains(oXPACK_TYPE) Then
@@ -364,7 +365,9 @@ Partial Public Class FTraceTree
             If MsgBox("Documents copied to " & oTARGET_FOLDER & vbCrLf & vbCrLf & "Would you like to merge all PDF files?", MsgBoxStyle.YesNo, "TORSATRA365") = MsgBoxResult.Yes Then
                 ' The merged file is saved inside the package folder, next to the copied
                 ' documents.
-                MergePdfFiles(ListOfPdfDocs, oTARGET_FOLDER & "\" & oMAIN_TARGET_NAME & " Combined PDF Files" & ".pdf")
+                If ListOfPdfDocs.Count > 0 Then
+                    MergePdfFiles(ListOfPdfDocs, oTARGET_FOLDER & "\" & oMAIN_TARGET_NAME & " Combined PDF Files" & ".pdf")
+                End If
             End If
             ' Opens the package folder whether or not the PDFs were merged.
             Process.Start(oTARGET_FOLDER)
