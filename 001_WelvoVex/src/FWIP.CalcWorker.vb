@@ -467,7 +467,7 @@ FROM            WORK_ORDER
       'This is because AllowRowSummaries does not work well with Infragistics.Win.UltraWinGrid.AutoFitStyle.AllRowsInBand
       If oSPECIAL_PROCESSES_CODES.ToUpper.Contains("STD001") Then
 
-        DGV_WIP.DisplayLayout.AutoFitStyle = Infragistics.Win.UltraWinGrid.AutoFitStyle.None
+        DGV_WIP.Invoke(New System.Windows.Forms.MethodInvoker(Sub() DGV_WIP.DisplayLayout.AutoFitStyle = Infragistics.Win.UltraWinGrid.AutoFitStyle.None))
 
         BGW_CALC_WIP.ReportProgress(50, "Calculating estimate cost up to last operation (main sub) with labor. Please wait.")
 
@@ -507,10 +507,10 @@ FROM            WORK_ORDER
       End If
 
     Catch ex As Exception
-      ' Any failure is reported here and swallowed. DoWork then ends normally, so
-      ' RunWorkerCompleted sees no error, is not marked cancelled, and receives whatever rows were
-      ' loaded before the failure.
+      ' Any failure is reported here and then rethrown, so RunWorkerCompleted receives it in
+      ' e.Error instead of treating the rows loaded before the failure as a finished result.
       MsgBox("Error while calculating WIP." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+      Throw
     End Try
 
   End Sub

@@ -28,14 +28,14 @@ Partial Public Class FWIP
             oWip.FormatGridForEstimatedWipCostColumns(Me.DGV_WIP)
         End If
 
-        ' A cancelled run clears both result tables so partial figures are never shown.
+        ' A cancelled or failed run clears both result tables so partial figures are never shown.
         ' AcceptChanges leaves them with no pending row states.
-        If e.Cancelled Then
+        If e.Cancelled OrElse e.Error IsNot Nothing Then
             Me.DsWIP.WIP_CALC.Clear()
             Me.DsWIP.WIP_CALC.AcceptChanges()
             Me.DsWIP.WIP_BALANCE_BY_GL.Clear()
             Me.DsWIP.WIP_BALANCE_BY_GL.AcceptChanges()
-            MsgBox("Process cancelled by user")
+            If e.Cancelled Then MsgBox("Process cancelled by user")
         Else
             oChiv.TE("WIP calculation. DB=" & CMBO_DATABASES.Text & " - Elapsed time: " & (Now - oTimerStart).ToString)
         End If
