@@ -190,6 +190,7 @@ ORDER BY TO_WO_BASE_ID
             System.Threading.Thread.Sleep(1500)
 
         Catch ex As Exception
+            MsgBox("Error while analyzing split transfers." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
         End Try
 
     End Sub
@@ -397,9 +398,9 @@ ORDER BY D.Account
             ' With no GL rows there is nothing to price, so the finance helper is never called.
             If Me.DsWIP.WIP_BALANCE_BY_GL.Rows.Count = 0 Then Exit Sub
             Dim oSite As String = "%"
-            ' At DbVersion 709 exactly, this check still uses "%" for all sites, because it tests
-            ' greater than 709 while the queries switch at 709.
-            If oBDI_VisualInfoAllApps.DbVersion > 709 Then
+            ' From DbVersion 709 on, the selected site is used, matching the version switch in the
+            ' queries.
+            If oBDI_VisualInfoAllApps.DbVersion >= 709 Then
                 oSite = Me.CMBO_SITE.Value
             End If
 
