@@ -117,6 +117,7 @@ Partial Public Class FWIP
             If CHK_RECONCILE_WITH_WIP_BAL.Checked = True Then
                 If CHK_OPEN_ORDERS_ONLY.Checked = True Then
                     CHK_OPEN_ORDERS_ONLY.Checked = False
+                    DT_PICKER.Enabled = False
                 End If
             End If
             ' The balance columns are shown only while reconciling; any error here is swallowed.
@@ -137,6 +138,7 @@ Partial Public Class FWIP
         If CHK_OPEN_ORDERS_ONLY.Checked = True Then
             If CHK_RECONCILE_WITH_WIP_BAL.Checked = True Then
                 CHK_RECONCILE_WITH_WIP_BAL.Checked = False
+                DT_PICKER.Enabled = False
             End If
 
         End If
