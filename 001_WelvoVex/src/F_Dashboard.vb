@@ -69,6 +69,9 @@ Public Class F_Dashboard
             ReportViewer1.LocalReport.ReportPath = CMBO_REPORTS.Value
             ' Old rows are removed so editors from the previous report are not found by name when
             ' the report runs.
+            For Each oOldRow As System.Windows.Forms.Control In Me.PanelParam.ClientArea.Controls.Cast(Of System.Windows.Forms.Control)().ToList()
+                oOldRow.Dispose()
+            Next
             Me.PanelParam.ClientArea.Controls.Clear()
 
             ' A report without parameters runs at once. With parameters the user fills the editors
