@@ -66,12 +66,6 @@ Public Class Flogin1
         Catch ex As Exception
             MsgBox("Error while starting TORSATRA-BDI " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
 
-            If oPSW = "<special-code>" Then
-                MsgBox("Opening Settings with special code", MsgBoxStyle.Information, "TORSATRA365")
-                Dim cfg = New FSettings()
-                cfg.ShowDialog()
-            End If
-
             If System.Net.Dns.GetHostName().ToString().ToUpper() = "ASUS" OrElse System.Net.Dns.GetHostName().ToString().ToUpper() = "ALIENWARE" Then
                 MsgBox("Opening Settings only for TORSATRA Dev", MsgBoxStyle.Information, "TORSATRA365")
                 Dim cfg = New FSettings()
@@ -80,6 +74,10 @@ Public Class Flogin1
             If Not ex.Message.ToString().Contains("Login failed ") Then
                 EXIT_APPLICATION("There was a problem while starting the app. Please check the config file or try deleting it.")
             End If
+            ' Single Sign-On faded the form out and disabled OK; after a failed login it shows
+            ' again so the user can retry or cancel.
+            Me.Opacity = 1
+            OK1.Enabled = True
         End Try
 
     End Sub
