@@ -18,12 +18,28 @@ Namespace Global.IWshRuntimeLibrary
             Me.FullName = fullName
         End Sub
 
+        Private sRelativePath As String
+
         Public ReadOnly Property FullName As String Implements IWshShortcut.FullName
+        Public Property Arguments As String Implements IWshShortcut.Arguments
         Public Property Description As String Implements IWshShortcut.Description
+        Public Property Hotkey As String Implements IWshShortcut.Hotkey
         Public Property IconLocation As String Implements IWshShortcut.IconLocation
+
+        Public WriteOnly Property RelativePath As String Implements IWshShortcut.RelativePath
+            Set(value As String)
+                sRelativePath = value
+            End Set
+        End Property
+
         Public Property TargetPath As String Implements IWshShortcut.TargetPath
         Public Property WindowStyle As Integer Implements IWshShortcut.WindowStyle
         Public Property WorkingDirectory As String Implements IWshShortcut.WorkingDirectory
+
+        ' The interface lists Load for its slot order; nothing in the program loads a shortcut.
+        Public Sub Load(ByVal PathLink As String) Implements IWshShortcut.Load
+            Throw New NotSupportedException("The shortcut stand-in only saves shortcuts.")
+        End Sub
 
         Public Sub Save() Implements IWshShortcut.Save
             File.WriteAllLines(FullName, {"Target=" & TargetPath, "WorkingDirectory=" & WorkingDirectory, "Description=" & Description, "IconLocation=" & IconLocation, "WindowStyle=" & WindowStyle})

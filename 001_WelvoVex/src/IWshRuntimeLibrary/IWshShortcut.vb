@@ -19,16 +19,34 @@ Public Interface IWshShortcut
     ReadOnly Property FullName() As String
     
     '''<summary>
+    '''Property Arguments
+    '''</summary>
+    <System.Runtime.InteropServices.DispIdAttribute(1000)>  _
+    Property Arguments() As String
+    
+    '''<summary>
     '''Property Description
     '''</summary>
     <System.Runtime.InteropServices.DispIdAttribute(1001)>  _
     Property Description() As String
     
     '''<summary>
+    '''Property Hotkey
+    '''</summary>
+    <System.Runtime.InteropServices.DispIdAttribute(1002)>  _
+    Property Hotkey() As String
+    
+    '''<summary>
     '''Property IconLocation
     '''</summary>
     <System.Runtime.InteropServices.DispIdAttribute(1003)>  _
     Property IconLocation() As String
+    
+    '''<summary>
+    '''Property RelativePath
+    '''</summary>
+    <System.Runtime.InteropServices.DispIdAttribute(1004)>  _
+    WriteOnly Property RelativePath() As String
     
     '''<summary>
     '''Property TargetPath
@@ -47,6 +65,12 @@ Public Interface IWshShortcut
     '''</summary>
     <System.Runtime.InteropServices.DispIdAttribute(1007)>  _
     Property WorkingDirectory() As String
+    
+    '''<summary>
+    '''Function Load
+    '''</summary>
+    <System.Runtime.InteropServices.DispIdAttribute(2000)>  _
+    Sub Load(ByVal PathLink As String)
     
     '''<summary>
     '''Function Save
