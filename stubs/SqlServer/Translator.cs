@@ -360,6 +360,7 @@ namespace SqlServerStandIn
                         if (sce2.ElseExpression != null) { sb.Append(" ELSE ").Append(Expr(sce2.ElseExpression, sc, out var te)); t = TType.Higher(t, te); }
                         return sb.Append(" END)").ToString();
                     }
+                case NullIfExpression ni: return "nullif(" + Expr(ni.FirstExpression, sc, out t) + ", " + Expr(ni.SecondExpression, sc, out _) + ")";
                 case ScalarSubquery sq:
                     {
                         var q = Query(sq.QueryExpression, sc);
