@@ -383,7 +383,7 @@ Module Module1
             End If
 
             MsgBox(sError, MsgBoxStyle.Information, "TORSATRA365")
-            oChiv.TE(sError)
+            If Not IsNothing(oChiv) Then oChiv.TE(sError)
         End Try
 
     End Sub
@@ -429,11 +429,11 @@ Module Module1
             If oDV.Count > 0 Then
                 If CInt(oDV(0)("SETTING_VALUE").ToString) < oCURRENT_SETTINGS_FILE_VERSION Then
                     RECREATE_CONFIG_FILE_2()
-                    LOAD_SETTINGS()
+                    If ConfigFileHasCurrentVersion() Then LOAD_SETTINGS()
                 End If
             Else
                 RECREATE_CONFIG_FILE_2()
-                LOAD_SETTINGS()
+                If ConfigFileHasCurrentVersion() Then LOAD_SETTINGS()
             End If
 
             oDV.RowFilter = "SETTING_NAME = 'SERVER_NAME'"
@@ -500,6 +500,18 @@ Module Module1
         End Try
     End Sub
 
+
+    Private Function ConfigFileHasCurrentVersion() As Boolean
+        Try
+            Dim ds As New DsConfig
+            ds.ReadXml(oCONFIG_FILE_WITH_PATH)
+            Dim dv As New DataView(ds.CONFIG)
+            dv.RowFilter = "SETTING_NAME = 'SETTINGS_FILE_VERSION'"
+            Return dv.Count > 0 AndAlso CInt(dv(0)("SETTING_VALUE").ToString) >= oCURRENT_SETTINGS_FILE_VERSION
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 
     Public Sub EXIT_APPLICATION(oMESSAGE As String)
         Try
@@ -1153,7 +1165,7 @@ Module Module1
 
                         If dt2.Rows.Count > 0 Then
                             For Each oColumn As DataColumn In dt2.Columns
-                                oNode.Cells(oColumn.ColumnName).Value = dt2(0)(oColumn)
+                                If oColumn.ColumnName <> "Document Reference" Then oNode.Cells(oColumn.ColumnName).Value = dt2(0)(oColumn)
                             Next
 
                         End If
@@ -1719,8 +1731,12 @@ Module Module1
             oSqlConnection.ConnectionString = oConnectionString
 
             oSqlConnection.Open()
-            Dim sDbversion As String = oSqlCommand.ExecuteScalar
-            oSqlConnection.Close()
+            Dim sDbversion As String = Nothing
+            Try
+                sDbversion = oSqlCommand.ExecuteScalar
+            Finally
+                oSqlConnection.Close()
+            End Try
             oSqlConnection = Nothing
 
 
@@ -1751,9 +1767,12 @@ Module Module1
             oSqlConnection.ConnectionString = oConnectionString
 
             oSqlConnection.Open()
-            Dim sDbversion As String = oSqlCommand.ExecuteScalar
-
-            oSqlConnection.Close()
+            Dim sDbversion As String = Nothing
+            Try
+                sDbversion = oSqlCommand.ExecuteScalar
+            Finally
+                oSqlConnection.Close()
+            End Try
 
             If sDbversion.StartsWith("8") Then
                 Return True
@@ -1771,7 +1790,7 @@ Module Module1
             Dim oOriginalFileNameNoExten As String = Path.GetFileNameWithoutExtension(oOriginalFileNameWithPath)
             Dim oFileExtension As String = System.IO.Path.GetExtension(oOriginalFileNameWithPath)
 
-            Return BMScommon.TorsatraSharedData.ConfigFilesBackupsFolder & "\" & oOriginalFileNameNoExten & "_" & oSaveTime & "." & oFileExtension
+            Return BMScommon.TorsatraSharedData.ConfigFilesBackupsFolder & "\" & oOriginalFileNameNoExten & "_" & oSaveTime & oFileExtension
 
         Catch ex As Exception
             MsgBox("Error while building backup file name " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
