@@ -40,8 +40,7 @@ Public Class SuperNode
     Private _Nodetype As NodeTypeEnum
 
     ''' <summary>
-    ''' Setting the type also sets NodeTypeStr. ShipReturnFromCustomerOrder and ReceiveReturn have
-    ''' no case here, so NodeTypeStr keeps its old value, which is Nothing on a new node.
+    ''' Setting the type also sets NodeTypeStr for every member of NodeTypeEnum.
     ''' </summary>
     Public Property NodeType() As NodeTypeEnum
         Get
@@ -75,10 +74,14 @@ Public Class SuperNode
                     NodeTypeStr = "Issue Rtn"
                 Case NodeTypeEnum.ShipToCustomerOrder
                     NodeTypeStr = "Shipped to CO"
+                Case NodeTypeEnum.ShipReturnFromCustomerOrder
+                    NodeTypeStr = "Ship Rtn from CO"
                 Case NodeTypeEnum.ReceiveFromPO
                     NodeTypeStr = "Rec from PO"
                 Case NodeTypeEnum.ReceiveFromWorkOrder
                     NodeTypeStr = "Rec from WO"
+                Case NodeTypeEnum.ReceiveReturn
+                    NodeTypeStr = "Rec Rtn"
                 Case NodeTypeEnum.AdjustIn
                         NodeTypeStr = "Adj In"
                 Case NodeTypeEnum.AdjustOut
