@@ -12,8 +12,8 @@ Public Class TraceTest
     Public Property FixExplanation As String
 
     ''' <summary>
-    ''' Errors are only shown in a message box, never rethrown, so after a failure RecordsAffected
-    ''' keeps its earlier value.
+    ''' Errors are only shown in a message box, never rethrown; after a failure RecordsAffected
+    ''' is cleared to Nothing.
     ''' </summary>
     Public Sub RunTest()
         Try
@@ -30,6 +30,7 @@ Public Class TraceTest
                 End Using
             End Using
         Catch ex As Exception
+            RecordsAffected = Nothing
             MsgBox("Error while running test " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
         End Try
     End Sub
