@@ -1162,8 +1162,10 @@ WHERE        (PART.ID = @oPART_ID)
             oStopWatch.Stop()
 
 
-            oTreeViewText = "Backward tree process completed. Total nodes: " & TREE.GetNodeCount(True) &
-                                            " - Elapsed Time: " & oElapsedTime2
+            If Not BGW_BACKWARD_TREE.CancellationPending Then
+                oTreeViewText = "Backward tree process completed. Total nodes: " & TREE.GetNodeCount(True) &
+                                                " - Elapsed Time: " & oElapsedTime2
+            End If
             oChiv.TE(oTreeViewText)
             LBL_Now_Doing.Text = oTreeViewText
             LBL_Now_Doing.Refresh()
