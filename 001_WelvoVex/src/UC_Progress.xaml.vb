@@ -13,8 +13,18 @@ Public Class UC_Progress
     ''' </summary>
     Private Sub UC_Progress_Loaded(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles Me.Loaded
         Me.CreateSpinner()
+        Me.ReleaseTimerViewModel()
         Dim timerViewModel As New TimerViewModel()
         Me.DataContext = timerViewModel
+    End Sub
+
+    Private Sub UC_Progress_Unloaded(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles Me.Unloaded
+        Me.ReleaseTimerViewModel()
+    End Sub
+
+    Private Sub ReleaseTimerViewModel()
+        Dim oldViewModel As IDisposable = TryCast(Me.DataContext, TimerViewModel)
+        If oldViewModel IsNot Nothing Then oldViewModel.Dispose()
     End Sub
 
     ''' <summary>
@@ -22,6 +32,7 @@ Public Class UC_Progress
     ''' Opacity falls by 0.1 per dot, from 1.0 down to 0.1.
     ''' </summary>
     Private Sub CreateSpinner()
+        SpinnerCanvas.Children.Clear()
         Dim spinnerCount As Integer = 10
         Dim angle As Double = 0
         Dim centerX As Double = SpinnerCanvas.Width / 2
@@ -51,9 +62,14 @@ Public Class UC_Progress
 End Class
 
 Public Class TimerViewModel
-    Implements System.ComponentModel.INotifyPropertyChanged
+    Implements System.ComponentModel.INotifyPropertyChanged, IDisposable
 
     Private timer As DispatcherTimer
+
+    Private Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        RemoveHandler timer.Tick, AddressOf timer_Tick
+    End Sub
     Private startTime As DateTime
 
     Public Sub New()
