@@ -22,11 +22,11 @@ Public Class UC_QuickChartForGrids
     Sub REFRESH_CHART()
         Try
             ' Every chart binds to this context with {Binding}, so dt2 needs Name and Value
-            ' columns. A Nothing dt2 fails silently and leaves the charts empty.
+            ' columns. A Nothing dt2 raises an error to the caller.
             UserControl1.DataContext = dt2.DefaultView
             XamDataChart1.Subtitle = oChartTitle
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
