@@ -736,6 +736,7 @@ WHERE        (FROM_WO_TYPE = 'W') AND (TO_WO_BASE_ID = @TO_WO_BASE_ID) AND (TO_W
 
             oDataTable = Nothing
             Step_02_IsOnLeg(oWoInfo1)
+            oWoInfo.Comments = oWoInfo1.Comments
 
         Catch ex As Exception
             MsgBox("Error while running Step_05_GetSourceOfSplit " & vbCrLf &
