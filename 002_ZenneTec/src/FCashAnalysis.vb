@@ -10,6 +10,7 @@ Public Class FCashAnalysis
     Dim CstringSysadmCashAnalysis As String
     Dim oVisualInfoAllApps As BMScommon.VisualInfoAllApps
     Dim FormLoaded As Boolean = False
+    Dim RefreshRunning As Boolean = False
 
     Private WithEvents m_Progress As FProgress
 
@@ -94,6 +95,7 @@ Public Class FCashAnalysis
     ''' </summary>
     Private Sub CAL_END_ValueChanged(sender As Object, e As EventArgs) Handles CAL_START.ValueChanged, CAL_END.ValueChanged, CMBO_BANK_ACC.ValueChanged, CMBO_DATABASES.ValueChanged, TB_CHEQUE_NO.ValueChanged
         CLEAR_DATA()
+        If sender Is CMBO_DATABASES Then STARTING()
     End Sub
     Private Sub UltraTabControl1_SelectedTabChanged(sender As Object, e As Infragistics.Win.UltraWinTabControl.SelectedTabChangedEventArgs) Handles UltraTabControl1.SelectedTabChanged
         If UltraTabControl1.SelectedTab.Key = "Cash Disbursements" Then
@@ -103,7 +105,7 @@ Public Class FCashAnalysis
         End If
     End Sub
     ''' <summary>
-    ''' Runs once from Load. It points the form at the selected database, reads its version for the
+    ''' Runs from Load and whenever the selected database changes. It points the form at the selected database, reads its version for the
     ''' SITE_ID choice, reloads bank accounts and resets both dates to today.
     ''' </summary>
     Private Sub STARTING()
@@ -145,6 +147,7 @@ Public Class FCashAnalysis
     End Sub
 
     Private Async Sub RefreshData()
+        If RefreshRunning Then Exit Sub
         ' The Progress object is created here on the UI thread, so ProgressChange runs on the UI
         ' thread even when Report is called from Task.Run.
         oProgressIndicator = New Progress(Of TorroRo.ProgressMsgWithPercentage)(AddressOf ProgressChange)
@@ -166,8 +169,11 @@ Public Class FCashAnalysis
         m_Progress.Show()
         ' Grid painting stays suspended while the bound tables are filled. EndUpdate is called
         ' only after both fills finish.
+        Dim bGridsUpdating As Boolean = True
         DGV_CASH_DISBURSEMENTS.BeginUpdate()
         DGV_CASH_RECEIPTS.BeginUpdate()
+        RefreshRunning = True
+        SetFilterInputsEnabled(False)
         Try
             ' The two fills run one after the other. Disbursements report 10 to 40 percent and
             ' receipts report 50 to 100, then 9999 to close the progress form.
@@ -175,6 +181,7 @@ Public Class FCashAnalysis
             Await Task.Run(Function() RefreshCashReceipts(oProgressIndicator))
             DGV_CASH_DISBURSEMENTS.EndUpdate()
             DGV_CASH_RECEIPTS.EndUpdate()
+            bGridsUpdating = False
             ' Cell formatting runs after EndUpdate, so it applies to the rows just loaded.
             CenterVerticallyCellsNotMerged(DGV_CASH_DISBURSEMENTS)
             CenterVerticallyCellsNotMerged(DGV_CASH_RECEIPTS)
@@ -182,8 +189,19 @@ Public Class FCashAnalysis
             Format_DGV_AfterLogicExtender(DGV_CASH_RECEIPTS)
             UpdateRowsCount()
         Catch ex As Exception
+            If bGridsUpdating Then
+                DGV_CASH_DISBURSEMENTS.EndUpdate()
+                DGV_CASH_RECEIPTS.EndUpdate()
+            End If
+            If Not IsNothing(m_Progress) Then
+                m_Progress.Close()
+                m_Progress = Nothing
+            End If
             MsgBox("Error while Refreshing Cash data. " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
             Exit Sub
+        Finally
+            SetFilterInputsEnabled(True)
+            RefreshRunning = False
         End Try
     End Sub
     ''' <summary>
@@ -521,7 +539,7 @@ ORDER BY POSTING_DATE, CASH_RECEIPT.CUSTOMER_ID, CASH_RECEIPT.CHECK_DATE, CASH_R
             oProgress.Report(oProgressMsgWithPercentage)
         Catch ex As Exception
             MsgBox("Error while refreshing CASH RECEIPTS." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "TORSATRA365")
-            Exit Function
+            Throw
         End Try
     End Function
     Private Sub CLEAR_DATA()
@@ -532,6 +550,15 @@ ORDER BY POSTING_DATE, CASH_RECEIPT.CUSTOMER_ID, CASH_RECEIPT.CHECK_DATE, CASH_R
         Else
             UpdateRowsCount()
         End If
+    End Sub
+
+    Private Sub SetFilterInputsEnabled(bEnabled As Boolean)
+        CAL_START.Enabled = bEnabled
+        CAL_END.Enabled = bEnabled
+        CMBO_BANK_ACC.Enabled = bEnabled
+        CMBO_DATABASES.Enabled = bEnabled
+        TB_CHEQUE_NO.Enabled = bEnabled
+        CHK_INCLUDE_UNCLEARED_CHEQUES.Enabled = bEnabled
     End Sub
 
     Private Sub ProgressChange(oMyProgress As TorroRo.ProgressMsgWithPercentage)
