@@ -108,6 +108,7 @@ Public Class FConsolidator
     End Sub
 
     Private Sub CREATE_OR_SHOW_ACCOUNT_MAPPER(ByRef oDbMappingDefinition As MappingDefiniton)
+        Dim bTabUpdating As Boolean = False
         Try
             ' The tab control stays hidden while its tabs are rebuilt. The two sleeps block the UI
             ' thread for 200 ms on every call, including once per mapping at load.
@@ -141,6 +142,7 @@ Public Class FConsolidator
             End If
             Dim oTabCollection = TAB_CONTROL.Tabs
             TAB_CONTROL.BeginUpdate()
+            bTabUpdating = True
 
             Dim oNewTab = oTabCollection.Add()
             oNewTab.Key = oDbMappingDefinition.MappedFriendlyName
@@ -152,10 +154,14 @@ Public Class FConsolidator
             TAB_CONTROL.SelectedTab = oNewTab
 
             TAB_CONTROL.EndUpdate()
+            bTabUpdating = False
 
             TAB_CONTROL.Visible = True
             TAB_CONTROL.Show()
         Catch ex As Exception
+            If bTabUpdating Then TAB_CONTROL.EndUpdate()
+            TAB_CONTROL.Visible = True
+            TAB_CONTROL.Show()
             MsgBox("Error while building/showing Account Mapper " & vbNewLine & ex.Message, vbCritical + vbOKOnly, "TORSATRA365")
         End Try
     End Sub
@@ -169,6 +175,9 @@ Public Class FConsolidator
                 oMapper.UpdateMappingDefinitonFromUI()
                 ' If the mapping is not well defined, nothing is written and no message is shown.
                 If oMapper.oCurrentMappingDefinition.IsMappingWellDefined Then
+                    If oDbMappingDefenitionCollection.MappingDefinitionsList.Exists(Function(x) x IsNot oMapper.oCurrentMappingDefinition AndAlso x.MappedFriendlyName = oMapper.oCurrentMappingDefinition.MappedFriendlyName) Then
+                        Throw New InvalidOperationException("A mapping with this name already exists.")
+                    End If
                     ' The definition is added only when no entry has this name. Otherwise
                     ' SaveToFile writes the list as it stands.
                     If oDbMappingDefenitionCollection.MappingDefinitionsList.FindAll(Function(x) x.MappedFriendlyName = oMapper.oCurrentMappingDefinition.MappedFriendlyName).Count = 0 Then
@@ -187,6 +196,9 @@ Public Class FConsolidator
             If Not IsNothing(oExcelMapper) Then
                 oExcelMapper.UpdateMappingDefinitonFromUIAndSaveExcelFile()
                 If oExcelMapper.oCurrentMappingDefinition.IsMappingWellDefined Then
+                    If oDbMappingDefenitionCollection.MappingDefinitionsList.Exists(Function(x) x IsNot oExcelMapper.oCurrentMappingDefinition AndAlso x.MappedFriendlyName = oExcelMapper.oCurrentMappingDefinition.MappedFriendlyName) Then
+                        Throw New InvalidOperationException("A mapping with this name already exists.")
+                    End If
                     If oDbMappingDefenitionCollection.MappingDefinitionsList.FindAll(Function(x) x.MappedFriendlyName = oExcelMapper.oCurrentMappingDefinition.MappedFriendlyName).Count = 0 Then
                         oDbMappingDefenitionCollection.MappingDefinitionsList.Add(oExcelMapper.oCurrentMappingDefinition)
                     End If
