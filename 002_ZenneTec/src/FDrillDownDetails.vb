@@ -759,8 +759,13 @@ ORDER BY REFERENCE_OR_DOC
 
     Private Sub FDrillDownDetails_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Saved on every close and read back in Load.
-        My.Settings.FDrillDownDetailsSize = Me.Size
-        My.Settings.FDrillDownLocation = Me.Location
+        If Me.WindowState = FormWindowState.Normal Then
+            My.Settings.FDrillDownDetailsSize = Me.Size
+            My.Settings.FDrillDownLocation = Me.Location
+        Else
+            My.Settings.FDrillDownDetailsSize = Me.RestoreBounds.Size
+            My.Settings.FDrillDownLocation = Me.RestoreBounds.Location
+        End If
         My.Settings.Save()
     End Sub
 
@@ -776,41 +781,42 @@ ORDER BY REFERENCE_OR_DOC
                     ' in the Catch message. Only the API, ARI, GJ, PUR, SLS and RVJ queries select
                     ' DOC_ID; every other type leaves it empty.
                     Dim oBatchId As String = CStr(e.Cell.Row.Cells("DOC_ID").Value)
-                    Dim FReportViewer As New FReportViewer
+                    Using FReportViewer As New FReportViewer
 
-                    'proper linking of account to glDrilldown
-                    Dim oAccountId As String
-                    ' With the restriction off, "%" is passed for the account. It stands for every
-                    ' account only where the report compares the account with LIKE.
-                    If AppSettings.FinBoardSettings.FinBoardDrillDownRestrictedByAccount Then
-                        oAccountId = oACCOUNT_ID
-                    Else
-                        oAccountId = "%"
-                    End If
+                        'proper linking of account to glDrilldown
+                        Dim oAccountId As String
+                        ' With the restriction off, "%" is passed for the account. It stands for every
+                        ' account only where the report compares the account with LIKE.
+                        If AppSettings.FinBoardSettings.FinBoardDrillDownRestrictedByAccount Then
+                            oAccountId = oACCOUNT_ID
+                        Else
+                            oAccountId = "%"
+                        End If
 
-                    ' The Case labels must match the BATCH_TYPE literals in the queries exactly. A
-                    ' type listed in oDOCS_WITH_DRILLDOWN with no Case here still opens the viewer
-                    ' below, but RUN_REPORT is never called for it.
-                    Select Case e.Cell.Row.Cells("BATCH_TYPE").Value
+                        ' The Case labels must match the BATCH_TYPE literals in the queries exactly. A
+                        ' type listed in oDOCS_WITH_DRILLDOWN with no Case here still opens the viewer
+                        ' below, but RUN_REPORT is never called for it.
+                        Select Case e.Cell.Row.Cells("BATCH_TYPE").Value
 
-                        Case "Payable Invoice"
-                            oFileName = TorsatraSharedData.RdlFilesFolder & "\API Details.rdl"
-                            FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oAccountId, "")
-                        Case "Purchasing"
-                            oFileName = TorsatraSharedData.RdlFilesFolder & "\PO Details.rdl"
-                            ' PO Details takes its arguments in a different order from the other
-                            ' reports. It gets the period string second and the account third,
-                            ' while the others get the account second and an empty string third.
-                            FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oACCT_PERIOD_STRING, oAccountId)
-                        Case "General Journal"
+                            Case "Payable Invoice"
+                                oFileName = TorsatraSharedData.RdlFilesFolder & "\API Details.rdl"
+                                FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oAccountId, "")
+                            Case "Purchasing"
+                                oFileName = TorsatraSharedData.RdlFilesFolder & "\PO Details.rdl"
+                                ' PO Details takes its arguments in a different order from the other
+                                ' reports. It gets the period string second and the account third,
+                                ' while the others get the account second and an empty string third.
+                                FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oACCT_PERIOD_STRING, oAccountId)
+                            Case "General Journal"
 
-                            oFileName = TorsatraSharedData.RdlFilesFolder & "\GJ Details.rdl"
-                            FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oAccountId, "")
-                        Case "Receivables"
-                            oFileName = TorsatraSharedData.RdlFilesFolder & "\ARI Details.rdl"
-                            FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oAccountId, "")
-                    End Select
-                    FReportViewer.ShowDialog()
+                                oFileName = TorsatraSharedData.RdlFilesFolder & "\GJ Details.rdl"
+                                FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oAccountId, "")
+                            Case "Receivables"
+                                oFileName = TorsatraSharedData.RdlFilesFolder & "\ARI Details.rdl"
+                                FReportViewer.RUN_REPORT(oCSTRING_DRILL_DOWN_DETAILS, oFileName, oBatchId, oAccountId, "")
+                        End Select
+                        FReportViewer.ShowDialog()
+                    End Using
 
                 End If
 
@@ -942,11 +948,13 @@ ORDER BY JOURNAL.BATCH_ID
             ' query text gets the same name list substituted.
             Dim oSitesInList As String = AddSiteParameters(SqlCommand)
 
-            ' Each BATCHES row runs 14 queries here, or 16 in the site branch, with one round trip
+            ' Each distinct BATCH_ID runs 14 queries here, or 16 in the site branch, with one round trip
             ' each: 20 batches in the site branch make 320 Fill calls. Every Fill appends to
             ' DETAILS, and only BATCHES is cleared at the top of this method.
+            Dim oDoneBatches As New HashSet(Of String)
             If oVisualInfoAllApps.DbVersion < 709 Then
                 For t As Integer = 0 To Me.DsDrillDown.BATCHES.Count - 1
+                    If Not oDoneBatches.Add(Me.DsDrillDown.BATCHES(t).BATCH_ID) Then Continue For
                     SqlCommand.Parameters("@oBATCH_ID").Value = Me.DsDrillDown.BATCHES(t).BATCH_ID
 
                     SqlCommand.CommandText = oQUERY_1_ADJ
@@ -997,6 +1005,7 @@ ORDER BY JOURNAL.BATCH_ID
                     ' Rows are appended batch by batch in query order (ADJ, APC, API and so on),
                     ' so each query's ORDER BY only sorts within its own block until the user
                     ' sorts the grid.
+                    If Not oDoneBatches.Add(Me.DsDrillDown.BATCHES(t).BATCH_ID) Then Continue For
                     SqlCommand.Parameters("@oBATCH_ID").Value = Me.DsDrillDown.BATCHES(t).BATCH_ID
 
                     SqlCommand.CommandText = oQUERY_1_ADJ_712.Replace("@oSITES", oSitesInList)
@@ -1144,8 +1153,8 @@ ORDER BY JOURNAL.BATCH_ID
                 For t As Integer = 0 To Me.DsDrillDown.DETAILS.Rows.Count - 1
                     ' Splitting on LF alone leaves the CR of each CHAR(13)+CHAR(10) at the end of
                     ' every piece but the last: "Trx: 5\r\nDesc: X" gives "Trx: 5\r" and "Desc:
-                    ' X". The typed REFERENCE_OR_DOC accessor throws on a null value, and the
-                    ' Catch then ends the split for the remaining rows.
+                    ' X". A row with a null reference is skipped and its REF columns stay null.
+                    If Me.DsDrillDown.DETAILS(t).IsNull("REFERENCE_OR_DOC") Then Continue For
                     Dim oRefLines() As String = Me.DsDrillDown.DETAILS(t).REFERENCE_OR_DOC.Split(CChar(vbLf))
                     For t2 As Integer = 0 To oRefLines.Length - 1
                         ' Columns are created on demand, so their count equals the most lines in
