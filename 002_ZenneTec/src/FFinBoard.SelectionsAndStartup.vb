@@ -271,7 +271,7 @@ Partial Public Class FFinBoard
 
             ' Newer databases with sites use the site tree; otherwise the single entity combo is
             ' shown.
-            If oVisualInfoAllApps.DbVersion > 709 AndAlso oVisualInfoAllApps.Sites.Count > 0 Then
+            If oVisualInfoAllApps.DbVersion >= 709 AndAlso oVisualInfoAllApps.Sites.Count > 0 Then
                 oFinBoardHelper.RefreshEntitySiteTree()    ''  Fills all entity/sites nodes inside EntitySiteRootNde
                 TreeEntitySites.Nodes.Add(oFinBoardHelper.EntitySiteRootNde)
                 LblEntityOrSites.Text = "Sites:"
