@@ -135,7 +135,7 @@ HAVING        (ACCOUNT_BUDGET.acct_year = @acct_year) AND (ACCOUNT_BUDGET.curren
 
         Try
 
-            If oVisualInfoAllApps.DbVersion > 709 Then
+            If oVisualInfoAllApps.DbVersion >= 709 Then
                 If SelectedSitesStringForInClauseSqlFinBoard = "" Then
                     MsgBox("Please select at least 1 Site and try again.", MsgBoxStyle.Information, "TORSATRA365")
                     DropDownEntitiesSites.Focus()
