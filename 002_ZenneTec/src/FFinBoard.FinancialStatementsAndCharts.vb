@@ -396,7 +396,7 @@ Partial Public Class FFinBoard
 #Region "FINANCIAL RATIOS"
     ''' <summary>
     ''' This rebuilds the ratio chart rows from three text boxes found by key in the list view. An
-    ''' exception here is swallowed. A non-numeric text makes CDec throw, so the rows after it are
+    ''' exception here is shown in a message. A non-numeric text makes CDec throw, so the rows after it are
     ''' not added and the palette is not set.
     ''' </summary>
     Private Sub REFRESH_CHART_RATIOS()
@@ -431,6 +431,7 @@ Partial Public Class FFinBoard
             CHART_RATIOS1.ColorModel.CustomPalette = ColorPalette
 
         Catch ex As Exception
+            MsgBox("Error while refreshing Chart Financial Ratios." & vbNewLine & ex.Message, vbCritical, "TORSATRA365")
         End Try
     End Sub
     ''' <summary>
