@@ -44,15 +44,16 @@ Partial Public Class FFinBoard
         ' in a reusable function. 
 
 
-        Dim form As Infragistics.Win.UltraWinCalcManager.FormulaBuilder.FormulaBuilderDialog = _
+        Using form As Infragistics.Win.UltraWinCalcManager.FormulaBuilder.FormulaBuilderDialog = _
             New Infragistics.Win.UltraWinCalcManager.FormulaBuilder.FormulaBuilderDialog(formulaProvider)
 
-        ' Pop the Formula Builder Dialog.
-        If form.ShowDialog(Me) <> DialogResult.Cancel Then
+            ' Pop the Formula Builder Dialog.
+            If form.ShowDialog(Me) <> DialogResult.Cancel Then
 
-            Me.TB_FORMULA.Text = form.Formula
+                Me.TB_FORMULA.Text = form.Formula
 
-        End If
+            End If
+        End Using
     End Sub
 
     Private Sub LoadFinancialRatios()
@@ -62,6 +63,14 @@ Partial Public Class FFinBoard
             If Not Me.TAB_CONTROL.Tabs("TAB_FIN_RATIOS").Visible Then
                 Exit Sub
             End If
+
+            For j As Integer = Me.LIST_VIEW_FINANCIAL_RATIOS.Controls.Count - 1 To 0 Step -1
+                Dim oOLD As Control = Me.LIST_VIEW_FINANCIAL_RATIOS.Controls(j)
+                Dim oOLD_FONT As Font = Nothing
+                If TypeOf oOLD Is Label AndAlso oOLD.Font IsNot Me.LIST_VIEW_FINANCIAL_RATIOS.Font Then oOLD_FONT = oOLD.Font
+                oOLD.Dispose()
+                If oOLD_FONT IsNot Nothing Then oOLD_FONT.Dispose()
+            Next
 
             Me.LIST_VIEW_FINANCIAL_RATIOS.Controls.Clear()
 
@@ -226,7 +235,12 @@ Partial Public Class FFinBoard
 
             myXS_WORKSHEET_FIN_RATIOS.Columns(1).CellFormat.Alignment = Infragistics.Documents.Excel.HorizontalCellAlignment.Right
 
-            myExcelWorkbook.Save("C:\Finboard.xls")
+            Using oSAVE_DIALOG As New SaveFileDialog()
+                oSAVE_DIALOG.FileName = "Finboard.xls"
+                oSAVE_DIALOG.Filter = "Excel Workbook (*.xls)|*.xls"
+                If oSAVE_DIALOG.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                myExcelWorkbook.Save(oSAVE_DIALOG.FileName)
+            End Using
 
             MsgBox("Export Complete")
 
@@ -244,7 +258,9 @@ Partial Public Class FFinBoard
 
     Private Sub Btn_Delete_Field_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_Delete_Field.Click
 
-        Me.DGV_FINANCIAL_RATIOS_LIST.DisplayLayout.ActiveRow.Delete()
+        If Not IsNothing(Me.DGV_FINANCIAL_RATIOS_LIST.DisplayLayout.ActiveRow) Then
+            Me.DGV_FINANCIAL_RATIOS_LIST.DisplayLayout.ActiveRow.Delete()
+        End If
 
     End Sub
 
@@ -261,6 +277,8 @@ Partial Public Class FFinBoard
             LoadFinancialRatios()
 
         Catch ex As Exception
+
+            MsgBox(ex.Message)
 
         End Try
 
@@ -403,7 +421,7 @@ WHERE        (ACCOUNT_BALANCE.ACCOUNT_ID = @oACCOUNT_ID) AND (ACCOUNT_BALANCE.CU
 
             oComm = Nothing
 
-            If oTotalDt.Rows.Count > 0 Then
+            If oTotalDt.Rows.Count > 0 AndAlso Not IsDBNull(oTotalDt(0).Item("CALC_BALANCE")) Then
 
                 Return oTotalDt(0).Item("CALC_BALANCE")
             Else
@@ -411,6 +429,8 @@ WHERE        (ACCOUNT_BALANCE.ACCOUNT_ID = @oACCOUNT_ID) AND (ACCOUNT_BALANCE.CU
             End If
 
         Catch ex As Exception
+
+            MsgBox("Error while calculating previous year balance..." & vbCrLf & ex.Message)
 
             Return 0
 
