@@ -109,12 +109,17 @@ Partial Public Class FFinBoard
 
     Private Sub Worker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Worker.RunWorkerCompleted
         m_Progress.Close()
+        If e.Cancelled = True Then
+            MsgBox("Process cancelled by user", MsgBoxStyle.Information, "TORSATRA365")
+            Exit Sub
+        End If
+        If Not IsNothing(e.Error) Then
+            MsgBox("Error while refreshing report " & vbNewLine & e.Error.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Exit Sub
+        End If
         ' e.Result holds the UC_CustomTree that Worker_DoWork returned.
         Dim oUC_Tree As UC_CustomTree = e.Result
         Step_04_FinishingFewDetailsInUIThread(oUC_Tree)
-        If e.Cancelled = True Then
-            MsgBox("Process cancelled by user", MsgBoxStyle.Information, "TORSATRA365")
-        End If
     End Sub
 #End Region
 
@@ -585,6 +590,7 @@ Partial Public Class FFinBoard
                     oX.Remove()
                     REMOVE_NODES_WITHOUT_ACTIVITY(LastParentNode)
                     LastParentNode = Nothing
+                    Exit For
                 End If
             Next
         Catch ex As Exception
