@@ -48,6 +48,11 @@ Partial Public Class FGeneralLedger
             ACCOUNT_SUMMARYBindingSource.RaiseListChangedEvents = True
             BATCHESBindingSource.RaiseListChangedEvents = True
             DETAILSBindingSource.RaiseListChangedEvents = True
+            If e.Error IsNot Nothing Then
+                m_Progress.Close()
+                MsgBox("Error while gathering data " & vbNewLine & e.Error.Message, MsgBoxStyle.Critical, "TORSATRA365")
+                Exit Sub
+            End If
             DGV_ACCOUNT_SUMMARY.DataBind()
             DGV_BATCHES.DataBind()
             DGV_DETAILS_GL.DataBind()
@@ -173,15 +178,19 @@ Partial Public Class FGeneralLedger
 
             ' This only toggles REF_ columns the grid already has. Columns created in the loop
             ' below reach the grid when DataBind runs in the completed handler.
-            For iCount = 1 To 10
-                If DGV_DETAILS_GL.DisplayLayout.Bands(0).Columns.Exists("REF_" & iCount) Then
-                    DGV_DETAILS_GL.DisplayLayout.Bands(0).Columns("REF_" & iCount).Hidden = Not CHK_SPLIT_REF_INTO_COLUMNS.Checked
-                End If
-            Next
+            Dim splitRefs As Boolean
+            Me.Invoke(New System.Windows.Forms.MethodInvoker(Sub()
+                                                                  splitRefs = CHK_SPLIT_REF_INTO_COLUMNS.Checked
+                                                                  For iCount = 1 To 10
+                                                                      If DGV_DETAILS_GL.DisplayLayout.Bands(0).Columns.Exists("REF_" & iCount) Then
+                                                                          DGV_DETAILS_GL.DisplayLayout.Bands(0).Columns("REF_" & iCount).Hidden = Not splitRefs
+                                                                      End If
+                                                                  Next
+                                                              End Sub))
 
             Dim iCountTotalRows As Integer = DsGL.DETAILS.Rows.Count - 1
             Dim RefCount As Integer
-            If CHK_SPLIT_REF_INTO_COLUMNS.Checked Then
+            If splitRefs Then
                 For iCount = 0 To DsGL.DETAILS.Rows.Count - 1
                     ' Progress is the row index over the last index, e.g. row 2 of 5 rows gives 2
                     ' * 100 / 4 = 50. Math.Max keeps the divisor at 1 when there is a single row.
@@ -206,9 +215,11 @@ Partial Public Class FGeneralLedger
 
             End If
 
-            For Each cl As UltraGridColumn In DGV_DETAILS_GL.DisplayLayout.Bands(0).Columns
-                cl.AutoSizeMode = ColumnAutoSizeMode.AllRowsInBand
-            Next
+            Me.Invoke(New System.Windows.Forms.MethodInvoker(Sub()
+                                                                  For Each cl As UltraGridColumn In DGV_DETAILS_GL.DisplayLayout.Bands(0).Columns
+                                                                      cl.AutoSizeMode = ColumnAutoSizeMode.AllRowsInBand
+                                                                  Next
+                                                              End Sub))
         Catch ex As Exception
             MsgBox("Error while splitting columns. " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
         End Try
