@@ -1021,7 +1021,7 @@ Private Sub InitializeComponent()
         '
         Appearance67.FontData.SizeInPoints = 8.0!
         Me.CMBO_CURRENCY.Appearance = Appearance67
-        Me.CMBO_CURRENCY.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.T_COMBO_CURRENCYBindingSource, "CURRENCY_ID", True))
+        Me.CMBO_CURRENCY.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.T_COMBO_CURRENCYBindingSource, "CURRENCY_ID", True, System.Windows.Forms.DataSourceUpdateMode.Never))
         Me.CMBO_CURRENCY.DataSource = Me.T_COMBO_CURRENCYBindingSource
         Me.CMBO_CURRENCY.DisplayMember = "CURRENCY_ID"
         Me.CMBO_CURRENCY.DisplayStyle = Infragistics.Win.EmbeddableElementDisplayStyle.Office2013
