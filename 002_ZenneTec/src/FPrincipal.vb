@@ -52,8 +52,8 @@ Public Class FPrincipal
 
         Try
             If Not IsWebview2AvaibleForThisApp Then Return
-            ' The page path is resolved against the process working directory at call time.
-            Dim oMainAppDefaulPage As String = IO.Path.Combine(Environment.CurrentDirectory, "Webview2\TorsatraAppDefaultPage.html")
+            ' The page path is resolved against the folder of the application executable.
+            Dim oMainAppDefaulPage As String = IO.Path.Combine(Application.StartupPath, "Webview2\TorsatraAppDefaultPage.html")
             Me.oFWebBrowser = New TorroRo.FWebBrowser
             With oFWebBrowser
                 .oLocalHtmlFileCompletePath = oMainAppDefaulPage
