@@ -510,9 +510,9 @@ Partial Public Class FReportBuilder
 
                 Dim dMNNewNode As New MyTreeNode
                 dMNNewNode.Key = dR.ID
-                ' Only accounts with an empty parent id are added here. They are added to the
-                ' tree's top-level collection, beside the root node and not under it.
-                TREE_COA.Nodes.Add(dMNNewNode)
+                ' Only accounts with an empty parent id are added here. They are added as
+                ' children of the chart-of-accounts root node.
+                oRootNodeTb.Nodes.Add(dMNNewNode)
                 ' NodeType is worked out from the key after the node has been added to the tree.
                 dMNNewNode.NodeType = oFinBoardHelper.GetNodeAccountType(dMNNewNode.Key)
 
