@@ -248,7 +248,7 @@ Partial Public Class FReportBuilder
       ' formatter. With no active node, the TryCast gives Nothing and the error falls to the
       ' Catch.
       If Not IsNothing(TryCast(TREE_CUSTOM.ActiveNode, MyTreeNode).ReportLineExtraInfo) Then
-        ReportLineExtraInfo = TryCast(TREE_CUSTOM.SelectedNodes(0), MyTreeNode).ReportLineExtraInfo
+        ReportLineExtraInfo = TryCast(TREE_CUSTOM.ActiveNode, MyTreeNode).ReportLineExtraInfo
       End If
 
       'OPEN FORMATTER
