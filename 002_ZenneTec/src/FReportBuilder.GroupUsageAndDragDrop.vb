@@ -109,8 +109,9 @@ Partial Public Class FReportBuilder
                 Return "GRP_001"
             End If
         Catch ex As Exception
-            ' On any failure the result is "GRP_1", which has no zero padding.
-            Return "GRP_" & 1
+            ' On any failure the error is shown and passed on to the caller.
+            MsgBox("Error while getting last group id" & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
         End Try
     End Function
     Private Function ACCOUNT_GROUP_WHERE_USED(ByVal oGROUP_ID As String) As IEnumerable(Of String)
@@ -182,12 +183,12 @@ Partial Public Class FReportBuilder
         ' The branch taken depends on the control recorded when the drag began and on its designer
         ' name. Renaming TREE_COA, TREE_CUSTOM or DGV_ACC_GROUPS silently disables that kind of
         ' drop.
-        If oNodeUnderMouse IsNot Nothing AndAlso SourceControlForDrapAndDrop.Name = "TREE_COA" Then
+        If oNodeUnderMouse IsNot Nothing AndAlso SourceControlForDrapAndDrop IsNot Nothing AndAlso SourceControlForDrapAndDrop.Name = "TREE_COA" Then
             TREE_CUSTOM.ActiveNode = oNodeUnderMouse
             oNodeUnderMouse.Expanded = True
             COPY_SELECTED_NODES_FROM_COA_TO_CUSTOM_TREE()
         End If
-        If oNodeUnderMouse IsNot Nothing AndAlso SourceControlForDrapAndDrop.Name = "TREE_CUSTOM" Then
+        If oNodeUnderMouse IsNot Nothing AndAlso SourceControlForDrapAndDrop IsNot Nothing AndAlso SourceControlForDrapAndDrop.Name = "TREE_CUSTOM" Then
             oNodeUnderMouse.Expanded = True
             Dim SELECTED_NODES As SelectedNodesCollection
             SELECTED_NODES = CType(e.Data.GetData(GetType(SelectedNodesCollection)), SelectedNodesCollection)
@@ -217,7 +218,7 @@ Partial Public Class FReportBuilder
                 SELECTED_NODES(SELECTED_NODES.Count - 1).Reposition(oNodeUnderMouse, NodePosition.Last)
             End While
         End If
-        If oNodeUnderMouse IsNot Nothing AndAlso SourceControlForDrapAndDrop.Name = "DGV_ACC_GROUPS" Then
+        If oNodeUnderMouse IsNot Nothing AndAlso SourceControlForDrapAndDrop IsNot Nothing AndAlso SourceControlForDrapAndDrop.Name = "DGV_ACC_GROUPS" Then
             oNodeUnderMouse.Expanded = True
             ADD_ACCOUNT_GROUP_TO_TREE()
         End If
