@@ -36,7 +36,7 @@ Public Class FReportViewer
                     Case ParameterDataType.Integer
                         para.DbType = DbType.Decimal '.Decimal
                     Case ParameterDataType.Float
-                        para.DbType = DbType.Int64
+                        para.DbType = DbType.Double
                 End Select
                 ' Only parameters named oPARAMETER1 to oPARAMETER3 get values. The same value goes
                 ' to the query and to the report so both agree.
@@ -132,7 +132,6 @@ Public Class FReportViewer
                     If sFD.ShowDialog = Windows.Forms.DialogResult.OK Then
                         Dim oFilename As String = sFD.FileName
                         EXPORT_REPORT(oFilename, "PDF")
-                        Process.Start(oFilename)
                     End If
                     Exit Sub
                 Case "Excel"
@@ -143,7 +142,6 @@ Public Class FReportViewer
                     If sFD.ShowDialog = Windows.Forms.DialogResult.OK Then
                         Dim oFilename As String = sFD.FileName
                         EXPORT_REPORT(oFilename, "Excel")
-                        Process.Start(oFilename)
                     End If
                     Exit Sub
                 Case "Print"
