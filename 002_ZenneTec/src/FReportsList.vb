@@ -198,10 +198,10 @@ Public Class FReportsList
     Private Sub DGV_REPORTS_ClickCell(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinGrid.ClickCellEventArgs) Handles DGV_REPORTS.ClickCell
         Try
 
-            ' Template mode and None ignore title clicks; only running a report reacts here.
+            ' Template mode, ReportBuilder mode and None ignore title clicks; only running a report reacts here.
             If oFReportsListCalledFrom = FReportsListCalledFrom.None Then Exit Sub
 
-            If oFReportsListCalledFrom = FReportsListCalledFrom.ReportBuilderTemplatesOnly Then
+            If oFReportsListCalledFrom = FReportsListCalledFrom.ReportBuilderTemplatesOnly OrElse oFReportsListCalledFrom = FReportsListCalledFrom.ReportBuilder Then
                 Exit Sub
             End If
 
@@ -276,11 +276,11 @@ Public Class FReportsList
                 MsgBox("Please select a report and try again.", vbInformation, "TORSATRA365")
                 Exit Sub
             End If
-            ' The builder tree is emptied before the ID is checked, for every ID.
-            AuxFReportBuilder.TREE_CUSTOM.Nodes.Clear()
             Dim SelectedReportId As String = DGV_REPORTS.ActiveRow.Cells("ReportId").Value
             Select Case SelectedReportId
                 Case "IS"
+                    ' The builder tree is emptied only when a copy is actually built.
+                    AuxFReportBuilder.TREE_CUSTOM.Nodes.Clear()
                     AuxFReportBuilder.oFinBoardHelper.ADD_PARENTS_TO_TREE_INCOME_STMT(AuxFReportBuilder.TREE_CUSTOM, Nothing)
                     AuxFReportBuilder.LBL_CUSTOM_TREE_TYPE.Text = AuxFReportBuilder.TREE_CUSTOM.Nodes(0).Cells("oTYPE").Value
                     Dim nodito As New Infragistics.Win.UltraWinTree.UltraTreeNode
