@@ -228,12 +228,15 @@ FROM            APPLICATION_GLOBAL
                 oCommand.CommandType = CommandType.Text
                 Dim oAdapter As SqlDataAdapter = New SqlDataAdapter(oCommand)
                 ' Fill opens the closed connection itself and closes it again when done.
-                oAdapter.Fill(oTable)
+                Try
+                    oAdapter.Fill(oTable)
+                Catch oFillEx As Exception
+                    oResponse = oResponse & oFillEx.Message & vbCrLf
+                End Try
                 oSQLCONNECTION.Close()
                 oSQLCONNECTION.Dispose()
-                ' A connection or query failure throws, which jumps to the catch and ends the
-                ' loop. Databases after the failing one are not reported, and the collected
-                ' results are not shown.
+                ' A connection or query failure is recorded for this database and the loop
+                ' goes on with the next one.
                 If oTable.Rows.Count > 0 Then
                     oResponse = oResponse & "Successfully connected to database: " & currentDatabase & vbCrLf _
                                           & "Visual version: " & oTable.Rows(0).Item("DBVERSION").ToString & vbCrLf & vbCrLf
@@ -253,6 +256,7 @@ FROM            APPLICATION_GLOBAL
     End Sub
 
     Private Sub RE_CREATE_DW_TABLES(ByVal oQuery As String)
+        Dim oSQLCONNECTION As New SqlConnection
         Try
 
             ' Server, database and DW password are each required. The first one that is empty
@@ -283,7 +287,6 @@ FROM            APPLICATION_GLOBAL
             'STEP 2: Create connection and command
             oDW_CONEXSTRING_SYSADM = "Data Source=" & AppSettings.MainAppSettings.DatawarehouseServerName & ";Initial Catalog=" & AppSettings.MainAppSettings.DatawarehouseDatabaseName & ";Persist Security Info=True;User ID=SYSADM;Password=" & AppSettings.MainAppSettingsNotInGrid.SysadmPasswordDW & ";Connect Timeout=20"
 
-            Dim oSQLCONNECTION As New SqlConnection
             Dim oCommand As New SqlCommand
             oCommand.Connection = oSQLCONNECTION
             oSQLCONNECTION.ConnectionString = oDW_CONEXSTRING_SYSADM
@@ -310,6 +313,7 @@ FROM            APPLICATION_GLOBAL
             oSQLCONNECTION = Nothing
 
         Catch ex As Exception
+            If Not IsNothing(oSQLCONNECTION) Then oSQLCONNECTION.Dispose()
 
             ' When the Initial Catalog does not exist, SQL Server reports it as a login failure,
             ' so this message also suggests checking the database.
