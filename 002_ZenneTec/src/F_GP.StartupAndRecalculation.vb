@@ -285,7 +285,7 @@ ORDER BY ID
                 DropDownEntitiesSites.Visible = False : LblSites.Visible = False
                 DGV_DW_GP_SUMMARY.DisplayLayout.Bands(0).Columns("SITES").Hidden = True
                 DGV_DW_GP_SUMMARY.DisplayLayout.Bands(0).Columns("SITE_ID").Hidden = True
-                DGV_DW_GP_SUMMARY.DisplayLayout.Bands(0).Columns("btnDelete").Hidden = False
+                DGV_DW_GP_SUMMARY.DisplayLayout.Bands(0).Columns("btnDelete").Hidden = (USUARIO.ToUpper <> "SYSADM")
                 Me.ChkConsolidateSites.Visible = False : ChkConsolidateSites.Checked = False
 
 
@@ -466,6 +466,7 @@ ORDER BY ID
 
         Catch ex As Exception
             MsgBox("Error while calculating GP " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
         End Try
     End Sub
 
@@ -487,6 +488,8 @@ ORDER BY ID
         DGV_GROSS_PROFIT_DETAILS.EndUpdate()
         DGV_GP1.EndUpdate()
         DGV_GP2.EndUpdate()
+
+        If e.Error IsNot Nothing Then Exit Sub
 
         ' Grouping and filters from an earlier run are cleared so every new row is visible and the
         ' row count label matches the data.
