@@ -85,9 +85,10 @@ ORDER BY CO, [CO Ln]
             System.Threading.Thread.Sleep(1000)
 
         Catch ex As Exception
-            ' The error is shown and swallowed, so the calculation carries on with whatever the
-            ' table holds.
+            ' The error is shown and passed on, so the calculation stops rather than carrying on
+            ' with whatever the table holds.
             MsgBox("Error while gathering voided invoices... " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
 
         End Try
 
@@ -126,6 +127,7 @@ ORDER BY CO, [CO Ln]
 
         Catch ex As Exception
             MsgBox("Error while Calculating " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
         End Try
 
     End Sub
