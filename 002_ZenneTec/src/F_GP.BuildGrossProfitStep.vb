@@ -134,7 +134,7 @@ Partial Public Class F_GP
 					Me.DsGP.TORSATRA_GROSS_PROFIT.Item(index).PART_UNIT_PRICE_REF = 0
 				End If
 				Me.DsGP.TORSATRA_GROSS_PROFIT.Item(index).GP_VERSION = GP_Version
-        Worker.ReportProgress(index / limit, "Calculating Part Unit Cost and Unit Price Ref. " & vbNewLine & _
+        Worker.ReportProgress(CInt((index + 1) * 100 / limit), "Calculating Part Unit Cost and Unit Price Ref. " & vbNewLine & _
               "Record: " & index + 1 & " of " & limit)
 			Next index
 			Thread.Sleep(1000)
