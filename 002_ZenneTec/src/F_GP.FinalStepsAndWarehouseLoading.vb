@@ -246,7 +246,7 @@ WHERE(CUST_ORDER_LINE.ROWID = @CUST_ORDER_LINE_ROWID);
             DsGP.TORSATRA_GROSS_PROFIT.Clear()
 
             Dim myPars As New GPLoadingFromDWParameters
-            myPars.oTable = DsGP.TORSATRA_GROSS_PROFIT
+            myPars.oTable = DsGP.TORSATRA_GROSS_PROFIT.Clone()
             myPars.PeriodStart = PeriodStart
             myPars.PeriodEnd = PeriodEnd
             myPars.Database = oDB
@@ -276,7 +276,8 @@ WHERE(CUST_ORDER_LINE.ROWID = @CUST_ORDER_LINE_ROWID);
 
 
     ''' <summary>
-    ''' Runs on the worker thread and fills the DataSet table that the details grid is bound to.
+    ''' Runs on the worker thread and fills the unbound table passed in; its rows are merged into the
+    ''' grid's bound table on the UI thread when the worker completes.
     ''' </summary>
     Private Sub LoadDetailsFromDataWarehouseWithBGW(ByRef oTable As DataTable, ByVal oPERIOD_START As Date, ByVal oPERIOD_END As Date, ByVal oDB As String, ByVal oCURRENCY_ID As String, ByVal SITE_ID As String)
 
@@ -363,6 +364,7 @@ ORDER BY DB, PERIOD
 
         Dim myPars = DirectCast(e.Argument, GPLoadingFromDWParameters)
         LoadDetailsFromDataWarehouseWithBGW(myPars.oTable, myPars.PeriodStart, myPars.PeriodEnd, myPars.Database, myPars.ReportingCurrency, myPars.SiteId)
+        e.Result = myPars.oTable
 
     End Sub
 
@@ -374,6 +376,9 @@ ORDER BY DB, PERIOD
 
         ' Closing the dialog ends the blocking ShowDialog call in LOAD_GROSS_PROFIF_FROM_DW.
         m_Progress.Close()
+        If e.Error Is Nothing AndAlso Not e.Cancelled AndAlso e.Result IsNot Nothing Then
+            DsGP.TORSATRA_GROSS_PROFIT.Merge(DirectCast(e.Result, DataTable))
+        End If
         ' This pairs with the BeginUpdate made before the worker started.
         DGV_GROSS_PROFIT_DETAILS.EndUpdate()
         DGV_GROSS_PROFIT_DETAILS.DisplayLayout.ClearGroupByColumns()
