@@ -151,6 +151,7 @@ Partial Public Class F_GP
             m_Progress.Close()
             m_Progress = Nothing
             DGV_DW_GP_SUMMARY.EndUpdate()
+            If e.Error IsNot Nothing Then Throw e.Error
             REFRESH_GRID_BAR_INDICATORS(DGV_DW_GP_SUMMARY, "GP_Percent")
             UpdateGridRowCountLabelAction_GpSummary()
             oChiv.TE("Refreshed GP Summary - Periods: " & DsGP.DW_GROSS_PROFIT_SUMMARY.Count)
@@ -402,9 +403,9 @@ GROUP BY SITE_ID + ', ' FOR XML PATH('')
                             Case FieldFormat.NumericValue_ThreeDecimals
                                 oDGV.DisplayLayout.Bands(0).Columns(c.ColumnName).Format = "##,###,####.000"
                             Case FieldFormat.Integer
-                                oDGV.DisplayLayout.Bands(0).Columns(c.ColumnName).Format = "##,###,####.000"
+                                oDGV.DisplayLayout.Bands(0).Columns(c.ColumnName).Format = "N0"
                             Case FieldFormat.NumericValue_TwoDecimals
-                                oDGV.DisplayLayout.Bands(0).Columns(c.ColumnName).Format = "##,###,####.0000"
+                                oDGV.DisplayLayout.Bands(0).Columns(c.ColumnName).Format = "##,###,####.00"
                             Case FieldFormat.NumericValue_zeroDecimal
                                 oDGV.DisplayLayout.Bands(0).Columns(c.ColumnName).Format = "N0"
                             Case FieldFormat.percent
