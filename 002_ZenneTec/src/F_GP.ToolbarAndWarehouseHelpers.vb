@@ -152,9 +152,12 @@ WHERE        (DB = @oDB) AND (PERIOD BETWEEN @oSTART AND @oEND) AND (CURRENCY_ID
          End With
 
          SqlConnectionDw.ConnectionString = CstringSysadm_DW
-         SqlConnectionDw.Open()
-         Dim oCount As Integer = SqlCommandDw.ExecuteScalar()
-         SqlConnectionDw.Close()
+         Dim oCount As Integer
+         Using SqlConnectionDw
+            SqlConnectionDw.Open()
+            oCount = SqlCommandDw.ExecuteScalar()
+            SqlConnectionDw.Close()
+         End Using
          SqlConnectionDw = Nothing
          Return oCount
       Catch ex As Exception
@@ -201,9 +204,12 @@ WHERE     (DB = @oDB) AND (PERIOD BETWEEN @oSTART AND @oEND) AND (CURRENCY_ID = 
          End With
 
          SqlConnectionDw.ConnectionString = CstringSysadm_DW
-         SqlConnectionDw.Open()
-         Dim results As Integer = SqlCommandDw.ExecuteNonQuery()
-         SqlConnectionDw.Close()
+         Dim results As Integer
+         Using SqlConnectionDw
+            SqlConnectionDw.Open()
+            results = SqlCommandDw.ExecuteNonQuery()
+            SqlConnectionDw.Close()
+         End Using
          SqlConnectionDw = Nothing
          Return results
 
