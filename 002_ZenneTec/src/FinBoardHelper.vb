@@ -96,7 +96,7 @@ ORDER BY ACCOUNT.ID
 
         Catch ex As Exception
 
-            MsgBox("Error while loading accounts " & vbNewLine & ex.Message, vbOK + MsgBoxStyle.Critical, "TORSATRA365")
+            MsgBox("Error while loading accounts " & vbNewLine & ex.Message, vbOKOnly + MsgBoxStyle.Critical, "TORSATRA365")
             Exit Sub
         End Try
 
@@ -174,7 +174,7 @@ ORDER BY ENTITY_ID, SITE_ID
             Me.EntitySiteRootNde.ExpandAll()
 
         Catch ex As Exception
-            MsgBox("Error while loading Entities/sites " & vbNewLine & ex.Message, vbOK + MsgBoxStyle.Critical, "TORSATRA365")
+            MsgBox("Error while loading Entities/sites " & vbNewLine & ex.Message, vbOKOnly + MsgBoxStyle.Critical, "TORSATRA365")
             Exit Sub
         End Try
 
