@@ -12,18 +12,21 @@ Public Class MappingDefenitionCollection
     ''' </summary>
     Public Sub SaveToFile()
         Try
-            Dim writer1 As New System.IO.StreamWriter(oCONSOLIDATOR_MAPP_FILE_WITH_PATH)
             Dim serializer1 As XmlSerializer
             serializer1 = New XmlSerializer(Me.GetType)
-            ' The main file is written before the backup, so if this write fails no backup is made
-            ' for this save.
-            serializer1.Serialize(writer1, Me)
-            writer1.Close()
 
             'Save to a backup file
-            Dim writer As New System.IO.StreamWriter(BuildBackupFileNameWithPathAndTimeStamp(oCONSOLIDATOR_MAPP_FILE_WITH_PATH))
-            serializer1.Serialize(writer, Me)
-            writer.Close()
+            Using writer As New System.IO.StreamWriter(BuildBackupFileNameWithPathAndTimeStamp(oCONSOLIDATOR_MAPP_FILE_WITH_PATH))
+                serializer1.Serialize(writer, Me)
+                writer.Close()
+            End Using
+
+            ' The backup is written before the main file, so if this write fails the backup of
+            ' this save remains.
+            Using writer1 As New System.IO.StreamWriter(oCONSOLIDATOR_MAPP_FILE_WITH_PATH)
+                serializer1.Serialize(writer1, Me)
+                writer1.Close()
+            End Using
         Catch ex As Exception
             MsgBox("Error while saving consolidation mappings definitions to file " & vbCrLf &
                            ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
@@ -32,12 +35,13 @@ Public Class MappingDefenitionCollection
 
     Public Sub LoadFromFile()
         Try
-            Dim reader As New System.IO.StreamReader(oCONSOLIDATOR_MAPP_FILE_WITH_PATH)
             Dim deserializedObject As New MappingDefenitionCollection
             Dim deserializer As XmlSerializer
             deserializer = New XmlSerializer(Me.GetType)
-            deserializedObject = CType(deserializer.Deserialize(reader), MappingDefenitionCollection)
-            reader.Close()
+            Using reader As New System.IO.StreamReader(oCONSOLIDATOR_MAPP_FILE_WITH_PATH)
+                deserializedObject = CType(deserializer.Deserialize(reader), MappingDefenitionCollection)
+                reader.Close()
+            End Using
             ' Only the list is replaced, and only after a successful read; on any failure the list
             ' loaded earlier stays as it was.
             Me.MappingDefinitionsList = deserializedObject.MappingDefinitionsList
