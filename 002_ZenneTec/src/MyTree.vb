@@ -435,11 +435,11 @@ Public Class MyTree
             For Each cs As ColumnSeq In (From x In ColList Order By x.OringialSequence, x.OringialIndex).ToList
                 If cs.ColKey = "oTEXT" Then
                     Me.ColumnSettings.RootColumnSet.Columns(cs.ColKey).LayoutInfo.OriginX = 0
-                End If
-                If cs.ColKey = "CHART" Then
+                ElseIf cs.ColKey = "CHART" Then
                     Me.ColumnSettings.RootColumnSet.Columns(cs.ColKey).LayoutInfo.OriginX = 1
+                Else
+                    Me.ColumnSettings.RootColumnSet.Columns(cs.ColKey).LayoutInfo.OriginX = idx3
                 End If
-                Me.ColumnSettings.RootColumnSet.Columns(cs.ColKey).LayoutInfo.OriginX = idx3
                 idx3 += 2
             Next
 
@@ -466,10 +466,10 @@ Public Class MyTree
                         Me.ColumnSettings.RootColumnSet.Columns(Col.Key).PerformAutoResize(Infragistics.Win.UltraWinTree.ColumnAutoSizeMode.VisibleNodes)
                     Case Col.Key = "VisualMappedAccDesc"
                         Me.ColumnSettings.RootColumnSet.Columns(Col.Key).PerformAutoResize(Infragistics.Win.UltraWinTree.ColumnAutoSizeMode.VisibleNodes)
-                    Case Col.Key.StartsWith("VM_MAP_ACC_A_")
-                        Me.ColumnSettings.RootColumnSet.Columns(Col.Key).LayoutInfo.PreferredLabelSize = New System.Drawing.Size(100, 0)
                     Case Col.Key = "VM_MAP_ACC_A_YTD"
                         Me.ColumnSettings.RootColumnSet.Columns(Col.Key).LayoutInfo.PreferredLabelSize = New System.Drawing.Size(160, 0)
+                    Case Col.Key.StartsWith("VM_MAP_ACC_A_")
+                        Me.ColumnSettings.RootColumnSet.Columns(Col.Key).LayoutInfo.PreferredLabelSize = New System.Drawing.Size(100, 0)
                     Case Col.Key.StartsWith("TotCons")
                         Me.ColumnSettings.RootColumnSet.Columns(Col.Key).LayoutInfo.PreferredLabelSize = New System.Drawing.Size(160, 0)
                     Case Col.Key = "TotCons_YTD"
