@@ -10,7 +10,7 @@ Module TreeColumnsOrganizer
         Try
             For i As Integer = 0 To oMyTree.ColumnSettings.RootColumnSet.Columns.Count - 1
                 oMyTree.ColumnSettings.RootColumnSet.Columns(i).LayoutInfo.OriginX = -1
-                oMyTree.ColumnSettings.RootColumnSet.Columns(i).LayoutInfo.OriginX = -1
+                oMyTree.ColumnSettings.RootColumnSet.Columns(i).LayoutInfo.OriginY = -1
                 oMyTree.ColumnSettings.RootColumnSet.Columns(i).LayoutInfo.SpanX = 1
                 oMyTree.ColumnSettings.RootColumnSet.Columns(i).LayoutInfo.SpanY = 1
             Next i
