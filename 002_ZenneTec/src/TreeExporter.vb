@@ -44,7 +44,7 @@ Public Class TreeExporter
             'Populate table with tree data
             Call Step_02_PopulateTableWithTreeValues(oTree.Nodes(0), 0)
             'Remove last blank
-            If dt.Rows(dt.Rows.Count - 1)("oROW_TYPE") = "Blank" Then dt.Rows.RemoveAt(dt.Rows.Count - 1)
+            If dt.Rows.Count > 0 AndAlso dt.Rows(dt.Rows.Count - 1)("oROW_TYPE") = "Blank" Then dt.Rows.RemoveAt(dt.Rows.Count - 1)
 
             'Perform basic formatting
             Call Step_03_InitialBasicGridFormatting()
