@@ -44,7 +44,7 @@ Public Class UCReport
                     Case ParameterDataType.Integer
                         oParameter.DbType = DbType.Decimal
                     Case ParameterDataType.Float
-                        oParameter.DbType = DbType.Int64
+                        oParameter.DbType = DbType.Double
                 End Select
                 oParameter.Value = Me.oParameter1
                 Command.Parameters.Add(oParameter)
