@@ -186,8 +186,8 @@ Partial Public Class UC_CustomTree
                 BackgroundColorCaptured = True
             End If
             Dim search_for_text As String
-            If IsNothing(TbFind.Text) Then
-                ' When the editor text is Nothing, a fixed placeholder is searched instead.
+            If String.IsNullOrEmpty(TbFind.Text) Then
+                ' When the editor text is Nothing or empty, a fixed placeholder is searched instead.
                 search_for_text = "~~"
             Else
                 search_for_text = TbFind.Text.ToUpper
