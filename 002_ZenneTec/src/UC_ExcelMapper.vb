@@ -104,7 +104,11 @@ Public Class UC_ExcelMapper
                 ' name must match the embedded resource's namespace-qualified name, or no stream
                 ' is returned.
                 stream = System.Reflection.Assembly.GetExecutingAssembly.GetManifestResourceStream("ZenneTec.ExcelMappingTemplate.xlsx")
-                Me.UltraSpreadsheet1.Workbook = Workbook.Load(stream)
+                Try
+                    Me.UltraSpreadsheet1.Workbook = Workbook.Load(stream)
+                Finally
+                    If stream IsNot Nothing Then stream.Dispose()
+                End Try
             End If
         Catch ex As Exception
             MsgBox("Error while updating UI from Excel mapping definition." + vbCrLf + ex.Message, vbCritical, "TORSATRA365")

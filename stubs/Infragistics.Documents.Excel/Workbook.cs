@@ -28,17 +28,18 @@ namespace Infragistics.Documents.Excel
 
         public static Workbook Load(string fileName, object loadOptions = null)
         {
-            // ClosedXML reads the loaded stream again when the workbook is saved, so the file is kept as a copy in memory.
-            var copy = new MemoryStream();
             using (var stream = new FileStream(fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-                stream.CopyTo(copy);
-            copy.Position = 0;
-            return Load(copy, loadOptions);
+                return Load(stream, loadOptions);
         }
 
         public static Workbook Load(Stream stream, object loadOptions = null)
         {
-            return new Workbook(new XLWorkbook(stream));
+            // ClosedXML reads the loaded stream again when the workbook is saved, so the stream is kept as a copy in
+            // memory: the caller may close its own stream once the workbook is loaded.
+            var copy = new MemoryStream();
+            stream.CopyTo(copy);
+            copy.Position = 0;
+            return new Workbook(new XLWorkbook(copy));
         }
 
         // Always written as xlsx, whatever the file's extension.
