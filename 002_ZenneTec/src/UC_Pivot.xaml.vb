@@ -357,7 +357,7 @@ Private seriesIndex As Integer
                     columnSeries.ValueMemberPath = "Cell.Value"
                     columnSeries.Name = e.SeriesInfo.Name
                     columnSeries.ItemsSource = e.SeriesInfo.ItemsSource
-                    columnSeries.Opacity = 60
+                    columnSeries.Opacity = 0.6
                     Dim LGD = New Legend With {.Content = "Legend", .Margin = New Thickness(20), .VerticalAlignment = VerticalAlignment.Top, .HorizontalAlignment = System.Windows.HorizontalAlignment.Right}
                     columnSeries.Legend = LGD
 
@@ -468,7 +468,7 @@ Private seriesIndex As Integer
                         End If
                     Next
                     Exit Select
-                Case ComboBox1.SelectedValue.ToString.Contains("Average")
+                Case ComboBox1.SelectedValue.ToString.Contains("Average") AndAlso Not ComboBox1.SelectedValue.ToString.Contains("AverageOfChildren")
                     For Each oValue As IMeasureViewModel In XamPivotGrid1.DataSource.Measures
                         If oValue.Caption = "Gp Percent" Then
                             XamPivotGrid1.DataSource.SetMeasureAggregator(oValue, AggregationHelper.GetDefaultAggregator(GetType(Decimal), AggregatorType.Average))
