@@ -268,7 +268,9 @@ Public Class AutomationHelper_Main
                         If oParsedOriginModule = "TRAVELLER" Then
                             ' Travellers need fields 3 to 7, so eight comma fields, joined with
                             ' "~". For "a,b,c,D1,S,H,A,R" this gives "D1~S~H~A~R".
-                            oFormFilterStandardArgumentsContainer.oDocId = oParsedDocToProcess.Split(CChar(","))(3).Trim() & "~" & oParsedDocToProcess.Split(CChar(","))(4).Trim() & "~" & oParsedDocToProcess.Split(CChar(","))(5).Trim() & "~" & oParsedDocToProcess.Split(CChar(","))(6).Trim() & "~" & oParsedDocToProcess.Split(CChar(","))(7).Trim()
+                            If oParsedDocToProcess.Split(CChar(",")).Length > 7 Then
+                                oFormFilterStandardArgumentsContainer.oDocId = oParsedDocToProcess.Split(CChar(","))(3).Trim() & "~" & oParsedDocToProcess.Split(CChar(","))(4).Trim() & "~" & oParsedDocToProcess.Split(CChar(","))(5).Trim() & "~" & oParsedDocToProcess.Split(CChar(","))(6).Trim() & "~" & oParsedDocToProcess.Split(CChar(","))(7).Trim()
+                            End If
                         Else
                             oFormFilterStandardArgumentsContainer.oDocId = oParsedDocToProcess.Split(CChar(","))(3).Trim()
                         End If
@@ -297,7 +299,7 @@ Public Class AutomationHelper_Main
 
             End If
 
-            ' Empty when VisualData is absent or has five fields or fewer.
+            ' Empty when VisualData is absent or has four fields or fewer, or a traveller has fewer than eight.
             If oFormFilterStandardArgumentsContainer.oDocId = "" Then
 
                 If AppSettings.MainAppSettings.EnableLogging Then
@@ -321,9 +323,8 @@ Public Class AutomationHelper_Main
                 LOG_TO_FILE("It was not possible to parse the required arguments for the automation.")
             End If
 
-            ' The partly filled container is returned here, not Nothing, so the caller still
-            ' dispatches if oModule was already set.
-            Return oFormFilterStandardArgumentsContainer
+            ' Nothing is returned here, so the caller does not dispatch a partly parsed request.
+            Return Nothing
         End Try
 
     End Function
@@ -335,9 +336,8 @@ Public Class AutomationHelper_Main
             MaskPassword(oOriginalPath)
 
             ' Now().ToString follows the current culture, and only "/", " " and ":" are replaced.
-            ' Two requests within the same second produce the same name, and File.Move then throws
-            ' because the destination exists.
-            Dim oNewName As String = System.IO.Path.GetFileNameWithoutExtension(oOriginalPath) & "-Proc_" & Now().ToString.Replace("/", "_").Replace(" ", "_").Replace(":", "_") & System.IO.Path.GetExtension(oOriginalPath)
+            ' A new Guid is appended so two requests within the same second still get distinct names.
+            Dim oNewName As String = System.IO.Path.GetFileNameWithoutExtension(oOriginalPath) & "-Proc_" & Now().ToString.Replace("/", "_").Replace(" ", "_").Replace(":", "_") & "_" & Guid.NewGuid().ToString("N") & System.IO.Path.GetExtension(oOriginalPath)
             System.IO.File.Move(oOriginalPath, Me.oCompletePathToFolderForVisualIntegrationProcessed & "\" & oNewName)
 
         Catch ex As Exception
