@@ -49,6 +49,7 @@ Public Class EmailSender
         End Try
     End Function
     Public Function SendEmailByOutlookOrSmtp(oModuleSettings As VelviDex.Settings.GenericModuleSettings, ConsolidateEmailByRecipient As Boolean, MergePDFFiles As Boolean) As String
+        Dim tempMergedPDFDir As String = ""
         Try
             If IsMissingEmailSetting(oModuleSettings) Then Return -1
             ' The text builders below get "" rather than Nothing. This writes back into the shared
@@ -57,7 +58,7 @@ Public Class EmailSender
             If IsNothing(oModuleSettings.EmailBody) Then oModuleSettings.EmailBody = ""
             ' A new GUID folder per call keeps the merged PDFs of this run apart from any other
             ' run that uses the same suggested folder.
-            Dim tempMergedPDFDir As String = AppSettings.MainAppSettingsNotInGrid.SuggestedPdfFolderPath & "\Temp Merged PDF\" & Guid.NewGuid.ToString
+            tempMergedPDFDir = AppSettings.MainAppSettingsNotInGrid.SuggestedPdfFolderPath & "\Temp Merged PDF\" & Guid.NewGuid.ToString
             Dim prevRecipient As String = ""
             Dim prevDocId As String = ""
             Dim lastDocTrigger As Boolean = False
@@ -78,7 +79,7 @@ Public Class EmailSender
 
                 'step 1 process triggers . trigger when next cell is different 
                 'or if the subsequent cell (one below) needs to be 
-                If Not ConsolidateEmailByRecipient OrElse prevRecipient <> SortedDocs(i).CustomerOrVendorId Then
+                If Not ConsolidateEmailByRecipient OrElse i = 0 OrElse prevRecipient <> SortedDocs(i).CustomerOrVendorId Then
                     ' A new email starts for every document when not consolidating, or when the
                     ' recipient id changes from the previous document.
                     sendNowTrigger = False
@@ -126,14 +127,15 @@ Public Class EmailSender
                     oEmailObject.Body = oEtbBody.ToString
 
                     If MergePDFFiles Then
-                        ' Merging happens only with two or more collected PDFs. With zero or one
-                        ' PDF, only the current document's own file is attached.
+                        ' Merging happens only with two or more collected PDFs. With one
+                        ' collected PDF, that file is attached as it is.
                         If MergeFileList.Count > 1 Then
                             'consolidated email
                             thisAction = "Merge Files"
                         Else
                             'only one attachment
-                            thisAction = "Attach Individual"
+                            thisAction = ""
+                            If MergeFileList.Count = 1 Then oEmailObject.Attachments.Add(MergeFileList(0))
                         End If
 
                     Else
@@ -153,7 +155,7 @@ Public Class EmailSender
                     Case "Merge Files"
 
                         'consolidated email with merged file
-                        AttachmentPath = "Multiple Documents.pdf"
+                        AttachmentPath = tempMergedPDFDir & "\Multiple Documents.pdf"
                         ' For one run, each recipient's merged file reuses the same name in the
                         ' GUID folder. It is saved again before each email.
                         If oModuleSettings.ModuleName = VelviDex.Settings.AppModule.Invoices Then
@@ -172,6 +174,7 @@ Public Class EmailSender
                         ElseIf oModuleSettings.ModuleName = VelviDex.Settings.AppModule.VendorInvoices Then
                         End If
 
+                        IO.Directory.CreateDirectory(tempMergedPDFDir)
                         Dim merge As New Syncfusion.Pdf.PdfDocument()
                         merge = Syncfusion.Pdf.PdfDocumentBase.Merge(MergeFileList.ToArray)
                         merge.Save(AttachmentPath)
@@ -217,8 +220,8 @@ Public Class EmailSender
                             Return res
                         End If
                     Else
-                        ' Outlook failures are reported inside SendEmailUsingOutlook, and the loop
-                        ' carries on with the next document.
+                        ' Outlook failures are reported inside SendEmailUsingOutlook and then
+                        ' passed on, which stops the batch here.
                         SendEmailUsingOutlook(oModuleSettings, oEmailObject)
                     End If
 
@@ -269,6 +272,13 @@ Public Class EmailSender
             LOG_TO_FILE(res)
             MsgBox(res, MsgBoxStyle.Critical, "Paperless")
             Return res
+        Finally
+            Try
+                If MergePDFFiles AndAlso tempMergedPDFDir <> "" AndAlso IO.Directory.Exists(tempMergedPDFDir) Then
+                    IO.Directory.Delete(tempMergedPDFDir, True)
+                End If
+            Catch
+            End Try
         End Try
     End Function
     ''' <summary>
@@ -363,6 +373,7 @@ Public Class EmailSender
         Catch ex As Exception
             MsgBox(String.Format("Error while sending email using Outlook: {0}", oEmailObject.Subject) & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
             LOG_TO_FILE("Error while sending email using Outlook " & vbNewLine & ex.Message)
+            Throw
         End Try
 
     End Sub

@@ -1,6 +1,5 @@
 // Stand-in for Syncfusion.Pdf.PdfDocument and PdfDocumentBase: merges PDF files page by page and
 // saves the result, through PDFsharp.
-using System.IO;
 using PdfSharp.Pdf.IO;
 
 namespace Syncfusion.Pdf
@@ -19,12 +18,7 @@ namespace Syncfusion.Pdf
             return merged;
         }
 
-        // The callers save into folders they have not created (003's merged attachments).
-        public void Save(string fileName)
-        {
-            Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(fileName)));
-            Document.Save(fileName);
-        }
+        public void Save(string fileName) => Document.Save(fileName);
 
         public void Close(bool completely) => Document.Close();
     }
