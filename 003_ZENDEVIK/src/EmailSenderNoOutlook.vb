@@ -151,6 +151,8 @@ Public Class EmailSenderNoOutlook
 
         Catch ex As Exception
 
+            oMail.Dispose()
+
 
             MsgBox("Sending Smtp Email Failed." & vbCrLf & ex.Message, vbCritical, "TORSATRA365")
             LOG_TO_FILE("Sending Smtp Email Failed." & vbCrLf & ex.Message)
