@@ -63,21 +63,25 @@ Public Class FLogReader
             dt.Columns.Add("AppVersion", GetType(String)).Caption = "App Version"
             dt.Columns.Add("Msg", GetType(String)).Caption = "Message"
             For i = 0 To lines.Length - 1
-                Dim row As DataRow = dt.NewRow()
-                For j = 0 To lines(i).Split(delimitter).Length - 1
-                    ' Only the first four pipe fields are kept, so text after a further pipe in a
-                    ' message is dropped.
-                    If j <= dt.Columns.Count - 1 Then
-                        If j = 0 Then
-                            ' The first field is trimmed and parsed with CDate, which follows the
-                            ' current culture.
-                            row(j) = CDate(lines(i).Split(delimitter)(j).Trim())
-                        Else
-                            row(j) = lines(i).Split(delimitter)(j)
+                Try
+                    Dim row As DataRow = dt.NewRow()
+                    For j = 0 To lines(i).Split(delimitter).Length - 1
+                        ' Only the first four pipe fields are kept, so text after a further pipe in a
+                        ' message is dropped.
+                        If j <= dt.Columns.Count - 1 Then
+                            If j = 0 Then
+                                ' The first field is trimmed and parsed with CDate, which follows the
+                                ' current culture.
+                                row(j) = CDate(lines(i).Split(delimitter)(j).Trim())
+                            Else
+                                row(j) = lines(i).Split(delimitter)(j)
+                            End If
                         End If
-                    End If
-                Next
-                dt.Rows.Add(row)
+                    Next
+                    dt.Rows.Add(row)
+                Catch ex As InvalidCastException
+                    ' A line whose first field is not a date is skipped and reading goes on.
+                End Try
             Next
             Return dt
 
