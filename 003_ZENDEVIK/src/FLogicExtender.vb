@@ -54,8 +54,9 @@ Public Class FLogicExtender
     ''' </summary>
     Private Sub DGV_LOGIC_DEF_AfterRowActivate(sender As Object, e As EventArgs) Handles DGV_LOGIC_DEF.AfterRowActivate
         Try
-            ' New rows have no module yet, so this skips the not-implemented message for them.
-            If Not String.IsNullOrEmpty(DGV_LOGIC_DEF.ActiveRow.Cells("Module").Text) Then PopulateLookupColumnNames(DGV_LOGIC_DEF.ActiveRow.Cells("Module").Text)
+            ' New rows have no module yet, so this skips the not-implemented message for them and
+            ' only clears the shared list.
+            If Not String.IsNullOrEmpty(DGV_LOGIC_DEF.ActiveRow.Cells("Module").Text) Then PopulateLookupColumnNames(DGV_LOGIC_DEF.ActiveRow.Cells("Module").Text) Else DGV_LOGIC_DEF.DisplayLayout.ValueLists("LookUpColumnNameList").ResetValueListItems()
 
             If Not IsNothing(DGV_LOGIC_DEF.ActiveRow.Cells("Query").Text) Then
                 UC_SqlEditor1.xamSyntaxEditor1.Document.InitializeText(DGV_LOGIC_DEF.ActiveRow.Cells("Query").Text)
