@@ -74,7 +74,11 @@ Public Class FPDFzipper
             ' "<folder>\Report.pdf".
             MergedFileName = oFOLDER_SELECTED & "\" & TB_MERGE_PDF_NAME.Text.Replace(".pdf", "").Replace(".PDF", "") & ".pdf"
             Dim pdf As Syncfusion.Pdf.PdfDocumentBase = Syncfusion.Pdf.PdfDocumentBase.Merge(ThingsToMerge.ToArray)
-            pdf.Save(MergedFileName)
+            Try
+                pdf.Save(MergedFileName)
+            Finally
+                pdf.Close(True)
+            End Try
             If MessageBox.Show("Do you want to view the PDF file?", "PDF File Created", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
                 Process.Start(MergedFileName)
             End If
