@@ -8,7 +8,8 @@ Public Class FPermissionCtrl
             oChiv.TE("Open Permissions Ctrol")
             ' The grid edits AppSettings.Permissions in memory; nothing is written to disk until
             ' Btn_Save succeeds.
-            DGV_PERMISSION_CTRL.DataSource = AppSettings.Permissions
+            PermissionBindingSource.DataSource = AppSettings.Permissions
+            DGV_PERMISSION_CTRL.DataSource = PermissionBindingSource
             DGV_PERMISSION_CTRL.DisplayLayout.Override.FilterUIProvider = UltraGridFilterUIProvider1
             DGV_PERMISSION_CTRL.DisplayLayout.ValueLists.Clear()
             DGV_PERMISSION_CTRL.DisplayLayout.ValueLists.Add("ModuleList")
@@ -46,15 +47,18 @@ Public Class FPermissionCtrl
             User = CMBO_USERS.Value
         End If
 
-        ' "All Users" becomes "*" so the Like filter matches every UserId.
-        PermissionBindingSource.Filter = "UserId Like'" & User & "'"
+        ' "All Users" becomes "*" so the Like filter matches every UserId. The grid filters the
+        ' rows itself, as the permissions list does not support a binding source filter.
+        DGV_PERMISSION_CTRL.DisplayLayout.Bands(0).ColumnFilters("UserId").FilterConditions.Clear()
+        DGV_PERMISSION_CTRL.DisplayLayout.Bands(0).ColumnFilters("UserId").FilterConditions.Add(FilterComparisionOperator.Like, User)
     End Sub
     Private Sub DGV_PERMISSION_CTRL_BeforeRowUpdate(sender As Object, e As Infragistics.Win.UltraWinGrid.CancelableRowEventArgs) _
                                                                                        Handles DGV_PERMISSION_CTRL.BeforeRowUpdate
         Try
-            ' The check scans every permission, not only this row, but the message names this
+            ' The check compares this row with the other permissions, and the message names this
             ' row's user and module.
-            If AreThereRepitedPermissions() Then
+            Dim Current = AppSettings.Permissions.FirstOrDefault(Function(x) x Is e.Row.ListObject)
+            If Current IsNot Nothing AndAlso AppSettings.Permissions.Any(Function(x) x IsNot Current AndAlso (x.Module & x.UserId) = (Current.Module & Current.UserId)) Then
 
                 MsgBox("User " & e.Row.Cells("UserId").Value & " already has a permission defined for module " & e.Row.Cells("Module").Text & _
                         Chr(13) & Chr(10) & "Please verify and try again...", MsgBoxStyle.Critical, "QUASATOR")

@@ -27,6 +27,7 @@ namespace Infragistics.Win.UltraWinGrid
         private string dataMember = "";
         private bool initializing, binding, settingValue;
         private string baseRowFilter = "", baseSort = "";
+        private bool listFiltered;
         private int updateLevel;
         private UltraGridRow lastActiveRow, codeAddedRow;
         private SummaryValuesCollection lastSummaries;
@@ -342,6 +343,7 @@ namespace Infragistics.Win.UltraWinGrid
                 foreach (var k in rowCache.Keys.Where(k => !seen.Contains(k)).ToList()) rowCache.Remove(k);
             }
             SetRows(list);
+            ApplyListFilter(band);
             foreach (var r in created) InitializeRow?.Invoke(this, new InitializeRowEventArgs(r, false));
             if (InitializeGroupByRow != null)
                 foreach (UltraGridGroupByRow g in Rows.GetRowEnumerator(GridRowType.GroupByRow)) InitializeGroupByRow(this, new InitializeGroupByRowEventArgs(g, false));
@@ -636,6 +638,22 @@ namespace Infragistics.Win.UltraWinGrid
                 bool sorted = band != null && c != null && band.SortedColumns.Contains(c);
                 vc.HeaderCell.SortGlyphDirection = !sorted ? SortOrder.None : c.sortDescending ? SortOrder.Descending : SortOrder.Ascending;
             }
+        }
+
+        /// <summary>A list that is no DataView can't filter itself: the rows that fail the column filters are hidden,
+        /// by the same row filter on a table of the bound values.</summary>
+        private void ApplyListFilter(UltraGridBand band)
+        {
+            if (band == null || bindingSource == null || DataViewOf(bindingSource) != null) return;
+            string filter = FilterExpression(band);
+            if (filter.Length == 0 && !listFiltered) return;
+            listFiltered = filter.Length > 0;
+            var cols = band.Columns.Cast<UltraGridColumn>().Where(c => c.IsBound).ToList();
+            var table = new DataTable();
+            foreach (var c in cols) table.Columns.Add(c.Property.Name, Nullable.GetUnderlyingType(c.Property.PropertyType) ?? c.Property.PropertyType);
+            foreach (var r in dataRows) table.Rows.Add(cols.Select(c => c.Property.GetValue(r.ListObject) ?? DBNull.Value).ToArray());
+            var passing = new HashSet<DataRow>(table.Select(filter));
+            for (int i = 0; i < dataRows.Count; i++) dataRows[i].Hidden = !passing.Contains(table.Rows[i]);
         }
 
         /// <summary>The band's column filters as a DataView row filter.</summary>
