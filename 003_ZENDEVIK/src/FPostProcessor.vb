@@ -102,12 +102,12 @@ Public Class FPostProcessor
                         DGV_LOGIC_DEF.ActiveRow.Cells("IsActive").Value = False
                     End If
 
-                    ' Passes if any one of the four values appears. Only the query is uppercased,
-                    ' so a value holding lowercase letters never matches.
-                    If Not (queryText.ToUpper.Contains(DGV_LOGIC_DEF.ActiveRow.Cells("WhereClauseValidation1").Value) Or
-                            queryText.ToUpper.Contains(DGV_LOGIC_DEF.ActiveRow.Cells("WhereClauseValidation2").Value) Or
-                            queryText.ToUpper.Contains(DGV_LOGIC_DEF.ActiveRow.Cells("WhereClauseValidation3").Value) Or
-                            queryText.ToUpper.Contains(DGV_LOGIC_DEF.ActiveRow.Cells("WhereClauseValidation4").Value)) Then
+                    ' Passes if any one of the non-blank values appears. Both the query and the
+                    ' values are uppercased, so case does not matter.
+                    If Not (QueryContains(queryText, DGV_LOGIC_DEF.ActiveRow.Cells("WhereClauseValidation1").Value) Or
+                            QueryContains(queryText, DGV_LOGIC_DEF.ActiveRow.Cells("WhereClauseValidation2").Value) Or
+                            QueryContains(queryText, DGV_LOGIC_DEF.ActiveRow.Cells("WhereClauseValidation3").Value) Or
+                            QueryContains(queryText, DGV_LOGIC_DEF.ActiveRow.Cells("WhereClauseValidation4").Value)) Then
                         MsgBox("There is a problem in the Where Clause" & vbCrLf &
                                "This script must contain " & vbCrLf &
                                DGV_LOGIC_DEF.ActiveRow.Cells("WhereClauseValidation1").Value & vbCrLf &
@@ -124,6 +124,11 @@ Public Class FPostProcessor
             MsgBox("Error while verifying Post Processor changes." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
         End Try
     End Sub
+
+    Private Function QueryContains(queryText As String, value As Object) As Boolean
+        Dim v As String = If(IsNothing(value) OrElse IsDBNull(value), "", value.ToString())
+        Return v <> "" AndAlso queryText.ToUpper.Contains(v.ToUpper)
+    End Function
 
     Private Sub BtnSave_Click(sender As Object, e As EventArgs) Handles BtnSave.Click
         Try
