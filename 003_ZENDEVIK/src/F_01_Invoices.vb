@@ -246,7 +246,7 @@ Partial Public Class F_01_Invoices
                 Next
             Else
                 Dim eachrow As UltraGridRow
-                For Each eachrow In DGV_RECEIVABLE.Rows
+                For Each eachrow In DGV_RECEIVABLE.Rows.GetAllNonGroupByRows
                     eachrow.Cells("Flag").Value = False
                 Next
             End If
@@ -255,7 +255,7 @@ Partial Public Class F_01_Invoices
             ' changes.
             Ds.RECEIVABLE.AcceptChanges()
         Catch ex As Exception
-
+            MsgBox("Error while selecting rows... " & vbCrLf & ex.Message, vbCritical, "BMS365")
         End Try
     End Sub
     Private Sub ChkDateRangeInv_CheckedChanged(sender As Object, e As System.EventArgs) Handles ChkDateRangeInv.CheckedChanged
