@@ -123,8 +123,8 @@ Partial Public Class F_03_CO_Ack
                     End If
 
                     If oAllowPrint Then
-                        ' When the order has no printer, the printer from InvoiceSettings is used.
-                        oTorsatraSsrsHelper.UnifiedPrintHardCopies(oPAGE_TO_PRINT_PDF_FILE, CInt(TB_NUMBER_OF_COPIES.Text), If(oDocument.Printer <> "", oDocument.Printer, AppSettings.InvoiceSettings.DefaultPrinter))
+                        ' When the order has no printer, the printer from CoAckSettings is used.
+                        oTorsatraSsrsHelper.UnifiedPrintHardCopies(oPAGE_TO_PRINT_PDF_FILE, CInt(TB_NUMBER_OF_COPIES.Text), If(oDocument.Printer <> "", oDocument.Printer, AppSettings.CoAckSettings.DefaultPrinter))
                     End If
 
                 End If
