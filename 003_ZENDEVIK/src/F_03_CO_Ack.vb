@@ -169,13 +169,13 @@ Partial Public Class F_03_CO_Ack
         Try
             If CHK_SELECT_ALL_FILTERED.Checked Then
                 ' Only rows that pass the grid filter are flagged, and group-by rows are left out.
-                ' Unchecking walks the whole top-level Rows collection instead.
+                ' Unchecking clears every non-group-by row, whether filtered in or not.
                 Dim oListOfRows() = DGV_CUSTOMER_ORDERS.Rows.GetFilteredInNonGroupByRows
                 For Each row In oListOfRows
                     row.Cells("Flag").Value = True
                 Next
             Else
-                For Each row In DGV_CUSTOMER_ORDERS.Rows
+                For Each row In DGV_CUSTOMER_ORDERS.Rows.GetAllNonGroupByRows
                     row.Cells("Flag").Value = False
                 Next
             End If
