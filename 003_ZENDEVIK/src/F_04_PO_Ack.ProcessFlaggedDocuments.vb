@@ -361,7 +361,7 @@ Partial Public Class F_04_PO_Ack
 
                     If proceed Then
 
-                        oTorsatraSsrsHelper.UnifiedPrintHardCopies(oPathAndPoName, CInt(TB_NUMBER_OF_COPIES.Text), AppSettings.PoAckSettings.DefaultPrinter)
+                        oTorsatraSsrsHelper.UnifiedPrintHardCopies(oPathAndPoName, CInt(TB_NUMBER_OF_COPIES.Text), AppSettings.VendorSummarySettings.DefaultPrinter)
 
                     End If
 
