@@ -308,7 +308,7 @@ WHERE        (ID = @oPURCH_ORDER)
             oPoId = ""
             Dim query = From D In Me.Ds.PURCHASE_ORDERS
                    Where D.PO_ID = oDocId
-                      Select D.PO_ID, D.VENDOR_ID, D.ORDER_DATE, D.emailAddress, RdlSubfolderName = If(D.IsRdlSubfolderNull, "", D.RdlSubfolder)
+                      Select D.PO_ID, D.VENDOR_ID, D.ORDER_DATE, D.emailAddress, D.VendorName, RdlSubfolderName = If(D.IsRdlSubfolderNull, "", D.RdlSubfolder)
             ' An unknown DocId exits silently without rendering anything.
             If query.Count = 0 Then
                 Exit Sub
@@ -322,7 +322,7 @@ WHERE        (ID = @oPURCH_ORDER)
             RdlSubfolder = query(0).RdlSubfolderName
 
             'append a certain folder path   if requested 
-            Dim oFinalPdfFilePath As String = Module1.FUNC_PATH_TO_FOLDER(Module1.AppSettings.PoAckSettings, customerorvendorid, oOrderDateString, "CustOrVendName", "BankAccount")
+            Dim oFinalPdfFilePath As String = Module1.FUNC_PATH_TO_FOLDER(Module1.AppSettings.PoAckSettings, customerorvendorid, oOrderDateString, BMScommon.StringOperations.RemoveSpecialCharacters(query(0).VendorName), "BankAccount")
             oPdfPathToFile = oFinalPdfFilePath & "\" & oPoId & ".pdf"
 
 
