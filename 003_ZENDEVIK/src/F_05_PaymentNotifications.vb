@@ -662,7 +662,9 @@ SELECT     CASH_DISBURSEMENT.BANK_ACCOUNT_ID, CASH_DISBURSEMENT.CONTROL_NO, CASH
 FROM         CASH_DISBURSEMENT LEFT OUTER JOIN
                       VENDOR ON CASH_DISBURSEMENT.VENDOR_ID = VENDOR.ID
 WHERE     (CASH_DISBURSEMENT.BANK_ACCOUNT_ID LIKE :oBANK_ACCOUNT_ID) AND (CASH_DISBURSEMENT.CHECK_DATE >= :oCHECK_DATES_START) AND
-                      (CASH_DISBURSEMENT.VOID_DATE IS NULL) AND (CASH_DISBURSEMENT.STATUS <> 'X')
+                      (CASH_DISBURSEMENT.VOID_DATE IS NULL) AND (CASH_DISBURSEMENT.STATUS <> 'X') AND (CASE WHEN (CASH_DISBURSEMENT.PAYMENT_FILENAME LIKE '%ACH%' OR
+                      CASH_DISBURSEMENT.PAYMENT_FILENAME LIKE '%IAT%' OR
+                      CASH_DISBURSEMENT.PAYMENT_FILENAME LIKE '%EFT%') THEN 'Y' ELSE 'N' END LIKE :oHasValidFileName)
 ORDER BY CHECK_NO
 
  "))
@@ -681,6 +683,12 @@ ORDER BY CHECK_NO
 
             cmd.Parameters("oBANK_ACCOUNT_ID").Value = oBANK_ACC
             cmd.Parameters("oCHECK_DATES_START").Value = oDate
+            cmd.Parameters.Add("oHasValidFileName", Oracle.ManagedDataAccess.Client.OracleDbType.Varchar2)
+            If CHK_FilterValidFileNamesOnly.Checked = True Then
+                cmd.Parameters("oHasValidFileName").Value = "Y"
+            Else
+                cmd.Parameters("oHasValidFileName").Value = "%"
+            End If
 
             Dim ad As New Oracle.ManagedDataAccess.Client.OracleDataAdapter(cmd)
             ad.Fill(dt)
@@ -749,7 +757,7 @@ FROM         VEND_CONT_EML_DOC INNER JOIN
                       VENDOR ON VEND_CONT_EML_DOC.VENDOR_ID = VENDOR.ID LEFT OUTER JOIN
                       VENDOR_CONTACT ON VEND_CONT_EML_DOC.VENDOR_ID = VENDOR_CONTACT.VENDOR_ID AND
                       VEND_CONT_EML_DOC.CONTACT_NO = VENDOR_CONTACT.CONTACT_NO
-WHERE     (VEND_CONT_EML_DOC.DOCUMENT_TYPE LIKE @oDOCUMENT_TYPE) AND (VEND_CONT_EML_DOC.VENDOR_ID LIKE @oVENDOR_ID)
+WHERE     (VEND_CONT_EML_DOC.DOCUMENT_TYPE LIKE @oDOCUMENT_TYPE) AND (VEND_CONT_EML_DOC.VENDOR_ID = @oVENDOR_ID)
 
  "))
 
