@@ -73,7 +73,7 @@ Partial Public Class F_06_ACH
             ' trailer and the file name.
             Dim nextAchFileNumber As String = GetNextEftFileNumber(FilePrefix)
 
-            Dim RecCount As Integer = 0 'This is the TR_2 and DR_02 count
+            Dim RecCount As Integer = 0 'This is the detail count; DR_02 and TR_2 also count the header (and trailer)
             Dim totalTransactionsAmount As Decimal = 0
 
             ' Rows are written in table order, so the header must be added before any detail and
@@ -117,7 +117,7 @@ Partial Public Class F_06_ACH
                 Dir.TORSATRA_CREATED_BY = USUARIO
                 Dir.TORSATRA_RECORD_TYPE = "Entry Detail Record"
                 Dir.All_RecordTypeCode = "C"
-                Dir.Dr_02_RecordCount = RecCount.ToString.PadLeft(9, "0")
+                Dir.Dr_02_RecordCount = (RecCount + 1).ToString.PadLeft(9, "0")
                 Dir.Dr_03_OriginatorControlData = oEftCpa005Settings.OriginatorNumber.PadRight(10, " ").Substring(0, 10) & nextAchFileNumber
                 Dir.Dr_04_TransactionType = oEftCpa005Settings.TransactionType.PadRight(3, " ").Substring(0, 3)
                 ' With comma grouping and a dot decimal separator, 1234.5 becomes "1,234.50", then
@@ -162,7 +162,7 @@ Partial Public Class F_06_ACH
             Tr.TORSATRA_CREATED_BY = USUARIO
             Tr.TORSATRA_RECORD_TYPE = "File Control Record"
             Tr.All_RecordTypeCode = "Z"
-            Tr.Tr_2_LogicalRecordCount = RecCount.ToString.PadLeft(9, "0").Substring(0, 9)
+            Tr.Tr_2_LogicalRecordCount = (RecCount + 2).ToString.PadLeft(9, "0").Substring(0, 9)
             Tr.Tr_3_OriginatorControlNumber = oEftCpa005Settings.OriginatorNumber.PadRight(10, " ").Substring(0, 10) & nextAchFileNumber
             ' Only credit entries are built, so the debit total and count are all zeros.
             Tr.Tr_4_TotalValueDebitTransactions = String.Empty.PadLeft(14, "0")

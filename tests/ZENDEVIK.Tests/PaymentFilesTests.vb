@@ -151,9 +151,9 @@ Public Class PaymentFilesTests
             Assert.All(sLines, Sub(l) Assert.Equal(1464, l.Length))
             Assert.Equal("ACZ", String.Concat(sLines.Select(Function(l) l(0))))
             Dim sFileNo = sLines(0).Substring(20, 4)
-            Assert.Equal("C000000001" & "0123456789" & sFileNo & "450" & "0000100000", sLines(1).Substring(0, 37))
+            Assert.Equal("C000000002" & "0123456789" & sFileNo & "450" & "0000100000", sLines(1).Substring(0, 37))
             Assert.Equal("000400567" & "9999".PadRight(12), sLines(1).Substring(43, 21))
-            Assert.Equal("Z000000001" & "0123456789" & sFileNo & StrDup(22, "0"c) & "00000000100000" & "00000001", sLines(2).Substring(0, 68))
+            Assert.Equal("Z000000003" & "0123456789" & sFileNo & StrDup(22, "0"c) & "00000000100000" & "00000001", sLines(2).Substring(0, 68))
         End Using
     End Sub
 
