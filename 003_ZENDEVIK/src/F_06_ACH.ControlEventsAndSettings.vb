@@ -144,12 +144,12 @@ Partial Public Class F_06_ACH
         Try
             If CHK_SELECT_ALL_FILTERED.Checked = True Then
                 ' Checking flags only rows that pass the current filter. Unchecking iterates every
-                ' top-level row, filtered or not.
+                ' non-group-by row, filtered or not.
                 For Each Row In DGV_CASH_DISBURSEMENT.Rows.GetFilteredInNonGroupByRows()
                     Row.Cells("Flag").Value = True
                 Next
             Else
-                For Each GridRow In DGV_CASH_DISBURSEMENT.Rows
+                For Each GridRow In DGV_CASH_DISBURSEMENT.Rows.GetAllNonGroupByRows()
                     GridRow.Cells("Flag").Value = False
                 Next
             End If
