@@ -329,6 +329,14 @@ SELECT CASH_DISBURSEMENT.BANK_ACCOUNT_ID,
                         _oStandardEntryClassCodeFilter = AppSettings.Eft2ConfigSettings.VendorUserDefinableFilter
                     End If
 
+                Case "EftCpa005_1_Settings"
+                    COMMAND.Parameters("oBANK_ACCOUNT_ID").Value = AppSettings.EftCpa005_1_Settings.EftVisualBankAccountId
+                    COMMAND.Parameters("oPAYMENT_METHOD").Value = AppSettings.EftCpa005_1_Settings.PaymentMethodUsedToFilterEft.ToString  ' will be H FOR EFT
+                    If AppSettings.EftCpa005_1_Settings.VendorUserDefinableFilter Is Nothing OrElse AppSettings.EftCpa005_1_Settings.VendorUserDefinableFilter = "" Then
+                        _oStandardEntryClassCodeFilter = "%"
+                    Else
+                        _oStandardEntryClassCodeFilter = AppSettings.EftCpa005_1_Settings.VendorUserDefinableFilter
+                    End If
 
             End Select
 
