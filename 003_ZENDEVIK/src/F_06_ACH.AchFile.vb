@@ -193,10 +193,9 @@ Partial Public Class F_06_ACH
                     oAchEdr.Edr_AddendaRecordIndicator = "0"
                     If oAchSettings.UseSequentialNumberForTraceDetails Then
                         ' The trace number is the first 8 digits of ImmediateDestination plus a
-                        ' 7-digit sequence. The sequence restarts at 1 in every batch because
-                        ' oEntryAddendaCount is reset per batch, so the 3rd entry of a batch ends
-                        ' in "0000003".
-                        oAchEdr.Edr_TraceNumber = oAchSettings.ImmediateDestination.ToString.PadLeft(8, "0").Substring(0, 8) & oEntryAddendaCount.ToString.PadLeft(7, "0")
+                        ' 7-digit sequence. The sequence runs across all batches in the file, so
+                        ' the 3rd entry of the file ends in "0000003".
+                        oAchEdr.Edr_TraceNumber = oAchSettings.ImmediateDestination.ToString.PadLeft(8, "0").Substring(0, 8) & oFileEntryAddendaCount.ToString.PadLeft(7, "0")
                     Else
                         oAchEdr.Edr_TraceNumber = String.Empty.PadRight(15, " ").Substring(0, 15)
                     End If
@@ -243,7 +242,7 @@ Partial Public Class F_06_ACH
                     oAchEdrBalancing.Edr_DiscretionaryData = String.Empty.PadRight(2, " ").Substring(0, 2)
                     oAchEdrBalancing.Edr_AddendaRecordIndicator = "0"
                     If oAchSettings.UseSequentialNumberForTraceDetails Then
-                        oAchEdrBalancing.Edr_TraceNumber = oAchSettings.ImmediateDestination.ToString.PadLeft(8, "0").Substring(0, 8) & oEntryAddendaCount.ToString.PadLeft(7, "0")
+                        oAchEdrBalancing.Edr_TraceNumber = oAchSettings.ImmediateDestination.ToString.PadLeft(8, "0").Substring(0, 8) & oFileEntryAddendaCount.ToString.PadLeft(7, "0")
                     Else
                         oAchEdrBalancing.Edr_TraceNumber = String.Empty.PadRight(15, " ").Substring(0, 15)
                     End If
@@ -291,7 +290,7 @@ Partial Public Class F_06_ACH
                 oAchBcr.Bcr_CompanyIdentification = oAchSettings.CompanyIdentification.PadLeft(10, "0").Substring(0, 10)
                 oAchBcr.Bcr_MessageAuthenticationCode = String.Empty.PadRight(19, " ").Substring(0, 19)
                 oAchBcr.Bcr_Reserved = String.Empty.PadRight(6, " ").Substring(0, 6)
-                oAchBcr.Bcr_OriginatingDFIIdentification = oAchSettings.OriginatingDFIIdentification.PadRight(8, "0").Substring(0, 8)
+                oAchBcr.Bcr_OriginatingDFIIdentification = oAchSettings.OriginatingDFIIdentification.PadLeft(8, "0").Substring(0, 8)
                 oAchBcr.Bcr_BatchNumber = oBatchNumber.ToString.PadLeft(7, "0").Substring(0, 7)
 
                 Me.DsACH.TORSATRA_ACH.Rows.Add(oAchBcr)
