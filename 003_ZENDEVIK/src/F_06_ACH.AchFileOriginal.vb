@@ -159,7 +159,7 @@ Partial Public Class F_06_ACH
 
 
                 '''''' ENTRY DEtAIL RECORD
-                Dim Checks = Me.DsACH.CASH_DISBURSEMENT.Where(Function(PAID) PAID.PAYMENT_BATCH_NO = PAYMENT_BATCH_NO).Select(Function(c) New With {c.CURRENCY_ID, c.AMOUNT, c.CHECK_DATE, c.CONTROL_NO, c.PAYEE_NAME, c.STATUS, c.VEND_BANK_ACC_NO, c.VEND_BANK_IBAN, c.VEND_BANK_SWIFT}).OrderBy(Function(b) b.CONTROL_NO)
+                Dim Checks = Me.DsACH.CASH_DISBURSEMENT.Where(Function(PAID) PAID.PAYMENT_BATCH_NO = PAYMENT_BATCH_NO And PAID.Flag = True And PAID.WasAlreadyInACHFile = "N" And PAID.MissingBankInfo = False).Select(Function(c) New With {c.CURRENCY_ID, c.AMOUNT, c.CHECK_DATE, c.CONTROL_NO, c.PAYEE_NAME, c.STATUS, c.VEND_BANK_ACC_NO, c.VEND_BANK_IBAN, c.VEND_BANK_SWIFT}).OrderBy(Function(b) b.CONTROL_NO)
                 For Each Check In Checks
                     int_TotalDetailRecords_EachFile += 1
                     int_TotalDetailRecords += 1
@@ -194,7 +194,7 @@ Partial Public Class F_06_ACH
                     Edr_Record6.Edr_DiscretionaryData = String.Empty.PadRight(2, " ").Substring(0, 2)
                     Edr_Record6.Edr_AddendaRecordIndicator = "0" 'Hard coded; this field is not used: 0 = No Addenda Record; 1= Addenda Record is included
                     If AppSettings.AchConfigSettings.UseSequentialNumberForTraceDetails Then
-                        Edr_Record6.Edr_TraceNumber = AppSettings.AchConfigSettings.ImmediateDestination.ToString.PadLeft(8, "0").Substring(0, 8) & int_TotalDetailRecords_EachFile.ToString.PadLeft(7, "0") ' this is a sequential number used for each Entry Detail Record. The first 8 digits of the Trace Number are used to identify the ODFI (our Unique Key that comes from the ODFI name) and the last 7 digits are the Entry Detail number. The Trace Number should have the same 8 digits. (In order to reduce risk you may want the Trace Number’s first 8 digits to reflect our Unique Key.) The sequence of Trace Numbers should be in ascending order.
+                        Edr_Record6.Edr_TraceNumber = AppSettings.AchConfigSettings.ImmediateDestination.ToString.PadLeft(8, "0").Substring(0, 8) & int_TotalDetailRecords.ToString.PadLeft(7, "0") ' this is a sequential number used for each Entry Detail Record. The first 8 digits of the Trace Number are used to identify the ODFI (our Unique Key that comes from the ODFI name) and the last 7 digits are the Entry Detail number. The Trace Number should have the same 8 digits. (In order to reduce risk you may want the Trace Number’s first 8 digits to reflect our Unique Key.) The sequence of Trace Numbers should be in ascending order.
                     Else
                         Edr_Record6.Edr_TraceNumber = String.Empty.PadRight(15, " ").Substring(0, 15)
                     End If
@@ -237,7 +237,7 @@ Partial Public Class F_06_ACH
                     Edr_Record6.Edr_DiscretionaryData = String.Empty.PadRight(2, " ").Substring(0, 2)
                     Edr_Record6.Edr_AddendaRecordIndicator = "0" 'Hard coded; this field is not used: 0 = No Addenda Record; 1= Addenda Record is included
                     If AppSettings.AchConfigSettings.UseSequentialNumberForTraceDetails Then
-                        Edr_Record6.Edr_TraceNumber = AppSettings.AchConfigSettings.ImmediateDestination.ToString.PadLeft(8, "0").Substring(0, 8) & int_TotalDetailRecords_EachFile.ToString.PadLeft(7, "0") ' this is a sequential number used for each Entry Detail Record. The first 8 digits of the Trace Number are used to identify the ODFI (our Unique Key that comes from the ODFI name) and the last 7 digits are the Entry Detail number. The Trace Number should have the same 8 digits. (In order to reduce risk you may want the Trace Number’s first 8 digits to reflect our Unique Key.) The sequence of Trace Numbers should be in ascending order.
+                        Edr_Record6.Edr_TraceNumber = AppSettings.AchConfigSettings.ImmediateDestination.ToString.PadLeft(8, "0").Substring(0, 8) & int_TotalDetailRecords.ToString.PadLeft(7, "0") ' this is a sequential number used for each Entry Detail Record. The first 8 digits of the Trace Number are used to identify the ODFI (our Unique Key that comes from the ODFI name) and the last 7 digits are the Entry Detail number. The Trace Number should have the same 8 digits. (In order to reduce risk you may want the Trace Number’s first 8 digits to reflect our Unique Key.) The sequence of Trace Numbers should be in ascending order.
                     Else
                         Edr_Record6.Edr_TraceNumber = String.Empty.PadRight(15, " ").Substring(0, 15)
                     End If
@@ -282,7 +282,7 @@ Partial Public Class F_06_ACH
                 Bcr_Record8.Bcr_CompanyIdentification = AppSettings.AchConfigSettings.CompanyIdentification.PadLeft(10, "0").Substring(0, 10) ' IRS assigned unique EIN number, Business Social Security Number, or Federally Assigned Number
                 Bcr_Record8.Bcr_MessageAuthenticationCode = String.Empty.PadRight(19, " ").Substring(0, 19) 'Send Blank
                 Bcr_Record8.Bcr_Reserved = String.Empty.PadRight(6, " ").Substring(0, 6) ' Send Blank
-                Bcr_Record8.Bcr_OriginatingDFIIdentification = AppSettings.AchConfigSettings.OriginatingDFIIdentification.PadRight(8, "0").Substring(0, 8) ' If an originator is its own DEPOSITORY, use the DEPOSITORY’s ABA number (Routing Number). Header Control Trailer
+                Bcr_Record8.Bcr_OriginatingDFIIdentification = AppSettings.AchConfigSettings.OriginatingDFIIdentification.PadLeft(8, "0").Substring(0, 8) ' If an originator is its own DEPOSITORY, use the DEPOSITORY’s ABA number (Routing Number). Header Control Trailer
                 Bcr_Record8.Bcr_BatchNumber = int_BatchNumber.ToString.PadLeft(7, "0").Substring(0, 7) ' Matches H5, BHR 
                 Me.DsACH.TORSATRA_ACH.Rows.Add(Bcr_Record8)
                 TotalLinesInFile += 1
