@@ -121,8 +121,8 @@ Partial Public Class F_06_ACH
 
             ' Entry Hash accumulators: sum of the receiving DFI identifications
             ' of the current batch and of the whole file
-            Dim dReceivingDFIIdentification As Integer = 0
-            Dim dReceivingDFIIdentificationAll As Integer = 0
+            Dim dReceivingDFIIdentification As Long = 0
+            Dim dReceivingDFIIdentificationAll As Long = 0
 
             Dim dTotalDollarAmount As Decimal = 0
             Dim dTotalDollarAmountAll As Decimal = 0
@@ -344,7 +344,7 @@ Partial Public Class F_06_ACH
                     ' 3 checks reports 24 in Bcr_EntryAddendaCount.
                     iTORSATRACounter_Addenda += 1
                     iMsgCounter_Addenda += 1
-                    iCounter_Lines += 1
+                    iCounter_Lines += 8 ' detail record plus its seven addenda records
 
                     Call Insert_Addenda_1(iCounter_Transactions, rowACH_Process.CONTROL_NO, row_IAT_Detail.Edr_Amount, rowACH_Process.PAYEE_NAME)
                     iTORSATRACounter_Addenda += 1
@@ -427,9 +427,9 @@ Partial Public Class F_06_ACH
                 ' ExcludeBatchControlRecord leaves the type 8 row out of the file.
                 If AppSettings.IatConfigSettings.ExcludeBatchControlRecord = False Then
                     DsACH.TORSATRA_IAT.Rows.Add(row_IAT_Batch_control)
+                    iCounter_Lines += 1
                 End If
 
-                iCounter_Lines += 1
             Next ' For each payment batch
 
             '================================================
