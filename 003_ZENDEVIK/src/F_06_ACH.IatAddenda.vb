@@ -43,11 +43,12 @@ Partial Public Class F_06_ACH
             ' through leaves the table unchanged.
             Me.DsACH.TORSATRA_IAT.Rows.Add(dr)
         Catch ex As Exception
-            ' The error is logged and shown but never rethrown. The caller goes on to the next
-            ' addenda, and that payment ends up with fewer than seven rows.
+            ' The error is logged and shown, then rethrown so the caller does not go on with a
+            ' payment that has fewer than seven rows.
             oLOG_MSG = "Error while inserting Addenda 1. " & vbNewLine & ex.Message
             LOG_TO_FILE(oLOG_MSG)
             MsgBox(oLOG_MSG, MsgBoxStyle.Critical, "BMS365")
+            Throw
         End Try
 
     End Sub
