@@ -440,8 +440,7 @@ WHERE     (SHIPPER.SHIPPED_DATE >= @oSHIPPED_DATE) AND (SHIPPER.SITE_ID LIKE @oS
                     If IsNumeric(Me.TB_NUMBER_OF_COPIES.Text) = False Then
                         MsgBox("Please enter number of copies to print.", MsgBoxStyle.Critical)
                         IsValidPrinting = False
-                    End If
-                    If CInt(Me.TB_NUMBER_OF_COPIES.Text) < 1 Then
+                    ElseIf CInt(Me.TB_NUMBER_OF_COPIES.Text) < 1 Then
                         MsgBox("Please enter number of copies to print.", MsgBoxStyle.Critical)
                         IsValidPrinting = False
                     End If
