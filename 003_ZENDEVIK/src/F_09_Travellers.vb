@@ -205,13 +205,13 @@ Public Class F_09_Travellers
 
             If CHK_SELECT_ALL_FILTERED.Checked Then
                 ' Checking flags only rows that pass the grid filter and are not group-by rows.
-                ' Unchecking clears Flag on all top-level rows, hidden ones included.
+                ' Unchecking clears Flag on all data rows, hidden ones included.
                 Dim rows As UltraGridRow() = DGV_WO.Rows.GetFilteredInNonGroupByRows()
                 For row = 0 To rows.Length - 1 Step 1
                     rows(row).Cells("Flag").Value = True
                 Next
             Else
-                For Each Row As UltraGridRow In DGV_WO.Rows
+                For Each Row As UltraGridRow In DGV_WO.Rows.GetAllNonGroupByRows()
                     Row.Cells("Flag").Value = False
                 Next
             End If
