@@ -12,6 +12,7 @@ Public Class F_11_WireTransfers
     Private oLOG_MSG As String = ""
     Private ReadOnly oTORSATRA_PREFIX_FLAG As String = "..."
     Private oReadyToRun As Boolean = True
+    Private oReloadingAccounts As Boolean = False
 
 
     Private Sub F_11_WireTransfers_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -97,10 +98,23 @@ Public Class F_11_WireTransfers
     Private Sub CmboWireTransfersAccounts_BeforeDropDown(sender As Object, e As CancelEventArgs) Handles CmboWireTransfersAccounts.BeforeDropDown
         ' The list is rebuilt on each drop-down, so edited settings appear without reopening the
         ' form.
-        LoadWireTransferSettings()
+        Dim oCurrentValue As Object = CmboWireTransfersAccounts.Value
+        oReloadingAccounts = True
+        Try
+            LoadWireTransferSettings()
+            If oCurrentValue IsNot Nothing AndAlso Not Object.Equals(CmboWireTransfersAccounts.Value, oCurrentValue) Then
+                For Each oItem As ValueListItem In CmboWireTransfersAccounts.Items
+                    If Object.Equals(oItem.DataValue, oCurrentValue) Then CmboWireTransfersAccounts.Value = oCurrentValue
+                Next
+            End If
+        Finally
+            oReloadingAccounts = False
+        End Try
+        If Not Object.Equals(CmboWireTransfersAccounts.Value, oCurrentValue) Then CmboWireTransfersAccounts_ValueChanged(sender, EventArgs.Empty)
     End Sub
 
     Private Sub CmboWireTransfersAccounts_ValueChanged(sender As Object, e As EventArgs) Handles CmboWireTransfersAccounts.ValueChanged
+        If oReloadingAccounts Then Exit Sub
         Try
             ClearData()
             Step_0_CheckSettings()
@@ -708,7 +722,7 @@ ORDER BY CASH_DISBURSEMENT.CONTROL_NO
                 row.TORSATRA_RECORD_TYPE = "Block 4 - Tag 71A"
 
                 ' Any value other than OUR, including an empty one, produces BEN.
-                Select Case oWireTransferMT103Settings.Tag71ADetailsOfCharges.ToUpper
+                Select Case If(oWireTransferMT103Settings.Tag71ADetailsOfCharges, "").ToUpper
                     Case "OUR"
                         row.Block_4_Tag_71A = ":71A:OUR"
                     Case "BEN"
