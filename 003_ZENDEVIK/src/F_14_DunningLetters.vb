@@ -159,6 +159,7 @@ Public Class F_14_DunningLetters
             oCUSTOMER_ID = DGV_DUNNING_LETTERS.ActiveRow.Cells("CUSTOMER_ID").Value
             oCURRENCY_ID = DGV_DUNNING_LETTERS.ActiveRow.Cells("CURRENCY_ID").Value
             oSITE_ID = DGV_DUNNING_LETTERS.ActiveRow.Cells("SITE_ID").Value
+            oRDL_SubFolder = Convert.ToString(DGV_DUNNING_LETTERS.ActiveRow.Cells("RdlSubfolder").Value)
             ' The time part is dropped so the preview uses the same cutoff day as the query.
             Dim date_ As DateTime = Me.oDATE_FILTER.Value.Date
             Dim yr_ As String = date_.Year
