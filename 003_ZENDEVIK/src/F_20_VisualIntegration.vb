@@ -31,7 +31,7 @@ Public Class F_20_VisualIntegration
         End If
         ' cmd expands %COMPUTERNAME% when the toolbar runs the line, and > overwrites the request
         ' file on each run. With Invoice, View and Print checked, Actions reads "View Print  ~".
-        CmdLine = "cmd /C Echo Module=" & ComboModules.Value & " ~ Actions=" & Actions & ActionClipToClip & ActionPrint & " ~ Ran_From=%COMPUTERNAME%  ~ VisualData=   > " & LabAutomationFolder.Text & "\TorsatraAppAutomation.torsatra"
+        CmdLine = "cmd /C Echo Module=" & ComboModules.Value & " ~ Actions=" & Actions & ActionClipToClip & ActionPrint & " ~ Ran_From=%COMPUTERNAME%  ~ VisualData=   > """ & LabAutomationFolder.Text & "\TorsatraAppAutomation.torsatra"""
         TbCommandLine.Text = CmdLine
     End Sub
     ''' <summary>
