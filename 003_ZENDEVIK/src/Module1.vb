@@ -235,8 +235,8 @@ Module Module1
             End If
 
             Dim oFprincipal As New FPrincipal
-            oFprincipal.ShowDialog()
             oFprincipal.WindowState = FormWindowState.Maximized
+            oFprincipal.ShowDialog()
 
         Catch ex As Exception
             If ex.Message.ToString.Contains("Object reference not set to an instance of an object") Then
@@ -639,7 +639,7 @@ WHERE     (CUST_CONT_EML_DOC.DOCUMENT_TYPE = :oDOCUMENT_TYPE) AND (CUST_CONT_EML
                     oDGV.DisplayLayout.Bands(0).Columns(oGridColumn.ColumnName).CellActivation = Activation.NoEdit
 
                     Select Case oGridColumn.DataType.ToString
-                        Case "System.Integer", "System.Decimal"
+                        Case "System.Int32", "System.Decimal"
                             If oDGV.DisplayLayout.Bands(0).Columns.Exists(oGridColumn.ColumnName) Then
                                 oDGV.DisplayLayout.Bands(0).Columns(oGridColumn.ColumnName).CellAppearance.TextHAlign = HAlign.Right
                             End If
