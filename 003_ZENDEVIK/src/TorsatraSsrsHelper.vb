@@ -77,10 +77,14 @@ Public Class TorsatraSsrsHelper
                 OracleCommand22.Parameters.Add("oPARAMETER2", Oracle.ManagedDataAccess.Client.OracleDbType.Varchar2)
                 OracleCommand22.Parameters.Add("oPARAMETER3", Oracle.ManagedDataAccess.Client.OracleDbType.Varchar2)
                 OracleCommand22.Parameters.Add("oPARAMETER4", Oracle.ManagedDataAccess.Client.OracleDbType.Varchar2)
+                OracleCommand22.Parameters.Add("oPARAMETER5", Oracle.ManagedDataAccess.Client.OracleDbType.Varchar2)
+                OracleCommand22.Parameters.Add("oPARAMETER6", Oracle.ManagedDataAccess.Client.OracleDbType.Varchar2)
                 OracleCommand22.Parameters("oPARAMETER1").Value = oPARAMETER1
                 OracleCommand22.Parameters("oPARAMETER2").Value = oPARAMETER2
                 OracleCommand22.Parameters("oPARAMETER3").Value = oPARAMETER3
                 OracleCommand22.Parameters("oPARAMETER4").Value = oPARAMETER4
+                OracleCommand22.Parameters("oPARAMETER5").Value = oPARAMETER5
+                OracleCommand22.Parameters("oPARAMETER6").Value = oPARAMETER6
                 Dim DataAdapter2 As New Oracle.ManagedDataAccess.Client.OracleDataAdapter(OracleCommand22)
                 DataAdapter2.Fill(dsResult)
                 OracleConnection22.Close()
@@ -215,6 +219,7 @@ Public Class TorsatraSsrsHelper
             Dim RptMimeType As String = Nothing
             Dim RptEncoding As String = Nothing
             Dim RptExtension As String = Nothing
+            If IO.File.Exists(oFileNameWithPathAndExt) Then IO.File.Delete(oFileNameWithPathAndExt)
             ' The enum member name is passed as the render format, so it must match a renderer
             ' name.
             Dim bytes As Byte() = oReport.Render(
@@ -241,58 +246,59 @@ Public Class TorsatraSsrsHelper
             For i As Integer = 1 To oNumberOfCopies
 
                 Dim fileToPrint As String = oFileName
-                Dim myProcess As New Process
-                myProcess.StartInfo.CreateNoWindow = True
-                myProcess.StartInfo.FileName = fileToPrint
+                Using myProcess As New Process
+                    myProcess.StartInfo.CreateNoWindow = True
+                    myProcess.StartInfo.FileName = fileToPrint
 
-                myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                    myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
 
-                ' When the named printer is missing, the local default printer is used instead.
-                If Not String.IsNullOrWhiteSpace(oDefaultPrinter) Then
-                    Dim myPrinter = oDefaultPrinter
+                    ' When the named printer is missing, the local default printer is used instead.
+                    If Not String.IsNullOrWhiteSpace(oDefaultPrinter) Then
+                        Dim myPrinter = oDefaultPrinter
 
-                    If PrinterExists(oDefaultPrinter) Then
-                        If AppSettings.MainAppSettings.EnableLogging Then
-                            LOG_TO_FILE("Printing to specific or network printer -->" & oDefaultPrinter)
+                        If PrinterExists(oDefaultPrinter) Then
+                            If AppSettings.MainAppSettings.EnableLogging Then
+                                LOG_TO_FILE("Printing to specific or network printer -->" & oDefaultPrinter)
+                            End If
+
+                            myProcess.StartInfo.Verb = "Printto"
+                            ' Printto takes the printer name as its argument.
+                            myProcess.StartInfo.Arguments = """" & myPrinter & """"
+
+                        Else
+                            If AppSettings.MainAppSettings.EnableLogging Then
+                                LOG_TO_FILE("The default printer defined in the settings for the specific module (" & oDefaultPrinter & ") does not exits. Printing to default printer for the local pc. ")
+                            End If
+
+                            Dim startDate = My.Settings.NotificationsCancelationDate
+
+                            If DateDiff(DateInterval.Day, startDate, Now()) > 10 Then
+                                If MessageBox.Show("The default printer defined for this module through the Logic Extender or Settings (" & oDefaultPrinter & ") does not exits. " & vbNewLine & "The app will use the default printer defined for the local machine." & vbNewLine & vbNewLine & "Do you want to stop seeing this notifications?" & vbNewLine & vbNewLine & "You can resume notifications from the Admin Menu.", "TORSATRA365", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
+                                    My.Settings.NotificationsCancelationDate = Now()
+                                    My.Settings.Save()
+                                End If
+                            End If
+
+                            myProcess.StartInfo.Verb = "Print"
                         End If
-
-                        myProcess.StartInfo.Verb = "Printto"
-                        ' Printto takes the printer name as its argument.
-                        myProcess.StartInfo.Arguments = myPrinter
 
                     Else
-                        If AppSettings.MainAppSettings.EnableLogging Then
-                            LOG_TO_FILE("The default printer defined in the settings for the specific module (" & oDefaultPrinter & ") does not exits. Printing to default printer for the local pc. ")
-                        End If
-
-                        Dim startDate = My.Settings.NotificationsCancelationDate
-
-                        If DateDiff(DateInterval.Day, startDate, Now()) > 10 Then
-                            If MessageBox.Show("The default printer defined for this module through the Logic Extender or Settings (" & oDefaultPrinter & ") does not exits. " & vbNewLine & "The app will use the default printer defined for the local machine." & vbNewLine & vbNewLine & "Do you want to stop seeing this notifications?" & vbNewLine & vbNewLine & "You can resume notifications from the Admin Menu.", "TORSATRA365", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
-                                My.Settings.NotificationsCancelationDate = Now()
-                                My.Settings.Save()
-                            End If
-                        End If
-
                         myProcess.StartInfo.Verb = "Print"
                     End If
 
-                Else
-                    myProcess.StartInfo.Verb = "Print"
-                End If
+                    myProcess.Start()
+                    ' Waits at most one second and does not confirm that printing finished.
+                    myProcess.WaitForExit(1000)
 
-                myProcess.Start()
-                ' Waits at most one second and does not confirm that printing finished.
-                myProcess.WaitForExit(1000)
-
-                If Not IsNothing(AppSettings.MainAppSettings.PrintDelayBetweenDocs) Then
-                    ' The setting is in seconds, so 3 gives a 3000 ms pause, applied after every
-                    ' copy including the last.
-                    If AppSettings.MainAppSettings.PrintDelayBetweenDocs > 0 Then
-                        'The time delay is in seconds, multiply by 1000 to get miliseconds
-                        System.Threading.Thread.Sleep(AppSettings.MainAppSettings.PrintDelayBetweenDocs * 1000)
+                    If Not IsNothing(AppSettings.MainAppSettings.PrintDelayBetweenDocs) Then
+                        ' The setting is in seconds, so 3 gives a 3000 ms pause, applied after every
+                        ' copy including the last.
+                        If AppSettings.MainAppSettings.PrintDelayBetweenDocs > 0 Then
+                            'The time delay is in seconds, multiply by 1000 to get miliseconds
+                            System.Threading.Thread.Sleep(AppSettings.MainAppSettings.PrintDelayBetweenDocs * 1000)
+                        End If
                     End If
-                End If
+                End Using
 
             Next
 
