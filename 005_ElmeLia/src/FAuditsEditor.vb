@@ -242,7 +242,7 @@ Public Class FAuditsEditor
                 Dim ExplanationAsString As String = DGV_RULES_DEFINITIONS.ActiveRow.Cells("Explanation").Value
 
                 Dim byteExplanation() As Byte
-                byteExplanation = System.Text.Encoding.ASCII.GetBytes(ExplanationAsString.ToCharArray())
+                byteExplanation = System.Text.Encoding.UTF8.GetBytes(ExplanationAsString.ToCharArray())
                 Dim msExplanation As New MemoryStream(byteExplanation)
 
                 ' Text whose first byte is 60 (ASCII '<') is loaded as HTML, and any other
@@ -265,7 +265,7 @@ Public Class FAuditsEditor
                 Dim ExplanationAsString As String = DGV_RULES_DEFINITIONS.ActiveRow.Cells("InternalNotes").Value
 
                 Dim byteExplanation() As Byte
-                byteExplanation = System.Text.Encoding.ASCII.GetBytes(ExplanationAsString.ToCharArray())
+                byteExplanation = System.Text.Encoding.UTF8.GetBytes(ExplanationAsString.ToCharArray())
                 Dim msExplanation As New MemoryStream(byteExplanation)
 
                 If msExplanation.Length > 0 AndAlso msExplanation.ToArray()(0) = 60 Then
