@@ -182,7 +182,7 @@ Add " - -No Query Required"    to skip the query"
 
             If Not IsNothing(Me.DGV_RULES_EXECUTION.ActiveRow.Cells("Explanation").Value) Then
                 Dim strExplanation As String = CType(Me.DGV_RULES_EXECUTION.ActiveRow.Cells("Explanation").Value, String)
-                Dim byteArray() As Byte = System.Text.Encoding.ASCII.GetBytes(strExplanation.ToCharArray)
+                Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(strExplanation.ToCharArray)
                 Dim ms As New MemoryStream(byteArray)
                 ' Explanations whose first byte is "<" load as HTML and anything else loads as
                 ' plain text. An empty string has no first byte, so it takes the plain-text branch
