@@ -115,7 +115,7 @@ Partial Public Class FPOAccrual2
             ' form from the UI thread.
             If oNewPOAccrualPkgAvailable Then
                 LoadPackageFromCloud(-1)
-                If oGenericPackageManager.SavePOAccrualPackageToFileOk(oPoAccrualPackageDTO, LocalPOAccrualPackageFileCompleteFileNameWithPath, LocalPOAccrualPackageFileCompleteFileNameWithPathNotEncrypted, AuditPackagesBackupsFolder) Then
+                If oPoAccrualPackageDTO IsNot Nothing AndAlso oGenericPackageManager.SavePOAccrualPackageToFileOk(oPoAccrualPackageDTO, LocalPOAccrualPackageFileCompleteFileNameWithPath, LocalPOAccrualPackageFileCompleteFileNameWithPathNotEncrypted, AuditPackagesBackupsFolder) Then
                     LBL_NOW_DOING.Text = "PO Accrual updated to v" & CType(oPoAccrualPackageDTO.Id, String)
                     ' The flag is cleared only after a successful save. A failed save leaves it
                     ' set.
