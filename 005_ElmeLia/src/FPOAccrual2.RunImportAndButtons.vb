@@ -167,7 +167,7 @@ Partial Public Class FPOAccrual2
             If Not IsNothing(DGV_RULES_DEFINITIONS.ActiveRow.Cells("Explanation").Value) Then
                 Dim oText As String = DGV_RULES_DEFINITIONS.ActiveRow.Cells("Explanation").Value
                 '' adding to html 
-                Dim oByteArray() As Byte = System.Text.Encoding.ASCII.GetBytes(oText.ToCharArray)
+                Dim oByteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(oText.ToCharArray)
                 Dim oMemoryStream As MemoryStream = New MemoryStream(oByteArray)
                 oRichTextDocument.LoadFromHtml(oMemoryStream)
             End If
@@ -180,7 +180,7 @@ Partial Public Class FPOAccrual2
             If Not IsNothing(DGV_RULES_DEFINITIONS.ActiveRow.Cells("InternalNotes").Value) Then
                 Dim oText As String = DGV_RULES_DEFINITIONS.ActiveRow.Cells("InternalNotes").Value
                 '' adding to html 
-                Dim oByteArray() As Byte = System.Text.Encoding.ASCII.GetBytes(oText.ToCharArray)
+                Dim oByteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(oText.ToCharArray)
                 Dim oMemoryStream As MemoryStream = New MemoryStream(oByteArray)
                 oRichTextDocument2.LoadFromHtml(oMemoryStream)
 
@@ -317,7 +317,9 @@ Partial Public Class FPOAccrual2
             ' Activating a neighbouring row and then this one makes the grid leave the current
             ' row, so its pending edits are committed before the package is saved. Row 0 has no
             ' previous row, so row 1 is used as the neighbour.
-            If oRowIndex = 0 Then
+            If oRowIndex = 9999 OrElse DGV_RULES_DEFINITIONS.Rows.Count < 2 Then
+                DGV_RULES_DEFINITIONS.UpdateData()
+            ElseIf oRowIndex = 0 Then
                 DGV_RULES_DEFINITIONS.Rows(1).Activated = True
                 DGV_RULES_DEFINITIONS.Rows(0).Activated = True
             Else
