@@ -13,8 +13,8 @@ Public Class FPOAccrualReconciliationStepsCheatSheet
         UC_TextEditor1.PanelTextFormatting.Visibility = Windows.Visibility.Collapsed
 
         Dim rtd As RichTextDocument = New RichTextDocument
-        ' ASCII encoding turns any non-ASCII character into "?" before the HTML is parsed.
-        Dim b As Byte() = System.Text.Encoding.ASCII.GetBytes(TextToDisplay.ToCharArray)
+        ' UTF-8 encoding keeps non-ASCII characters intact before the HTML is parsed.
+        Dim b As Byte() = System.Text.Encoding.UTF8.GetBytes(TextToDisplay.ToCharArray)
         Dim memdv As MemoryStream = New MemoryStream(b)
 
         rtd.LoadFromHtml(memdv, Nothing)
