@@ -136,25 +136,28 @@ Public Class GenericPackageManager
     ''' and an exception both show a message and return False.
     ''' </summary>
     Public Async Function PostDataAsJsonFromBodyHttpClientAsync(oPoAccrualPackageDto As PoAccrualPackageDTO) As Task(Of Boolean)
-        Dim client = New HttpClient()
-        Try
-            Dim oStringContent As New StringContent(JsonConvert.SerializeObject(oPoAccrualPackageDto), System.Text.Encoding.UTF8, "application/json")
+        Using client = New HttpClient()
+            Try
+                Dim oStringContent As New StringContent(JsonConvert.SerializeObject(oPoAccrualPackageDto), System.Text.Encoding.UTF8, "application/json")
 
-            Dim oHttpClient As New HttpClient
-            Dim response As HttpResponseMessage = Await oHttpClient.PostAsync(ApiUrlPostPoAccrualPackages, oStringContent)
+                Using oHttpClient As New HttpClient
+                    Using response As HttpResponseMessage = Await oHttpClient.PostAsync(ApiUrlPostPoAccrualPackages, oStringContent)
 
-            If response.IsSuccessStatusCode = True Then
-                Return True
-            Else
-                MsgBox("Error while saving to cloud." & vbNewLine &
-                       "HTTP Status: " & response.StatusCode.ToString & vbNewLine &
-                       "Reason: " & response.ReasonPhrase, MsgBoxStyle.Critical, "BMS365")
+                        If response.IsSuccessStatusCode = True Then
+                            Return True
+                        Else
+                            MsgBox("Error while saving to cloud." & vbNewLine &
+                                   "HTTP Status: " & response.StatusCode.ToString & vbNewLine &
+                                   "Reason: " & response.ReasonPhrase, MsgBoxStyle.Critical, "BMS365")
+                            Return False
+                        End If
+                    End Using
+                End Using
+            Catch ex As Exception
+                MsgBox("Error while saving PO Accrual Package to ws. " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "BMS365")
                 Return False
-            End If
-        Catch ex As Exception
-            MsgBox("Error while saving PO Accrual Package to ws. " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "BMS365")
-            Return False
-        End Try
+            End Try
+        End Using
     End Function
 
     'GENERICS
@@ -174,7 +177,7 @@ Public Class GenericPackageManager
                     Return oPoAccrualPackageDto
                 Catch ex As Exception
                     MsgBox("Error while loading PO Accrual Package from file " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "BMS365")
-                    If Not File.Exists(CompletePathToPackageFile) Then
+                    If File.Exists(CompletePathToPackageFile) Then
                         File.Delete(CompletePathToPackageFile)
                     End If
                     ' After a failed load, callers get a fresh package with Id 1, matching
@@ -189,7 +192,7 @@ Public Class GenericPackageManager
                     Return oAuditPackageDto
                 Catch ex As Exception
                     MsgBox("Error while loading Audits Package from file " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "BMS365")
-                    If Not File.Exists(CompletePathToPackageFile) Then
+                    If File.Exists(CompletePathToPackageFile) Then
                         File.Delete(CompletePathToPackageFile)
                     End If
                     oAuditPackageDto.Id = 1
@@ -202,7 +205,7 @@ Public Class GenericPackageManager
                     Return oCustomAuditPackage
                 Catch ex As Exception
                     MsgBox("Error while loading Custom Audits Package from file " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "BMS365")
-                    If Not File.Exists(CompletePathToPackageFile) Then
+                    If File.Exists(CompletePathToPackageFile) Then
                         File.Delete(CompletePathToPackageFile)
                     End If
                     ' Custom packages carry Version_No rather than Id, so that is the field the
