@@ -114,7 +114,7 @@ Public Class PackagesTests
     End Sub
 
     <Fact>
-    Public Sub ImportedPoAccrual_TotalsAreSummedAndAnEmptyImportKeepsThePreviousOnes()
+    Public Sub ImportedPoAccrual_TotalsAreSummedAndAnEmptyImportGivesZero()
         Dim oTable As New DsPoAccrual.PO_ACCRUAL_FROM_VISUALDataTable
         oTable.AddPO_ACCRUAL_FROM_VISUALRow(1S, "PO1", "R1", 100.25D, 0D, 100.25D, "S1", #1/31/2024#)
         oTable.AddPO_ACCRUAL_FROM_VISUALRow(2S, "PO2", "R2", 40D, 0D, -40D, "S1", #1/31/2024#)
@@ -127,8 +127,8 @@ Public Class PackagesTests
         oTable.Clear()
         Dim messages = MessagesShownBy(Sub() oHelper.GetInfoFromImportFromVisual(oTable))
 
-        Assert.StartsWith("Error while getting info from imported file", Assert.Single(messages))
-        Assert.Equal(60.25D, oHelper.VisualImport_TotalPOAccrual)
-        Assert.Equal(2, oHelper.VisualImport_TotalLines)
+        Assert.Empty(messages)
+        Assert.Equal(0D, oHelper.VisualImport_TotalPOAccrual)
+        Assert.Equal(0, oHelper.VisualImport_TotalLines)
     End Sub
 End Class
