@@ -226,18 +226,19 @@ Public Class AppVersionControl
     ' Downloads and installs updates
     Private Sub DownloadAndInstallUpdates()
         Try
-            Dim oFormDownloadUpdate As FDownloadUpdateAzure = New FDownloadUpdateAzure
-            oFormDownloadUpdate.oUpdateManager = oUpdateManager
+            Using oFormDownloadUpdate As FDownloadUpdateAzure = New FDownloadUpdateAzure
+                oFormDownloadUpdate.oUpdateManager = oUpdateManager
 
-            ' This is empty when no newer main version was found, for example when only add-ons or
-            ' dashboards changed.
-            oFormDownloadUpdate.BlobToDownloadName = oUpdateManager.NewestMainAppBlobNameWithExtension
+                ' This is empty when no newer main version was found, for example when only add-ons or
+                ' dashboards changed.
+                oFormDownloadUpdate.BlobToDownloadName = oUpdateManager.NewestMainAppBlobNameWithExtension
 
-            ' The download must start before ShowDialog, because ShowDialog blocks until the form
-            ' is closed.
-            oFormDownloadUpdate.BGW_Download.RunWorkerAsync()
+                ' The download must start before ShowDialog, because ShowDialog blocks until the form
+                ' is closed.
+                oFormDownloadUpdate.BGW_Download.RunWorkerAsync()
 
-            oFormDownloadUpdate.ShowDialog()
+                oFormDownloadUpdate.ShowDialog()
+            End Using
 
         Catch ex As Exception
             MsgBox("Error while downloading updates " & vbNewLine & ex.Message, vbCritical, "TORSATRA365")
@@ -335,7 +336,7 @@ Public Class AppVersionControl
                 Else
                     'the operation of checking if the file is created more than 14 days ago is mosly there to not show popup when the user has updated Dashboards and has
                     ' a date in the past because of the not aligned timezone (The scenario was that a local PC timezone was to 15 days in the past)
-                    If oCreationTime?.AddDays(14) < oLastModified Then
+                    If oCreationTime Is Nothing OrElse oCreationTime.Value.AddDays(14) < oLastModified Then
                         Return True
                     End If
                 End If
