@@ -199,6 +199,7 @@ Public Class AppVersionCtrol
             ' The worker starts before ShowDialog because ShowDialog blocks until the form closes.
             oFDownloadUpdate.BGW_Download.RunWorkerAsync()
             oFDownloadUpdate.ShowDialog()
+            oFDownloadUpdate.Dispose()
         Catch ex As Exception
             MsgBox("Error while downloading updates " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
         End Try
