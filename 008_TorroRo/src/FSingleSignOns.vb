@@ -96,9 +96,9 @@ ORDER BY USER_ID
 						   "Please correct it and try again.", MsgBoxStyle.Critical, "TORSATRA365")
 					Exit Sub
 				End If
-				' List.Contains compares case-sensitively, so logins differing only in letter case
-				' both pass this check.
-				If networLogins.Contains(mapping.NetworkLogin) Then
+				' Logins are compared without regard to letter case, so logins differing only in
+				' letter case count as duplicates.
+				If networLogins.Exists(Function(l) String.Equals(l, mapping.NetworkLogin, StringComparison.OrdinalIgnoreCase)) Then
 					MsgBox("Network Login " & mapping.NetworkLogin & " is duplicated." & vbNewLine &
 						   "Please remove one entry and try again.", MsgBoxStyle.Critical, "TORSATRA365")
 					Exit Sub
