@@ -42,6 +42,9 @@ Public Class FSsrsReportViewerForGrids
     Private Sub ComboReportVariations_ValueChanged(sender As Object, e As EventArgs) Handles ComboReportVariations.ValueChanged
         ' Index 0 is always the "Main Report" entry, since RefreshComboReportVariations adds it
         ' before any variation.
+        If ComboReportVariations.SelectedIndex < 0 Then
+            Exit Sub
+        End If
         If ComboReportVariations.SelectedIndex = 0 Then
             ReportViewer1.LocalReport.ReportPath = CompletePathToReport
         Else
@@ -65,9 +68,9 @@ Public Class FSsrsReportViewerForGrids
         Dim fileName = Path.GetFileNameWithoutExtension(CompletePathToReport)
         Dim fileExtension = Path.GetExtension(CompletePathToReport)
 
-        ' A file counts as a variation only if it has the same extension, a "~" in its name, and a
-        ' name that starts with the main report's name.
-        Dim finalResults = Directory.GetFiles(directoryPath).Where(Function(file) Path.GetExtension(file) = fileExtension AndAlso Path.GetFileNameWithoutExtension(file).Contains("~") AndAlso Path.GetFileNameWithoutExtension(file).StartsWith(fileName))
+        ' A file counts as a variation only if it has the same extension and a name that starts
+        ' with the main report's name followed by "~".
+        Dim finalResults = Directory.GetFiles(directoryPath).Where(Function(file) Path.GetExtension(file) = fileExtension AndAlso Path.GetFileNameWithoutExtension(file).StartsWith(fileName & "~"))
 
         ' With no variation files, the picker and its label are hidden and the combo stays empty.
         If finalResults.Count = 0 Then
@@ -76,11 +79,13 @@ Public Class FSsrsReportViewerForGrids
             Exit Sub
         End If
 
+        ComboReportVariations.Visible = True
+        LblVariations.Visible = True
         ComboReportVariations.Items.Add("Main Report")
         For Each item In finalResults
-            ' The text after the first "~" is the variation name, so Orders~Summary gives
-            ' "Summary".
-            Dim ReportVariation = Path.GetFileNameWithoutExtension(item).Split("~"c)(1)
+            ' The text after the main report's name and its "~" is the variation name, so
+            ' Orders~Summary gives "Summary".
+            Dim ReportVariation = Path.GetFileNameWithoutExtension(item).Substring(fileName.Length + 1)
             ComboReportVariations.Items.Add(ReportVariation)
         Next
 
@@ -129,35 +134,37 @@ Public Class FSsrsReportViewerForGrids
             Dim pdfFileName As String = GridText.Replace(":"c, " "c).Replace("/"c, "_"c).Replace("."c, "_"c) & ".pdf"
             Dim pdfFilePath As String = Path.GetTempPath() & "\" & pdfFileName
             File.WriteAllBytes(pdfFilePath, renderedBytes)
+            Try
+                ' Only checks for a running process named Outlook. If none is found, the method
+                ' returns before any mail item is created.
+                If Not IsOutlookRunning() Then
+                    MsgBox("Please open Outlook and try again.", MsgBoxStyle.Information, "TORSATRA365")
+                    Exit Sub
+                End If
+                ' Send the email with the PDF attached
+                Dim app As Outlook.Application = New Outlook.Application()
+                Dim mail As Outlook._MailItem = CType(app.CreateItem(Outlook.OlItemType.olMailItem), Outlook.MailItem)
+                Dim recipientEmail As Object = Nothing
+                mail.To = "EnterEmail@xyz.com"
+                mail.Subject = "PDF from TORSATRA - " & pdfFileName
+                mail.HTMLBody = mail.HTMLBody + vbCrLf & recipientEmail
+                mail.Importance = Outlook.OlImportance.olImportanceNormal
 
-            ' Only checks for a running process named Outlook. If none is found, the method
-            ' returns before any mail item is created.
-            If Not IsOutlookRunning() Then
-                MsgBox("Please open Outlook and try again.", MsgBoxStyle.Information, "TORSATRA365")
-                Exit Sub
-            End If
-            ' Send the email with the PDF attached
-            Dim app As Outlook.Application = New Outlook.Application()
-            Dim mail As Outlook._MailItem = CType(app.CreateItem(Outlook.OlItemType.olMailItem), Outlook.MailItem)
-            Dim recipientEmail As Object = Nothing
-            mail.To = "EnterEmail@xyz.com"
-            mail.Subject = "PDF from TORSATRA - " & pdfFileName
-            mail.HTMLBody = mail.HTMLBody + vbCrLf & recipientEmail
-            mail.Importance = Outlook.OlImportance.olImportanceNormal
+                ' Attach the PDF file
+                mail.Attachments.Add(pdfFilePath, Outlook.OlAttachmentType.olEmbeddeditem, 1, pdfFileName)
 
-            ' Attach the PDF file
-            mail.Attachments.Add(pdfFilePath, Outlook.OlAttachmentType.olEmbeddeditem, 1, pdfFileName)
+                ' Display the email for review
+                mail.Display(True)
 
-            ' Display the email for review
-            mail.Display(True)
+                ' Send the email
+                mail.Send()
 
-            ' Send the email
-            mail.Send()
-
-            ' Delete the temporary PDF file
-            If File.Exists(pdfFilePath) Then
-                File.Delete(pdfFilePath)
-            End If
+            Finally
+                ' Delete the temporary PDF file
+                If File.Exists(pdfFilePath) Then
+                    File.Delete(pdfFilePath)
+                End If
+            End Try
 
         Catch ex As Exception
             MsgBox("Error while generating pdf from grid " & vbCrLf &
