@@ -84,7 +84,7 @@ Public Class FWebBrowser
         End If
 
         'Link toward torsatraAssistant with data to prefill requesting aaplication, user and company
-        Dim dataHrefMyLink As String = "https://assistant.example/AssistantNoFrame?RequestingApplication=" & oMainAppFriendlyNameForTitle & "&User=" & TorsatraSharedData.CurrentUser & "&Company=" & TorsatraSharedData.CompanyName
+        Dim dataHrefMyLink As String = "https://assistant.example/AssistantNoFrame?RequestingApplication=" & Uri.EscapeDataString("" & oMainAppFriendlyNameForTitle) & "&User=" & Uri.EscapeDataString("" & TorsatraSharedData.CurrentUser) & "&Company=" & Uri.EscapeDataString("" & TorsatraSharedData.CompanyName)
 
         ' The whole link is escaped because it goes into a single-quoted attribute argument.
         Dim dataHrefscriptOrganisation As String = String.Format("document.getElementById('torsatraAssistantLink').setAttribute('data-href', '{0}');", EscapeForScript(dataHrefMyLink))
@@ -143,7 +143,7 @@ wait_again:
     ''' </summary>
     Private Shared Function EscapeForScript(value As String) As String
         If value Is Nothing Then Return value
-        Return value.Replace("\", "\\").Replace("'", "\'")
+        Return value.Replace("\", "\\").Replace("'", "\'").Replace(vbCr, "\r").Replace(vbLf, "\n")
     End Function
 
 

@@ -73,14 +73,20 @@ namespace Microsoft.Web.WebView2.WinForms
             const string literal = @"'((?:[^'\\]|\\.)*)'";
             foreach (Match m in Regex.Matches(script, @"document\.getElementById\(" + literal + @"\)\.(textContent|innerText|innerHTML)\s*=\s*" + literal))
             {
-                var value = Regex.Replace(m.Groups[3].Value, @"\\(.)", "$1");
+                var value = Unescape(m.Groups[3].Value);
                 if (m.Groups[2].Value != "innerHTML") value = WebUtility.HtmlEncode(value);
-                var id = Regex.Escape(Regex.Replace(m.Groups[1].Value, @"\\(.)", "$1"));
+                var id = Regex.Escape(Unescape(m.Groups[1].Value));
                 var element = new Regex(@"(<(\w+)[^>]*\bid\s*=\s*[""']" + id + @"[""'][^>]*>)(.*?)(</\2\s*>)", RegexOptions.Singleline | RegexOptions.IgnoreCase);
                 html = element.Replace(html, x => x.Groups[1].Value + value + x.Groups[4].Value, 1);
             }
             Show();
             return Task.FromResult("null");
+        }
+
+        // A script string's escapes: \n and \r are line breaks, any other escaped character stands for itself.
+        private static string Unescape(string literal)
+        {
+            return Regex.Replace(literal, @"\\(.)", x => x.Groups[1].Value == "n" ? "\n" : x.Groups[1].Value == "r" ? "\r" : x.Groups[1].Value);
         }
 
         // Only local files are shown; this machine reaches no web site.
