@@ -131,7 +131,7 @@ Public Class FLogicExtenderForGridsCommon
                 DGV_LOGIC_DEF.ActiveRow.Delete()
             End If
         Catch ex As Exception
-
+            MsgBox("Error while deleting row." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
         End Try
     End Sub
 
