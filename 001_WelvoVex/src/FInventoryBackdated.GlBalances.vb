@@ -176,7 +176,7 @@ ORDER BY D.Account
             For i = 0 To DsInventory.INV_BALANCE_BY_GL.Rows.Count - 1
                 oAccId = DsInventory.INV_BALANCE_BY_GL(i).Account
                 ' S stays empty on older versions, whose rows carry no site.
-                If oBDI_VisualInfoAllApps.DbVersion > 709 Then
+                If oBDI_VisualInfoAllApps.DbVersion >= 709 Then
                     S = DsInventory.INV_BALANCE_BY_GL(i).SiteId
                 End If
 
