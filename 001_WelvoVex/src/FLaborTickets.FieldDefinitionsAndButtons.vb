@@ -335,10 +335,11 @@ Partial Public Class FLaborTickets
 
                 ' C. EXPORT TO EXCEL
 
-                ReportViewer1.ExportDialog(ReportViewer1.LocalReport.ListRenderingExtensions()(0), "", saveFileDialog1.FileName)
+                If ReportViewer1.ExportDialog(ReportViewer1.LocalReport.ListRenderingExtensions()(0), "", saveFileDialog1.FileName) = DialogResult.OK Then
 
-                ' D. OPEN THE FILE
-                System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                    ' D. OPEN THE FILE
+                    System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                End If
 
             End If
 
@@ -382,10 +383,11 @@ Partial Public Class FLaborTickets
 
             If saveFileDialog1.ShowDialog(Me) = DialogResult.OK Then
 
-                ReportViewer2.ExportDialog(ReportViewer2.LocalReport.ListRenderingExtensions()(3), "", saveFileDialog1.FileName)
+                If ReportViewer2.ExportDialog(ReportViewer2.LocalReport.ListRenderingExtensions()(3), "", saveFileDialog1.FileName) = DialogResult.OK Then
 
-                ' OPEN THE FILE
-                System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                    ' OPEN THE FILE
+                    System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                End If
             End If
         Catch ex As Exception
             MsgBox("Error while exporting to PDF" & vbNewLine &
@@ -430,10 +432,11 @@ Partial Public Class FLaborTickets
 
                 ' C. EXPORT TO EXCEL
 
-                ReportViewer2.ExportDialog(ReportViewer2.LocalReport.ListRenderingExtensions()(0), "", saveFileDialog1.FileName)
+                If ReportViewer2.ExportDialog(ReportViewer2.LocalReport.ListRenderingExtensions()(0), "", saveFileDialog1.FileName) = DialogResult.OK Then
 
-                ' D. OPEN THE FILE
-                System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                    ' D. OPEN THE FILE
+                    System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                End If
 
             End If
 
@@ -474,10 +477,11 @@ Partial Public Class FLaborTickets
 
             If saveFileDialog1.ShowDialog(Me) = DialogResult.OK Then
 
-                reportViewerEmployee.ExportDialog(reportViewerEmployee.LocalReport.ListRenderingExtensions()(3), "", saveFileDialog1.FileName)
+                If reportViewerEmployee.ExportDialog(reportViewerEmployee.LocalReport.ListRenderingExtensions()(3), "", saveFileDialog1.FileName) = DialogResult.OK Then
 
-                ' OPEN THE FILE
-                System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                    ' OPEN THE FILE
+                    System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                End If
             End If
 
 
@@ -520,10 +524,11 @@ Partial Public Class FLaborTickets
 
                 ' C. EXPORT TO EXCEL
 
-                reportViewerEmployee.ExportDialog(reportViewerEmployee.LocalReport.ListRenderingExtensions()(0), "", saveFileDialog1.FileName)
+                If reportViewerEmployee.ExportDialog(reportViewerEmployee.LocalReport.ListRenderingExtensions()(0), "", saveFileDialog1.FileName) = DialogResult.OK Then
 
-                ' D. OPEN THE FILE
-                System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                    ' D. OPEN THE FILE
+                    System.Diagnostics.Process.Start(saveFileDialog1.FileName)
+                End If
 
             End If
 
