@@ -64,6 +64,58 @@ Public Class PhysicalCountTests
             oServer.WaitForExit(5000)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub CountSheet_OverTwoWarehouses_TransferCountsEachLineOnItsWarehousesTag()
+        Dim oServer = StartSqlServerStandIn("phys_whse_sql")
+        Try
+            Using oConnection As New SqlClient.SqlConnection("Data Source=" & oSERVER_NAME & ";Initial Catalog=DEMO;User ID=SYSADM;Password=SYSADM")
+                oConnection.Open()
+                Call New SqlClient.SqlCommand("INSERT INTO APPLICATION_GLOBAL (DBVERSION) VALUES ('7.1.2');" &
+                    "INSERT INTO PHYSICAL_COUNT (ID, DESCRIPTION, START_DATE, STARTING_TAG_NO, EXTRA_TAGS_BLANK, TAGS_PER_GROUP, STATUS, LOCK_INVENTORY) VALUES ('PC1', 'YEAR END', '2026-12-01', 100, 0, 50, 'A', 'N');" &
+                    "INSERT INTO PART (ID, DESCRIPTION) VALUES ('P1', 'BOLT'), ('P2', 'NUT');" &
+                    "INSERT INTO LOCATION (ID, WAREHOUSE_ID) VALUES ('A1', 'MAIN'), ('B1', 'EAST');" &
+                    "INSERT INTO PART_LOCATION (PART_ID, LOCATION_ID, WAREHOUSE_ID, QTY) VALUES ('P1', 'A1', 'MAIN', 5), ('P2', 'B1', 'EAST', 3);" &
+                    "INSERT INTO PHYS_COUNT_TAG (PHYS_COUNT_ID, TAG_NO, GROUP_NO, PART_ID, LOCATION_ID, WAREHOUSE_ID, STATUS) VALUES ('PC1', 100, 1, 'P1', 'A1', 'MAIN', 'A'), ('PC1', 101, 1, 'P2', 'B1', 'EAST', 'A')", oConnection).ExecuteNonQuery()
+            End Using
+            ' A count sheet made from both tags: the sheet takes the first line's warehouse, each line keeps its own.
+            Dim oFile = Path.Combine(TorsatraSharedData.ConfigFilesFolder, "Count_PC1_Whses.cnt")
+            Dim oSheet As New PhysicalCountSheet With {.PhysCountId = "PC1", .CountOrRecount = "C", .WarehouseId = "MAIN", .CountSheetFileCompleteFileNameWithPath = oFile}
+            oSheet.Lines.Add(New CountSheetLine With {.PhysCountId = "PC1", .LineNumber = 1, .TagNumber = 100, .PartId = "P1", .WarehouseId = "MAIN", .LocationId = "A1", .CountQty = 4, .CountUserId = "JDOE", .CountTime = Today})
+            oSheet.Lines.Add(New CountSheetLine With {.PhysCountId = "PC1", .LineNumber = 2, .TagNumber = 101, .PartId = "P2", .WarehouseId = "EAST", .LocationId = "B1", .CountQty = 2, .CountUserId = "JDOE", .CountTime = Today})
+            SharedXmlSerializerUtility.SaveToXml(Of PhysicalCountSheet)(oFile, oSheet)
+
+            MODULE_4_ACTIVE = True
+            Using oWatcher As New MessageBoxWatcher, oForm As New FPhysicalCount2, oOpenFile As New Timer With {.Interval = 200}
+                AddHandler oOpenFile.Tick, Sub()
+                                               For Each oDialog In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Text = "Inventory Count Sheets").ToList()
+                                                   oDialog.Controls.OfType(Of ComboBox).Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "").Text = oFile
+                                                   oDialog.Controls.OfType(Of Button).Single(Function(b) b.Text = "Open").PerformClick()
+                                               Next
+                                           End Sub
+                oOpenFile.Start()
+                oForm.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
+                oForm.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
+                oForm.Show()
+                oWatcher.Pump()
+                oForm.COMBO_PHYS_COUNT.Value = "PC1"
+                oForm.BtnUploadCountSheets.PerformClick()
+                oForm.BtnTransferCountsToVisual.PerformClick()
+                oWatcher.Pump(300)
+                Assert.StartsWith("Tags were updated", oWatcher.Messages.Single())
+                oForm.Close()
+            End Using
+
+            Dim oTags As New DataTable
+            Call New SqlClient.SqlDataAdapter("SELECT TAG_NO, WAREHOUSE_ID, PART_ID, COUNT_QTY FROM PHYS_COUNT_TAG ORDER BY TAG_NO", "Data Source=" & oSERVER_NAME & ";Initial Catalog=DEMO;User ID=SYSADM;Password=SYSADM").Fill(oTags)
+            Assert.Equal({"100|MAIN|P1|4", "101|EAST|P2|2"}, oTags.Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray.Select(Function(v) If(TypeOf v Is Decimal, CDec(v).ToString("0.##"), Convert.ToString(v))))))
+            Assert.Equal({"Ok", "Ok"}, SharedXmlSerializerUtility.LoadFromXml(Of PhysicalCountSheet)(oFile).Lines.Select(Function(l) l.UpdatedToTag))
+        Finally
+            MODULE_4_ACTIVE = False
+            oServer.Kill()
+            oServer.WaitForExit(5000)
+        End Try
+    End Sub
 End Class
 
 ''' <summary>Reports: the .rdl files the user may run, run with the parameter given.</summary>
