@@ -114,9 +114,10 @@ ORDER BY SDET.DIST_NO
             Threading.Thread.Sleep(1000)
 
         Catch ex As Exception
-            ' The error is shown but not rethrown. The method returns normally, with GP_1 holding
-            ' whatever was filled.
+            ' The error is shown and passed on, so the calculation stops rather than carrying on
+            ' with whatever GP_1 holds.
             MsgBox("Error while gathering cost... " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
         End Try
     End Sub
 
@@ -216,6 +217,7 @@ WHERE     (CUST_ORDER_ID = @oCUST_ORDER_ID) AND (CUST_ORDER_LINE_NO = @oCUST_ORD
 
         Catch ex As Exception
             MsgBox("Error while calculating costs distributions..." & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
         End Try
     End Sub
 
@@ -299,6 +301,7 @@ ORDER BY RECEIVABLE_LINE.CUST_ORDER_ID, RECEIVABLE_LINE.CUST_ORDER_LINE_NO
 
         Catch ex As Exception
             MsgBox("Error while gathering revenue... " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
         End Try
     End Sub
 
@@ -399,6 +402,7 @@ WHERE(RECEIVABLE.STATUS <> 'X')
 
         Catch ex As Exception
             MsgBox("Error while gathering service charges added in Packlist... " & vbCrLf & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
         End Try
     End Sub
 
