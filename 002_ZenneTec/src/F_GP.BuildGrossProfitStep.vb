@@ -140,10 +140,11 @@ Partial Public Class F_GP
 			Thread.Sleep(1000)
 
 		Catch ex As Exception
-			' The error is shown and not rethrown, so rows added before the failure stay in the
-			' table.
+			' The error is shown and passed on, so the calculation stops rather than carrying on
+			' with the rows added before the failure.
 			MsgBox("Error while calculating the Gross Profit.." & vbNewLine & _
 						 ex.Message, MsgBoxStyle.Critical)
+			Throw
 		End Try
 	End Sub
 #End Region
