@@ -217,7 +217,7 @@ Partial Public Class FinBoardHelper
             End If
 
         Catch ex As Exception
-            MsgBox("Error while checking default reports and permissions" & vbNewLine & ex.Message, vbOK + vbCritical, "TORSATRA365")
+            MsgBox("Error while checking default reports and permissions" & vbNewLine & ex.Message, vbOKOnly + vbCritical, "TORSATRA365")
             Exit Sub
         End Try
 
@@ -250,7 +250,7 @@ Partial Public Class FinBoardHelper
             Loop Until oNODE Is Nothing
 
         Catch ex As Exception
-            MsgBox("Error while adjusting node types in copy of std report " & vbNewLine & ex.Message, vbOK + vbCritical, "TORSATRA365")
+            MsgBox("Error while adjusting node types in copy of std report " & vbNewLine & ex.Message, vbOKOnly + vbCritical, "TORSATRA365")
             Exit Sub
         End Try
 
@@ -394,7 +394,7 @@ Partial Public Class FinBoardHelper
             oTREE_BS.ExpandAll(ExpandAllType.Always)
 
         Catch ex As Exception
-            MsgBox("Error while building  Balance Sheet" & vbNewLine & ex.Message, vbOK + vbCritical, "TORSATRA365")
+            MsgBox("Error while building  Balance Sheet" & vbNewLine & ex.Message, vbOKOnly + vbCritical, "TORSATRA365")
             Exit Sub
         End Try
 
@@ -434,7 +434,7 @@ Partial Public Class FinBoardHelper
             Next
 
         Catch ex As Exception
-            MsgBox("Error while adding accounts to Balance Sheet. " & vbNewLine & ex.Message, vbOK + vbCritical, "TORSATRA365")
+            MsgBox("Error while adding accounts to Balance Sheet. " & vbNewLine & ex.Message, vbOKOnly + vbCritical, "TORSATRA365")
             Exit Sub
         End Try
 
@@ -659,7 +659,7 @@ Partial Public Class FinBoardHelper
             oTREE.ExpandAll()
 
         Catch ex As Exception
-            MsgBox("Error while loading report " & vbNewLine & ex.Message, vbOK + vbCritical, "TORSATRA365")
+            MsgBox("Error while loading report " & vbNewLine & ex.Message, vbOKOnly + vbCritical, "TORSATRA365")
             Exit Sub
         End Try
 
@@ -707,7 +707,7 @@ Partial Public Class FinBoardHelper
             Next
 
         Catch ex As Exception
-            MsgBox("Error while mapping accounts for consolidation with Visual" & vbNewLine & ex.Message, vbOK + vbCritical, "TORSATRA365")
+            MsgBox("Error while mapping accounts for consolidation with Visual" & vbNewLine & ex.Message, vbOKOnly + vbCritical, "TORSATRA365")
             Exit Sub
         End Try
 
@@ -776,7 +776,7 @@ Partial Public Class FinBoardHelper
             Loop
 
         Catch ex As Exception
-            MsgBox("Error while mapping with Excel file" & vbNewLine & ex.Message, vbOK + vbCritical, "TORSATRA365")
+            MsgBox("Error while mapping with Excel file" & vbNewLine & ex.Message, vbOKOnly + vbCritical, "TORSATRA365")
             Exit Sub
         End Try
 
