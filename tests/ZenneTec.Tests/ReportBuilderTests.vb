@@ -80,6 +80,24 @@ Public Class ReportBuilderTests
     End Sub
 
     <Fact>
+    Public Sub ReportsList_KeepsTheBuilderTreeWhenAStandardReportCannotBeDuplicated()
+        Module1.oTorsatraFinancialReportList.LoadReports(Module1.oREPORTS_FILE_WITH_PATH_2018)
+        AddReports("RK_1", "Work in progress")
+        Using oBuilder As New FReportBuilder With {.oFinBoardHelper = New FinBoardHelper}
+            oBuilder.TREE_CUSTOM.oTorsatraFinancialReport = Module1.oTorsatraFinancialReportList.ReportDefinitions.Single(Function(r) r.ReportId = "RK_1")
+            oBuilder.oFinBoardHelper.BuildCustomTreeFromCustomObject2018(oBuilder.TREE_CUSTOM, Nothing)
+            Dim oList As New FReportsList With {.AuxFReportBuilder = oBuilder, .oFReportsListCalledFrom = FReportsListCalledFrom.ReportBuilder}
+            ProgramFixture.AnswerMessageBoxes(Sub() oList.Show())
+            oList.DGV_REPORTS.ActiveCell = oList.DGV_REPORTS.Rows.Single(Function(r) CStr(r.Cells("ReportId").Value) = "BS").Cells("Title")
+            Dim oMessages = ProgramFixture.AnswerMessageBoxes(Sub() oList.Btn_DUPLICATE_SELECTED_REPORT.PerformClick())
+            oList.Close()
+
+            Assert.True(oMessages.SequenceEqual({"The report you selected is standard And cannot be modified."}), String.Join(" | ", oMessages))
+            Assert.Equal({"RK_1", "Cash RK_1"}, {oBuilder.TREE_CUSTOM.Nodes(0).Key, oBuilder.TREE_CUSTOM.Nodes(0).Nodes(0).Key})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReportsList_ShowsAFinBoardUserOnlyTheReportsAssignedToHim()
         AddReports("RP_1", "Mine", "RP_2", "Not mine")
         Dim oPermissions As New DsPermissions
