@@ -148,7 +148,6 @@ Partial Public Class F_02_CustStatements
 
     Private Sub CHK_SELECT_ALL_FILTERED_CheckedChanged(sender As Object, e As EventArgs) Handles CHK_SELECT_ALL_FILTERED.CheckedChanged
 
-        Dim RowEnum As Infragistics.Win.UltraWinGrid.RowEnumerator
         Dim iFiltRows() As Infragistics.Win.UltraWinGrid.UltraGridRow
 
 
@@ -165,13 +164,13 @@ Partial Public Class F_02_CustStatements
 
 
             Else
-                ' Unchecking walks Rows rather than only the filtered rows, so rows hidden by the
-                ' filter are cleared too.
-                RowEnum = DGV_CUST_STATEMENT.Rows.GetEnumerator()
+                ' Unchecking takes every non-group-by row rather than only the filtered rows, so
+                ' rows hidden by the filter are cleared too.
+                iFiltRows = DGV_CUST_STATEMENT.Rows.GetAllNonGroupByRows()
 
-                Do While RowEnum.MoveNext()
-                    RowEnum.Current.Cells("Flag").Value = False
-                Loop
+                For i As Integer = 0 To iFiltRows.Length - 1
+                    iFiltRows(i).Cells("Flag").Value = False
+                Next i
 
 
             End If
