@@ -272,13 +272,13 @@ Partial Public Class F_04_PO_Ack
         Try
             If CHK_SELECT_ALL_FILTERED.Checked Then
                 ' Selecting flags only the rows that pass the filter and are not group-by rows.
-                ' Clearing walks Rows instead, so the filter plays no part there.
+                ' Clearing takes every non-group-by row, so the filter plays no part there.
                 Dim oListOfactiveRows As UltraGridRow() = DGV_PURCHASE_ORDERS.Rows.GetFilteredInNonGroupByRows
                 For ii As Integer = 0 To oListOfactiveRows.Length - 1
                     oListOfactiveRows(ii).Cells("Flag").Value = True
                 Next
             Else
-                Dim oListOfactiveRows As Infragistics.Win.UltraWinGrid.RowEnumerator = DGV_PURCHASE_ORDERS.Rows.GetEnumerator
+                Dim oListOfactiveRows As UltraGridRow() = DGV_PURCHASE_ORDERS.Rows.GetAllNonGroupByRows
                 For Each oRow As UltraGridRow In oListOfactiveRows
                     oRow.Cells("Flag").Value = False
                 Next
