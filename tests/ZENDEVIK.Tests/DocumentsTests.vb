@@ -82,6 +82,31 @@ Public Class DocumentsTests
     End Sub
 
     <Fact>
+    Public Sub InvoiceList_UncheckingSelectAllClearsTheFlagsWhileGrouped()
+        Sql("INSERT INTO CUSTOMER (ID, NAME) VALUES ('C210', 'Adatum')")
+        Sql("INSERT INTO CUSTOMER (ID, NAME) VALUES ('C211', 'Fourth Coffee')")
+        Sql("INSERT INTO CURRENCY (ID, S_CURRENCY) VALUES ('DKK', 'kr')")
+        For Each oInvoice In {("INV-2101", "C210"), ("INV-2102", "C211")}
+            Sql("INSERT INTO RECEIVABLE (INVOICE_ID, CUSTOMER_ID, TYPE, INVOICE_DATE, TOTAL_AMOUNT, PAID_AMOUNT, CREATE_DATE, CURRENCY_ID, STATUS, ENTITY_ID) VALUES ('" & oInvoice.Item1 & "', '" & oInvoice.Item2 & "', 'I', '2026-11-07', 100, 0, '2026-11-07', 'DKK', 'A', 'E1')")
+        Next
+
+        Using oForm As New F_01_Invoices
+            Dim oMessages = MessagesShownBy(Sub()
+                                                oForm.Show()
+                                                oForm.TB_INVOICE_ID.Text = "INV-210"
+                                                oForm.Step_1_RefreshDocumentList()
+                                                oForm.DGV_RECEIVABLE.DisplayLayout.Bands(0).SortedColumns.Add("CUSTOMER_ID", False, True)
+                                                oForm.CHK_SELECT_ALL_FILTERED.Checked = True
+                                                oForm.CHK_SELECT_ALL_FILTERED.Checked = False
+                                            End Sub)
+
+            Assert.Empty(oMessages)
+            Assert.Equal(2, oForm.Ds.RECEIVABLE.Count)
+            Assert.DoesNotContain(oForm.Ds.RECEIVABLE, Function(r) r.Flag)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InvoiceList_OnOracleReportsTheClientError()
         AppSettings.MainAppSettings.DatabasePlatfrormType = DatabasePlatform.oracle
         AppSettings.MainAppSettings.OracleServerNameOrIp = "127.0.0.1"
