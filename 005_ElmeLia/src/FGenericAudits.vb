@@ -212,7 +212,7 @@ Public Class FGenericAudits
                 Dim oExplanation As String = CStr(DGV_RULES_EXECUTION.ActiveRow.Cells("Explanation").Value)
 
                 'load Explanation as an html file
-                Dim oBytesPlain As Byte() = UTF8Encoding.ASCII.GetBytes(oExplanation.ToCharArray)
+                Dim oBytesPlain As Byte() = UTF8Encoding.UTF8.GetBytes(oExplanation.ToCharArray)
                 Dim oStreamPlain As New MemoryStream(oBytesPlain)
                 ' 60 is the ASCII code of "<". An explanation whose first byte is "<" is loaded as
                 ' HTML, and anything else as plain text. The length check keeps an empty
