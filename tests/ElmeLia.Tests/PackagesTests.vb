@@ -97,6 +97,17 @@ Public Class PackagesTests
     End Sub
 
     <Fact>
+    Public Sub PoAccrualPackage_UnreadableFileIsRemovedAfterTheError()
+        Dim sFile = PackagePath("POAccrualPkg.xml")
+        File.WriteAllText(sFile, "<PoAccrualPackageDTO />")
+
+        Dim messages = MessagesShownBy(Sub() Call New GenericPackageManager().GenericLoadPackageFromFile(Of PoAccrualPackageDTO)(sFile))
+
+        Assert.StartsWith("Error while loading PO Accrual Package from file", Assert.Single(messages))
+        Assert.False(File.Exists(sFile))
+    End Sub
+
+    <Fact>
     Public Sub CloudRequests_FailWithoutTheServiceAndGiveTheirFallbackValues()
         Dim oManager As New GenericPackageManager
         Dim iLastId As Integer = -1
