@@ -136,6 +136,26 @@ Public Class TorroRoTests
 	End Sub
 
 	<Fact>
+	Public Sub GridReportVariations_ListOnlyThisReportsOwnByTheirWholeNames()
+		Dim oGrid As UltraGrid = NewGrid()
+		oGrid.Name = "DGV_ORDERS"
+		Directory.CreateDirectory(TorsatraSharedData.GridSsrsForGridsFolder)
+		For Each sReport As String In {"DGV_ORDERS", "DGV_ORDERS~By~Region", "DGV_ORDERS_OPEN", "DGV_ORDERS_OPEN~Late"}
+			File.WriteAllText(Path.Combine(TorsatraSharedData.GridSsrsForGridsFolder, sReport & ".rdl"), "<Report><DataSets><DataSet Name=""Rows"" /></DataSets></Report>")
+		Next
+
+		InfraWinHelper.CreateSsrsReportFromUltraGrid(oGrid)
+		Using oViewer As Form = Application.OpenForms.OfType(Of FSsrsReportViewerForGrids)().Single()
+			Dim oCombo = DirectCast(oViewer.Controls.Find("ComboReportVariations", True).Single(), UltraWinEditors.UltraComboEditor)
+
+			Assert.Equal({"Main Report", "By~Region"}, oCombo.Items.Cast(Of ValueListItem).Select(Function(i) i.DisplayText).ToArray())
+			oCombo.SelectedIndex = 1
+			Assert.True(File.Exists(DirectCast(oViewer.Controls.Find("ReportViewer1", True).Single(), Microsoft.Reporting.WinForms.ReportViewer).LocalReport.ReportPath))
+		End Using
+		oGrid.FindForm().Dispose()
+	End Sub
+
+	<Fact>
 	Public Sub FormatDgvAndSummaries_FormatsColumnsOnBindingAndSummariesInTheirColumnsFormat()
 		Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
 		Dim counts As Integer = 0
