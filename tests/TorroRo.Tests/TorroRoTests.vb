@@ -199,6 +199,7 @@ Public Class TorroRoTests
 	<Theory>
 	<InlineData("", "DOMAIN\ann", "null/empty Visual User Id")>
 	<InlineData("ANN", "DOMAIN\bob", "Network Login DOMAIN\bob is duplicated")>
+	<InlineData("ANN", "DOMAIN\BOB", "Network Login DOMAIN\bob is duplicated")>
 	Public Sub SingleSignOnsSave_RejectsEmptyAndDuplicatedMappingsAndSavesNothing(firstUser As String, firstLogin As String, expectedMessage As String)
 		Dim oSSO As New SSO
 		oSSO.SSOMappings.Add(New SSOMapping With {.VisualUserId = firstUser, .NetworkLogin = firstLogin})
