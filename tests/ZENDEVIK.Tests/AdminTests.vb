@@ -84,6 +84,29 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub Permissions_PickingAUserShowsOnlyThatUsersGrants()
+        Sql("INSERT INTO SYSUSERAUTH (NAME) VALUES ('ADM3_CARL')")
+        Dim oOther As New VelviDex.Settings.Permission With {.Module = VelviDex.Settings.AppModule.Invoices, .UserId = "ADM3_DORA"}
+        Dim oOwn As New VelviDex.Settings.Permission With {.Module = VelviDex.Settings.AppModule.Invoices, .UserId = "ADM3_CARL"}
+        AppSettings.Permissions.Add(oOther)
+        AppSettings.Permissions.Add(oOwn)
+        Using oForm As New FPermissionCtrl
+            Try
+                Dim oMessages = MessagesShownBy(Sub()
+                                                    oForm.Show()
+                                                    oForm.CMBO_USERS.Value = "ADM3_CARL"
+                                                End Sub)
+
+                Assert.Empty(oMessages)
+                Assert.Equal({"ADM3_CARL"}, oForm.DGV_PERMISSION_CTRL.Rows.GetFilteredInNonGroupByRows().Select(Function(r) CStr(r.Cells("UserId").Value)).ToArray())
+            Finally
+                AppSettings.Permissions.Remove(oOther)
+                AppSettings.Permissions.Remove(oOwn)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LogReader_ShowsTheLinesTheProgramLogged()
         Dim sLine = "Admin test entry " & Guid.NewGuid().ToString("N")
         LOG_TO_FILE(sLine)
