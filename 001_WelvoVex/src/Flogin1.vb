@@ -70,6 +70,7 @@ Public Class Flogin1
                 MsgBox("Opening Settings only for TORSATRA Dev", MsgBoxStyle.Information, "TORSATRA365")
                 Dim cfg = New FSettings()
                 cfg.ShowDialog()
+                cfg.Dispose()
             End If
             If Not ex.Message.ToString().Contains("Login failed ") Then
                 EXIT_APPLICATION("There was a problem while starting the app. Please check the config file or try deleting it.")
