@@ -142,7 +142,7 @@ Public Class F_Dashboard
             ' The connection string builder rejects Nothing, so missing values become empty
             ' strings.
             oConnBuilder.DataSource = If(oServerName, "")
-            oConnBuilder.InitialCatalog = If(Me.CMBO_DATABASES.Text, "")
+            oConnBuilder.InitialCatalog = If(Me.CMBO_DATABASES.Text, "").Trim()
             oConnBuilder.PersistSecurityInfo = True
             oConnBuilder.UserID = "SYSADM"
             oConnBuilder.Password = If(oSysadmPws, "")
