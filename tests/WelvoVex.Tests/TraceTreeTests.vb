@@ -90,4 +90,41 @@ Public Class TraceTreeTests
             oServer.WaitForExit(5000)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TraceFix_RunTestAgainWhenTheServerIsGone_ShowsNoCountFromTheEarlierRun()
+        Dim oServer = StartSqlServerStandIn("trace_fix_rerun_sql")
+        Try
+            Using oConnection As New SqlClient.SqlConnection("Data Source=" & oSERVER_NAME & ";Initial Catalog=DEMO;User ID=SYSADM;Password=SYSADM")
+                oConnection.Open()
+                Call New SqlClient.SqlCommand("INSERT INTO PART (ID, DESCRIPTION, STOCK_UM, QTY_ON_HAND) VALUES ('P-1', 'BOLT', 'EA', 5);" &
+                    "INSERT INTO PART_LOCATION (PART_ID, WAREHOUSE_ID, LOCATION_ID, QTY) VALUES ('P-1', 'MAIN', 'A1', 3)", oConnection).ExecuteNonQuery()
+            End Using
+
+            Using oWatcher As New MessageBoxWatcher, oForm As New FTraceFix
+                oForm.CMBO_DATABASES.DataSource = oDATABASE_NAMES_ARRAY
+                oForm.CMBO_DATABASES.Text = oDATABASE_NAMES_ARRAY(0)
+                oForm.Show()
+                oWatcher.Pump()
+                Dim oSummary = oForm.DGV_TRACE_FIX_SUMMARY
+                oSummary.ActiveRow = oSummary.Rows.Cast(Of UltraGridRow).Single(Function(r) CShort(r.Cells("TestNumber").Value) = 10)
+                Dim oRunClick = GetType(FTraceFix).GetMethod("DGV_SUMMARY_ClickCellButton", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                oRunClick.Invoke(oForm, {oSummary, New CellEventArgs(oSummary.ActiveRow.Cells("btnRunQuery"))})
+                Assert.Equal("Qty MisMatch Between Part and Part Location (1)", oForm.DGV_TRACEFIX_DETAILS.Text)
+
+                ' The database server stops; the user runs the same test again.
+                oServer.Kill()
+                oServer.WaitForExit(5000)
+                oRunClick.Invoke(oForm, {oSummary, New CellEventArgs(oSummary.ActiveRow.Cells("btnRunQuery"))})
+                oWatcher.Pump(300)
+
+                Assert.StartsWith("Error while running test", oWatcher.Messages.Single())
+                Assert.Equal("Qty MisMatch Between Part and Part Location ()", oForm.DGV_TRACEFIX_DETAILS.Text)
+                oForm.Close()
+            End Using
+        Finally
+            If Not oServer.HasExited Then oServer.Kill()
+            oServer.WaitForExit(5000)
+        End Try
+    End Sub
 End Class
