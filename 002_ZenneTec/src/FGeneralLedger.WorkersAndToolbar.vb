@@ -282,27 +282,28 @@ Partial Public Class FGeneralLedger
                 If oDOCS_WITH_DRILLDOWN.Contains(e.Cell.Row.Cells("BATCH_TYPE").Value) Then
                     Dim RPT_PATH As String = ""
                     Dim Doc As String = e.Cell.Row.Cells("DOC_ID").Value
-                    Dim oForm As New FReportViewer
-                    ' "%" is passed as the second report argument in every RUN_REPORT call here.
-                    Dim NA = "%"
-                    Select Case e.Cell.Row.Cells("BATCH_TYPE").Value
+                    Using oForm As New FReportViewer
+                        ' "%" is passed as the second report argument in every RUN_REPORT call here.
+                        Dim NA = "%"
+                        Select Case e.Cell.Row.Cells("BATCH_TYPE").Value
 
-                        Case "Payable Invoice"
-                            RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\API Details.rdl"
-                            oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
-                        Case "Purchasing"
-                            RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\PO Details.rdl"
-                            oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
-                        Case "General Journal"
-                            RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\GJ Details.rdl"
-                            oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
-                        Case "Receivables"
-                            RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\ARI Details.rdl"
-                            oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
+                            Case "Payable Invoice"
+                                RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\API Details.rdl"
+                                oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
+                            Case "Purchasing"
+                                RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\PO Details.rdl"
+                                oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
+                            Case "General Journal"
+                                RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\GJ Details.rdl"
+                                oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
+                            Case "Receivables"
+                                RPT_PATH = TorsatraSharedData.RdlFilesFolder & "\ARI Details.rdl"
+                                oForm.RUN_REPORT(CstringSysadmFGeneralLedger, RPT_PATH, Doc, NA, "")
 
-                    End Select
+                        End Select
 
-                    oForm.ShowDialog()
+                        oForm.ShowDialog()
+                    End Using
                 End If
 
             End If
