@@ -215,9 +215,9 @@ Partial Public Class FGeneralLedger
 
          'Load entities
          Me.TreeEntitySites.Nodes.Clear()
-         ' Version 709 itself goes to the entity combo here. The period and currency queries and
-         ' the SITE_ID column still treat it as version 709 or later.
-         If oVisualInfoAllApps.DbVersion > 709 AndAlso oVisualInfoAllApps.Sites.Count > 0 Then
+         ' Version 709 and later with sites use the site tree, as the period and currency queries
+         ' and the SITE_ID column do.
+         If oVisualInfoAllApps.DbVersion >= 709 AndAlso oVisualInfoAllApps.Sites.Count > 0 Then
 
             oFinBoardHelper.RefreshEntitySiteTree()
             Me.TreeEntitySites.Nodes.Add(oFinBoardHelper.EntitySiteRootNde)
@@ -422,7 +422,7 @@ ORDER BY CURRENCY_ID
             Exit Sub
          End If
 
-         If oVisualInfoAllApps.DbVersion > 709 And SelectedSitesStringForInClauseSqlGeneralLedger = "" Then
+         If oVisualInfoAllApps.DbVersion >= 709 And SelectedSitesStringForInClauseSqlGeneralLedger = "" Then
             MsgBox("Please select at least 1 Site Id", MsgBoxStyle.Information, "BMS365")
             TreeEntitySites.Focus()
             Exit Sub
