@@ -58,7 +58,7 @@ Partial Public Class FGeneralLedger
             DGV_DETAILS_GL.DataBind()
             ' The database version decides which of SITE_ID or ENTITY_ID is visible in the details
             ' and batches grids. Only one of the two is shown.
-            If oVisualInfoAllApps.DbVersion > 709 Then
+            If oVisualInfoAllApps.DbVersion >= 709 Then
                 DGV_DETAILS_GL.DisplayLayout.Bands(0).Columns("SITE_ID").Hidden = False
                 DGV_DETAILS_GL.DisplayLayout.Bands(0).Columns("ENTITY_ID").Hidden = True
 
