@@ -77,10 +77,12 @@ ORDER BY BATCH_ID
                     oQueries = {FDrillDownDetails.oQUERY_1_ADJ, FDrillDownDetails.oQUERY_2_APC, FDrillDownDetails.oQUERY_3_API, FDrillDownDetails.oQUERY_4_ARC, FDrillDownDetails.oQUERY_5_ARI, FDrillDownDetails.oQUERY_6_BAJ, FDrillDownDetails.oQUERY_7_BUR,
                                 FDrillDownDetails.oQUERY_8_FG, FDrillDownDetails.oQUERY_9_GJ, FDrillDownDetails.oQUERY_10_IND, FDrillDownDetails.oQUERY_11_PRJ, FDrillDownDetails.oQUERY_12_PUR, FDrillDownDetails.oQUERY_13_SLS, FDrillDownDetails.oQUERY_14_WIP}
                 End If
+                Dim oDoneBatches As New HashSet(Of String)
                 For i As Integer = 0 To DsGL.BATCHES.Count - 1
                     If oBGW.CancellationPending Then Exit Sub
                     oBGW.ReportProgress(CInt(i * 100 / DsGL.BATCHES.Count), "Gathering details of batch " & (i + 1) & " of " & DsGL.BATCHES.Count)
                     Dim oBatch As DsGL.BATCHESRow = DsGL.BATCHES(i)
+                    If Not oDoneBatches.Add(oBatch.BATCH_ID & vbTab & oBatch.ACCOUNT_ID) Then Continue For
                     oCommand.Parameters("@oBATCH_ID").Value = oBatch.BATCH_ID
                     oCommand.Parameters("@oGL_ACCOUNT_ID").Value = oBatch.ACCOUNT_ID
                     Dim oFirstRow As Integer = DsGL.DETAILS.Count
