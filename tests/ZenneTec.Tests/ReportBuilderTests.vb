@@ -139,4 +139,21 @@ Public Class ReportBuilderTests
             Assert.Contains("Period: Mar", oForm.LBL_REF.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DrillDownDetails_ListsTheLinesOfABatchPostedInTwoPeriodsOfTheRangeOnce()
+        oFixture.RunSql("DDDB2", "INSERT INTO ACCOUNT (ID, DESCRIPTION, TYPE, ACTIVE_FLAG) VALUES ('1000', 'Cash', 'A', 'Y')",
+                        "INSERT INTO JOURNAL (ENTITY_ID, CURRENCY_ID, ACCT_YEAR, ACCT_PERIOD, ACCOUNT_ID, BATCH_ID) VALUES ('E1', 'USD', 2024, 1, '1000', 'B9'), ('E1', 'USD', 2024, 2, '1000', 'B9')",
+                        "INSERT INTO GJ (ID, DESCRIPTION) VALUES ('GJ31', 'Rent'), ('GJ32', 'Rent')",
+                        "INSERT INTO GJ_DIST (GJ_ID, BATCH_ID, GL_ACCOUNT_ID, CURRENCY_ID, AMOUNT, AMOUNT_TYPE, POSTING_STATUS) VALUES ('GJ31', 'B9', '1000', 'USD', 70, 'DR', 'P'), ('GJ32', 'B9', '1000', 'USD', 30, 'DR', 'P')")
+        ' The account's year to date up to February, as UC_CustomTree opens it for a YTD cell.
+        Using oForm As New FDrillDownDetails With {.oCSTRING_DRILL_DOWN_DETAILS = oFixture.ConnectionString("DDDB2"), .oENTITY_ID = "E1", .oCURRENCY_ID = "USD", .oACCT_YEAR = 2024, .oACCT_PERIOD = 1,
+                                                   .oCUT_OFF_MONTH = 2, .oACCOUNT_ID = "1000", .oACCOUNT_ID_STRING = "1000 - Cash", .oACCT_PERIOD_STRING = "Jan", .oRUN_FOR_YTD = True}
+            oForm.SelectedSitesForInClauseSql = ""
+            Dim oMessages = ProgramFixture.AnswerMessageBoxes(Sub() oForm.Show())
+
+            Assert.True(oMessages.Count = 0, String.Join(" | ", oMessages))
+            Assert.Equal({"GJ31 70", "GJ32 30"}, oForm.DGV_DETAILS_DRILL_DOWN.Rows.Select(Function(r) r.Cells("DOC_ID").Value & " " & CDec(r.Cells("AMOUNT").Value).ToString("0")).OrderBy(Function(s) s))
+        End Using
+    End Sub
 End Class
