@@ -103,6 +103,23 @@ Public Class ZenneTecTests
     End Sub
 
     <Fact>
+    Public Sub GeneralLedgerProcessor_CountsABatchPostedInTwoPeriodsOfTheRangeOnce()
+        oFixture.RunSql("GLDB2", "INSERT INTO ACCOUNT (ID, DESCRIPTION, TYPE, ACTIVE_FLAG) VALUES ('1000', 'Cash', 'A', 'Y')",
+                        "INSERT INTO JOURNAL (ENTITY_ID, CURRENCY_ID, ACCT_YEAR, ACCT_PERIOD, ACCOUNT_ID, BATCH_ID) VALUES ('E1', 'USD', 2024, 1, '1000', 'B9'), ('E1', 'USD', 2024, 2, '1000', 'B9')",
+                        "INSERT INTO GJ (ID, DESCRIPTION) VALUES ('GJ9', 'Rent')",
+                        "INSERT INTO GJ_DIST (GJ_ID, BATCH_ID, GL_ACCOUNT_ID, CURRENCY_ID, AMOUNT, AMOUNT_TYPE, POSTING_STATUS) VALUES ('GJ9', 'B9', '1000', 'USD', 70, 'DR', 'P')")
+        Dim oCombos As New DsCombos
+        oCombos.ACCOUNT_PERIOD.Rows.Add(2024, 1, "O", New Date(2024, 1, 1), New Date(2024, 1, 31))
+        oCombos.ACCOUNT_PERIOD.Rows.Add(2024, 2, "O", New Date(2024, 2, 1), New Date(2024, 2, 29))
+        Dim oGL As New DsGL
+        Dim oMessages = ProgramFixture.AnswerMessageBoxes(Sub() Call New GeneralLedgerProcessor().Step_0_RefreshAllGeneralLedgerData(oFixture.ConnectionString("GLDB2"), oGL, oCombos, New Date(2024, 1, 1), New Date(2024, 2, 29), "", "E1", "USD", "%", New ComponentModel.BackgroundWorker With {.WorkerReportsProgress = True}))
+
+        Assert.Empty(oMessages)
+        Assert.Equal("GJ9", oGL.DETAILS.Single().DOC_ID)
+        Assert.Equal(70D, oGL.ACCOUNT_SUMMARY.Single().DEBIT)
+    End Sub
+
+    <Fact>
     Public Sub GeneralLedger_SplitsTheReferenceIntoColumns()
         Using oForm As New FGeneralLedger
             ProgramFixture.AnswerMessageBoxes(Sub() oForm.Show())
