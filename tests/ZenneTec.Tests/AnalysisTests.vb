@@ -50,6 +50,34 @@ Public Class AnalysisTests
     End Sub
 
     <Fact>
+    Public Sub CashAnalysis_ShowsThePaymentsOfTheDatabaseChosenAfterOpening()
+        oFixture.RunSql("CASHDB2", "INSERT INTO BANK_ACCOUNT (ID, DESCRIPTION) VALUES ('BK9', 'Second bank')",
+                        "INSERT INTO CASH_DISBURSEMENT (BANK_ACCOUNT_ID, CONTROL_NO, CHECK_NO, NAME, AMOUNT, CLEARED, CLEARED_DATE, POSTING_DATE, VOID_DATE) VALUES ('BK9', 1, 901, 'Gamma', 15, NULL, NULL, '2024-03-05', NULL)")
+        Module1.AppSettings.MainAppSettings.SqlDatabaseNamesArray = "ERPDB,CASHDB2"
+        Try
+            Using oForm As New FCashAnalysis
+                ProgramFixture.AnswerMessageBoxes(Sub() oForm.Show())
+                Dim bWasChecked = oForm.CHK_INCLUDE_UNCLEARED_CHEQUES.Checked
+                Try
+                    Dim oMessages = ProgramFixture.AnswerMessageBoxes(Sub() oForm.CMBO_DATABASES.Text = "CASHDB2")
+                    oForm.CMBO_BANK_ACC.Value = "BK9"
+                    oForm.CHK_INCLUDE_UNCLEARED_CHEQUES.Checked = True
+                    oForm.CAL_START.Value = New Date(2024, 3, 1)
+                    oForm.CAL_END.Value = New Date(2024, 3, 31)
+                    oMessages.AddRange(ProgramFixture.ClickTool(oForm, "Refresh", Function() oForm.UltraTabControl1.Tabs("Cash Disbursements").Text = "Cash Disbursements (1)"))
+
+                    Assert.True(oMessages.Count = 0, String.Join(" | ", oMessages))
+                    Assert.Equal("Gamma", oForm.DGV_CASH_DISBURSEMENTS.Rows.Single().Cells("VendorName").Value)
+                Finally
+                    oForm.CHK_INCLUDE_UNCLEARED_CHEQUES.Checked = bWasChecked
+                End Try
+            End Using
+        Finally
+            Module1.AppSettings.MainAppSettings.SqlDatabaseNamesArray = "ERPDB"
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SalesAnalysis_ShowsTheLateAndUndatedOpenOrderLinesToShip()
         oFixture.RunSql("ERPDB", "INSERT INTO CUSTOMER (ID, NAME) VALUES ('C2', 'Buyer Two')",
                         "INSERT INTO PART (ID, DESCRIPTION) VALUES ('P1', 'Widget')",
