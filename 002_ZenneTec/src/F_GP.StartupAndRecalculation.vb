@@ -167,7 +167,7 @@ Partial Public Class F_GP
         ' Also reached from the consolidate checkbox, which can fire before Starting has created
         ' the site info.
         If IsNothing(oVisualInfoAllApps) Then Exit Sub
-        If oVisualInfoAllApps.DbVersion > 709 Then
+        If oVisualInfoAllApps.DbVersion >= 709 Then
             ' Consolidating needs more than one site. Rows then show the combined SITES column
             ' instead of SITE_ID, and the per-site delete button is hidden.
             If oVisualInfoAllApps.Sites.Count > 1 AndAlso ChkConsolidateSites.Checked Then
@@ -252,10 +252,10 @@ ORDER BY ID
 
 
             TreeEntitySites.Nodes.Clear()
-            ' Above version 709 the database is multi-site, so the site tree, site columns and
+            ' From version 709 on the database is multi-site, so the site tree, site columns and
             ' consolidate option are offered. Otherwise they are all hidden and consolidation is
             ' forced off.
-            If oVisualInfoAllApps.DbVersion > 709 AndAlso oVisualInfoAllApps.Sites.Count > 0 Then
+            If oVisualInfoAllApps.DbVersion >= 709 AndAlso oVisualInfoAllApps.Sites.Count > 0 Then
                 oFinBoardHelper.RefreshEntitySiteTree()
                 TreeEntitySites.Nodes.Add(oFinBoardHelper.EntitySiteRootNde)
                 ' With a single site, the root is checked so that site is selected without user
@@ -357,7 +357,7 @@ ORDER BY ID
 
 
             ' Site and currency-per-site checks apply only to multi-site databases.
-            If oVisualInfoAllApps.DbVersion > 709 Then
+            If oVisualInfoAllApps.DbVersion >= 709 Then
                 If SelectedSitesStringForInClauseSql = "" Then
                     MsgBox("Please select at least 1 Site and try again.", MsgBoxStyle.Information, "TORSATRA365")
                     DropDownEntitiesSites.Focus()

@@ -137,8 +137,8 @@ Partial Public Class F_GP
     Private Sub BgwSummary_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BgwSummary.DoWork
         GetSummaryDataFromDb(e.Argument.ToString())
 
-        ' Site lists are filled only for DbVersion above 709, with one query per summary row.
-        If oVisualInfoAllApps.DbVersion > 709 Then
+        ' Site lists are filled only from DbVersion 709 on, with one query per summary row.
+        If oVisualInfoAllApps.DbVersion >= 709 Then
             For Each r As DsGP.DW_GROSS_PROFIT_SUMMARYRow In DsGP.DW_GROSS_PROFIT_SUMMARY.Rows
                 GetSitesForGPSummaryRow(r)
             Next
