@@ -60,9 +60,8 @@ Public Class FPrincipal
                 Exit Sub
             End If
 
-            ' This resolves against the current working directory, not the executable's folder. It
-            ' finds the page only when the process starts in the app folder.
-            Dim sMainDefaultPageFilePath = Path.Combine(Environment.CurrentDirectory, "Webview2\TorsatraAppDefaultPage.html")
+            ' This resolves against the executable's folder, wherever the process starts.
+            Dim sMainDefaultPageFilePath = Path.Combine(Application.StartupPath, "Webview2\TorsatraAppDefaultPage.html")
             ' Create and configure the new FWebBrowser
             oFWebBrowser = New TorroRo.FWebBrowser() With {
             .oLocalHtmlFileCompletePath = sMainDefaultPageFilePath,
