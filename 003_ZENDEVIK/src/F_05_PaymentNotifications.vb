@@ -194,9 +194,9 @@ Public Class F_05_PaymentNotifications
                 Next
 
             Else
-                ' Unchecking clears Flag on every top-level row, including rows hidden by the
+                ' Unchecking clears Flag on every data row, including rows hidden by the
                 ' filter.
-                For Each oRow As UltraGridRow In DGV_PAYMENT.Rows
+                For Each oRow As UltraGridRow In DGV_PAYMENT.Rows.GetAllNonGroupByRows
                     oRow.Cells("Flag").Value = False
                 Next
             End If
