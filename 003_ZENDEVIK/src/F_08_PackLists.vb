@@ -174,7 +174,7 @@ Public Class F_08_PackLists
                     ROW.Cells("Flag").Value = True
                 Next
             Else
-                For Each ROW As Infragistics.Win.UltraWinGrid.UltraGridRow In DGV_PACKLISTS.Rows
+                For Each ROW As Infragistics.Win.UltraWinGrid.UltraGridRow In DGV_PACKLISTS.Rows.GetAllNonGroupByRows
                     ROW.Cells("Flag").Value = False
                 Next
             End If
