@@ -158,13 +158,13 @@ Public Class F_11_WireTransfers
         Try
             If CHK_SELECT_ALL_FILTERED.Checked Then
                 ' Checking flags only the rows that pass the current filter. Unchecking clears
-                ' every top-level row, filtered out or not.
+                ' every data row, filtered out or not.
                 Dim oRows As UltraGridRow() = Me.DGV_CASH_DISBURSEMENT_WIRE.Rows.GetFilteredInNonGroupByRows
                 For x As Integer = 0 To oRows.Length - 1
                     oRows(x).Cells("Flag").Value = True
                 Next
             Else
-                For Each R In Me.DGV_CASH_DISBURSEMENT_WIRE.Rows
+                For Each R In Me.DGV_CASH_DISBURSEMENT_WIRE.Rows.GetAllNonGroupByRows
                     R.Cells("Flag").Value = False
                 Next
             End If
