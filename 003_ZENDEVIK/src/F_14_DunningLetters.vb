@@ -104,13 +104,13 @@ Public Class F_14_DunningLetters
         Try
             If CHK_SELECT_ALL_FILTERED.Checked = True Then
                 ' Only rows that pass the current grid filter get flagged. Unchecking clears Flag
-                ' on every top-level row regardless of the filter.
+                ' on every data row regardless of the filter.
                 Dim n As UltraGridRow() = DGV_DUNNING_LETTERS.Rows.GetFilteredInNonGroupByRows
                 For T As Integer = 0 To n.Length - 1
                     n(T).Cells("Flag").Value = True
                 Next T
             Else
-                For Each oRow In DGV_DUNNING_LETTERS.Rows
+                For Each oRow In DGV_DUNNING_LETTERS.Rows.GetAllNonGroupByRows
                     oRow.Cells("Flag").Value = False
                 Next
             End If
