@@ -76,6 +76,7 @@ Partial Public Class F_06_ACH
             oLOG_MSG = "Error while inserting Addenda 2. " & vbNewLine & ex.Message
             LOG_TO_FILE(oLOG_MSG)
             MsgBox(oLOG_MSG, MsgBoxStyle.Critical, "BMS365")
+            Throw
         End Try
 
     End Sub
@@ -103,6 +104,7 @@ Partial Public Class F_06_ACH
             oLOG_MSG = "Error while inserting Addenda 3. " & vbNewLine & ex.Message
             LOG_TO_FILE(oLOG_MSG)
             MsgBox(oLOG_MSG, MsgBoxStyle.Critical, "BMS365")
+            Throw
         End Try
 
     End Sub
@@ -135,6 +137,7 @@ Partial Public Class F_06_ACH
             oLOG_MSG = "Error while inserting Addenda 4. " & vbNewLine & ex.Message
             LOG_TO_FILE(oLOG_MSG)
             MsgBox(oLOG_MSG, MsgBoxStyle.Critical, "BMS365")
+            Throw
         End Try
 
     End Sub
@@ -170,6 +173,7 @@ Partial Public Class F_06_ACH
             oLOG_MSG = "Error while inserting Addenda 5. " & vbNewLine & ex.Message
             LOG_TO_FILE(oLOG_MSG)
             MsgBox(oLOG_MSG, MsgBoxStyle.Critical, "BMS365")
+            Throw
         End Try
 
     End Sub
@@ -210,6 +214,7 @@ Partial Public Class F_06_ACH
             oLOG_MSG = "Error while inserting Addenda 6. " & vbNewLine & ex.Message
             LOG_TO_FILE(oLOG_MSG)
             MsgBox(oLOG_MSG, MsgBoxStyle.Critical, "BMS365")
+            Throw
 
         End Try
 
@@ -246,6 +251,7 @@ Partial Public Class F_06_ACH
             oLOG_MSG = "Error while inserting Addenda 7. " & vbNewLine & ex.Message
             LOG_TO_FILE(oLOG_MSG)
             MsgBox(oLOG_MSG, MsgBoxStyle.Critical, "BMS365")
+            Throw
 
         End Try
 
