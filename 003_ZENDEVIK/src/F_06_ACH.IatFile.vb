@@ -195,9 +195,8 @@ Partial Public Class F_06_ACH
                 iCounter_batches += 1
 
                 ' Per-batch totals reset here. The file-wide totals dTotalDollarAmountAll,
-                ' dReceivingDFIIdentificationAll and iMsgCounter_Addenda keep accumulating across
-                ' batches.
-                iCounter_Transactions = 0
+                ' dReceivingDFIIdentificationAll and iMsgCounter_Addenda, and the trace sequence
+                ' iCounter_Transactions, keep accumulating across batches.
                 dTotalDollarAmount = 0
                 dReceivingDFIIdentification = 0
                 iTORSATRACounter_Addenda = 0
@@ -330,8 +329,8 @@ Partial Public Class F_06_ACH
                     row_IAT_Detail.Edr_AddendaRecordIndicator = "1"
                     ' The prefix is padded or cut to eight characters and followed by a
                     ' seven-digit sequence. For example, prefix "1234" on the third entry gives
-                    ' "1234    0000003". The sequence restarts at 0000001 in every batch because
-                    ' iCounter_Transactions is reset per batch.
+                    ' "1234    0000003". The sequence runs across all batches in the file, so
+                    ' trace numbers do not repeat within it.
                     row_IAT_Detail.Edr_TraceNumber = oTraceNumber.PadRight(8, " ").Substring(0, 8) & iCounter_Transactions.ToString.PadLeft(7, "0").Substring(0, 7)
                     ' The eight-character id must parse as a number. Otherwise CInt throws and the
                     ' run ends in the Catch before any file is written.
