@@ -97,9 +97,23 @@ Partial Public Class F_06_ACH
     ''' without reopening the form.
     ''' </summary>
     Private Sub CmboAchIatEftAccount_BeforeDropDown(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles CmboAchIatEftAccount.BeforeDropDown
-        LoadAchIatEftSettings()
+        Dim oCurrentValue As Object = CmboAchIatEftAccount.Value
+        oReloadingAccounts = True
+        Try
+            LoadAchIatEftSettings()
+            If oCurrentValue IsNot Nothing AndAlso Not Object.Equals(CmboAchIatEftAccount.Value, oCurrentValue) Then
+                For Each oItem As Infragistics.Win.ValueListItem In CmboAchIatEftAccount.Items
+                    If Object.Equals(oItem.DataValue, oCurrentValue) Then CmboAchIatEftAccount.Value = oCurrentValue
+                Next
+            End If
+        Finally
+            oReloadingAccounts = False
+        End Try
+        If Not Object.Equals(CmboAchIatEftAccount.Value, oCurrentValue) Then CmboAchIatEftAccount_ValueChanged(sender, EventArgs.Empty)
     End Sub
+    Private oReloadingAccounts As Boolean = False
     Private Sub CmboAchIatEftAccount_ValueChanged(sender As Object, e As EventArgs) Handles CmboAchIatEftAccount.ValueChanged
+        If oReloadingAccounts Then Exit Sub
         Try
             ' Rows loaded for the previous account are cleared before the new account's settings
             ' are checked, so grids never mix accounts.
