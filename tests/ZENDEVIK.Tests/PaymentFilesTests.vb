@@ -72,6 +72,32 @@ Public Class PaymentFilesTests
     End Sub
 
     <Fact>
+    Public Sub AchFile_NumbersTracesAcrossBatchesAndRepeatsTheOriginatingBankInEachBatchControl()
+        Dim oSettings = AppSettings.AchConfigSettings
+        Dim sFolder = NewFolder()
+        With oSettings
+            .AchVisualBankAccountId = "BANK1" : .AchFilesFolderPath = sFolder : .ImmediateDestination = "071000013"
+            .ImmediateDestinationName = "First Bank" : .ImmediateOrigin = "1234567890" : .ImmediateOriginName = "My Company"
+            .ServiceClassCode = ServiceClassCodeEnum.a220 : .CompanyName = "My Company" : .CompanyIdentification = "1234567890"
+            .StandardEntryClassCode = StandardEntryClassCodeEnum.CCD : .CompanyEntryDescription = "PAYMENT" : .OriginatingDFIIdentification = "7100001"
+            .UseSequentialNumberForTraceDetails = True
+        End With
+        Using oForm As New F_06_ACH
+            oForm.DT_SettlementDate.Value = Today.AddDays(1)
+            AddPayment(oForm.DsACH.CASH_DISBURSEMENT, 111, 50D, 7, "Acme Supplies", "021000021", "123456789")
+            AddPayment(oForm.DsACH.CASH_DISBURSEMENT, 112, 60D, 8, "Beta Parts", "011000015", "987654")
+
+            Dim sLines = BuildFile(oForm, "ProcessFlaggedAndCreateACHFile", sFolder, oSettings)
+
+            Assert.Equal("15685689", String.Concat(sLines.Select(Function(l) l(0))))
+            ' Trace numbers run on over the two batches.
+            Assert.Equal({"071000010000001", "071000010000002"}, {sLines(2).Substring(79), sLines(5).Substring(79)})
+            ' The 7-digit originating bank id is written alike in every batch header and control.
+            Assert.Equal({"07100001", "07100001", "07100001", "07100001"}, {sLines(1), sLines(3), sLines(4), sLines(6)}.Select(Function(l) l.Substring(79, 8)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub IatFile_GivesEachEntrySevenAddendaAndCountsThemInTheControls()
         Dim oSettings = AppSettings.IatConfigSettings
         Dim sFolder = NewFolder()
