@@ -131,6 +131,40 @@ Public Class PaymentFilesTests
     End Sub
 
     <Fact>
+    Public Sub IatFile_NumbersTracesAcrossBatchesAndCountsTheAddendaInTheBlocks()
+        Dim oSettings = AppSettings.IatConfigSettings
+        Dim sFolder = NewFolder()
+        With oSettings
+            .IatVisualBankAccountId = "BANK1" : .IatFilesFolderPath = sFolder : .ImmediateDestination = "071000013"
+            .ImmediateDestinationName = "First Bank" : .ImmediateOrigin = "1234567890" : .ImmediateOriginName = "My Company"
+            .ServiceClassCode = ServiceClassCodeEnum.a220 : .ForeignExchangeIndicator = "FF" : .ForeignExchangeReferenceIndicator = "3"
+            .IsoDestinationCountryCode = "CA" : .OriginatorIdentification = "1234567890" : .CompanyEntryDescription = "PAYMENT"
+            .IsoOriginatingCurrencyCode = "USD" : .IsoDestinationCurrencyCode = "CAD"
+            .GatewayOperatorIdentificationOriginatingDFIIdentificationBatchHeader = "07100001"
+            .GatewayOperatorIdentificationOriginatingDFIIdentificationBatchControl = "07100001"
+            .TransactionCode = TransactionCodeEnum.b22 : .TraceNumberPrefix = "07100001" : .TransactionTypeCode = TransactionTypeCodeEnum.BUS
+            .OriginatorName = "My Company" : .OriginatorStreetAddress = "1 First Ave" : .OriginatorCityStateProvince = "Chicago*IL\"
+            .OriginatorCountryPostalCode = "US*60601\" : .OriginatingDFIname = "First Bank" : .OriginatingDFIIdentificationNumberQualifier = "01"
+            .OriginatingDFIIdentification = "071000013" : .OriginatingDFIBranchCountryCode = "US" : .ReceiverIdentificationNumberSource = ReceiverIdentificationNumberSourceEnum.PayeeRefCode
+            .ExcludeBatchControlRecord = False
+        End With
+        Using oForm As New F_06_ACH
+            oForm.DT_SettlementDate.Value = Today.AddDays(1)
+            AddPayment(oForm.DsACH.CASH_DISBURSEMENT, 211, 500D, 3, "Gamma Foods", "000300012", "55512")
+            AddPayment(oForm.DsACH.CASH_DISBURSEMENT, 212, 700D, 4, "Kappa Mills", "000400013", "66623")
+
+            Dim sLines = BuildFile(oForm, "ProcessFlaggedAndCreateIATFile", sFolder)
+
+            Assert.Equal("1567777777856777777789", String.Concat(sLines.Select(Function(l) l(0))))
+            ' The second batch's entry and its seven addenda carry sequence 0000002.
+            Assert.Equal("071000010000002", sLines(12).Substring(79))
+            Assert.All(sLines.Skip(13).Take(7), Sub(l) Assert.EndsWith("0000002", l))
+            ' File control: 2 batches, 3 blocks for the 22 records, 16 entry and addenda records.
+            Assert.Equal("9" & "000002" & "000003" & "00000016", sLines(21).Substring(0, 21))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EftFile_Has80ByteRecordsAndTakesTheNextFileNumber()
         Sql("INSERT INTO CASH_DISBURSEMENT (BANK_ACCOUNT_ID, CONTROL_NO, PAYMENT_FILENAME) VALUES ('OLD', 1, '...EFT1_0041')")
         Dim oSettings = AppSettings.Eft1ConfigSettings
