@@ -70,6 +70,31 @@ Public Class NotificationsTests
     End Sub
 
     <Fact>
+    Public Sub PaymentNotification_TakesOnlyTheContactsOfThePaymentsVendor()
+        ' An underscore in a vendor id, which LIKE would take for any one character.
+        Sql("INSERT INTO VENDOR (ID, NAME, CONTACT_EMAIL) VALUES ('V_910', 'Wingtip', 'ar@wingtip.example')")
+        Sql("INSERT INTO VENDOR (ID, NAME, CONTACT_EMAIL) VALUES ('VX910', 'Woodgrove', 'ar@woodgrove.example')")
+        Sql("INSERT INTO VEND_CONT_EML_DOC (VENDOR_ID, CONTACT_NO, DOCUMENT_TYPE) VALUES ('V_910', 0, 'VND')")
+        Sql("INSERT INTO VEND_CONT_EML_DOC (VENDOR_ID, CONTACT_NO, DOCUMENT_TYPE) VALUES ('VX910', 0, 'VND')")
+        Dim iDbVersion = AppSettings.MainAppSettingsNotInGrid.DbVersion
+        AppSettings.MainAppSettingsNotInGrid.DbVersion = 800
+        Try
+            Using oForm As New F_05_PaymentNotifications
+                Dim oRow = oForm.Ds.PAYMENTS.NewPAYMENTSRow()
+                oRow.BANK_ACCOUNT_ID = "NBK1" : oRow.CONTROL_NO = 911 : oRow.VENDOR_ID = "V_910" : oRow.VendorName = "Wingtip"
+                oForm.Ds.PAYMENTS.Rows.Add(oRow)
+
+                Dim oMessages = MessagesShownBy(Sub() CallPrivate(oForm, "Step_2_UpdateEmailAddresses"))
+
+                Assert.Empty(oMessages)
+                Assert.Equal("ar@wingtip.example", oRow.emailAddress)
+            End Using
+        Finally
+            AppSettings.MainAppSettingsNotInGrid.DbVersion = iDbVersion
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PackList_ListsShipmentsSinceTheDateAndRendersTheFlaggedOnesPdf()
         Sql("INSERT INTO CUSTOMER (ID, NAME) VALUES ('C900', 'Adventure Works')")
         Sql("INSERT INTO CUSTOMER_ORDER (ID, CUSTOMER_ID, CUSTOMER_PO_REF, STATUS) VALUES ('CO-900', 'C900', 'PO-AW-1', 'R')")
