@@ -125,11 +125,6 @@ Public Class FPostProcessor
         End Try
     End Sub
 
-    Private Function QueryContains(queryText As String, value As Object) As Boolean
-        Dim v As String = If(IsNothing(value) OrElse IsDBNull(value), "", value.ToString())
-        Return v <> "" AndAlso queryText.ToUpper.Contains(v.ToUpper)
-    End Function
-
     Private Sub BtnSave_Click(sender As Object, e As EventArgs) Handles BtnSave.Click
         Try
             ' Activating a row loads its Query into the editor (AfterRowActivate), and

@@ -756,6 +756,12 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
         End Try
     End Function
 
+    ' True when the upper-cased query holds the upper-cased value; a blank value never matches.
+    Public Function QueryContains(queryText As String, value As Object) As Boolean
+        Dim v As String = If(IsNothing(value) OrElse IsDBNull(value), "", value.ToString())
+        Return v <> "" AndAlso queryText.ToUpper.Contains(v.ToUpper)
+    End Function
+
     Public Sub RunPostProcessorScripts(ByVal oCallingModule As VelviDex.Settings.AppModule, ByVal oDOC_ID As String, oSourceDataRow As DataRow)
         Try
             'Enhanced in v2022
@@ -777,10 +783,10 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
                             ElseIf oPostProcessorScript.Query.ToUpper.Contains("DELETE") Then
                                 MsgBox("Error while running Post Processing Script. The query can't contains the reserved key word DELETE.", MsgBoxStyle.Critical, "TORSATRA365")
                                 Exit Sub
-                            ElseIf oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation1) = False And
-                                oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation2) = False And
-                                oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation3) = False And
-                                oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation4) = False Then
+                            ElseIf QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation1) = False And
+                                QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation2) = False And
+                                QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation3) = False And
+                                QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation4) = False Then
 
                                 MsgBox("Error while running Post Processing Script. There is a problem in the Where clause" + vbNewLine + "The script must contain " + vbNewLine + oPostProcessorScript.WhereClauseValidation1 + vbNewLine + "Or" + vbNewLine + oPostProcessorScript.WhereClauseValidation2 + vbNewLine + "Remove all comments or spaces as they may cause the validation to fail.", MsgBoxStyle.Critical, "TORSATRA365")
                                 Exit Sub
@@ -812,10 +818,10 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
                             ElseIf oPostProcessorScript.Query.ToUpper.Contains("DELETE") Then
                                 MsgBox("Error while running Post Processing Script. The query can't contains the reserved key word DELETE.", MsgBoxStyle.Critical, "TORSATRA365")
                                 Exit Sub
-                            ElseIf oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation1) = False And
-                                oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation2) = False And
-                                oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation3) = False And
-                                oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation4) = False Then
+                            ElseIf QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation1) = False And
+                                QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation2) = False And
+                                QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation3) = False And
+                                QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation4) = False Then
 
                                 MsgBox("Error while running Post Processing Script. There is a problem in the Where clause" + vbNewLine + "The script must contain " + vbNewLine + oPostProcessorScript.WhereClauseValidation1 + vbNewLine + "Or" + vbNewLine + oPostProcessorScript.WhereClauseValidation2 + vbNewLine + "Remove all comments or spaces as they may cause the validation to fail.", MsgBoxStyle.Critical, "TORSATRA365")
                                 Exit Sub
@@ -858,10 +864,10 @@ ORDER BY DEFAULT_SITE DESC, SITE_ID
                             ElseIf oPostProcessorScript.Query.ToUpper.Contains("DELETE") Then
                                 MsgBox("Error while running Post Processing Script. The query can't contains the reserved key word DELETE.", MsgBoxStyle.Critical, "TORSATRA365")
                                 Exit Sub
-                            ElseIf oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation1) = False And
-                                oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation2) = False And
-                                oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation3) = False And
-                                oPostProcessorScript.Query.ToUpper.Contains(oPostProcessorScript.WhereClauseValidation4) = False Then
+                            ElseIf QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation1) = False And
+                                QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation2) = False And
+                                QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation3) = False And
+                                QueryContains(oPostProcessorScript.Query, oPostProcessorScript.WhereClauseValidation4) = False Then
 
                                 MsgBox("Error while running Post Processing Script. There is a problem in the Where clause" + vbNewLine + "The script must contain " + vbNewLine + oPostProcessorScript.WhereClauseValidation1 + vbNewLine + "Or" + vbNewLine + oPostProcessorScript.WhereClauseValidation2 + vbNewLine + "Remove all comments or spaces as they may cause the validation to fail.", MsgBoxStyle.Critical, "TORSATRA365")
                                 Exit Sub
