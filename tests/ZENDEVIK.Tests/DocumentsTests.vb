@@ -143,6 +143,20 @@ Public Class DocumentsTests
     End Sub
 
     <Fact>
+    Public Sub PostProcessorScript_WithABlankValidationStillNeedsTheWhereClause()
+        Sql("INSERT INTO PURCHASE_ORDER (ID, VENDOR_ID, STATUS) VALUES ('PO-9', 'V1', 'F')")
+        AppSettings.PostProcessorScripts.Clear()
+        AppSettings.PostProcessorScripts.Add(New PostProcessorScript With {.Module = AppModule.POAck, .WhereClauseValidation4 = "", .IsActive = True, .ScriptName = "Mark all", .Query = "UPDATE PURCHASE_ORDER SET USER_1 = 'ALL'"})
+
+        Dim oMessages = MessagesShownBy(Sub() RunPostProcessorScripts(AppModule.POAck, "PO-9", Nothing))
+
+        Dim oOrders As New DataTable
+        BMScommon.SqlScriptsExecutor.GenericTableFillerSql(oOrders, New SqlClient.SqlCommand("SELECT ISNULL(USER_1, '') AS USER_1 FROM PURCHASE_ORDER WHERE ID = 'PO-9'"), AppSettings.ConnectionStringSysadmSql, True)
+        Assert.Equal("", oOrders.Rows(0)("USER_1").ToString())
+        Assert.Contains("Where clause", Assert.Single(oMessages))
+    End Sub
+
+    <Fact>
     Public Sub EncryptXml_WritesCipherTextThatReadsBack()
         Dim sFile = Path.Combine(BMScommon.TorsatraSharedData.ConfigFilesFolder, Guid.NewGuid().ToString("N") & ".xml")
         Const sXml As String = "<Settings><Server>127.0.0.1</Server><Note>Grüße</Note></Settings>"
