@@ -18,8 +18,6 @@ Namespace Global.IWshRuntimeLibrary
             Me.FullName = fullName
         End Sub
 
-        Private sRelativePath As String
-
         Public ReadOnly Property FullName As String Implements IWshShortcut.FullName
         Public Property Arguments As String Implements IWshShortcut.Arguments
         Public Property Description As String Implements IWshShortcut.Description
@@ -27,8 +25,8 @@ Namespace Global.IWshRuntimeLibrary
         Public Property IconLocation As String Implements IWshShortcut.IconLocation
 
         Public WriteOnly Property RelativePath As String Implements IWshShortcut.RelativePath
+            ' The interface lists it for its slot order; nothing in the program sets it.
             Set(value As String)
-                sRelativePath = value
             End Set
         End Property
 
