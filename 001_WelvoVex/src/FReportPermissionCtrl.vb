@@ -69,7 +69,8 @@ Public Class FReportPermissionCtrl
             Module1.oCONEXSTRING_SYSADM = "Data Source=" & Module1.oSERVER_NAME & ";Initial Catalog=" & Me.CMBO_DATABASES.Text & ";Persist Security Info=True;User ID=SYSADM;Password=" & Module1.oSYSADM_PSW & ";Connect Timeout=20"
             Me.CMBO_USERS.Items.Clear()
             Me.CMBO_USERS.Items.Add("All Users")
-            Me.ActiveUsers = Module1.GetActiveUsers(Module1.oCONEXSTRING_SYSADM)
+            ' No active users comes back as Nothing; the file is still read, so a save keeps its entries.
+            Me.ActiveUsers = If(Module1.GetActiveUsers(Module1.oCONEXSTRING_SYSADM), New List(Of String))
             For Each Usr As String In Me.ActiveUsers
                 Me.CMBO_USERS.Items.Add(Usr)
             Next
@@ -197,10 +198,13 @@ Public Class FReportPermissionCtrl
             ' Validate commits any cell still being edited, so that row is included in the copy
             ' below.
             Me.Validate()
-            ' The file is rebuilt only from validated rows. Entries whose user is not active in
-            ' the selected database, or whose report file is no longer in the report folder, are
-            ' dropped from the file on save.
-            Me.DsPermissions.ReportsPermissions.Clear()
+            ' The file is rebuilt from the validated rows. Entries whose user is not active in the
+            ' selected database are not shown and stay as read, since the user may be active in
+            ' another database; entries of a shown user whose report file is no longer in the
+            ' report folder are dropped from the file on save.
+            For Each row As DataRow In Me.DsPermissions.ReportsPermissions.Select()
+                If Me.IsUserValid(row("UserId")) Then Me.DsPermissions.ReportsPermissions.Rows.Remove(row)
+            Next
             For Each row As DataRow In Me.DsPermissions.ReportsPermissionsValidated
                 Dim myReportPermissionRow As DataRow = Me.DsPermissions.ReportsPermissions.NewRow
                 ' Copying ItemArray by position requires both tables to keep the same column

@@ -90,6 +90,11 @@ Public Class PermissionScreensTests
             Directory.CreateDirectory(oRDL_FILES_FOR_REPORTS_MODULE_FOLDER_PATH)
             File.WriteAllText(oRDL_FILES_FOR_REPORTS_MODULE_FOLDER_PATH & "\Payroll.rdl", "<Report/>")
             File.WriteAllText(oRDL_FILES_FOR_REPORTS_MODULE_FOLDER_PATH & "\Stock.rdl", "<Report/>")
+            ' RP-CARL is a user of another database only; his grant is in the file already.
+            Dim oPayroll = GetListOfReportFilesInReportFolder().Single(Function(f) f.EndsWith("Payroll.rdl"))
+            Dim ds As New DsPermissions
+            ds.ReportsPermissions.Rows.Add("RP-CARL", "Payroll", oPayroll, "All")
+            ds.ReportsPermissions.WriteXml(oREPORT_PERMISSIONS_FILE_WITH_PATH)
 
             Using oWatcher As New MessageBoxWatcher, oForm As New FReportPermissionCtrl
                 oForm.Show()
@@ -115,9 +120,41 @@ Public Class PermissionScreensTests
             Assert.Equal({oStock}, GetListOfReportsThatCurrentUserCanRun())
             USUARIO = "RP-BOB"
             Assert.Empty(GetListOfReportsThatCurrentUserCanRun())
+            USUARIO = "RP-CARL"
+            Assert.Equal({oPayroll}, GetListOfReportsThatCurrentUserCanRun())
         Finally
             USUARIO = "SYSADM"
             oENABLE_PERMMSION_CTROL = False
+            File.Delete(oREPORT_PERMISSIONS_FILE_WITH_PATH)
+            Directory.Delete(oRDL_FILES_FOR_REPORTS_MODULE_FOLDER_PATH, True)
+            oServer.Kill()
+            oServer.WaitForExit(5000)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReportPermission_SavedWhileTheDatabaseHasNoActiveUser_KeepsTheGrantsOfOtherDatabasesUsers()
+        Dim oServer = StartSqlServerStandIn("report_permission_no_user_sql")
+        Try
+            Directory.CreateDirectory(oRDL_FILES_FOR_REPORTS_MODULE_FOLDER_PATH)
+            File.WriteAllText(oRDL_FILES_FOR_REPORTS_MODULE_FOLDER_PATH & "\Payroll.rdl", "<Report/>")
+            Dim ds As New DsPermissions
+            ds.ReportsPermissions.Rows.Add("RP-CARL", "Payroll", GetListOfReportFilesInReportFolder().Single(Function(f) f.EndsWith("Payroll.rdl")), "All")
+            ds.ReportsPermissions.WriteXml(oREPORT_PERMISSIONS_FILE_WITH_PATH)
+
+            Using oWatcher As New MessageBoxWatcher, oForm As New FReportPermissionCtrl
+                oForm.Show()
+                oWatcher.Pump()
+                oForm.Btn_Save.PerformClick()
+                oWatcher.Pump(300)
+                Assert.Equal({"Report permissions saved..."}, oWatcher.Messages)
+                oForm.Close()
+            End Using
+
+            Dim oSaved As New DsPermissions
+            oSaved.ReportsPermissions.ReadXml(oREPORT_PERMISSIONS_FILE_WITH_PATH)
+            Assert.Equal("RP-CARL", oSaved.ReportsPermissions.Single().UserId)
+        Finally
             File.Delete(oREPORT_PERMISSIONS_FILE_WITH_PATH)
             Directory.Delete(oRDL_FILES_FOR_REPORTS_MODULE_FOLDER_PATH, True)
             oServer.Kill()
