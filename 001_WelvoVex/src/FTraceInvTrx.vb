@@ -51,17 +51,18 @@ Public Class FTraceInvTrx
 
             Dim UC = New UC_PartLoc
             DsTraceFix.TEMP_PART_TRACE_HOLDER.Clear()
-            ' Modified rows are collected before Update, because a successful Update accepts the
-            ' changes and resets every RowState to Unchanged. Only modified rows are collected, so
-            ' added and deleted rows start no recalculation. A part and trace pair edited in
-            ' several rows is recalculated once per row.
+            ' Added, modified and deleted rows are collected before Update, because a successful
+            ' Update accepts the changes and resets every RowState to Unchanged. A deleted row
+            ' keeps its part and trace only in its original version. A part and trace pair
+            ' changed in several rows is recalculated once per row.
             For Each row As System.Data.DataRow In DsTraceFix.TRACE_INV_TRANS_FOR_UPDATE
-                If row.RowState = DataRowState.Modified Then
+                If row.RowState <> DataRowState.Unchanged Then
 
+                    Dim oVersion = If(row.RowState = DataRowState.Deleted, DataRowVersion.Original, DataRowVersion.Current)
                     Dim aRow As DsTraceFix.TEMP_PART_TRACE_HOLDERRow
                     aRow = DsTraceFix.TEMP_PART_TRACE_HOLDER.NewRow
-                    aRow.PART_ID = row("PART_ID")
-                    aRow.TRACE_ID = row("TRACE_ID")
+                    aRow.PART_ID = row("PART_ID", oVersion)
+                    aRow.TRACE_ID = row("TRACE_ID", oVersion)
 
                     DsTraceFix.TEMP_PART_TRACE_HOLDER.Rows.Add(aRow)
                 End If
