@@ -105,6 +105,8 @@ Partial Public Class FTraceTree
             Else
                 For oCOUNTER = 0 To Me.DsPartTracing.T_PART_TRACING.Count - 1
                     Dim oCHILD As New UltraTreeNode
+                    ' Adjustments link no order, so each row starts without the previous row's.
+                    oLINKED_ORDER = Nothing
                     Dim oCURRENT_NODE_TYPE As String = Me.DsPartTracing.T_PART_TRACING(oCOUNTER).TransactionType
                     ' Trace qty is shown with two decimals and group separators in the current
                     ' culture, e.g. 1234.5 becomes "1,234.50" under en-US.
