@@ -65,6 +65,8 @@ Public Class FTraceInvTrx
                     aRow.TRACE_ID = row("TRACE_ID", oVersion)
 
                     DsTraceFix.TEMP_PART_TRACE_HOLDER.Rows.Add(aRow)
+                    ' A row moved to another part or trace leaves its original pair to recalculate too.
+                    If row.RowState = DataRowState.Modified Then DsTraceFix.TEMP_PART_TRACE_HOLDER.AddTEMP_PART_TRACE_HOLDERRow(row("PART_ID", DataRowVersion.Original), row("TRACE_ID", DataRowVersion.Original))
                 End If
 
             Next

@@ -128,6 +128,46 @@ Public Class TraceTreeTests
     End Sub
 
     <Fact>
+    Public Sub TraceInvTrx_SaveAfterMovingARowToAnotherTrace_RecalculatesBothTraces()
+        Dim oServer = StartSqlServerStandIn("trace_inv_trx_move_sql")
+        Try
+            Dim oConnectionString = "Data Source=" & oSERVER_NAME & ";Initial Catalog=DEMO;User ID=SYSADM;Password=SYSADM"
+            Using oConnection As New SqlClient.SqlConnection(oConnectionString)
+                oConnection.Open()
+                Call New SqlClient.SqlCommand("INSERT INTO TRACE (ID, PART_ID, IN_QTY, OUT_QTY) VALUES ('LOT-T', 'P-T', 10, 4), ('LOT-U', 'P-T', 5, 0);" &
+                    "INSERT INTO INVENTORY_TRANS (TRANSACTION_ID, PART_ID, TYPE, CLASS, QTY) VALUES (1, 'P-T', 'I', 'R', 10), (2, 'P-T', 'O', 'I', 4), (3, 'P-T', 'I', 'R', 5);" &
+                    "INSERT INTO TRACE_INV_TRANS (PART_ID, TRACE_ID, TRANSACTION_ID, QTY, COSTED_QTY, CREATE_DATE) VALUES ('P-T', 'LOT-T', 1, 10, 10, '2026-01-05'), ('P-T', 'LOT-T', 2, -4, 4, '2026-01-05'), ('P-T', 'LOT-U', 3, 5, 5, '2026-01-05')", oConnection).ExecuteNonQuery()
+            End Using
+
+            Using oWatcher As New MessageBoxWatcher, oForm As New FTraceInvTrx With {.oCSTRING_SYSADM_TRACE_INV_TRX_FOR_UPDATE = oConnectionString}
+                oForm.TB_PART_ID.Text = "P-T"
+                oForm.TB_TRACE_ID.Text = "%"
+                oForm.REFRESH_TRACE_INV_TRX()
+                oForm.Show()
+                oWatcher.Pump()
+                ' The user moves the issue's row to the other trace and saves.
+                oForm.DsTraceFix.TRACE_INV_TRANS_FOR_UPDATE.Single(Function(r) r.TRANSACTION_ID = 2).TRACE_ID = "LOT-U"
+                oForm.BtnSave.PerformClick()
+                oForm.Close()
+                Assert.Empty(oWatcher.Messages)
+            End Using
+
+            Using oConnection As New SqlClient.SqlConnection(oConnectionString)
+                oConnection.Open()
+                Dim oOutQty = New SqlClient.SqlCommand("SELECT OUT_QTY FROM TRACE ORDER BY ID", oConnection).ExecuteReader()
+                Dim oShown As New List(Of Decimal)
+                While oOutQty.Read()
+                    oShown.Add(oOutQty.GetDecimal(0))
+                End While
+                Assert.Equal({0D, 4D}, oShown)
+            End Using
+        Finally
+            oServer.Kill()
+            oServer.WaitForExit(5000)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TraceFix_RunTestAgainWhenTheServerIsGone_ShowsNoCountFromTheEarlierRun()
         Dim oServer = StartSqlServerStandIn("trace_fix_rerun_sql")
         Try
