@@ -346,7 +346,8 @@ Partial Public Class FFinBoard
             Me.DsAccountBalances.TEMP_FOR_CHART_INCOME_STMT.Clear()
             Dim s As String
 
-            Dim oNODE As New UltraTreeNode
+            ' The walk starts at the first node of the report in the active tab, as printing does.
+            Dim oNODE As UltraTreeNode = TryCast(Me.TAB_CONTROL.ActiveTab.TabPage.Controls("oUC_Tree1"), UC_CustomTree).CUSTOM_TREE.Nodes(0)
 
             oNODE.Cells("CHART").Value = False
 
