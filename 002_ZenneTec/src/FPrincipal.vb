@@ -278,10 +278,17 @@ Public Class FPrincipal
 
             ' The user's own default page takes precedence over the configured WebBoard address.
             ' The same order is used when the WebBoard and Open in Browser buttons are clicked.
+            Dim oWebBoardPage As String
             If Not String.IsNullOrEmpty(My.Settings.WebBoardPrincipalDefPage) Then
-                WebPageAddressBuilderAddUserAndPsw(My.Settings.WebBoardPrincipalDefPage)
+                oWebBoardPage = WebPageAddressBuilderAddUserAndPsw(My.Settings.WebBoardPrincipalDefPage)
             Else
-                WebPageAddressBuilderAddUserAndPsw(AppSettings.MainAppSettings.WebBoardIpAddress)
+                oWebBoardPage = WebPageAddressBuilderAddUserAndPsw(AppSettings.MainAppSettings.WebBoardIpAddress)
+            End If
+            ' The page opens in the embedded browser, as the window the WebBoard button looks for.
+            ' Like the home window, it needs WebView2.
+            If IsWebview2AvaibleForThisApp Then
+                Dim oFWebBoard As New FWebBrowser(oWebBoardPage) With {.Name = "FWebBoard", .MdiParent = Me}
+                oFWebBoard.Show()
             End If
 
         Catch ex As Exception

@@ -136,6 +136,37 @@ Public Class ZenneTecTests
     End Sub
 
     <Fact>
+    Public Sub Principal_OpensTheWebBoardWhenItsStartSettingIsOn()
+        Dim oAddress = Module1.AppSettings.MainAppSettings.WebBoardIpAddress
+        Module1.AppSettings.MainAppSettings.WebBoardIpAddress = "http://board.example/home"
+        Module1.IsWebview2AvaibleForThisApp = True
+        Try
+            Using oMain As New PrincipalWithoutLoad
+                ProgramFixture.AnswerMessageBoxes(Sub()
+                                                      oMain.Show()
+                                                      ' What the start runs when EnableWebBoardPrincipalDefPage is on.
+                                                      GetType(FPrincipal).GetMethod("LoadInitialWebDashBoardInPrincipal", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oMain, Nothing)
+                                                  End Sub)
+
+                Dim oView As Object = oMain.MdiChildren.Single(Function(f) f.Name = "FWebBoard").Controls.Find("WebView2", True).Single()
+                Assert.Equal("http://board.example/home?rdUsername=SYSADM&rdPassword=", CStr(oView.Source.OriginalString))
+                oMain.Close()
+            End Using
+        Finally
+            Module1.AppSettings.MainAppSettings.WebBoardIpAddress = oAddress
+            Module1.IsWebview2AvaibleForThisApp = False
+        End Try
+    End Sub
+
+    ''' <summary>The main window shown without its Load, which starts the update check over the network.</summary>
+    Private Class PrincipalWithoutLoad
+        Inherits FPrincipal
+
+        Protected Overrides Sub OnLoad(e As EventArgs)
+        End Sub
+    End Class
+
+    <Fact>
     Public Sub Screens_WithoutWpfOpen()
         Dim oScreens As Func(Of Form)() = {Function() New FReportBuilder, Function() New FReportsList, Function() New FCellFormat(New BravoBex.FinBoard.ReportLineExtraInfo),
             Function() New FGeneralLedger, Function() New FDrillDownDetails, Function() New FReportViewer, Function() New FConsolidator, Function() New FCashAnalysis,
