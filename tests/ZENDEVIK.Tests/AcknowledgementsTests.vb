@@ -86,6 +86,40 @@ Public Class AcknowledgementsTests
     End Sub
 
     <Fact>
+    Public Sub CoAck_HardCopiesOfAnOrderWithoutPrinterGoToTheAcknowledgementsPrinter()
+        Sql("INSERT INTO CUSTOMER (ID, NAME) VALUES ('C410', 'Northwind')")
+        Sql("INSERT INTO CUSTOMER_ORDER (ID, CUSTOMER_ID, STATUS, ORDER_DATE, CURRENCY_ID) VALUES ('CO-410', 'C410', 'R', '2026-11-09', 'GBP')")
+        Sql("INSERT INTO CUST_ORDER_LINE (CUST_ORDER_ID, LINE_NO, PART_ID, ORDER_QTY) VALUES ('CO-410', 1, 'Gears', 2)")
+        AppSettings.CoAckSettings.ReportName = "TORSATRA-CustOrderTemplate-SQL2016.rdl"
+        AppSettings.CoAckSettings.PdfFileFolderPath = Path.Combine(BMScommon.TorsatraSharedData.MainAppFolder, "CO")
+        AppSettings.CoAckSettings.DefaultPrinter = "Acknowledgements printer"
+        AppSettings.InvoiceSettings.DefaultPrinter = "Invoices printer"
+        ' No printer is installed here, so the program names the printer it was given in its notice.
+        Dim dNotices = ZENDEVIK.My.MySettings.Default.NotificationsCancelationDate
+        ZENDEVIK.My.MySettings.Default.NotificationsCancelationDate = #1/1/2000#
+
+        Using oForm As New F_03_CO_Ack
+            Dim bEmail = oForm.CHK_GENERATE_EMAIL_WITH_ATTACHMENT.Checked, bPrint = oForm.CHK_PRINT_HARD_COPIES.Checked, sCopies = oForm.TB_NUMBER_OF_COPIES.Text ' user settings, put back below
+            Dim oMessages = MessagesShownBy(Sub()
+                                                oForm.Show()
+                                                oForm.CHK_GENERATE_EMAIL_WITH_ATTACHMENT.Checked = False
+                                                oForm.CHK_PRINT_HARD_COPIES.Checked = True
+                                                oForm.TB_NUMBER_OF_COPIES.Text = "1"
+                                                oForm.TB_DOC_ID.Text = "CO-410"
+                                                oForm.Step_1_RefreshDocumentList()
+                                                oForm.Ds.CUSTOMER_ORDERS.Single().Flag = True
+                                                CallPrivate(oForm, "Step_3_ProcessAllFlaggedDocuments")
+                                            End Sub)
+            oForm.CHK_GENERATE_EMAIL_WITH_ATTACHMENT.Checked = bEmail
+            oForm.CHK_PRINT_HARD_COPIES.Checked = bPrint
+            oForm.TB_NUMBER_OF_COPIES.Text = sCopies
+            ZENDEVIK.My.MySettings.Default.NotificationsCancelationDate = dNotices
+
+            Assert.Contains(oMessages, Function(m) m.Contains("(Acknowledgements printer) does not exits"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Traveller_FlaggedWorkOrderGetsItsPdfAndIsMarkedPrinted()
         Sql("INSERT INTO WORK_ORDER (TYPE, BASE_ID, LOT_ID, SPLIT_ID, SUB_ID, PART_ID, STATUS, DESIRED_QTY, RECEIVED_QTY) VALUES ('W', 'W500', '1', '0', '0', 'Frame', 'R', 12, 0)")
         Sql("INSERT INTO OPERATION (WORKORDER_TYPE, WORKORDER_BASE_ID, WORKORDER_LOT_ID, WORKORDER_SPLIT_ID, WORKORDER_SUB_ID, SEQUENCE_NO, RESOURCE_ID) VALUES ('W', 'W500', '1', '0', '0', 10, 'WELD')")
