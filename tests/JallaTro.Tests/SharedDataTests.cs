@@ -77,6 +77,8 @@ namespace JallaTro.Tests
 
             Assert.Contains("DROP", ex.Message);
             Assert.Single(dt.Rows);
+            foreach (var sql in new[] { "truncate table PART", "ALTER TABLE PART ADD X int", "exec sp_rename 'PART', 'OLD_PART'", "Create Table X (A int)" })
+                Assert.EndsWith(" is not allowed check your query again", Assert.Throws<ApplicationException>(() => SqlScriptsExecutor.GenericTableFillerSql(ref dt, new SqlCommand(sql), "Data Source=127.0.0.1,1")).Message);
         }
     }
 }

@@ -30,7 +30,7 @@ namespace BMScommon
             char[] clean = oSqlCommand.CommandText.ToUpper().Where(char.IsPunctuation).Distinct().ToArray();
 
             // Splits on whitespace only, and the text is upper-cased first, so the check is
-            // case-insensitive. A word is rejected only when it equals one of the four keywords
+            // case-insensitive. A word is rejected only when it equals one of the keywords
             // exactly once punctuation is trimmed.
             var split = oSqlCommand.CommandText.ToUpper().Split().Select(x => x.Trim(clean));
 
@@ -48,6 +48,12 @@ namespace BMScommon
             if (split.Contains("INSERT"))
             {
                 throw new ApplicationException("INSERT is not allowed check your query again");
+            }
+
+            foreach (string keyword in new[] { "TRUNCATE", "ALTER", "CREATE", "EXEC", "EXECUTE", "GRANT" })
+            {
+                if (split.Contains(keyword))
+                    throw new ApplicationException(keyword + " is not allowed check your query again");
             }
 
             if (split.Contains("DELETE"))
