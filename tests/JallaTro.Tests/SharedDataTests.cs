@@ -79,6 +79,7 @@ namespace JallaTro.Tests
             Assert.Single(dt.Rows);
             foreach (var sql in new[] { "truncate table PART", "ALTER TABLE PART ADD X int", "exec sp_rename 'PART', 'OLD_PART'", "Create Table X (A int)" })
                 Assert.EndsWith(" is not allowed check your query again", Assert.Throws<ApplicationException>(() => SqlScriptsExecutor.GenericTableFillerSql(ref dt, new SqlCommand(sql), "Data Source=127.0.0.1,1")).Message);
+            Assert.StartsWith("TRUNCATE", Assert.Throws<ApplicationException>(() => SqlScriptsExecutor.GenericTableFillerSqlWithDataReader2024(ref dt, new SqlCommand("truncate table PART"), "Data Source=127.0.0.1,1", true)).Message);
         }
     }
 }

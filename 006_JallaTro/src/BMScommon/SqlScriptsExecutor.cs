@@ -147,6 +147,12 @@ namespace BMScommon
                 throw new ApplicationException("INSERT is not allowed check your query again");
             }
 
+            foreach (string keyword in new[] { "TRUNCATE", "ALTER", "CREATE", "EXEC", "EXECUTE", "GRANT" })
+            {
+                if (split.Contains(keyword))
+                    throw new ApplicationException(keyword + " is not allowed check your query again");
+            }
+
             if (split.Contains("DELETE"))
             {
 
