@@ -6,6 +6,7 @@ using System.Linq;
 using System.Reflection;
 using System.Threading.Tasks;
 using System.Windows.Forms;
+using BMScommon;
 using BMScommon.Models.MonthEnd;
 using BrariTra.Services;
 using BrariTra.UI;
@@ -185,6 +186,44 @@ namespace BrariTra.Tests
                     Assert.Equal(new[] { "Reconcile bank", "Accrue payroll" }, ((DataTable)report.DataSources.Single().Value).Rows.Cast<DataRow>().Select(r => r["Name"]));
                     Assert.Equal("%PDF", System.Text.Encoding.ASCII.GetString(report.Render("PDF", null, out _, out _, out _, out _, out _), 0, 4));
                 }
+            }
+        }
+
+        [Fact]
+        public void SendEmail_LogsOnToTheMailServerOfTheSharedSettings()
+        {
+            var listener = new System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0);
+            listener.Start();
+            (TorsatraSharedData.AutomaticEmailsSmtpServer, TorsatraSharedData.AutomaticEmailsSmtpPort, TorsatraSharedData.AutomaticEmailsEnableSsl) = ("127.0.0.1", ((System.Net.IPEndPoint)listener.LocalEndpoint).Port, false);
+            (TorsatraSharedData.AutomaticEmailsSmtpUser, TorsatraSharedData.AutomaticEmailsSmtpPassword) = ("close@erp.example", "month-end");
+            // A mail server that offers a plain logon, takes the message and returns the logon line.
+            var logon = Task.Run(() =>
+            {
+                using (var client = listener.AcceptTcpClient())
+                using (var reader = new System.IO.StreamReader(client.GetStream()))
+                using (var writer = new System.IO.StreamWriter(client.GetStream()) { AutoFlush = true, NewLine = "\r\n" })
+                {
+                    string line, auth = null;
+                    writer.WriteLine("220 ready");
+                    while ((line = reader.ReadLine()) != null && !line.StartsWith("QUIT"))
+                    {
+                        if (line.StartsWith("EHLO")) writer.WriteLine("250-localhost\r\n250 AUTH PLAIN");
+                        else if (line.StartsWith("AUTH")) { auth = line; writer.WriteLine("235 ok"); }
+                        else if (line == "DATA") { writer.WriteLine("354 go"); while (reader.ReadLine() != ".") { } writer.WriteLine("250 ok"); }
+                        else writer.WriteLine("250 ok");
+                    }
+                    writer.WriteLine("221 bye");
+                    return auth;
+                }
+            });
+            try
+            {
+                Assert.Equal(new[] { "Email sent successfully." }, MessagesShownBy(EmailUtilityService.SendEmail));
+                Assert.Equal("AUTH PLAIN " + Convert.ToBase64String(System.Text.Encoding.ASCII.GetBytes("\0close@erp.example\0month-end")), logon.Result);
+            }
+            finally
+            {
+                listener.Stop();
             }
         }
     }

@@ -1,3 +1,4 @@
+using BMScommon;
 using System;
 using System.Net;
 using System.Net.Mail;
@@ -20,12 +21,12 @@ namespace BrariTra.Services
 
                 SmtpClient smtp = new SmtpClient
                 {
-                    Host = "smtp.example.com",
-                    Port = 587,
-                    EnableSsl = true,
+                    Host = TorsatraSharedData.AutomaticEmailsSmtpServer,
+                    Port = TorsatraSharedData.AutomaticEmailsSmtpPort,
+                    EnableSsl = TorsatraSharedData.AutomaticEmailsEnableSsl,
                     DeliveryMethod = SmtpDeliveryMethod.Network,
                     UseDefaultCredentials = false,
-                    Credentials = new NetworkCredential(fromAddress.Address, "yourEmailPassword")
+                    Credentials = new NetworkCredential(TorsatraSharedData.AutomaticEmailsSmtpUser, TorsatraSharedData.AutomaticEmailsSmtpPassword)
                 };
 
                 // Disposing the message releases its resources after sending; the SmtpClient
