@@ -126,7 +126,7 @@ namespace Graphs.PresentationLayer
             node.Info.SubId = "0";
             node.Info.SpliId = "0";
 
-            string ConnectionStringSysadmSql = "Data Source=dbserver.example\\SQL2017;Initial Catalog=DEMO700;Persist Security Info=True;User ID=SYSADM;Password=<password>";
+            string ConnectionStringSysadmSql = "Data Source=" + BMScommon.TorsatraSharedData.SqlServerName + ";Initial Catalog=DEMO700;Persist Security Info=True;User ID=SYSADM;Password=" + BMScommon.TorsatraSharedData.SysadmPassword;
             node.Info.BaseId = "02006";
             this.diagramViewModel.ConnectionStringSysadmSql = ConnectionStringSysadmSql;
 
