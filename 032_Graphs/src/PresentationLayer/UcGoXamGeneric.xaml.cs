@@ -136,7 +136,7 @@ namespace Graphs.PresentationLayer
 
             var builderGenericTree = new GenericDiagramBuilder
             {
-                ConnectionStringSysadmSql = "Data Source=dbserver.example\\SQL2017;Initial Catalog=DEMO904;Persist Security Info=True;User ID=SYSADM;Password=<password>",
+                ConnectionStringSysadmSql = "Data Source=" + BMScommon.TorsatraSharedData.SqlServerName + ";Initial Catalog=DEMO904;Persist Security Info=True;User ID=SYSADM;Password=" + BMScommon.TorsatraSharedData.SysadmPassword,
                 DiagramType = BmsDiagramType.WOTreeWithTransactions
             };
 

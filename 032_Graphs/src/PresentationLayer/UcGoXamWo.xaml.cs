@@ -30,7 +30,7 @@ namespace Graphs.PresentationLayer
         {
             this.diagramViewModel.ClearTree();
             
-            this.diagramViewModel.ConnectionStringSysadmSql = "Data Source=dbserver.example\\SQL2017;Initial Catalog=DEMO700;Persist Security Info=True;User ID=SYSADM;Password=<password>";
+            this.diagramViewModel.ConnectionStringSysadmSql = "Data Source=" + BMScommon.TorsatraSharedData.SqlServerName + ";Initial Catalog=DEMO700;Persist Security Info=True;User ID=SYSADM;Password=" + BMScommon.TorsatraSharedData.SysadmPassword;
             
             BmsTreeModelNodeData node = new BmsTreeModelNodeData();
             node.NodeType = NodeType.Root;

@@ -103,8 +103,8 @@ namespace Graphs.PresentationLayer
             };
 
             var builderWoBacwards = new BackwardWoTreeBuilder();
-            builderWoBacwards.ConnectionStringSysadmSql = "Data Source=dbserver.example\\SQL2017;Initial Catalog=VMFG700;Persist Security Info=True;User ID=SYSADM;Password=<password>";
-            builderWoBacwards.ConnectionStringSysadmSql = "Data Source=dbserver.example\\SQL2017;Initial Catalog=DEMO904;Persist Security Info=True;User ID=SYSADM;Password=<password>";
+            builderWoBacwards.ConnectionStringSysadmSql = "Data Source=" + BMScommon.TorsatraSharedData.SqlServerName + ";Initial Catalog=VMFG700;Persist Security Info=True;User ID=SYSADM;Password=" + BMScommon.TorsatraSharedData.SysadmPassword;
+            builderWoBacwards.ConnectionStringSysadmSql = "Data Source=" + BMScommon.TorsatraSharedData.SqlServerName + ";Initial Catalog=DEMO904;Persist Security Info=True;User ID=SYSADM;Password=" + BMScommon.TorsatraSharedData.SysadmPassword;
 
             if (ChkShowOperations.IsChecked ?? true)
             {
