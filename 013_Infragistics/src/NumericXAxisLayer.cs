@@ -91,9 +91,8 @@ namespace Infragistics
                 logBase = info.xAxisBottomLogBase;
             }
 
-            // Unlike the y axis, the choice of secondary format does not depend on which side this
-            // axis is on.
-            bool useSecondaryAxisValueFormat = info.useSecondaryAxisValueFormat;
+            // Only the top axis can use the secondary value format.
+            bool useSecondaryAxisValueFormat = (_location == XAxisLocation.Top && info.useSecondaryAxisValueFormat);
             var valueFormatMKFormatting = useSecondaryAxisValueFormat ? info.secondaryAxisValueFormatMKFormatting : info.primaryAxisValueFormatMKFormatting;
             var valueFormatNegativeMode = useSecondaryAxisValueFormat ? info.secondaryAxisValueFormatNegativeMode : info.primaryAxisValueFormatNegativeMode;
             var valueFormatType = useSecondaryAxisValueFormat ? info.secondaryAxisValueFormatType : info.primaryAxisValueFormatType;
