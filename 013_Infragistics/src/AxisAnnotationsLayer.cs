@@ -234,7 +234,7 @@ namespace Infragistics
 						//prepare the text to be displayed based on the formatting
 						//and the value to be displayed
 						//get the proper formatting values
-						bool primaryAxis = seriesSnapshot.useSecondaryAxisValueFormat;
+						bool primaryAxis = XAxisLocation.Top == object1.xLocation && seriesSnapshot.useSecondaryAxisValueFormat;
 						CPMKFormattingType mk = primaryAxis ? seriesSnapshot.secondaryAxisValueFormatMKFormatting : seriesSnapshot.primaryAxisValueFormatMKFormatting;
 						FormatSettingsNegativeNumberMode negative = primaryAxis ? seriesSnapshot.secondaryAxisValueFormatNegativeMode : seriesSnapshot.primaryAxisValueFormatNegativeMode;
 						FormatSettingsNumberType type = primaryAxis ? seriesSnapshot.secondaryAxisValueFormatType : seriesSnapshot.primaryAxisValueFormatType;
