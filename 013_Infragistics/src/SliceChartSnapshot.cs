@@ -488,9 +488,9 @@ namespace Infragistics
 			sliceSnapshot.othersSliceOutlineStrokeWidth = CPMathUtility.TransitionNativeNumber(this.othersSliceOutlineStrokeWidth, sliceSnapshot.othersSliceOutlineStrokeWidth, percent);
 			sliceSnapshot.othersSliceThreshold = CPMathUtility.TransitionNativeNumber(this.othersSliceThreshold, sliceSnapshot.othersSliceThreshold, percent);
 
-			// The loop count comes from the target snapshot, so slices added by the update are
-			// paired with this snapshot's slice at the same position.
-			for (int i = 0; i < sliceSnapshot.visibleSliceCount; i++)
+			// Only positions visible in both snapshots are paired. Slices the update adds past this
+			// snapshot's visible count keep their target state.
+			for (int i = 0; i < Math.Min(this.visibleSliceCount, sliceSnapshot.visibleSliceCount); i++)
 			{
 				SliceBase thisSlice = this.ResolveVisibleSliceAtIndex(i);
 				SliceBase that = sliceSnapshot.ResolveVisibleSliceAtIndex(i);
