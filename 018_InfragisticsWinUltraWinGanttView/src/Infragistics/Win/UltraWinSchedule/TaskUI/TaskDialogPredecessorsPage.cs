@@ -640,9 +640,6 @@ namespace Infragistics.Win.UltraWinSchedule.TaskUI
         internal override bool UpdateTask(out Exception exception)
         {
             exception = null;
-            // Links are cleared and rebuilt from the grid rows. Every exit below that returns
-            // false before the try leaves the task with no links.
-            this.CurrentTask.Dependencies.Clear();
 
             if (this.mostRecentlyEditedCell != null)
             {
@@ -719,6 +716,10 @@ namespace Infragistics.Win.UltraWinSchedule.TaskUI
                     activeRow.Delete(false);
                 }
             }
+
+            // Links are cleared and rebuilt from the grid rows only after the last edited cell
+            // passed its checks, so an exit above keeps the task's links.
+            this.CurrentTask.Dependencies.Clear();
 
             try
             {
