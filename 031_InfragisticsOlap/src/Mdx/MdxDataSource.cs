@@ -213,6 +213,9 @@ namespace Infragistics.Olap.Mdx
 							break;
 					}
 				} while (!finished);
+
+				// Read inside the try, so a faulted provider task is reported as an error.
+				args = new GetCatalogsAsyncCompletedEventArgs(new CatalogsCollection(task.Result));
 			}
 			catch (Exception e)
 			{
@@ -228,9 +231,6 @@ namespace Infragistics.Olap.Mdx
 				// operation even when discovery fails or is cancelled.
 				this.getCatalogsInfo = null;
 			}
-
-			args = new GetCatalogsAsyncCompletedEventArgs(new CatalogsCollection(task.Result));
-
 
 			// BeginInvoke queues the handler on the control's thread and does not wait for it, so
 			// the handler can run after this method has returned.
