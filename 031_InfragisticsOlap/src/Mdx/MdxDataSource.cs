@@ -315,6 +315,9 @@ namespace Infragistics.Olap.Mdx
 							break;
 					}
 				} while (!finished);
+
+				// Read inside the try, so a faulted provider task is reported as an error.
+				args = new SetCatalogAsyncCompletedEventArgs(catalogName, task.Result);
 			}
 			catch (Exception e)
 			{
@@ -337,8 +340,6 @@ namespace Infragistics.Olap.Mdx
 					break;
 				}
 			}
-
-			args = new SetCatalogAsyncCompletedEventArgs(catalogName, task.Result);
 
 			// Unlike GetCatalogs_Async, this checks InvokeRequired, so a caller already on the
 			// control's thread gets the event synchronously.
