@@ -185,7 +185,7 @@ namespace Infragistics.Olap.Mdx
 		/// </summary>
 		private IEnumerable<Catalog> GetCatalogs_Async()
 		{
-			Task<IEnumerable<Catalog>> task = this.dataSource.DataProviderFactory.CreateDataProvider().DiscoverCatalogsAsync();
+			Task<IEnumerable<Catalog>> task = null;
 			// Read before the try block, because the finally below sets getCatalogsInfo to null
 			// and the control is still needed afterwards.
 			Control control = this.getCatalogsInfo.Item1;
@@ -193,6 +193,7 @@ namespace Infragistics.Olap.Mdx
 
 			try
 			{
+				task = this.dataSource.DataProviderFactory.CreateDataProvider().DiscoverCatalogsAsync();
 				var started = Environment.TickCount;
 				bool finished = false;
 				do
@@ -223,7 +224,7 @@ namespace Infragistics.Olap.Mdx
 
 				// Reading Result on a faulted task rethrows its exception, so after the error is
 				// reported this worker task also ends faulted.
-				return task.Result;
+				return task != null ? task.Result : null;
 			}
 			finally
 			{
@@ -291,12 +292,12 @@ namespace Infragistics.Olap.Mdx
 			string catalogName = this.setCatalogInfo.Item1;
 			Control control = this.setCatalogInfo.Item2;
 
-			Task<IList<Cube>> task =
-				(this.dataSource as MdxDataSourceInternal).SetCatalog(catalogName);
+			Task<IList<Cube>> task = null;
 			SetCatalogAsyncCompletedEventArgs args;
 
 			try
 			{
+				task = (this.dataSource as MdxDataSourceInternal).SetCatalog(catalogName);
 				var started = Environment.TickCount;
 				bool finished = false;
 				do
@@ -323,7 +324,7 @@ namespace Infragistics.Olap.Mdx
 			{
 				RaiseDataSourceError(DataSourceErrorReason.SetCatalogFailed, e, control);
 
-				return task.Result;
+				return task != null ? task.Result : null;
 			}
 			finally
 			{
