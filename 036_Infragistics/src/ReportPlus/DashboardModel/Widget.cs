@@ -106,9 +106,7 @@ namespace Infragistics.ReportPlus.DashboardModel
 			// The list is rebuilt item by item into a fresh list, so adding or removing
 			// transformations on the copy leaves the original's list unchanged.
 			PostTransformations = CloneListUtils.CloneList(other.PostTransformations, new List<PostTransformation>());
-			// Unlike the other nested objects this one is assigned, not cloned, so both widgets
-			// share one VisualizationAI and a change to its Description shows in both.
-			VisualizationAI = other.VisualizationAI;
+			VisualizationAI = (VisualizationAI)CloneUtils.CloneObject(other.VisualizationAI);
 		}
 
 		/// <summary>
