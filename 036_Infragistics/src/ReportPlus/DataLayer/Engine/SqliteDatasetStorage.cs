@@ -229,8 +229,10 @@ namespace Infragistics.ReportPlus.DataLayer.Engine {
             bool success = false;
             ReportPlusError error = null;
             lock (connection) {
-                if (iterator == null) {
+                // An iterator that has read to the end has released its command, so its slot is free again.
+                if (iterator == null || iterator.command == null) {
                     iterator = new SqliteDatasetIterator();
+                    iterator.command = connection.CreateCommand();
                 } else {
                     error = new ReportPlusError("Attempt to create another iterator");
                 }
@@ -250,7 +252,7 @@ namespace Infragistics.ReportPlus.DataLayer.Engine {
             }
 
             try {
-                DbCommand command = iterator.command = connection.CreateCommand();
+                DbCommand command = iterator.command;
                 command.CommandText = $"select {fields} from {GetTableName()}";
                 command.CommandTimeout = 180;
                 iterator.reader = command.ExecuteReader();
