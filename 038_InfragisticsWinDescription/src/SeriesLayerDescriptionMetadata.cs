@@ -16,6 +16,7 @@ namespace Infragistics.Win.Description
 				return;
 			}
 			context.MarkSeen(_metadata);
+			SeriesLayerPropertyOverlayDescriptionMetadata.Register(context);
 		}
 
 		internal static void FillMetadata(global::System.Collections.Generic.Dictionary<string, string> metadata)
