@@ -139,17 +139,17 @@ namespace Infragistics.Controls.Charts
 		{
 			Series.EnsureExternal(visualSeries, Model.SeriesViewer, true);
 
-			// SeriesViewer is set to null just above this check, so RemoveSeries is never reached
-			// from here.
+			// The viewer is kept before SeriesViewer is cleared, so the clone is removed from it below.
+			var seriesViewer = visualSeries.SeriesViewer;
 			visualSeries.ClearRendering(true, visualSeries.View);
 			visualSeries.SeriesViewer = null;
 			visualSeries.SyncLink = null;
 			visualSeries.ItemsSource = null;
 		    visualSeries.Legend = null;
 
-			if (visualSeries.SeriesViewer != null)
+			if (seriesViewer != null)
 			{
-				visualSeries.SeriesViewer.RemoveSeries(visualSeries);
+				seriesViewer.RemoveSeries(visualSeries);
 			}
 		}
 
