@@ -107,8 +107,9 @@ namespace Infragistics.Controls.Grids.Core
                 }
                 else
                 {
-                    // Shift-clicking the row or column that holds the active cell changes nothing.
-                    if (anchorCell != selection.ActiveCell)
+                    // Shift-clicking changes nothing only when the row or column is just the active
+                    // cell's own range.
+                    if (parentRange != selection.ActiveCellAsRange)
                         wasValidMouseDown = selection.ExtendActiveCellRange(parentRange, AllowExtendRangeForMergedCells);
                 }
             }
