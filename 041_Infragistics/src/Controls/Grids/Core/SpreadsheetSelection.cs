@@ -102,15 +102,14 @@ namespace Infragistics.Controls.Grids.Core
 			{
 				switch ( property )
 				{
-					// Whole-column status depends on the available row extent, yet this dirties
-					// the column set when the column extent changes; both sets read both extents
-					// through their filters.
+					// Whole-row status depends on the available column extent and whole-column
+					// status on the available row extent, so each change re-filters the other set.
 					case "AvailableColumnRange":
-						_selectedColumns.Dirty();
+						_selectedRows.Dirty();
 						break;
 
 					case "AvailableRowRange":
-						_selectedRows.Dirty();
+						_selectedColumns.Dirty();
 						break;
 				}
 			}
