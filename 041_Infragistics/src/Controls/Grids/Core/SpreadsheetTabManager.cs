@@ -1176,10 +1176,11 @@ namespace Infragistics.Controls.Grids.Core
 				switch( change.ChangeType )
 				{
 					case ExcelChangeAction.WorksheetCreate:
+					case ExcelChangeAction.WorksheetDelete:
 					case ExcelChangeAction.WorksheetCopied:
 						invalidZIndex = tabsChanged   = true;
 						break;
-					case ExcelChangeAction.WorksheetDelete:
+					case ExcelChangeAction.WorksheetDisplayOptionsChanged:
 						switch( change.Name )
 						{
 							case "Reset":
@@ -1202,7 +1203,6 @@ namespace Infragistics.Controls.Grids.Core
 						break;
 					case ExcelChangeAction.WorksheetPropertyChanged:
 					case ExcelChangeAction.WorkbookReset:
-					case ExcelChangeAction.WorksheetDisplayOptionsChanged:
 						switch( change.Name )
 						{
 							case "Name":
