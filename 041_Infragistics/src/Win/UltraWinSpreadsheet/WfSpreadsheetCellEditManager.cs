@@ -168,9 +168,9 @@ namespace Infragistics.Win.UltraWinSpreadsheet
 					case VerticalCellAlignment.Top:
 					case VerticalCellAlignment.Center:
 					case VerticalCellAlignment.Bottom:
-						// For these four alignments only the distribution is cleared; the
-						// converted value is not applied here.
-						VAlign v = SpreadsheetUtilities.ConvertToVAlign( verticalAlignment );
+						// These four alignments apply the converted value and clear the
+						// distribution.
+						editElement.DefaultVerticalAlignment = SpreadsheetUtilities.ConvertToVAlign( verticalAlignment );
 						editElement.VerticalDistribution = null;
 						break;
 					case VerticalCellAlignment.Distributed:
