@@ -26,20 +26,22 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Selectors
 
         public override bool DoesApplyTo(SelectorQueryInfo info, out SelectorSpecificity specificity)
         {
+            bool matched = false;
+            specificity = default(SelectorSpecificity);
             for (int i = 0; i < this.Selectors.Count; i++)
             {
                 SingleElementSelector selector = this.Selectors[i];
-                // The first matching member supplies the specificity, even if a later member would
-                // be more specific. Member order is therefore significant.
-                if (selector.DoesApplyTo(info, out specificity))
+                SelectorSpecificity memberSpecificity;
+                // The most specific matching member supplies the specificity, whatever its position.
+                if (selector.DoesApplyTo(info, out memberSpecificity) && (!matched || memberSpecificity.CompareTo(specificity) > 0))
                 {
-                    return true;
+                    specificity = memberSpecificity;
+                    matched = true;
                 }
             }
 
             // An empty group never matches.
-            specificity = default(SelectorSpecificity);
-            return false;
+            return matched;
         }
 
         public override bool IsEquivalentTo(Selector other)
