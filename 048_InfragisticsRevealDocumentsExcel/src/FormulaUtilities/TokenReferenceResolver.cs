@@ -85,8 +85,8 @@ namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities
                     // So we may not have consumed an appropriate token on the stack as a result of using attrs for ifs. An example would be: IF(...)+5
                     if (ifToken == null)
                     {
-                        // Unlike CHOOSE, an unmatched IF stops the evaluation with an error.
-                        this.OnError();
+                        // As with CHOOSE, an unmatched IF returns without calling OnError, so
+                        // evaluation carries on.
                         return token.FormulaToken;
                     }
 
