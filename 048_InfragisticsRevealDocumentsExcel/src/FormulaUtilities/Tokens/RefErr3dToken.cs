@@ -92,5 +92,19 @@ namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities.Tokens
                 return FormulaUtilities.Tokens.Token.RefErrV;
             }
         }
+
+        /// <summary>
+        /// Renders the sheet prefix followed by the reference error, never the stored address.
+        /// </summary>
+        public override string ToString(FormulaContext context, GetFormulaStringInfo getFormulaStringInfo)
+        {
+            string refName = this.WorksheetReference.GetReferenceName(getFormulaStringInfo, false);
+
+            // A sheet part that already renders as #REF! is not repeated.
+            if (refName == "#REF!")
+                return refName;
+
+            return refName + "#REF!";
+        }
     }
 }
