@@ -116,11 +116,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.BIFF8.BiffRecords
 					saveManager.CurrentRecordStream.Write(CryptoVersion.RC4);
 					byte[] encryptedVerifier, encryptedVerifierHash, salt;
 					var rt = InPlaceRC4EncryptionTransform.Create(openPasswordUnicode, out encryptedVerifier, out encryptedVerifierHash, out salt);
-					// Written as verifier, hash, then salt, while Load reads salt first; the two
-					// orders must stay as they are relative to their own reader and writer.
+					// Written as salt, verifier, then hash, the order Load reads them in.
+					saveManager.CurrentRecordStream.Write(salt); // 128-bit random number
 					saveManager.CurrentRecordStream.Write(encryptedVerifier); // 128-bit 
 					saveManager.CurrentRecordStream.Write(encryptedVerifierHash); // 128-bit
-					saveManager.CurrentRecordStream.Write(salt); // 128-bit random number
 					saveManager.WriteRecordTransform = rt;
 					break;
 			}
