@@ -489,9 +489,9 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 				return;
 
 			// CLOSURE; create child element instance and add it to parent object
-			var element = new CT_GeomGuide();
-			// The guide is pushed so that nested handlers can reach it, even though this code
-			// reads no attributes for it.
+			CT_GeomGuide.Read(chartPartManager, out var name, out var fmla);
+			var element = new CT_GeomGuide { Name = name, Fmla = fmla };
+			// The guide is pushed so that nested handlers can reach it.
 			context.Gd.Add( element );
 
 			// PUSH: keep track of nested objects for qualified access
