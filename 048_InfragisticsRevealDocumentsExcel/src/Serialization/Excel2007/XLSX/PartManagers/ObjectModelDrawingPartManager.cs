@@ -1402,7 +1402,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartM
                 }
 
                 // A negative tint darkens through lumMod alone: -0.25 gives lumMod 75 percent. A
-                // positive tint writes lumMod = tint and lumOff = 1 - tint: 0.4 gives 40 and 60
+                // positive tint writes lumMod = 1 - tint and lumOff = tint: 0.4 gives 60 and 40
                 // percent.
                 if (solidFillColor.Tint.HasValue)
                 {
@@ -1419,11 +1419,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007.XLSX.PartM
                     {
                         colorChoice.ColorTransforms.Add(new ColorTransform_LumMod()
                         {
-                            Value = new ST_Percentage(tint * 100)
+                            Value = new ST_Percentage((1 - tint) * 100)
                         });
                         colorChoice.ColorTransforms.Add(new ColorTransform_LumOff()
                         {
-                            Value = new ST_Percentage((1 - tint) * 100)
+                            Value = new ST_Percentage(tint * 100)
                         });
                     }
                 }
