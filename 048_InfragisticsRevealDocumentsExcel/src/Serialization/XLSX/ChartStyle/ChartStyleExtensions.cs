@@ -23,10 +23,6 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.ChartStyle
             // The namespace declaration must come right after the attributes and before the first
             // child, while the start tag is still open.
             writer.WriteNamespaceDeclaration(DrawingMLMain.Instance, false);
-            if (instance.ExtLst != null)
-            {
-                instance.ExtLst.Save(partManager, saveManager, writer, "http://schemas.microsoft.com/office/drawing/2012/chartStyle/extLst");
-            }
             if (instance.Colors != null)
             {
                 // Colours are written in list order. An empty list writes no colour elements.
@@ -44,7 +40,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.ChartStyle
             }
             if (instance.ExtLst != null)
             {
-                instance.ExtLst.Save(partManager, saveManager, writer, null);
+                instance.ExtLst.Save(partManager, saveManager, writer, "http://schemas.microsoft.com/office/drawing/2012/chartStyle/extLst");
             }
             // Closes the element opened by CT_ColorStyle.Write.
             writer.WriteEndElement();
