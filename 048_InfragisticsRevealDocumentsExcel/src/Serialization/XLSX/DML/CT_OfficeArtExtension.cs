@@ -87,6 +87,7 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML {
 		public void Save(Infragistics.Reveal.Documents.OfficeOpenXml.Core.PartManagers.XmlPartManagerBase partManager, WorkbookSaveManagerExcel2007 saveManager, Infragistics.Reveal.Documents.OfficeOpenXml.Core.XmlWriteManager writer, string elementName)
 		{
 			CT_OfficeArtExtension.Write(partManager, elementName, this.Uri);
+			if (this.Any != null) writer.WriteRawXml(this.Any.OuterXml);
 			writer.WriteEndElement();
 		}
 
