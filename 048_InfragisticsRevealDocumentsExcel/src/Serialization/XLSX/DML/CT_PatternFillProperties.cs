@@ -118,14 +118,14 @@ void ISaveToXLSX.Save(XmlPartManagerBase partManager, OfficeOpenXml.Core.XmlWrit
             // Always writes pattFill and ignores the elementName argument.
             Write(partManager, "http://purl.oclc.org/ooxml/drawingml/main/pattFill", this.Prst);
 
-            // Writes bgClr before fgClr, so that order is kept in the saved XML.
-            CT_Color_DML backgroundColor = this.BgClr;
-            if (backgroundColor != null)
-                backgroundColor.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/bgClr");
-
+            // Writes fgClr before bgClr, so that order is kept in the saved XML.
             CT_Color_DML foregroundColor = this.FgClr;
             if (foregroundColor != null)
                 foregroundColor.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/fgClr");
+
+            CT_Color_DML backgroundColor = this.BgClr;
+            if (backgroundColor != null)
+                backgroundColor.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/bgClr");
 
             // Closes the pattFill element opened by Write.
             writer.WriteEndElement();
