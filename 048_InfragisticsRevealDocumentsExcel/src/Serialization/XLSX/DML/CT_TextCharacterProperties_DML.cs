@@ -354,8 +354,8 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML
             if (Group_Fill != null) Group_Fill.Save(partManager, saveManager, writer, null);
             if (Group_Effect != null) Group_Effect.Save(partManager, saveManager, writer, null);
             if (Highlight != null) Highlight.Save(partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/highlight");
-            if (Group_TextFill != null) Group_TextFill.Save(partManager, saveManager, writer, null);
             if (Group_TextLine != null) Group_TextLine.Save(partManager, saveManager, writer, null);
+            if (Group_TextFill != null) Group_TextFill.Save(partManager, saveManager, writer, null);
             if (Latin != null) DMLExtensions.Save(Latin, partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/latin");
             if (Ea != null) DMLExtensions.Save(Ea, partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/ea");
             if (Cs != null) DMLExtensions.Save(Cs, partManager, saveManager, writer, "http://purl.oclc.org/ooxml/drawingml/main/cs");
