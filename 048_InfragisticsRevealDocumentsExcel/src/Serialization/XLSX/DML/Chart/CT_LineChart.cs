@@ -199,11 +199,11 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML.Chart
                     useMarker = true;
             }
 
-            // With no grouping element, the marker test is applied as written here: useMarker
-            // false gives LineMarkers, and true gives Line.
+            // With no grouping element, the chart is a plain line chart: useMarker true gives
+            // LineMarkers, and false gives Line.
             if (groupVal == null)
             {
-                if (!useMarker)
+                if (useMarker)
                     return Infragistics.Reveal.Documents.Excel.Charts.ChartType.LineMarkers;
                 else
                     return Infragistics.Reveal.Documents.Excel.Charts.ChartType.Line;
