@@ -324,8 +324,8 @@ namespace Infragistics.Reveal.Controls.Gauges
         }
 
         /// <summary>
-        /// Blends every member from previous toward next by p. This frame's own arrays, labels and
-        /// Ranges list are reused as destinations where possible.
+        /// Blends every member from previous toward next by p. This frame's own arrays and Ranges
+        /// list are reused as destinations where possible.
         /// </summary>
         public void Interpolate(double p, RadialGaugeScaleFrame previous, RadialGaugeScaleFrame next)
         {
@@ -395,22 +395,22 @@ namespace Infragistics.Reveal.Controls.Gauges
         }
 
         /// <summary>
-        /// This writes the blended values into the previous label and returns that same object. The
-        /// previous keyframe is therefore changed and ends up shared with this frame.
+        /// Returns a new label with the blended values, so neither keyframe is changed.
         /// </summary>
         public RadialGaugeScaleFrameLabel InterpolateLabel(double p, RadialGaugeScaleFrameLabel previous, RadialGaugeScaleFrameLabel next)
         {
-            previous.Brush = this.InterpolateBrush(p, previous.Brush, next.Brush);
-            previous.Extent = this.InterpolateValue(p, previous.Extent, next.Extent);
-            previous.Angle = this.InterpolateValue(p, previous.Angle, next.Angle);
-            previous.XOffset = this.InterpolateValue(p, previous.XOffset, next.XOffset);
-            previous.YOffset = this.InterpolateValue(p, previous.YOffset, next.YOffset);
-            previous.Width = this.InterpolateValue(p, previous.Width, next.Width);
-            previous.Height = this.InterpolateValue(p, previous.Height, next.Height);
+            RadialGaugeScaleFrameLabel result = new RadialGaugeScaleFrameLabel();
+            result.Brush = this.InterpolateBrush(p, previous.Brush, next.Brush);
+            result.Extent = this.InterpolateValue(p, previous.Extent, next.Extent);
+            result.Angle = this.InterpolateValue(p, previous.Angle, next.Angle);
+            result.XOffset = this.InterpolateValue(p, previous.XOffset, next.XOffset);
+            result.YOffset = this.InterpolateValue(p, previous.YOffset, next.YOffset);
+            result.Width = this.InterpolateValue(p, previous.Width, next.Width);
+            result.Height = this.InterpolateValue(p, previous.Height, next.Height);
             // Text switches to next's value at once, whatever p is.
-            previous.Text = next.Text;
-            previous.Font = this.InterpolateFont(p, previous.Font, next.Font);
-            return previous;
+            result.Text = next.Text;
+            result.Font = this.InterpolateFont(p, previous.Font, next.Font);
+            return result;
         }
     }
 }
