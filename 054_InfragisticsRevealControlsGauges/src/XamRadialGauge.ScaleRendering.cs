@@ -434,8 +434,8 @@ namespace Infragistics.Reveal.Controls.Gauges
                     View.PositionLabel(highlightBlock, highlightX + scaleFrame.HighlightLabel.XOffset, highlightY + scaleFrame.HighlightLabel.YOffset);
                     this._displayedHighlightLabels.Push(highlightBlock);
                 }
-                this.HighlightLabels.DeferDisactivate = false;
             }
+            this.HighlightLabels.DeferDisactivate = false;
             this.Ticks.DeferDisactivate = true;
             // Each tick path gets a new geometry on every redraw. Only the Path elements
             // themselves are reused between redraws.
