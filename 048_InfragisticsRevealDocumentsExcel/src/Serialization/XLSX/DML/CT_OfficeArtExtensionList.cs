@@ -81,9 +81,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.DML {
 			writer.WriteStartElement(elementName, "a");
 			foreach (CT_OfficeArtExtension ext in this.Group.Ext)
 			{
-				// Write opens each ext element with only its uri. The stored Any content is not
-				// written here, and the next line closes each element.
+				// Write opens each ext element with its uri; the stored Any content goes inside it
+				// before the next line closes it.
 				CT_OfficeArtExtension.Write(partManager, "http://purl.oclc.org/ooxml/drawingml/main/ext", ext.Uri);
+				if (ext.Any != null) writer.WriteRawXml(ext.Any.OuterXml);
 				writer.WriteEndElement();
 			}
 			writer.WriteEndElement();
