@@ -385,6 +385,8 @@ Partial Public Class F_02_CustStatements
             ReportViewer1.RefreshReport()
         Catch ex As Exception
             MsgBox("There was an error while creating the Cust Statement Report." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "BMS365")
+            ' Rethrown so the caller doesn't export or print the report still left in the viewer.
+            Throw
         End Try
     End Sub
 

@@ -62,6 +62,47 @@ Public Class StatementsTests
     End Sub
 
     <Fact>
+    Public Sub CustStatement_StopsTheBatchAtACustomerWhoseReportFailsToLoad()
+        Sql("INSERT INTO CURRENCY (ID, S_CURRENCY) VALUES ('AUD', '$')")
+        For Each sCustomer In {"C510", "C511"}
+            Sql("INSERT INTO CUSTOMER (ID, NAME, ACTIVE_FLAG) VALUES ('" & sCustomer & "', 'Contoso', 'Y')")
+            Sql("INSERT INTO RECEIVABLE (INVOICE_ID, CUSTOMER_ID, TYPE, INVOICE_DATE, TERMS_NET_DAYS, TOTAL_AMOUNT, PAID_AMOUNT, DISCOUNT_GIVEN, CURRENCY_ID, STATUS, SITE_ID) VALUES ('" & sCustomer & "-1', '" & sCustomer & "', 'I', '" & Today.AddDays(-10).ToString("yyyy-MM-dd") & "', 30, 100, 0, 0, 'AUD', 'A', 'S1')")
+        Next
+        AppSettings.CustomerStatementSettings.ReportName = "TORSATRA-CustStmtTemplate-SQL2016.rdl"
+        AppSettings.CustomerStatementSettings.PdfFileFolderPath = Path.Combine(BMScommon.TorsatraSharedData.MainAppFolder, "Customer Statements")
+        ' The second customer's subfolder holds a report that can't be read.
+        Directory.CreateDirectory(Path.Combine(BMScommon.TorsatraSharedData.RdlFilesFolder, "Unreadable"))
+        File.WriteAllText(Path.Combine(BMScommon.TorsatraSharedData.RdlFilesFolder, "Unreadable", AppSettings.CustomerStatementSettings.ReportName), "not a report")
+
+        Dim iDbVersion = AppSettings.MainAppSettingsNotInGrid.DbVersion
+        AppSettings.MainAppSettingsNotInGrid.DbVersion = 800
+        AppSettings.MainAppSettingsNotInGrid.Sites.Add("S1")
+        Try
+            Using oForm As New F_02_CustStatements
+                MessagesShownBy(Sub()
+                                    oForm.Show()
+                                    CallPrivate(oForm, "Step_1_RefreshDocumentList")
+                                End Sub)
+                For Each oRow In oForm.Ds.CUST_STATEMENT.Where(Function(r) r.CUSTOMER_ID.StartsWith("C51"))
+                    oRow.Flag = True
+                    If oRow.CUSTOMER_ID = "C511" Then oRow.RdlSubfolder = "Unreadable"
+                Next
+                oForm.CHK_GENERATE_EMAIL_WITH_ATTACHMENT.Checked = False
+                Dim oMessages = MessagesShownBy(Sub() CallPrivate(oForm, "Step_3_ProcessAllFlaggedDocuments"))
+
+                Assert.Contains(oMessages, Function(m) m.StartsWith("Error while processing documents"))
+                Dim sDate = Today.ToString("yyyy-MM-dd")
+                Assert.True(File.Exists(Path.Combine(AppSettings.CustomerStatementSettings.PdfFileFolderPath, "C510", sDate, "C510_AUD_" & sDate & ".pdf")))
+                ' No file is made from the report still in the viewer, which is the first customer's.
+                Assert.False(File.Exists(Path.Combine(AppSettings.CustomerStatementSettings.PdfFileFolderPath, "C511", sDate, "C511_AUD_" & sDate & ".pdf")))
+            End Using
+        Finally
+            AppSettings.MainAppSettingsNotInGrid.DbVersion = iDbVersion
+            AppSettings.MainAppSettingsNotInGrid.Sites.Clear()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DunningLetter_ListsTheOverdueCustomerAndKeepsTheDateItWasSent()
         Sql("INSERT INTO CUSTOMER (ID, NAME) VALUES ('C600', 'Litware')")
         ' Ten days overdue with 200 open; not due yet; overdue but paid.
