@@ -191,6 +191,7 @@ ORDER BY TO_WO_BASE_ID
 
         Catch ex As Exception
             MsgBox("Error while analyzing split transfers." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
         End Try
 
     End Sub
@@ -387,6 +388,7 @@ ORDER BY D.Account
             End If
         Catch ex As Exception
             MsgBox("Error while calculating the WIP Balances." & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
 
         End Try
 
@@ -417,6 +419,7 @@ ORDER BY D.Account
 
         Catch ex As Exception
             MsgBox("Error while getting account balances " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "TORSATRA365")
+            Throw
         End Try
     End Sub
 End Class
