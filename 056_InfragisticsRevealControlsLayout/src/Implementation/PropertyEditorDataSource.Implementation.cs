@@ -170,7 +170,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
             if (item.ValueType == PropertyEditorValueType.EnumValue)
             {
                 item.DropDownNames = this._context.GetEnumNames(this.DescriptionType, item.PropertyPath);
-                item.DropDownValues = item.DropDownValues;
+                item.DropDownValues = item.DropDownNames;
             }
 
             return item;
@@ -238,7 +238,7 @@ namespace Infragistics.Reveal.Controls.Layouts.Implementation
                 var props = this.Context.GetAllProperties(this.DescriptionType);
 
                 if (props == null)
-                    return;
+                    props = new string[0];
 
                 for (int i = 0; i < props.Length; i++)
                 {
