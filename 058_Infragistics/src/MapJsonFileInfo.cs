@@ -162,7 +162,7 @@ namespace Infragistics
             if (Lookup != null && Lookup.ContainsKey(text))
             {
                 CPJSONObject o = CPJSONObject.CreateFromJSONObject(Lookup[text]);
-                return new LatLng((Double)o.ResolveLongForKey("lat"), (Double)o.ResolveLongForKey("lon"));
+                return new LatLng(o.ResolveDoubleForKey("lat"), o.ResolveDoubleForKey("lon"));
             }
 
             return null;
