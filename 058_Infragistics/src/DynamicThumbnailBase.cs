@@ -1006,8 +1006,8 @@ namespace Infragistics
 			return new NativePoint(lx, rx);
 		}
 
-		/// <param name="lineSeries">Whether to draw a line series or area type</param>
-		private void DrawLineTypeSeries(CanvasContext canvas, bool lineSeries, bool isStep, bool isStack, float x, float y, float w, float h, int seriesCount, int[] brushes, double[] data)
+		/// <param name="isArea">Whether to draw an area series rather than a line series</param>
+		private void DrawLineTypeSeries(CanvasContext canvas, bool isArea, bool isStep, bool isStack, float x, float y, float w, float h, int seriesCount, int[] brushes, double[] data)
 		{
 			CalculateItemSizing(data.Length, w);
 			float y0 = y + h - _itemSpacing;
@@ -1030,7 +1030,7 @@ namespace Infragistics
 				// Lines thicken in large mode but never below 2 pixels.
 				this.FillShape(canvas, 0, brushes[i], strokeThickness);
 
-				if (!lineSeries) //AreaSeries have a fill as well
+				if (isArea) //AreaSeries have a fill as well
 				{
 					this.ResetPath(canvas);
 
@@ -1811,7 +1811,7 @@ namespace Infragistics
 							int[] lineBrush = new int[1];
 							lineBrush[0] = brushes[brushes.Length - 1];
 
-							DrawLineTypeSeries(canvas, true, false, false, cx, cy, cw, ch, 1, lineBrush, lineData);
+							DrawLineTypeSeries(canvas, false, false, false, cx, cy, cw, ch, 1, lineBrush, lineData);
 
 							break;
 
@@ -1825,7 +1825,7 @@ namespace Infragistics
 								seriesCount = 2;
 								brushes = ResolveBrushes(startBrush, seriesCount);
 							}
-							DrawLineTypeSeries(canvas, false, false, true, cx, cy, cw, ch, seriesCount, brushes, data);
+							DrawColumnSeries(canvas, true, cx, cy, cw, ch, seriesCount, brushes, data);
 							break;
 
 						case (DashboardChartType.StackedBarChart):
@@ -1843,7 +1843,7 @@ namespace Infragistics
 								seriesCount = 2;
 								brushes = ResolveBrushes(startBrush, seriesCount);
 							}
-							DrawColumnSeries(canvas, true, cx, cy, cw, ch, seriesCount, brushes, data);
+							DrawLineTypeSeries(canvas, true, false, true, cx, cy, cw, ch, seriesCount, brushes, data);
 							break;
 
 						case (DashboardChartType.StepLine)://looks similar to step line chart
