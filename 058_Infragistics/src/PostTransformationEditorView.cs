@@ -21,7 +21,7 @@ namespace Infragistics
             _transformation = transformation;
 
             _browser = new CPJSExtensionBrowser(this.ContextId);
-            _browser.LoadUrl("file:C:/Temp/codemirror/codemirror-5.49.0/json_editor.html");
+            _browser.LoadUrl("https://downloads.example/reportplus/reveal/codemirror/json_editor.html");
 
             AddSubview(_browser);
 
