@@ -35,7 +35,7 @@ namespace Infragistics
         private double _availW;
         private double _availH;
         
-        private RPAskToDeleteJoinedDataSourceView(string contextId, ExecutionBlock deleteAction) : base (contextId)
+        private RPAskToDeleteJoinedDataSourceView(string contextId, string name, ExecutionBlock deleteAction) : base (contextId)
         {
             _deletAction = deleteAction;
             
@@ -55,7 +55,6 @@ namespace Infragistics
             // The %b markers delimit the bold run and %1 is replaced by the name, so the markers
             // must survive the parameter substitution below.
             string text = "Are you sure you want to delete: %b%1%b ?";
-            string name = "Absences";
             text = CPStringUtility.UpdateStringWithParams(text, name);
 
             CPList boldedIndexes = new CPList();
@@ -112,9 +111,9 @@ namespace Infragistics
         /// Returns the popup identifier produced by the popup manager; the size arguments of -1
         /// leave sizing to the dynamic sizing delegate.
         /// </summary>
-        public static String Show(CPViewBase relView, ExecutionBlock deleteAction)
+        public static String Show(CPViewBase relView, string name, ExecutionBlock deleteAction)
         {
-            var popupView = new RPAskToDeleteJoinedDataSourceView(relView.ContextId, deleteAction);
+            var popupView = new RPAskToDeleteJoinedDataSourceView(relView.ContextId, name, deleteAction);
             return CPPopupManager.ShowContentPopup(relView, null, popupView,
                 -1, -1, CPPopupPosition.Center, null, null);
         }
