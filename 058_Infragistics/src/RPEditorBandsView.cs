@@ -58,7 +58,7 @@ namespace Infragistics
 		{
 
 			// The index order here must match the colors array below and BandColorChanged: 0 High,
-			// 1 Low, 2 Mid.
+			// 1 Mid, 2 Low.
 			if (_band.Color == DashboardBandColorType.HighColor)
 			{
 				info.ColorIndex = 0;
@@ -66,14 +66,13 @@ namespace Infragistics
 			}
 			else if (_band.Color == DashboardBandColorType.LowColor)
 			{
-				info.ColorIndex = 1;
+				info.ColorIndex = 2;
 			}
 			else if (_band.Color == DashboardBandColorType.MidColor)
 			{
-				info.ColorIndex = 2;
+				info.ColorIndex = 1;
 			}
 
-			// This lists Mid second and Low third, while index 1 is Low and 2 is Mid.
 			int[] colors = new int[3] { _dTheme.CFHiColor, _dTheme.CFMidColor, _dTheme.CFLowColor };
 			info.Colors = colors;
 		}
@@ -84,11 +83,11 @@ namespace Infragistics
 			{
 				_band.Color = DashboardBandColorType.HighColor;
 			}
-			else if (info.ColorIndex == 1)
+			else if (info.ColorIndex == 2)
 			{
 				_band.Color = DashboardBandColorType.LowColor;
 			}
-			else if (info.ColorIndex == 2)
+			else if (info.ColorIndex == 1)
 			{
 				_band.Color = DashboardBandColorType.MidColor;
 			}
