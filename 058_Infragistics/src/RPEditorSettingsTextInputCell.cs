@@ -21,8 +21,8 @@ namespace Infragistics {
 		/// </summary>
 		private bool _isValid = true;
 		/// <summary>
-		/// Holds the last committed text, so the owner is only notified when the text actually
-		/// changed since the previous focus loss.
+		/// Holds the last committed or bound text, so the owner is only notified when the text
+		/// actually changed.
 		/// </summary>
 		private string _oldUrl = "";
 
@@ -78,8 +78,6 @@ namespace Infragistics {
 				RPEditorSettingsInfo info = (RPEditorSettingsInfo)Data;
 				info.DisplayString = _textbox.GetText();
 
-				// Starts as empty text, so leaving a field whose text is empty on the first focus
-				// loss notifies nobody and runs no validation.
 				if (!info.DisplayString.Equals(_oldUrl)) {
 					_oldUrl = info.DisplayString;
 
@@ -124,6 +122,7 @@ namespace Infragistics {
 			// Clears any text-changed handler from earlier data before SetText runs, so setting
 			// the new text does not fire an old handler for a reused cell.
 			_textbox.RegisterTextChanged(null);
+			_oldUrl = info.DisplayString ?? "";
 			_textbox.SetText(info.DisplayString);
 
 			if( !info.UseAutoCorrect.IsNullBool()) {
