@@ -13,8 +13,8 @@ namespace Infragistics
         CPIconButton _errorIcon;
         Boolean _isValid;
         /// <summary>
-        /// Last committed text; the action and validation run only when the text differs from it.
-        /// Starts empty, so an unchanged empty field never commits.
+        /// Last committed or bound text; the action and validation run only when the text differs
+        /// from it.
         /// </summary>
         String _oldUrl;
         public RPEditorSettingsRichTextInputCell(String contextId, String identifier) : base(contextId, identifier)
@@ -83,6 +83,7 @@ namespace Infragistics
             }
             if (info.DisplayString == null)
                 info.DisplayString = "";
+            _oldUrl = info.DisplayString;
             // Text is set while read-only, presumably so the text-changed handler and detectors do
             // not treat it as user input; editing is re-enabled right after.
             _textbox.SetReadOnly(true);
