@@ -170,8 +170,7 @@ namespace Infragistics
 		}
 
 		/// <summary>
-		/// UntypedValue and UntypedValueRef are marked dirty but not written here; only the typed
-		/// values below go to the renderer.
+		/// UntypedValue itself is not written; it reaches the renderer by its recorded reference name.
 		/// </summary>
 		internal override void SerializeCore(RendererSerializer ser)
 		{
@@ -207,6 +206,11 @@ namespace Infragistics
 			if (IsPropDirty("DateTimeValue"))
 			{
 				ser.AddDateTimeProp("dateTimeValue", _dateTimeValue);
+			}
+
+			if (IsPropDirty("UntypedValueRef"))
+			{
+				ser.AddStringProp("untypedValueRef", _untypedValueRef);
 			}
 		
 		}
