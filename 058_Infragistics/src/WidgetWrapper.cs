@@ -181,17 +181,17 @@ namespace Infragistics
             // Sets the strong reference as well as the weak field, so the new widget is not
             // collected.
             _strongWidgetRef = Widget = w;
-            // Type and initial settings change only when the new widget has settings; migration
-            // still runs either way.
-            if (w.VisualizationSettings != null)
-            {
-                WidgetType = InitialWidgetType = VisualizationHelper.ResolveType(w.VisualizationSettings);
-                InitialVisualizationSettings = w.VisualizationSettings;
-            }
+            // As in the constructor, migration runs first so the type reflects the migrated settings.
             DashboardModelUtils.MigrateVisualization(w);
             if (IsReportingServicesWidget())
             {
                 DashboardModelUtils.MigrateProvider(w);
+            }
+            // Type and initial settings change only when the new widget has settings.
+            if (w.VisualizationSettings != null)
+            {
+                WidgetType = InitialWidgetType = VisualizationHelper.ResolveType(w.VisualizationSettings);
+                InitialVisualizationSettings = w.VisualizationSettings;
             }
         }
 
