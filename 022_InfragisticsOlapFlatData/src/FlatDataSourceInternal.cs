@@ -796,15 +796,19 @@ namespace Infragistics.Olap.FlatData
             // cached.
             memberTask.ContinueWith(t =>
             {
-                // The unlock is not in a finally block, so an exception from Result or AddMember
-                // leaves the lock held.
                 System.Threading.Monitor.Enter(_locker);
-                foreach (Member member in t.Result)
+                try
                 {
-                    base.CubeCache.AddMember(member);
+                    foreach (Member member in t.Result)
+                    {
+                        base.CubeCache.AddMember(member);
+                    }
+                    base.CubeCache.SetIsLevelLoaded(levelName);
                 }
-                base.CubeCache.SetIsLevelLoaded(levelName);
-                System.Threading.Monitor.Exit(_locker);
+                finally
+                {
+                    System.Threading.Monitor.Exit(_locker);
+                }
             });
             return memberTask;
         }
@@ -824,12 +828,18 @@ namespace Infragistics.Olap.FlatData
             memberTask.ContinueWith(t =>
             {
                 System.Threading.Monitor.Enter(_locker);
-                foreach (Member member in t.Result)
+                try
                 {
-                    base.CubeCache.AddMember(member);
+                    foreach (Member member in t.Result)
+                    {
+                        base.CubeCache.AddMember(member);
+                    }
+                    base.CubeCache.SetIsHierarchyLoaded(hierarchyName);
                 }
-                base.CubeCache.SetIsHierarchyLoaded(hierarchyName);
-                System.Threading.Monitor.Exit(_locker);
+                finally
+                {
+                    System.Threading.Monitor.Exit(_locker);
+                }
             });
             return memberTask;
         }
@@ -866,11 +876,17 @@ namespace Infragistics.Olap.FlatData
             memberTask.ContinueWith(t =>
                 {
                     System.Threading.Monitor.Enter(_locker);
-                    foreach (Member member in t.Result)
+                    try
                     {
-                        base.CubeCache.AddMember(member);
+                        foreach (Member member in t.Result)
+                        {
+                            base.CubeCache.AddMember(member);
+                        }
                     }
-                    System.Threading.Monitor.Exit(_locker);
+                    finally
+                    {
+                        System.Threading.Monitor.Exit(_locker);
+                    }
                 });
             return memberTask;
         }
