@@ -26,7 +26,7 @@ namespace Infragistics
             {
                 // Only the first picked file is read; the picker is single-select.
                 var bitMap = NativeImageUtility.GetImageFromData(NativeFileUtility.ReadFile(((CPFile)((CPList)o)[0]).Path));
-                successBlock(bitMap);
+                successBlock(bitMap != null ? NativeImageUtility.CreateThumbnail(bitMap, thumbnailSize, thumbnailSize) : null);
             }), errorBlock, cancelBlock);
         }
 
