@@ -819,12 +819,12 @@ namespace Infragistics
         public double DefaultDropDownIndicatorSpacing { get; set; }
 
         /// <summary>
-        /// calculates just for the label
+        /// calculates the icon-only width, without the soft notification
         /// </summary>
         /// <returns></returns>
 		protected virtual double CalcWidth()
         {
-            return 0;
+            return base.GetCalculatedWidth() - TotalSoftNotificationSize;
         }
 
         /// <summary>
