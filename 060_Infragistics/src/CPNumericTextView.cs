@@ -6,7 +6,8 @@ namespace Infragistics
 {
 	/// <summary>
 	/// Text box that rejects each edit breaking sign, range or length rules by removing the last
-	/// character, and pads with leading zeros to a minimum digit count.
+	/// character, raises a value still below the minimum to it when focus leaves, and pads with
+	/// leading zeros to a minimum digit count.
 	/// </summary>
 	public class CPNumericTextView : CPTextView
 	{
@@ -147,9 +148,9 @@ namespace Infragistics
 			if (isNumber)
 			{
 				var numberVal = NativeStringUtility.ParseNumber(numericString);
-				// Range checks apply to every partial value, so with a minimum of 10, typing "1"
-				// on the way to "15" is refused.
-				if (NativeNullableUtility.IsNullDouble(_minValue) == false && NativeNullableUtility.UnwrapDouble(_minValue) > numberVal)
+				// More digits only move a partial value away from zero, so the minimum refuses only
+				// negative ones: with a minimum of 10, typing "1" on the way to "15" is kept.
+				if (numberVal < 0 && NativeNullableUtility.IsNullDouble(_minValue) == false && NativeNullableUtility.UnwrapDouble(_minValue) > numberVal)
 				{
 					isGood = false;
 				}
@@ -213,7 +214,11 @@ namespace Infragistics
 				}
 				else
 				{
-					if (text.Length < _minDigits)
+					if (NativeNullableUtility.IsNullDouble(_minValue) == false && NativeNullableUtility.UnwrapDouble(_minValue) > NativeStringUtility.ParseNumber(text))
+					{
+						SetValue(_minValue);
+					}
+					else if (text.Length < _minDigits)
 				{
 					while (text.Length < _minDigits)
 					{
