@@ -232,10 +232,10 @@ namespace Infragistics
 
             if (ZoomScale == 1)
             {
-                _contentOffsetY = Math.Max(MinYPosition, _contentOffsetY);
                 _contentOffsetY = Math.Min(VScrollLimit, _contentOffsetY);
-                _contentOffsetX = Math.Max(MinXPosition, _contentOffsetX);
+                _contentOffsetY = Math.Max(MinYPosition, _contentOffsetY);
                 _contentOffsetX = Math.Min(HScrollLimit, _contentOffsetX);
+                _contentOffsetX = Math.Max(MinXPosition, _contentOffsetX);
             }
             else
             {
