@@ -939,9 +939,9 @@ namespace Infragistics.Reveal.Controls.Gauges
                     formattedValue = Math.Round( args.Value * MaximumValueDefaultValue ) / MaximumValueDefaultValue;
                 }
 
-                // ToString uses the current culture, so the decimal separator follows the thread's
-                // culture.
-                args.Label = formattedValue.ToString();
+                // A value formatter gives the label its configured format. Otherwise ToString uses
+                // the current culture, so the decimal separator follows the thread's culture.
+                args.Label = valueFormatter != null ? valueFormatter.Format( formattedValue ) : formattedValue.ToString();
             }
             else
             {
