@@ -358,8 +358,8 @@ namespace Infragistics
 			double bottomCubedSquareRoot = G - Math.Sqrt(G * G + Math.Pow(F, 3));
 			int toptSign = toptCubedSquareRoot > 0 ? 1 : -1;
 			int bottomSign = bottomCubedSquareRoot > 0 ? 1 : -1;
-			// A power of 0 is always 1, so the result is one of -2, 0 or 2 depending on the signs.
-			double topt = (toptSign * Math.Pow(Math.Abs(toptCubedSquareRoot), 0)) + (bottomSign * Math.Pow(Math.Abs(bottomCubedSquareRoot), 0));
+			// The signed cube roots of the two parts add up to the real root of t^3 + d = 0.
+			double topt = (toptSign * Math.Pow(Math.Abs(toptCubedSquareRoot), 1.0 / 3.0)) + (bottomSign * Math.Pow(Math.Abs(bottomCubedSquareRoot), 1.0 / 3.0));
 			return topt;
 		}
 
