@@ -360,7 +360,7 @@ namespace Infragistics
 					DashboardChartType chartType = visSettings is SparklineVisualizationSettings ?
 					  ((SparklineVisualizationSettings)visSettings).ChartType : DashboardChartType.AreaChart;
 
-					DrawSparkline(canvas, x, y, w, h, dw, dh, padding, 6, chartType == DashboardChartType.LineChart, data);
+					DrawSparkline(canvas, x, y, w, h, dw, dh, padding, 6, chartType != DashboardChartType.LineChart, data);
 				}
 
 				else if (vizType.Equals("TREE_MAP"))
