@@ -434,10 +434,11 @@ namespace Infragistics.Win.UltraWinSchedule.TaskUI
 				{
 					object value = this.cbEditorConstraintType.Value;
 
-					// A value that is not a TaskConstraint, such as text typed into the combo,
-					// sets FinishNoEarlierThan, and the combo is then reset to show it so the
-					// display matches the task.
-					this.CurrentTask.Constraint = value is TaskConstraint ? (TaskConstraint)value : TaskConstraint.FinishNoEarlierThan;
+					// A value that is not a TaskConstraint, such as text typed into the combo or
+					// an empty combo, leaves the task's constraint as it was, and the combo is then
+					// reset to show it so the display matches the task.
+					if (value is TaskConstraint)
+						this.CurrentTask.Constraint = (TaskConstraint)value;
 
 					if (!(value is TaskConstraint))
 					{
