@@ -55,8 +55,13 @@ namespace Infragistics
                 DashboardModelFactory.ProcessDataSourceItemAsync(requestContextWithReplacements.DataSources, dataSourceItemWithReplacements, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
                 {
                     // Result does not block here, because the continuation only runs once the
-                    // mapping task has finished. If that task faulted, reading Result throws
-                    // inside the continuation.
+                    // mapping task has finished. If that task faulted, the failure is reported
+                    // through errorHandler and the wrapped call is not made.
+                    if (t.IsFaulted)
+                    {
+                        errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                        return;
+                    }
                     DataSourceItemMappingResult result = t.Result;
                     // A null result means the provider made no change. The unmodified copies are
                     // forwarded, so the wrapped call runs either way.
