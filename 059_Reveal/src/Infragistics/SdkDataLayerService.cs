@@ -94,6 +94,11 @@ namespace Infragistics
 
                 DashboardModelFactory.ProcessDataSourceItemAsync(requestCopy.Context.DataSources, requestCopy.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
                 {
+                    if (t.IsFaulted)
+                    {
+                        errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                        return;
+                    }
                     DataSourceItemMappingResult result = t.Result;
                     if (result != null)
                     {
