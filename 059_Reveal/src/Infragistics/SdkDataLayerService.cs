@@ -133,6 +133,11 @@ namespace Infragistics
                 // first.
                 DashboardModelFactory.ProcessDataSourceItemAsync(new List<BaseDataSource> { requestCopy.DataSource }, requestCopy.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
                 {
+                    if (t.IsFaulted)
+                    {
+                        errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                        return;
+                    }
                     DataSourceItemMappingResult result = t.Result;
                     if (result != null)
                     {
@@ -172,6 +177,11 @@ namespace Infragistics
             var th = new TaskHandle();
             DashboardModelFactory.ProcessDataSourceItemAsync(new List<BaseDataSource> { request.DataSource }, request.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
              {
+                 if (t.IsFaulted)
+                 {
+                     errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                     return;
+                 }
                  // Update datasource and item
                  UpdateDataSourceItem(request, t);
                  th.AddInternalTask(((IXmlaEditorSupport)wrapped).GetDimensionElementPath(context, request, handler, errorHandler));
@@ -188,6 +198,11 @@ namespace Infragistics
             var th = new TaskHandle();
             DashboardModelFactory.ProcessDataSourceItemAsync(new List<BaseDataSource> { request.DataSource }, request.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
             {
+                if (t.IsFaulted)
+                {
+                    errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                    return;
+                }
                 // Update datasource and item
                 UpdateDataSourceItem(request, t);
                 th.AddInternalTask(((IXmlaEditorSupport)wrapped).GetCubeInfo(context, request, handler, errorHandler));
@@ -203,6 +218,11 @@ namespace Infragistics
             var th = new TaskHandle();
             DashboardModelFactory.ProcessDataSourceItemAsync(new List<BaseDataSource> { request.DataSource }, request.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
             {
+                if (t.IsFaulted)
+                {
+                    errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                    return;
+                }
                 // Update datasource and item
                 UpdateDataSourceItem(request, t);
                 th.AddInternalTask(((IXmlaEditorSupport)wrapped).GetDimensions(context, request, handler, errorHandler));
@@ -259,6 +279,11 @@ namespace Infragistics
                     // item to the provider.
                     DashboardModelFactory.ProcessDataSourceItemAsync(requestCopy.Context.DataSources, requestCopy.GlobalFilter?.DataSourceItemX, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
                     {
+                            if (t.IsFaulted)
+                            {
+                                errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                                return;
+                            }
                             DataSourceItemMappingResult result = t.Result;
                             if (result != null)
                             {
@@ -310,6 +335,11 @@ namespace Infragistics
             var th = new TaskHandle();
             DashboardModelFactory.ProcessDataSourceItemAsync(new List<BaseDataSource> { request.DataSource }, request.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
             {
+                if (t.IsFaulted)
+                {
+                    errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                    return;
+                }
                 UpdateDataSourceItem(request, t);
                 th.AddInternalTask(((IXmlaEditorSupport)wrapped).GetHierarchies(context, request, handler, errorHandler));
             });
@@ -324,6 +354,11 @@ namespace Infragistics
             var th = new TaskHandle();
             DashboardModelFactory.ProcessDataSourceItemAsync(new List<BaseDataSource> { request.DataSource }, request.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
             {
+                if (t.IsFaulted)
+                {
+                    errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                    return;
+                }
                 UpdateDataSourceItem(request, t);
                 th.AddInternalTask(((IXmlaEditorSupport)wrapped).GetHierarchyLevels(context, request, handler, errorHandler));
             });
@@ -346,6 +381,11 @@ namespace Infragistics
             var th = new TaskHandle();
             DashboardModelFactory.ProcessDataSourceItemAsync(new List<BaseDataSource> { request.DataSource }, request.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
             {
+                if (t.IsFaulted)
+                {
+                    errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                    return;
+                }
                 UpdateDataSourceItem(request, t);
                 th.AddInternalTask(((IXmlaEditorSupport)wrapped).GetMeasures(context, request, handler, errorHandler));
             });
@@ -411,6 +451,11 @@ namespace Infragistics
                 // choices.
                 DashboardModelFactory.ProcessDataSourceItemAsync(requestCopy.RequestContext.DataSources, requestCopy.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
                 {
+                    if (t.IsFaulted)
+                    {
+                        errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                        return;
+                    }
                     DataSourceItemMappingResult result = t.Result;
                     if (result != null)
                     {
@@ -432,6 +477,11 @@ namespace Infragistics
             var th = new TaskHandle();
             DashboardModelFactory.ProcessDataSourceItemAsync(new List<BaseDataSource> { request.DataSource }, request.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
             {
+                if (t.IsFaulted)
+                {
+                    errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                    return;
+                }
                 UpdateDataSourceItem(request, t);
                 th.AddInternalTask(((IXmlaEditorSupport)wrapped).GetSets(context, request, handler, errorHandler));
             });
@@ -522,6 +572,11 @@ namespace Infragistics
                 // dereferences them without those checks.
                 DashboardModelFactory.ProcessDataSourceItemAsync(requestCopy.Context.DataSources, requestCopy.Widget?.DataSpec?.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
                 {
+                    if (t.IsFaulted)
+                    {
+                        errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                        return;
+                    }
                     DataSourceItemMappingResult result = t.Result;
                     if (result != null)
                     {
@@ -565,6 +620,11 @@ namespace Infragistics
             var th = new TaskHandle();
             DashboardModelFactory.ProcessDataSourceItemAsync(new List<BaseDataSource> { request.DataSource }, request.DataSourceItem, RevealSdkSettings.DataSourceProvider).ContinueWith(t =>
              {
+                 if (t.IsFaulted)
+                 {
+                     errorHandler(ReportPlusError.CreateError(t.Exception.GetBaseException()));
+                     return;
+                 }
                  // Update datasource and item
                  UpdateDataSourceItem(request, t);
                  th.AddInternalTask(((IXmlaEditorSupport)wrapped).SearchDimensionElements(context, request, handler, errorHandler));
