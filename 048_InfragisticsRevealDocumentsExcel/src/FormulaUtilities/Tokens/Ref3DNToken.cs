@@ -70,6 +70,23 @@ namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities.Tokens
             return this.worksheetReference.GetCalcReference(absoluteAddress);
         }
 
+        public override Token Token
+        {
+            get
+            {
+                // The token carries a sheet, so it is written with the 3-D reference codes of its
+                // class, not the sheetless RefN codes; any other class falls back to the value form.
+                switch (TokenClass)
+                {
+                    case TokenClass.Reference: return Token.Ref3dR; // OVERRIDE
+                    case TokenClass.Value: return Token.Ref3dV; // OVERRIDE
+                    case TokenClass.Array: return Token.Ref3dA; // OVERRIDE
+                }
+
+                return Token.Ref3dV;
+            }
+        }
+
         public override string ToString(FormulaContext context, GetFormulaStringInfo getFormulaStringInfo) // OVERRIDE
         {
             string refName = this.worksheetReference.GetReferenceName(getFormulaStringInfo, false);
