@@ -306,12 +306,16 @@ namespace Infragistics
 
         /// <summary>
         /// Writes the editors back into the item at the selected index. The title is read from the
-        /// text box, and the subtitle is copied from the item itself.
+        /// text box, and the subtitle from the description editor when it is shown.
         /// </summary>
         protected void SaveEditingSlide()
         {
             RPExportItemInfo itemInfo = (RPExportItemInfo)Dsh.Data[_selectedCellIndex];
             itemInfo.Title = _slideTitleLabel.GetText();
+            if (ShowSlideDescription)
+            {
+                itemInfo.Subtitle = _slideDescriptionLabel.GetText();
+            }
             itemInfo.Capture = _exportImage;
             itemInfo.IsSelected = false;
             itemInfo.DataObj.Title = itemInfo.Title;
