@@ -76,6 +76,30 @@ namespace Infragistics.Reveal.Documents.Excel.FormulaUtilities.Tokens
 
         #endregion // GetCalcValue
 
+        #region Token
+
+        public override Token Token
+        {
+            get
+            {
+                // The range carries a sheet, so it is written with the 3-D area codes of its class,
+                // not the sheetless AreaN codes; any other class is written as the value form.
+                switch (TokenClass)
+                {
+                    case TokenClass.Reference:
+                        return Token.Area3DR;
+                    case TokenClass.Value:
+                        return Token.Area3DV;
+                    case TokenClass.Array:
+                        return Token.Area3DA;
+                    default:
+                        return Token.Area3DV;
+                }
+            }
+        }
+
+        #endregion  // Token
+
         #region ToString
 
         public override string ToString(FormulaContext context, Serialization.GetFormulaStringInfo getFormulaStringInfo)
