@@ -414,10 +414,9 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.Excel2007
 					categoryAxis = null;
 					valueAxis = null;
 				}
-				// This clears the secondary pair when the primary value axis is unused. It is
-				// keyed on the primary flag, so a maintainer changing it must check
-				// GetReferencedAxes for what the second out value means.
-				if (!usesPrimaryValueAxis)
+				// Likewise a combo chart whose series never use the secondary axes drops both
+				// secondary axes.
+				if (igChart.SeriesCollection.UsesSecondaryAxes == false)
 				{
 					valueAxis2 = null;
 					categoryAxis2 = null;
