@@ -493,8 +493,8 @@ namespace Infragistics.Controls.Gauges
 			}
 			else
 			{
-				// When a valueFormatter is supplied, the raw value is kept unrounded. Only plain
-				// ToString is applied here, so the formatter itself is not invoked in this method.
+				// When a valueFormatter is supplied, the raw value is kept unrounded and the
+				// formatter gives the label its configured format.
 				if (valueFormatter == null)
 				{
 					// Rounds the value to two decimal places when no formatter is given. For
@@ -504,7 +504,7 @@ namespace Infragistics.Controls.Gauges
 					roundedValue = Math.Round(args.Value * MaximumValueDefaultValue) / MaximumValueDefaultValue;
 				}
 
-				args.Label = roundedValue.ToString();
+				args.Label = valueFormatter != null ? valueFormatter.Format(roundedValue) : roundedValue.ToString();
 			}
 
 			// With no handler attached, the default label is returned as is.
