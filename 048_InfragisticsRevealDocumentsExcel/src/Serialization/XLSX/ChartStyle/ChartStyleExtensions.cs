@@ -61,9 +61,9 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.ChartStyle
         }
 
         /// <summary>
-        /// Child elements go out in one fixed order, alphabetical by local name. Moving a call
-        /// changes the order of elements in the saved part, so add new entries at their
-        /// alphabetical position.
+        /// Child elements go out in one fixed order, alphabetical by local name, with extLst last.
+        /// Moving a call changes the order of elements in the saved part, so add new entries at
+        /// their alphabetical position, before extLst.
         /// </summary>
         public static void Save(this CT_ChartStyle instance, XmlPartManagerBase partManager, WorkbookSaveManagerExcel2007 saveManager, XmlWriteManager writer, string elementName)
         {
@@ -131,12 +131,6 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.ChartStyle
             {
                 instance.ErrorBar.Save(partManager, saveManager, writer, "http://schemas.microsoft.com/office/drawing/2012/chartStyle/errorBar");
             }
-            // extLst sits between errorBar and floor here, keeping the alphabetical sequence. In a
-            // style entry it comes last instead.
-            if (instance.ExtLst != null)
-            {
-                instance.ExtLst.Save(partManager, saveManager, writer, "http://schemas.microsoft.com/office/drawing/2012/chartStyle/extLst");
-            }
             if (instance.Floor != null)
             {
                 instance.Floor.Save(partManager, saveManager, writer, "http://schemas.microsoft.com/office/drawing/2012/chartStyle/floor");
@@ -200,6 +194,10 @@ namespace Infragistics.Reveal.Documents.Excel.Serialization.XLSX.ChartStyle
             if (instance.Wall != null)
             {
                 instance.Wall.Save(partManager, saveManager, writer, "http://schemas.microsoft.com/office/drawing/2012/chartStyle/wall");
+            }
+            if (instance.ExtLst != null)
+            {
+                instance.ExtLst.Save(partManager, saveManager, writer, "http://schemas.microsoft.com/office/drawing/2012/chartStyle/extLst");
             }
             writer.WriteEndElement();
         }
