@@ -222,9 +222,9 @@ namespace Infragistics.Olap.Mdx
 			{
 				RaiseDataSourceError(DataSourceErrorReason.GetCatalogsFailed, e, control);
 
-				// Reading Result on a faulted task rethrows its exception, so after the error is
-				// reported this worker task also ends faulted.
-				return task != null ? task.Result : null;
+				// Nothing reads this worker's result, so null is returned at once; reading Result
+				// would wait for a provider task still running after a timeout or cancel.
+				return null;
 			}
 			finally
 			{
@@ -324,7 +324,7 @@ namespace Infragistics.Olap.Mdx
 			{
 				RaiseDataSourceError(DataSourceErrorReason.SetCatalogFailed, e, control);
 
-				return task != null ? task.Result : null;
+				return null;
 			}
 			finally
 			{
