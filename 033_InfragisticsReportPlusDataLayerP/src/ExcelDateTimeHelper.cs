@@ -34,7 +34,9 @@ namespace Infragistics.ReportPlus.DataLayer.Providers.Excel
             string format = Regex.Replace(excelFormatString, MINUTES_PATTERN, m => m.ToString().Replace('m', 'n'));
             format = format.Split(';').First(); // positive value format in a xlFormat = Positive;Negative;Zero;Text
 
-            // bracketed prefixes such as locale identifiers are ignored
+            // bracketed elapsed-time parts such as "[h]" keep their letters; other bracketed
+            // prefixes such as locale identifiers are ignored
+            format = Regex.Replace(format, "\\[([hns]+)\\]", "$1");
             format = format.Split(']').Last();
 
             // convert excel formatting characters to our formatting characters
