@@ -311,7 +311,10 @@ namespace Infragistics.Controls.Grids.Core
 					break;
 				case "Visibility":
 					if ( sender is SpreadsheetTabInfo )
+					{
+						_visibleTabs.Dirty( );
 						_zIndexOrderedTabs.Dirty( );
+					}
 					break;
             }
 
