@@ -680,7 +680,7 @@ namespace Infragistics.Controls.Charts
 			{
 				dataUnit = " ";
 			}
-			else if ( !formatAllowAbbreviation)
+			else if ( !formatAllowAbbreviation && String.IsNullOrEmpty( dataUnit ) )
 			{
 				return null;
 			}
