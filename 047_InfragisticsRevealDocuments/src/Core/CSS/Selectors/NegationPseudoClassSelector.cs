@@ -20,8 +20,11 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Selectors
 
         public override bool DoesApplyTo(SelectorQueryInfo info)
         {
-            // There is no pseudo-element guard here. For a pseudo-element request, arguments that
-            // refuse such requests return false, so the negation matches.
+            // As with the class, id and attribute selectors, a negation never matches a
+            // pseudo-element request. Such requests only match through PseudoElementSelector.
+            if (info.PseudoElementType != null)
+                return false;
+
             return !this.Argument.DoesApplyTo(info);
         }
 
