@@ -25,6 +25,9 @@ namespace Infragistics.Reveal.Documents.Core.CSS.Selectors
 
         public override bool DoesApplyTo(SelectorQueryInfo info)
         {
+            if (info.PseudoElementType != null)
+                return false;
+
             switch (this.Type)
             {
                 case StructuralPseudoClassType.Root:
