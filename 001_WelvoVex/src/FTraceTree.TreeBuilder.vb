@@ -285,6 +285,7 @@ Partial Public Class FTraceTree
     ''' </summary>
     Private Sub EXPAND_ALL_TREE(ByVal oCURRENT_NODE As UltraTreeNode)
         Try
+NEXT_NODE:
             ' Refresh repaints the label right away, since the walk runs on the UI thread and the
             ' form does not repaint until it ends.
             Me.LBL_NOW_DOING.Text = "Processing level " & oCURRENT_NODE.Level
@@ -309,9 +310,9 @@ Partial Public Class FTraceTree
                 Me.LBL_NOW_DOING.Refresh()
             Else
                 oCURRENT_NODE = oCURRENT_NODE.NextVisibleNode
-                ' Each visited node adds one more nested call, so the call depth grows with the
-                ' number of visible nodes.
-                EXPAND_ALL_TREE(oCURRENT_NODE)
+                ' The walk goes on from the top with the next node, so the call depth stays the
+                ' same however many nodes are visible.
+                GoTo NEXT_NODE
             End If
         Catch ex As Exception
             MsgBox("Error while expanding Part Trace tree." & vbCrLf & ex.Message)

@@ -57,6 +57,25 @@ Public Class TraceTreeTests
     End Sub
 
     <Fact>
+    Public Sub BuildTree_ExpandsATreeOfManyVisibleNodesToTheEnd()
+        ' 400 parts of 250 lines each: 100,400 nodes that the expand walk meets one by one.
+        Dim oRoot As New Infragistics.Win.UltraWinTree.UltraTreeNode
+        For i = 1 To 400
+            Dim oPart = oRoot.Nodes.Add(New Infragistics.Win.UltraWinTree.UltraTreeNode)
+            For j = 1 To 250
+                oPart.Nodes.Add(New Infragistics.Win.UltraWinTree.UltraTreeNode)
+            Next
+        Next
+        Using oWatcher As New MessageBoxWatcher, oForm As New FTraceTree
+            GetType(FTraceTree).GetMethod("EXPAND_ALL_TREE", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oForm, {oRoot})
+            oWatcher.Pump(300)
+
+            Assert.True(oRoot.Nodes(399).Expanded)
+            Assert.Equal({"Tree completed"}, oWatcher.Messages)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TraceFix_RunTest_ShowsThePartWhoseQtyDiffersFromItsLocations()
         Dim oServer = StartSqlServerStandIn("trace_fix_sql")
         Try
