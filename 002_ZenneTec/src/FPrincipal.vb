@@ -867,10 +867,16 @@ Public Class FPrincipal
                         End If
                     Next
 
+                    Dim oWebBoardPage As String
                     If Not String.IsNullOrEmpty(My.Settings.WebBoardPrincipalDefPage) Then
-                        WebPageAddressBuilderAddUserAndPsw(My.Settings.WebBoardPrincipalDefPage)
+                        oWebBoardPage = WebPageAddressBuilderAddUserAndPsw(My.Settings.WebBoardPrincipalDefPage)
                     Else
-                        WebPageAddressBuilderAddUserAndPsw(AppSettings.MainAppSettings.WebBoardIpAddress)
+                        oWebBoardPage = WebPageAddressBuilderAddUserAndPsw(AppSettings.MainAppSettings.WebBoardIpAddress)
+                    End If
+                    ' No web board window is open: open one in the embedded browser, as at start.
+                    If IsWebview2AvaibleForThisApp Then
+                        Dim oFWebBoard As New FWebBrowser(oWebBoardPage) With {.Name = "FWebBoard", .MdiParent = Me}
+                        oFWebBoard.Show()
                     End If
                 Case "WebBoardUserPreferences"
 

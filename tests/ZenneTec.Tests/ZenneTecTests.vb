@@ -158,6 +158,29 @@ Public Class ZenneTecTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Principal_OpensTheWebBoardFromItsButton()
+        Dim oAddress = Module1.AppSettings.MainAppSettings.WebBoardIpAddress
+        Module1.AppSettings.MainAppSettings.WebBoardIpAddress = "http://board.example/home"
+        Module1.IsWebview2AvaibleForThisApp = True
+        Try
+            Using oMain As New PrincipalWithoutLoad
+                ProgramFixture.AnswerMessageBoxes(Sub() oMain.Show())
+                ' The button sits on the WebBoard ribbon tab, which the stand-in ribbon leaves out while the tab is hidden.
+                Dim oTools = CType(GetType(FPrincipal).GetProperty("ultraToolbarsManager1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(oMain), Infragistics.Win.UltraWinToolbars.UltraToolbarsManager)
+                Dim oMessages = ProgramFixture.AnswerMessageBoxes(Sub() GetType(FPrincipal).GetMethod("ultraToolbarsManager1_ToolClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oMain, {oTools, New Infragistics.Win.UltraWinToolbars.ToolClickEventArgs(oTools.Tools("WebBoard"))}))
+
+                Assert.True(oMessages.Count = 0, String.Join(" | ", oMessages))
+                Dim oView As Object = oMain.MdiChildren.Single(Function(f) f.Name = "FWebBoard").Controls.Find("WebView2", True).Single()
+                Assert.Equal("http://board.example/home?rdUsername=SYSADM&rdPassword=", CStr(oView.Source.OriginalString))
+                oMain.Close()
+            End Using
+        Finally
+            Module1.AppSettings.MainAppSettings.WebBoardIpAddress = oAddress
+            Module1.IsWebview2AvaibleForThisApp = False
+        End Try
+    End Sub
+
     ''' <summary>The main window shown without its Load, which starts the update check over the network.</summary>
     Private Class PrincipalWithoutLoad
         Inherits FPrincipal
