@@ -71,6 +71,8 @@ namespace Infragistics.Win.UltraWinTree
         internal Override OwnOverride => nodeOverride;
         public UltraTreeNode Parent => Owner?.ParentNode;
         public int Level => Parent == null ? 0 : Parent.Level + 1;
+        /// <summary>The node's place among its siblings, or -1 when it is in no collection.</summary>
+        public int Index => Owner == null ? -1 : Owner.IndexOf(this);
         public bool HasNodes => Nodes.Count > 0;
         public UltraTreeColumnSet DataColumnSetResolved => Tree?.ColumnSettings.RootColumnSet;
 
@@ -177,7 +179,7 @@ namespace Infragistics.Win.UltraWinTree
             return true;
         }
 
-        /// <summary>Moves the node: Previous/Next before/after the given node (one step up/down when it is the node itself), Last to the end of the given node's children.</summary>
+        /// <summary>Moves the node: Previous/Next before/after the given node (before or after itself leaves it where it is), Last to the end of the given node's children.</summary>
         public void Reposition(UltraTreeNode node, NodePosition position)
         {
             var from = Owner;
@@ -197,7 +199,7 @@ namespace Infragistics.Win.UltraWinTree
             else if (node == this)
             {
                 to = from;
-                index = Math.Max(0, Math.Min(to.Count, oldIndex + (position == NodePosition.Next ? 1 : -1)));
+                index = oldIndex;
             }
             else
             {
