@@ -344,10 +344,13 @@ Partial Public Class FReportBuilder
                 Exit Sub
             Else
                 Dim oACTIVE_NODE As UltraTreeNode = TREE_CUSTOM.ActiveNode
+                ' The node goes before the sibling above it or after the one below it; the first
+                ' and last lines stay where they are.
+                Dim oSIBLINGS = If(oACTIVE_NODE.Parent Is Nothing, TREE_CUSTOM.Nodes, oACTIVE_NODE.Parent.Nodes)
                 If oDIRECTION = "UP" Then
-                    oACTIVE_NODE.Reposition(oACTIVE_NODE, Infragistics.Win.UltraWinTree.NodePosition.Previous)
+                    If oACTIVE_NODE.Index > 0 Then oACTIVE_NODE.Reposition(oSIBLINGS(oACTIVE_NODE.Index - 1), Infragistics.Win.UltraWinTree.NodePosition.Previous)
                 Else
-                    oACTIVE_NODE.Reposition(oACTIVE_NODE, Infragistics.Win.UltraWinTree.NodePosition.Next)
+                    If oACTIVE_NODE.Index < oSIBLINGS.Count - 1 Then oACTIVE_NODE.Reposition(oSIBLINGS(oACTIVE_NODE.Index + 1), Infragistics.Win.UltraWinTree.NodePosition.Next)
                 End If
 
                 ' The moved node is made active again so repeated moves keep acting on it.

@@ -36,6 +36,35 @@ Public Class ReportBuilderTests
                      oReport.Lines.Select(Function(l) String.Join("|", l.NodeKey, l.ParentNodeKey, l.NodeType, l.AddOrSubstract)))
     End Sub
 
+    <Fact>
+    Public Sub ReportBuilder_MovesTheActiveLineUpAndDownAmongItsSiblings()
+        oFixture.RunSql("RBMOVE", "INSERT INTO ACCOUNT (ID, DESCRIPTION, TYPE, SUMMARY_ACCOUNT, PARENT_ACCT_ID, ACTIVE_FLAG) VALUES ('1000', 'Current assets', 'A', 'Y', NULL, 'Y'), ('1100', 'Petty cash', 'A', 'N', '1000', 'Y'), ('1200', 'Bank', 'A', 'N', '1000', 'Y')")
+        Using oForm As New FReportBuilder
+            oForm.CMBO_DATABASES.DataSource = {"RBMOVE"}
+            oForm.CMBO_DATABASES.Text = "RBMOVE"
+            ProgramFixture.AnswerMessageBoxes(Sub() oForm.Show(), "FReportsList")
+            ProgramFixture.ClickTool(oForm, "New BS", Function() True)
+            oForm.TREE_CUSTOM.ActiveNode = oForm.TREE_CUSTOM.Nodes(0)
+            Dim oMessages = ProgramFixture.AnswerMessageBoxes(Sub()
+                                                                  oForm.ADD_GROUP.PerformClick()
+                                                                  For Each sAccount In {"1100", "1200"}
+                                                                      oForm.TREE_COA.ActiveNode = oForm.TREE_COA.GetNodeByKey(sAccount)
+                                                                      oForm.Btn_Copy_Selected_Acc_To_CustomTree.PerformClick()
+                                                                  Next
+                                                              End Sub)
+            Dim oGroup = oForm.TREE_CUSTOM.Nodes(0).Nodes(0)
+            Dim Order = Function() String.Join(",", oGroup.Nodes.Select(Function(n) n.Key))
+            Assert.Equal("1100,1200", Order())
+
+            oForm.TREE_CUSTOM.ActiveNode = oGroup.Nodes(1)
+            oMessages.AddRange(ProgramFixture.AnswerMessageBoxes(Sub() oForm.MOVE_NODE_UP.PerformClick()))
+            Assert.Equal("1200,1100", Order())
+            oMessages.AddRange(ProgramFixture.AnswerMessageBoxes(Sub() oForm.MOVE_NODE_DOWN.PerformClick()))
+            Assert.Equal("1100,1200", Order())
+            Assert.Empty(oMessages)
+        End Using
+    End Sub
+
     Private Shared Sub AddReports(ParamArray oIdsAndTitles As String())
         For i = 0 To oIdsAndTitles.Length - 1 Step 2
             Dim oReport As New BravoBex.FinBoard.TorsatraFinancialReport With {.ReportId = oIdsAndTitles(i), .Title = oIdsAndTitles(i + 1), .ReportTypeStr = "Balance Sheet"}
